@@ -1,0 +1,218 @@
+Partial Public Class Manage_AddSlaveDevices
+
+    '''<summary>
+    '''Head1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
+
+    '''<summary>
+    '''MyHeader control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents MyHeader As Global.header
+
+    '''<summary>
+    '''lbl_DeviceName control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents lbl_DeviceName As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''Column10 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column10 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''Column2 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column2 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''Column1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column1 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''Column7 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column7 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''Column3 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column3 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''Column4 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column4 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''Column5 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column5 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''Column6 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected Column6 As Global.Obout.Grid.Column
+
+    '''<summary>
+    '''CheckTemplate control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents CheckTemplate As Global.Obout.Grid.GridTemplate
+
+    '''<summary>
+    '''CheckAllTemplate control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents CheckAllTemplate As Global.Obout.Grid.GridTemplate
+
+    '''<summary>
+    '''Dg_Employees control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Dg_Employees As Global.Obout.Grid.Grid
+
+    '''<summary>
+    '''lbl_Message control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents lbl_Message As Global.System.Web.UI.WebControls.Label
+
+    '''<summary>
+    '''hdn_DeviceSName control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents hdn_DeviceSName As Global.System.Web.UI.WebControls.HiddenField
+
+    '''<summary>
+    '''hdn_DeviceId control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents hdn_DeviceId As Global.System.Web.UI.WebControls.HiddenField
+
+    '''<summary>
+    '''hdn_FaceDeviceType control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents hdn_FaceDeviceType As Global.System.Web.UI.WebControls.HiddenField
+
+    '''<summary>
+    '''lnk_DisplayError control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents lnk_DisplayError As Global.System.Web.UI.WebControls.LinkButton
+
+    '''<summary>
+    '''btn_AddDevice control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents btn_AddDevice As Global.System.Web.UI.WebControls.Button
+
+    '''<summary>
+    '''hdn_LoginEmpName control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents hdn_LoginEmpName As Global.System.Web.UI.WebControls.HiddenField
+
+    '''<summary>
+    '''lbl_DisplayError control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents lbl_DisplayError As Global.System.Web.UI.WebControls.TextBox
+
+    '''<summary>
+    '''Flyout1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Flyout1 As Global.OboutInc.Flyout2.Flyout
+
+    '''<summary>
+    '''form1 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+End Class

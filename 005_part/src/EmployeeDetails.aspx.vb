@@ -1,0 +1,4 @@
+Partial Class Manage_EmployeeDetails
+    Inherits System.Web.UI.Page
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class Utilities_BackUpDatabase
+    Inherits System.Web.UI.Page
+
+End Class

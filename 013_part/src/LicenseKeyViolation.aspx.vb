@@ -1,0 +1,4 @@
+Partial Class LicenseKeyViolation
+    Inherits System.Web.UI.Page
+
+End Class

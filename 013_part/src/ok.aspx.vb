@@ -1,0 +1,4 @@
+Partial Public Class ok
+    Inherits System.Web.UI.Page
+
+End Class

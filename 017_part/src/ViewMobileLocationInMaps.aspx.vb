@@ -1,0 +1,4 @@
+Partial Class DepartmentEntries_ViewMobileLocationInMaps
+    Inherits System.Web.UI.Page
+
+End Class

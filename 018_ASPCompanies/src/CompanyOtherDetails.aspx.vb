@@ -1,0 +1,9 @@
+Partial Public Class CompanyOtherDetails
+    Inherits System.Web.UI.Page
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+
+    End Sub
+
+End Class

@@ -1,0 +1,169 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports MySqlConnector
+
+''' <summary>
+''' The connection to the application's database. Its settings are read from Settings.txt in the
+''' application folder (written by SettingsManagement and by the start script), one Key=Value per
+''' line. "Server" may carry a port after a comma, as SQL Server writes it ("127.0.0.1,3306").
+''' </summary>
+Public Class DatabaseConnection
+
+#Region " Settings "
+
+    Public Const SettingsFileName As String = "Settings.txt"
+
+    ''' <summary>The URL of the request that last reached the library from a page.</summary>
+    Public Shared Property CurrentURL As String = ""
+
+    ''' <summary>Shared connection objects of the library; pages dispose them at login.</summary>
+    Public Shared objOLEConnection As MySqlConnection
+    Public Shared objOLEConnectionTrans As MySqlTransaction
+    Public Shared objOleDBCommand As MySqlCommand
+
+    Public Shared ReadOnly Property DBName As String
+        Get
+            Return ReadSettings("")("Database")
+        End Get
+    End Property
+
+    ''' <summary>"123" marks a database of face devices.</summary>
+    Public Shared ReadOnly Property DBTypeCode As String
+        Get
+            Return ReadSettings("")("DBTypeCode")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Reads the settings file; an empty path means Settings.txt in the application folder.
+    ''' Missing keys read as "".
+    ''' </summary>
+    Friend Shared Function ReadSettings(ByVal strSettingsFilePath As String) As Dictionary(Of String, String)
+        Dim dictSettings As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        For Each strKey As String In {"Provider", "Server", "Database", "Authentication", "UserName", "Password", "DBTypeCode"}
+            dictSettings(strKey) = ""
+        Next
+        If strSettingsFilePath = "" Then
+            strSettingsFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, SettingsFileName)
+        End If
+        If File.Exists(strSettingsFilePath) Then
+            For Each strLine As String In File.ReadAllLines(strSettingsFilePath)
+                Dim nPos As Integer = strLine.IndexOf("="c)
+                If nPos > 0 Then
+                    dictSettings(strLine.Substring(0, nPos).Trim()) = strLine.Substring(nPos + 1).Trim()
+                End If
+            Next
+        End If
+        Return dictSettings
+    End Function
+
+    Friend Shared Sub WriteSettings(ByVal dictSettings As Dictionary(Of String, String), Optional ByVal strSettingsFilePath As String = "")
+        If strSettingsFilePath = "" Then
+            strSettingsFilePath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, SettingsFileName)
+        End If
+        File.WriteAllLines(strSettingsFilePath, dictSettings.Select(Function(kv) kv.Key & "=" & kv.Value).ToArray())
+    End Sub
+
+    Private Shared Function BuildConnectionString(ByVal strServer As String, ByVal strDatabase As String, ByVal strUserName As String, ByVal strPassword As String) As String
+        Dim objBuilder As New MySqlConnectionStringBuilder()
+        Dim arrServer As String() = strServer.Split(","c)
+        objBuilder.Server = arrServer(0).Trim()
+        If arrServer.Length > 1 Then
+            objBuilder.Port = CUInt(arrServer(1).Trim())
+        End If
+        objBuilder.Database = strDatabase
+        objBuilder.UserID = strUserName
+        objBuilder.Password = strPassword
+        objBuilder.AllowUserVariables = True
+        objBuilder.ConvertZeroDateTime = True
+        objBuilder.CharacterSet = "utf8mb4"
+        Return objBuilder.ConnectionString
+    End Function
+
+#End Region
+
+#Region " Connection "
+
+    ''' <summary>An open connection to the database the settings file names.</summary>
+    Friend Shared Function GetConnection(Optional ByVal strSettingsFilePath As String = "") As MySqlConnection
+        Dim dictSettings As Dictionary(Of String, String) = ReadSettings(strSettingsFilePath)
+        Dim objConnection As New MySqlConnection(BuildConnectionString(dictSettings("Server"), dictSettings("Database"), dictSettings("UserName"), dictSettings("Password")))
+        objConnection.Open()
+        Return objConnection
+    End Function
+
+    ''' <summary>Tries a connection with the given details; returns "" or the reason it failed.</summary>
+    Public Shared Function TestSqlDB(ByVal strProvider As String, ByVal strServer As String, ByVal strDatabase As String, ByVal strAuthentication As String, ByVal strUserName As String, ByVal strPassword As String) As String
+        Try
+            Using objConnection As New MySqlConnection(BuildConnectionString(strServer, strDatabase, strUserName, strPassword))
+                objConnection.Open()
+            End Using
+            Return ""
+        Catch ex As Exception
+            Return ex.Message
+        End Try
+    End Function
+
+    ''' <summary>No Oracle client is installed with this library, so an Oracle database can't be reached.</summary>
+    Public Shared Function TestOracleDB(ByVal strServer As String, ByVal strUserName As String, ByVal strPassword As String, ByVal strPortNumber As String, ByVal strServiceName As String) As String
+        Return "No Oracle client is installed; " & strServiceName & " on " & strServer & ":" & strPortNumber & " can't be reached."
+    End Function
+
+#End Region
+
+#Region " Commands "
+
+    ''' <summary>
+    ''' Turns a condition written for the Access/SQL Server database into one MariaDB runs:
+    ''' #yyyy-MM-dd HH:mm# dates become quoted literals.
+    ''' </summary>
+    Friend Shared Function ToSqlCondition(ByVal strCondition As String) As String
+        If strCondition Is Nothing Then
+            Return ""
+        End If
+        Return Regex.Replace(strCondition, "#([0-9][0-9:/\- .APMapm]*)#", Function(m) "'" & CDate(m.Groups(1).Value).ToString("yyyy-MM-dd HH:mm:ss") & "'")
+    End Function
+
+    Private Shared Function CreateCommand(ByVal objConnection As MySqlConnection, ByVal strSql As String, ByVal arrParameters As Object()) As MySqlCommand
+        Dim objCommand As New MySqlCommand(strSql, objConnection)
+        For nIndex As Integer = 0 To arrParameters.Length - 1 Step 2
+            Dim objValue As Object = arrParameters(nIndex + 1)
+            If TypeOf objValue Is Boolean Then
+                ' Flags are stored as the database has always kept them: -1 true, 0 false.
+                objValue = If(CBool(objValue), -1, 0)
+            End If
+            objCommand.Parameters.AddWithValue(CStr(arrParameters(nIndex)), If(objValue, DBNull.Value))
+        Next
+        Return objCommand
+    End Function
+
+    ''' <summary>Runs a query; parameters come as name, value pairs ("@Id", 3, ...).</summary>
+    Friend Shared Function GetDataTable(ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As DataTable
+        Using objConnection As MySqlConnection = GetConnection()
+            Return GetDataTable(objConnection, strSql, arrParameters)
+        End Using
+    End Function
+
+    Friend Shared Function GetDataTable(ByVal objConnection As MySqlConnection, ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As DataTable
+        Dim dtResult As New DataTable
+        Using objAdapter As New MySqlDataAdapter(CreateCommand(objConnection, strSql, arrParameters))
+            objAdapter.Fill(dtResult)
+        End Using
+        Return dtResult
+    End Function
+
+    Friend Shared Function ExecuteNonQuery(ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As Integer
+        Using objConnection As MySqlConnection = GetConnection()
+            Return CreateCommand(objConnection, strSql, arrParameters).ExecuteNonQuery()
+        End Using
+    End Function
+
+    Friend Shared Function ExecuteScalar(ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As Object
+        Using objConnection As MySqlConnection = GetConnection()
+            Return CreateCommand(objConnection, strSql, arrParameters).ExecuteScalar()
+        End Using
+    End Function
+
+#End Region
+
+End Class

@@ -1,0 +1,21 @@
+#!/usr/bin/env bash
+# Builds, starts MariaDB with a fresh test database and a fresh copy of both sites (their own
+# ports, data and folders, so a running start is left alone), runs the tests, then stops them.
+set -euo pipefail
+ROOT=$(cd "$(dirname "$0")" && pwd)
+export PORT=${TEST_PORT:-8090} DBPORT=${TEST_DBPORT:-3316} FCGIPORT=${TEST_FCGIPORT:-9010}
+export DBNAME=timeattendance_test RUN=$ROOT/.run/test DATA=$ROOT/.data/test-mysql
+export WEB=$RUN/web ESS=$RUN/ess
+
+dotnet build "$ROOT/TimeAttendance.sln" -nologo -v q
+"$ROOT/start.sh" stop
+rm -rf "$DATA" "$RUN"
+mkdir -p "$RUN"
+cp -r "$ROOT/web" "$WEB"
+cp -r "$ROOT/ess" "$ESS"
+rm -f "$WEB/Random.dat" "$WEB/Settings.txt" "$ESS/Settings.txt"
+trap '"$ROOT/start.sh" stop' EXIT
+SKIP_BUILD=1 "$ROOT/start.sh"
+
+export SITE_URL="http://127.0.0.1:$PORT" SITE_SETTINGS="$WEB/Settings.txt"
+dotnet test "$ROOT/tests/Tests.vbproj" --no-build -nologo "$@"

@@ -1,0 +1,136 @@
+Imports System.Net
+Imports System.Net.Http
+Imports System.Security.Cryptography
+Imports System.Text
+Imports System.Text.RegularExpressions
+
+''' <summary>
+''' Drives the running sites as a browser does: keeps cookies (session, AuthToken), sends the
+''' Referer the pages check, and posts a page's form back with its hidden fields
+''' (__VIEWSTATE, __EVENTVALIDATION...), its controls' current values and __EVENTTARGET.
+''' </summary>
+Public Class SiteClient
+
+    Public Shared ReadOnly BaseUrl As String = If(Environment.GetEnvironmentVariable("SITE_URL"), "http://127.0.0.1:8090")
+
+    Private ReadOnly objCookies As New CookieContainer()
+    Private ReadOnly objHttp As HttpClient
+
+    ''' <summary>The page last loaded, and its address after redirects.</summary>
+    Public Property Html As String = ""
+    Public Property Url As Uri
+
+    Public Sub New()
+        objHttp = New HttpClient(New HttpClientHandler With {.CookieContainer = objCookies, .AllowAutoRedirect = True})
+        objHttp.Timeout = TimeSpan.FromMinutes(3)
+    End Sub
+
+    Public Function Cookie(ByVal strName As String) As String
+        Dim objCookie As Cookie = objCookies.GetCookies(New Uri(BaseUrl))(strName)
+        Return If(objCookie Is Nothing, Nothing, objCookie.Value)
+    End Function
+
+    ''' <summary>Loads a page; the referer is the page loaded before it (none for the first).</summary>
+    Public Function [Get](ByVal strPath As String) As String
+        Dim objRequest As New HttpRequestMessage(HttpMethod.Get, Resolve(strPath))
+        Return Send(objRequest)
+    End Function
+
+    ''' <summary>
+    ''' Posts the current page's form back: every input and select keeps its value unless given in
+    ''' arrFields (name, value pairs); strEventTarget names the control that raised the postback.
+    ''' A button is "clicked" by passing its name with its caption.
+    ''' </summary>
+    Public Function PostBack(ByVal strEventTarget As String, ByVal ParamArray arrFields As String()) As String
+        Dim dictFields As Dictionary(Of String, String) = FormFields()
+        dictFields("__EVENTTARGET") = strEventTarget
+        dictFields("__EVENTARGUMENT") = ""
+        For nIndex As Integer = 0 To arrFields.Length - 1 Step 2
+            dictFields(arrFields(nIndex)) = arrFields(nIndex + 1)
+        Next
+        Dim strAction As String = WebUtility.HtmlDecode(Regex.Match(Html, "<form[^>]*action=""([^""]*)""", RegexOptions.IgnoreCase).Groups(1).Value)
+        Dim objRequest As New HttpRequestMessage(HttpMethod.Post, New Uri(Url, strAction))
+        objRequest.Content = New FormUrlEncodedContent(dictFields)
+        Return Send(objRequest)
+    End Function
+
+    Private Function Send(ByVal objRequest As HttpRequestMessage) As String
+        If Url IsNot Nothing Then
+            objRequest.Headers.Referrer = Url
+        End If
+        Using objResponse As HttpResponseMessage = objHttp.SendAsync(objRequest).Result
+            Html = objResponse.Content.ReadAsStringAsync().Result
+            Url = objResponse.RequestMessage.RequestUri
+        End Using
+        Return Html
+    End Function
+
+    Private Function Resolve(ByVal strPath As String) As Uri
+        If strPath.StartsWith("http") Then
+            Return New Uri(strPath)
+        End If
+        Return New Uri(New Uri(BaseUrl), strPath)
+    End Function
+
+    ''' <summary>The values the current page's form would post (checked boxes and selected options only).</summary>
+    Public Function FormFields() As Dictionary(Of String, String)
+        Dim dictFields As New Dictionary(Of String, String)
+        For Each objInput As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
+            Dim strName As String = Attribute(objInput.Value, "name")
+            Dim strType As String = Attribute(objInput.Value, "type").ToLower()
+            If strName = "" OrElse strType = "submit" OrElse strType = "button" OrElse strType = "image" Then Continue For
+            If (strType = "checkbox" OrElse strType = "radio") AndAlso Not Regex.IsMatch(objInput.Value, "\bchecked\b", RegexOptions.IgnoreCase) Then Continue For
+            dictFields(strName) = If(strType = "checkbox" AndAlso Attribute(objInput.Value, "value") = "", "on", Attribute(objInput.Value, "value"))
+        Next
+        For Each objSelect As Match In Regex.Matches(Html, "<select\b([^>]*)>(.*?)</select>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            Dim strName As String = Attribute(objSelect.Groups(1).Value, "name")
+            Dim objOptions As MatchCollection = Regex.Matches(objSelect.Groups(2).Value, "<option\b([^>]*)>", RegexOptions.IgnoreCase)
+            For Each objOption As Match In objOptions
+                If Regex.IsMatch(objOption.Value, "\bselected\b", RegexOptions.IgnoreCase) OrElse Not dictFields.ContainsKey(strName) Then
+                    dictFields(strName) = Attribute(objOption.Groups(1).Value, "value")
+                End If
+            Next
+        Next
+        For Each objArea As Match In Regex.Matches(Html, "<textarea\b([^>]*)>(.*?)</textarea>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+            dictFields(Attribute(objArea.Groups(1).Value, "name")) = WebUtility.HtmlDecode(objArea.Groups(2).Value)
+        Next
+        Return dictFields
+    End Function
+
+    ''' <summary>The value of the input with this id (or name) on the current page.</summary>
+    Public Function InputValue(ByVal strId As String) As String
+        For Each objInput As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
+            If Attribute(objInput.Value, "id") = strId OrElse Attribute(objInput.Value, "name") = strId Then
+                Return Attribute(objInput.Value, "value")
+            End If
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The text of the element with this id on the current page, tags removed.</summary>
+    Public Function Text(ByVal strId As String) As String
+        Dim objMatch As Match = Regex.Match(Html, "<(\w+)[^>]*\bid=""" & Regex.Escape(strId) & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
+        Return If(objMatch.Success, WebUtility.HtmlDecode(Regex.Replace(objMatch.Groups(2).Value, "<[^>]+>", "")).Trim(), Nothing)
+    End Function
+
+    Private Shared Function Attribute(ByVal strTag As String, ByVal strName As String) As String
+        Dim objMatch As Match = Regex.Match(strTag, "\b" & strName & "\s*=\s*(""([^""]*)""|'([^']*)')", RegexOptions.IgnoreCase)
+        If Not objMatch.Success Then Return ""
+        Return WebUtility.HtmlDecode(objMatch.Groups(2).Value & objMatch.Groups(3).Value)
+    End Function
+
+    ''' <summary>
+    ''' What the administrator login page's script sends for the password: AES (ECB, PKCS7) under
+    ''' the page's one-time key, in Base64.
+    ''' </summary>
+    Public Shared Function EncryptLoginPassword(ByVal strPassword As String, ByVal strKey As String) As String
+        Using objAes As Aes = Aes.Create()
+            objAes.Key = Encoding.UTF8.GetBytes(strKey)
+            objAes.Mode = CipherMode.ECB
+            objAes.Padding = PaddingMode.PKCS7
+            Dim arrPlain As Byte() = Encoding.UTF8.GetBytes(strPassword)
+            Return Convert.ToBase64String(objAes.CreateEncryptor().TransformFinalBlock(arrPlain, 0, arrPlain.Length))
+        End Using
+    End Function
+
+End Class

@@ -1,0 +1,580 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class PayrollDetails
+    Inherits Global.System.Data.DataSet
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub PayslipDetailsRowChangeEventHandler(ByVal sender As Object, ByVal e As PayslipDetailsRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub PayslipEarningsRowChangeEventHandler(ByVal sender As Object, ByVal e As PayslipEarningsRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub PayslipDeductionsRowChangeEventHandler(ByVal sender As Object, ByVal e As PayslipDeductionsRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub ReportDetailsRowChangeEventHandler(ByVal sender As Object, ByVal e As ReportDetailsRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub LoanDetailsRowChangeEventHandler(ByVal sender As Object, ByVal e As LoanDetailsRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Public Delegate Sub ReimbursementDetailsRowChangeEventHandler(ByVal sender As Object, ByVal e As ReimbursementDetailsRowChangeEvent)
+    
+    Partial Public Class PayslipDetailsDataTable
+        Inherits Global.System.Data.TypedTableBase(Of PayslipDetailsRow)
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property TotalEarningsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTotalEarnings
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property TotalDeductionsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTotalDeductions
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property NetSalaryColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNetSalary
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property NetSalaryInWordsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnNetSalaryInWords
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property EarningTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEarningType
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property EarningAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEarningAmount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property DeductionTypeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDeductionType
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property DeductionAmountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDeductionAmount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property BasicColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBasic
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property HRAColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHRA
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property DAColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDA
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property ConveyanceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnConveyance
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property PTColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPT
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property TDSColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTDS
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property PFColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPF
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property PFEmployerContributionColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPFEmployerContribution
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property ESICColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnESIC
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property ESICEmployerContributionColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnESICEmployerContribution
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property OTHoursColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOTHours
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property OTPerHourColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOTPerHour
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property TotalOTColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTotalOT
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property LOPPerDayColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLOPPerDay
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property AbsentDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAbsentDays
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property LWOPDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLWOPDays
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property TotalLOPColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTotalLOP
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property WeeklyOffColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnWeeklyOff
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property HolidaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHolidays
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property OtDaysColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOtDays
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property DaysWorkedColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDaysWorked
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property LeaveRecordsColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLeaveRecords
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property PLSanctionCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPLSanctionCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property CLSanctionCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCLSanctionCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property SLSanctionCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSLSanctionCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property OtherLeaveSanctionCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOtherLeaveSanctionCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property PLConsumedCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPLConsumedCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property CLConsumedCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCLConsumedCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property SLConsumedCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSLConsumedCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property OtherLeaveConsumedCountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnOtherLeaveConsumedCount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property LoanBalanceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLoanBalance
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property AdvanceBalanceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAdvanceBalance
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property IsEarningTaxableColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsEarningTaxable
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property IsDeductionTaxableColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIsDeductionTaxable
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public ReadOnly Property CompanyLogoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCompanyLogo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
+         Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Default ReadOnly Property Item(ByVal index As Integer) As PayslipDetailsRow
+            Get
+                Return CType(Me.Rows(index),PayslipDetailsRow)
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Sub AddPayslipDetailsRow(ByVal row As PayslipDetailsRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overloads Function AddPayslipDetailsRow( _
+                    ByVal EmployeeName As String,  _
+                    ByVal EmployeeCode As String,  _
+                    ByVal CompanyAddress As String,  _
+                    ByVal Company As String,  _
+                    ByVal Department As String,  _
+                    ByVal Designation As String,  _
+                    ByVal Location As String,  _
+                    ByVal EmployementType As String,  _
+                    ByVal BankName As String,  _
+                    ByVal BankAccountNumber As String,  _
+                    ByVal PANNumber As String,  _
+                    ByVal ESICNumber As String,  _
+                    ByVal PFNumber As String,  _
+                    ByVal LOPDays As String,  _
+                    ByVal PayslipMonthYear As String,  _
+                    ByVal TotalEarnings As String,  _
+                    ByVal TotalDeductions As String,  _
+                    ByVal NetSalary As String,  _
+                    ByVal NetSalaryInWords As String,  _
+                    ByVal EarningType As String,  _
+                    ByVal EarningAmount As String,  _
+                    ByVal DeductionType As String,  _
+                    ByVal DeductionAmount As String,  _
+                    ByVal Basic As String,  _
+                    ByVal HRA As String,  _
+                    ByVal DA As String,  _
+                    ByVal Conveyance As String,  _
+                    ByVal PT As String,  _
+                    ByVal TDS As String,  _
+                    ByVal PF As String,  _
+                    ByVal PFEmployerContribution As String,  _
+                    ByVal ESIC As String,  _
+                    ByVal ESICEmployerContribution As String,  _
+                    ByVal OTHours As String,  _
+                    ByVal OTPerHour As String,  _
+                    ByVal TotalOT As String,  _
+                    ByVal LOPPerDay As String,  _
+                    ByVal AbsentDays As String,  _
+                    ByVal LWOPDays As String,  _
+                    ByVal TotalLOP As String,  _
+                    ByVal WeeklyOff As String,  _
+                    ByVal Holidays As String,  _
+                    ByVal OtDays As String,  _
+                    ByVal DaysWorked As String,  _
+                    ByVal LeaveRecords As String,  _
+                    ByVal PLSanctionCount As String,  _
+                    ByVal CLSanctionCount As String,  _
+                    ByVal SLSanctionCount As String,  _
+                    ByVal OtherLeaveSanctionCount As String,  _
+                    ByVal PLConsumedCount As String,  _
+                    ByVal CLConsumedCount As String,  _
+                    ByVal SLConsumedCount As String,  _
+                    ByVal OtherLeaveConsumedCount As String,  _
+                    ByVal LoanBalance As String,  _
+                    ByVal AdvanceBalance As String,  _
+                    ByVal IsEarningTaxable As String,  _
+                    ByVal IsDeductionTaxable As String,  _
+                    ByVal CompanyLogo As String) As PayslipDetailsRow
+            Dim rowPayslipDetailsRow As PayslipDetailsRow = CType(Me.NewRow,PayslipDetailsRow)
+            Dim columnValuesArray() As Object = New Object() {EmployeeName, EmployeeCode, CompanyAddress, Company, Department, Designation, Location, EmployementType, BankName, BankAccountNumber, PANNumber, ESICNumber, PFNumber, LOPDays, PayslipMonthYear, TotalEarnings, TotalDeductions, NetSalary, NetSalaryInWords, EarningType, EarningAmount, DeductionType, DeductionAmount, Basic, HRA, DA, Conveyance, PT, TDS, PF, PFEmployerContribution, ESIC, ESICEmployerContribution, OTHours, OTPerHour, TotalOT, LOPPerDay, AbsentDays, LWOPDays, TotalLOP, WeeklyOff, Holidays, OtDays, DaysWorked, LeaveRecords, PLSanctionCount, CLSanctionCount, SLSanctionCount, OtherLeaveSanctionCount, PLConsumedCount, CLConsumedCount, SLConsumedCount, OtherLeaveConsumedCount, LoanBalance, AdvanceBalance, IsEarningTaxable, IsDeductionTaxable, CompanyLogo}
+            rowPayslipDetailsRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowPayslipDetailsRow)
+            Return rowPayslipDetailsRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As PayslipDetailsDataTable = CType(MyBase.Clone,PayslipDetailsDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New PayslipDetailsDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnEmployeeName = MyBase.Columns("EmployeeName")
+            Me.columnEmployeeCode = MyBase.Columns("EmployeeCode")
+            Me.columnCompanyAddress = MyBase.Columns("CompanyAddress")
+            Me.columnCompany = MyBase.Columns("Company")
+            Me.columnDepartment = MyBase.Columns("Department")
+            Me.columnDesignation = MyBase.Columns("Designation")
+            Me.columnLocation = MyBase.Columns("Location")
+            Me.columnEmployementType = MyBase.Columns("EmployementType")
+            Me.columnBankName = MyBase.Columns("BankName")
+            Me.columnBankAccountNumber = MyBase.Columns("BankAccountNumber")
+            Me.columnPANNumber = MyBase.Columns("PANNumber")
+            Me.columnESICNumber = MyBase.Columns("ESICNumber")
+            Me.columnPFNumber = MyBase.Columns("PFNumber")
+            Me.columnLOPDays = MyBase.Columns("LOPDays")
+            Me.columnPayslipMonthYear = MyBase.Columns("PayslipMonthYear")
+            Me.columnTotalEarnings = MyBase.Columns("TotalEarnings")
+            Me.columnTotalDeductions = MyBase.Columns("TotalDeductions")
+            Me.columnNetSalary = MyBase.Columns("NetSalary")
+            Me.columnNetSalaryInWords = MyBase.Columns("NetSalaryInWords")
+            Me.columnEarningType = MyBase.Columns("EarningType")
+            Me.columnEarningAmount = MyBase.Columns("EarningAmount")
+            Me.columnDeductionType = MyBase.Columns("DeductionType")
+            Me.columnDeductionAmount = MyBase.Columns("DeductionAmount")
+            Me.columnBasic = MyBase.Columns("Basic")
+            Me.columnHRA = MyBase.Columns("HRA")
+            Me.columnDA = MyBase.Columns("DA")
+            Me.columnConveyance = MyBase.Columns("Conveyance")
+            Me.columnPT = MyBase.Columns("PT")
+            Me.columnTDS = MyBase.Columns("TDS")
+            Me.columnPF = MyBase.Columns("PF")
+            Me.columnPFEmployerContribution = MyBase.Columns("PFEmployerContribution")
+            Me.columnESIC = MyBase.Columns("ESIC")
+            Me.columnESICEmployerContribution = MyBase.Columns("ESICEmployerContribution")
+            Me.columnOTHours = MyBase.Columns("OTHours")
+            Me.columnOTPerHour = MyBase.Columns("OTPerHour")
+            Me.columnTotalOT = MyBase.Columns("TotalOT")
+            Me.columnLOPPerDay = MyBase.Columns("LOPPerDay")
+            Me.columnAbsentDays = MyBase.Columns("AbsentDays")
+            Me.columnLWOPDays = MyBase.Columns("LWOPDays")
+            Me.columnTotalLOP = MyBase.Columns("TotalLOP")
+            Me.columnWeeklyOff = MyBase.Columns("WeeklyOff")
+            Me.columnHolidays = MyBase.Columns("Holidays")
+            Me.columnOtDays = MyBase.Columns("OTDays")
+            Me.columnDaysWorked = MyBase.Columns("DaysWorked")
+            Me.columnLeaveRecords = MyBase.Columns("LeaveRecords")
+            Me.columnPLSanctionCount = MyBase.Columns("PLSanctionCount")
+            Me.columnCLSanctionCount = MyBase.Columns("CLSanctionCount")
+            Me.columnSLSanctionCount = MyBase.Columns("SLSanctionCount")
+            Me.columnOtherLeaveSanctionCount = MyBase.Columns("OtherLeaveSanctionCount")
+            Me.columnPLConsumedCount = MyBase.Columns("PLConsumedCount")
+            Me.columnCLConsumedCount = MyBase.Columns("CLConsumedCount")
+            Me.columnSLConsumedCount = MyBase.Columns("SLConsumedCount")
+            Me.columnOtherLeaveConsumedCount = MyBase.Columns("OtherLeaveConsumedCount")
+            Me.columnLoanBalance = MyBase.Columns("LoanBalance")
+            Me.columnAdvanceBalance = MyBase.Columns("AdvanceBalance")
+            Me.columnIsEarningTaxable = MyBase.Columns("IsEarningTaxable")
+            Me.columnIsDeductionTaxable = MyBase.Columns("IsDeductionTaxable")
+            Me.columnCompanyLogo = MyBase.Columns("CompanyLogo")
+        End Sub
+        
+    End Class
+    
+    Partial Public Class PayslipEarningsDataTable
+        Inherits Global.System.Data.TypedTableBase(Of PayslipEarningsRow)
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.PayslipEarningsRowChangingEvent) Is Nothing) Then
+                RaiseEvent PayslipEarningsRowChanging(Me, New PayslipEarningsRowChangeEvent(CType(e.Row,PayslipEarningsRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.PayslipEarningsRowDeletedEvent) Is Nothing) Then
+                RaiseEvent PayslipEarningsRowDeleted(Me, New PayslipEarningsRowChangeEvent(CType(e.Row,PayslipEarningsRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.PayslipEarningsRowDeletingEvent) Is Nothing) Then
+                RaiseEvent PayslipEarningsRowDeleting(Me, New PayslipEarningsRowChangeEvent(CType(e.Row,PayslipEarningsRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+        Public Sub RemovePayslipEarningsRow(ByVal row As PayslipEarningsRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+    End Class
+    
+End Class

@@ -163,9 +163,7 @@ Namespace OboutInc.Combobox
             writer.AddAttribute(HtmlTextWriterAttribute.Id, ClientID & "_list")
             writer.RenderBeginTag("datalist")
             For Each objOption As [Option] In objOptions
-                writer.AddAttribute(HtmlTextWriterAttribute.Value, objOption.Text)
-                writer.RenderBeginTag(HtmlTextWriterTag.Option)
-                writer.RenderEndTag()
+                writer.Write("<option value=""" & HttpUtility.HtmlAttributeEncode(objOption.Text) & """></option>")
             Next
             writer.RenderEndTag()
         End Sub

@@ -73,6 +73,12 @@ Namespace OboutInc.EasyMenu_Pro
                 If objAttached IsNot Nothing AndAlso objAttached.Disabled Then
                     Exit Sub
                 End If
+            End If
+            If CssClass = "" Then
+                writer.AddAttribute(HtmlTextWriterAttribute.Class, "ob_menu")
+            End If
+            AddAttributesToRender(writer)
+            If AttachTo <> "" Then
                 writer.AddAttribute("data-ob-popup", "1")
                 writer.AddStyleAttribute("display", "none")
                 writer.AddStyleAttribute("position", "absolute")
@@ -80,10 +86,6 @@ Namespace OboutInc.EasyMenu_Pro
                 writer.AddStyleAttribute("background-color", "#ffffff")
                 writer.AddStyleAttribute("border", "1px solid #808080")
             End If
-            If CssClass = "" Then
-                writer.AddAttribute(HtmlTextWriterAttribute.Class, "ob_menu")
-            End If
-            AddAttributesToRender(writer)
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
             RenderChildren(writer)
             writer.RenderEndTag()

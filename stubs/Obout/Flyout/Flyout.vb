@@ -34,6 +34,7 @@ Namespace OboutInc.Flyout2
 #Region "Rendering"
 
         Protected Overrides Sub Render(ByVal writer As HtmlTextWriter)
+            AddAttributesToRender(writer)
             If AttachTo <> "" Then
                 writer.AddAttribute("data-ob-popup", "1")
                 writer.AddStyleAttribute("display", "none")
@@ -42,7 +43,6 @@ Namespace OboutInc.Flyout2
                 writer.AddStyleAttribute("background-color", "#ffffff")
                 writer.AddStyleAttribute("border", "1px solid #808080")
             End If
-            AddAttributesToRender(writer)
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
             RenderChildren(writer)
             writer.RenderEndTag()

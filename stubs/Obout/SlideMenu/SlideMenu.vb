@@ -104,7 +104,7 @@ Namespace OboutInc.SlideMenu
                         writer.RenderEndTag()
                     End If
                     writer.AddAttribute(HtmlTextWriterAttribute.Class, "ob_smparent")
-                    writer.AddAttribute(HtmlTextWriterAttribute.Onclick, "var g=this.nextSibling;g.style.display=(g.style.display=='none'?'':'none');")
+                    writer.AddAttribute(HtmlTextWriterAttribute.Onclick, "var g=this.nextElementSibling;g.style.display=(g.style.display=='none'?'':'none');")
                     writer.AddStyleAttribute("cursor", "pointer")
                     writer.AddStyleAttribute("font-weight", "bold")
                     writer.RenderBeginTag(HtmlTextWriterTag.Div)

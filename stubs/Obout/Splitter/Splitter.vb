@@ -71,11 +71,11 @@ Namespace OboutInc.Splitter2
 #Region "Rendering"
 
         Protected Overrides Sub Render(ByVal writer As HtmlTextWriter)
+            AddAttributesToRender(writer)
             writer.AddStyleAttribute("display", "flex")
             If Height.IsEmpty Then
                 writer.AddStyleAttribute("height", "600px")
             End If
-            AddAttributesToRender(writer)
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
             RenderPane(writer, LeftPaneName, LeftPaneUrl, "flex:0 0 " & LeftPaneWidth.ToString())
             RenderPane(writer, RightPaneName, RightPaneUrl, "flex:1 1 auto")

@@ -13,10 +13,10 @@ Namespace Obout.Ajax.UI.TabStrip
         Friend Shown As Boolean = True
 
         Protected Overrides Sub Render(ByVal writer As HtmlTextWriter)
+            AddAttributesToRender(writer)
             If Not Shown Then
                 writer.AddStyleAttribute("display", "none")
             End If
-            AddAttributesToRender(writer)
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
             RenderChildren(writer)
             writer.RenderEndTag()

@@ -52,12 +52,12 @@ Namespace OboutInc.Window
 #Region "Rendering"
 
         Protected Overrides Sub Render(ByVal writer As HtmlTextWriter)
+            AddAttributesToRender(writer)
             If Not VisibleOnLoad Then
                 writer.AddStyleAttribute("display", "none")
             End If
             writer.AddStyleAttribute("border", "1px solid #808080")
             writer.AddStyleAttribute("background-color", "#ffffff")
-            AddAttributesToRender(writer)
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
 
             writer.AddAttribute(HtmlTextWriterAttribute.Class, "ob_windowtitle")

@@ -1,0 +1,356 @@
+-- The tables the library uses, named as the pages' SQL fragments name them. Flags are SMALLINT
+-- holding -1 (true) or 0 (false), the values the pages' conditions compare with ("IsOnLeave = -1").
+
+CREATE TABLE Companies (
+  CompanyId INT AUTO_INCREMENT PRIMARY KEY,
+  CompanyFName VARCHAR(100) NOT NULL DEFAULT '',
+  CompanySName VARCHAR(50) NOT NULL DEFAULT '',
+  CompanyAddress VARCHAR(255) NOT NULL DEFAULT '',
+  CompanyLogo LONGBLOB NULL,
+  RecordStatus SMALLINT NOT NULL DEFAULT 1
+);
+
+CREATE TABLE Departments (
+  DepartmentId INT AUTO_INCREMENT PRIMARY KEY,
+  DepartmentFName VARCHAR(100) NOT NULL DEFAULT '',
+  DepartmentSName VARCHAR(50) NOT NULL DEFAULT '',
+  RecordStatus SMALLINT NOT NULL DEFAULT 1
+);
+
+CREATE TABLE Users (
+  UserId INT AUTO_INCREMENT PRIMARY KEY,
+  LoginName VARCHAR(50) NOT NULL UNIQUE,
+  LoginPassword VARCHAR(255) NOT NULL DEFAULT '',
+  Role VARCHAR(50) NOT NULL DEFAULT '',
+  C1 VARCHAR(100) NOT NULL DEFAULT '',
+  AccessI SMALLINT NOT NULL DEFAULT 0,
+  IsAdmin SMALLINT NOT NULL DEFAULT 0,
+  IsWebAPI SMALLINT NOT NULL DEFAULT 0,
+  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1
+);
+
+-- The permissions a user may be given (the ids of the permission tree of the user pages).
+CREATE TABLE Permissions (
+  PermissionId INT PRIMARY KEY,
+  PermissionName VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE UserPermissions (
+  UserId INT NOT NULL,
+  PermissionId INT NOT NULL,
+  PRIMARY KEY (UserId, PermissionId)
+);
+
+CREATE TABLE UserCompanies (
+  UserId INT NOT NULL,
+  CompanyId INT NOT NULL,
+  PRIMARY KEY (UserId, CompanyId)
+);
+
+CREATE TABLE MasterSettings (
+  MasterSettingsId INT PRIMARY KEY,
+  LicenseKey VARCHAR(1000) NOT NULL DEFAULT '',
+  ActivationCode VARCHAR(255) NOT NULL DEFAULT '',
+  ExpiryDate DATETIME NULL,
+  CloudExpiryDate DATETIME NULL,
+  IsCloud SMALLINT NOT NULL DEFAULT 0,
+  LicenseStatus VARCHAR(50) NOT NULL DEFAULT '',
+  ProductVersion VARCHAR(50) NOT NULL DEFAULT '',
+  LastAccessedDate DATETIME NULL,
+  AttendanceYearStartDate VARCHAR(10) NOT NULL DEFAULT '1',
+  AttendanceYearStartMonth VARCHAR(10) NOT NULL DEFAULT '1',
+  AutoBackuppath VARCHAR(255) NOT NULL DEFAULT '',
+  BackUpdays INT NOT NULL DEFAULT 0,
+  ExtraHourShiftExpires INT NOT NULL DEFAULT 0,
+  IsAllowOTUpdateToDepartmentHead SMALLINT NOT NULL DEFAULT 0,
+  IsAlphaNumericEmployeeCode SMALLINT NOT NULL DEFAULT 0,
+  IsAutoBackUp SMALLINT NOT NULL DEFAULT 0,
+  IsAutoShift SMALLINT NOT NULL DEFAULT 0,
+  IsEmpCodeAndEmpCodeInDeviceIsSame SMALLINT NOT NULL DEFAULT -1,
+  IsFixedShift SMALLINT NOT NULL DEFAULT 0,
+  IsServiceOrWebApplication VARCHAR(20) NOT NULL DEFAULT 'Web',
+  MinDiffBetweenTwoPunch INT NOT NULL DEFAULT 0,
+  PunchBeginDuration INT NOT NULL DEFAULT 0,
+  ShiftBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  ShiftEndTime VARCHAR(10) NOT NULL DEFAULT '23:59',
+  MemoAbsentSubject VARCHAR(255) NOT NULL DEFAULT '',
+  MemoAbsentText TEXT NULL,
+  MemoHalfDayForLateEarlySubject VARCHAR(255) NOT NULL DEFAULT '',
+  MemoHalfDayForLateEarlyText TEXT NULL,
+  MemoLateEarlySubject VARCHAR(255) NOT NULL DEFAULT '',
+  MemoLateEarlyText TEXT NULL,
+  MemoMissedPunchSubject VARCHAR(255) NOT NULL DEFAULT '',
+  MemoMissedPunchText TEXT NULL,
+  MemoSignature TEXT NULL
+);
+
+CREATE TABLE AdminAuditLogs (
+  AuditLogId INT AUTO_INCREMENT PRIMARY KEY,
+  UserName VARCHAR(100) NOT NULL DEFAULT '',
+  OperationType VARCHAR(100) NOT NULL DEFAULT '',
+  Description TEXT NULL,
+  IPAddress VARCHAR(50) NOT NULL DEFAULT '',
+  LogDateTime DATETIME NOT NULL,
+  URLDetail VARCHAR(1000) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ESSAuditLogs LIKE AdminAuditLogs;
+
+CREATE TABLE Employees (
+  EmployeeId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeName VARCHAR(100) NOT NULL DEFAULT '',
+  EmployeeCode VARCHAR(50) NOT NULL DEFAULT '',
+  EmployeeCodeInDevice VARCHAR(50) NOT NULL DEFAULT '',
+  EmployeeRFIDNumber VARCHAR(50) NOT NULL DEFAULT '',
+  EmployeeDevicePassword VARCHAR(50) NOT NULL DEFAULT '',
+  EmployeeDeviceGroup VARCHAR(50) NOT NULL DEFAULT '',
+  CompanyId INT NOT NULL DEFAULT 0,
+  DepartmentId INT NOT NULL DEFAULT 0,
+  CategoryId INT NOT NULL DEFAULT 0,
+  Designation VARCHAR(100) NOT NULL DEFAULT '',
+  EmployementType VARCHAR(50) NOT NULL DEFAULT '',
+  Status VARCHAR(20) NOT NULL DEFAULT 'Working',
+  Gender VARCHAR(10) NOT NULL DEFAULT '',
+  DOJ DATETIME NULL,
+  DOC DATETIME NULL,
+  DOR DATETIME NULL,
+  DOB DATETIME NULL,
+  Location VARCHAR(100) NOT NULL DEFAULT '',
+  Division VARCHAR(100) NOT NULL DEFAULT '',
+  SubDepartment VARCHAR(100) NOT NULL DEFAULT '',
+  Team VARCHAR(100) NOT NULL DEFAULT '',
+  Grade VARCHAR(50) NOT NULL DEFAULT '',
+  HolidayGroup INT NOT NULL DEFAULT 0,
+  ShiftGroupId INT NOT NULL DEFAULT 0,
+  ShiftRosterId INT NOT NULL DEFAULT 0,
+  GeofenceId INT NOT NULL DEFAULT 0,
+  Email VARCHAR(100) NOT NULL DEFAULT '',
+  ContactNo VARCHAR(50) NOT NULL DEFAULT '',
+  EmergencyContact VARCHAR(100) NOT NULL DEFAULT '',
+  BloodGroup VARCHAR(10) NOT NULL DEFAULT '',
+  FatherName VARCHAR(100) NOT NULL DEFAULT '',
+  MotherName VARCHAR(100) NOT NULL DEFAULT '',
+  MaritalStatus VARCHAR(20) NOT NULL DEFAULT '',
+  Nationality VARCHAR(50) NOT NULL DEFAULT '',
+  PlaceOfBirth VARCHAR(100) NOT NULL DEFAULT '',
+  ResidentialAddress VARCHAR(255) NOT NULL DEFAULT '',
+  PermanentAddress VARCHAR(255) NOT NULL DEFAULT '',
+  Qualifications VARCHAR(255) NOT NULL DEFAULT '',
+  OverallExperience VARCHAR(100) NOT NULL DEFAULT '',
+  PassportNumber VARCHAR(50) NOT NULL DEFAULT '',
+  AadhaarNumber VARCHAR(50) NOT NULL DEFAULT '',
+  ReferenceDetail VARCHAR(255) NOT NULL DEFAULT '',
+  Nomenee1 VARCHAR(100) NOT NULL DEFAULT '',
+  Nomenee2 VARCHAR(100) NOT NULL DEFAULT '',
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  VerificationType VARCHAR(50) NOT NULL DEFAULT '',
+  Privilege VARCHAR(20) NOT NULL DEFAULT '',
+  DeviceExpiryRule INT NOT NULL DEFAULT 0,
+  DeviceExpiryStartDate VARCHAR(20) NOT NULL DEFAULT '',
+  DeviceExpiryEndDate VARCHAR(20) NOT NULL DEFAULT '',
+  IsRecieveNotification SMALLINT NOT NULL DEFAULT 0,
+  EmployeePhoto LONGBLOB NULL,
+  LoginName VARCHAR(50) NOT NULL DEFAULT '',
+  LoginPassword VARCHAR(255) NOT NULL DEFAULT '',
+  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
+  LastVisited VARCHAR(30) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  RecordStatus SMALLINT NOT NULL DEFAULT 1
+);
+
+-- The departments an employee heads (the self-service site's department entries).
+CREATE TABLE DepartmentHeads (
+  DepartmentId INT NOT NULL,
+  EmployeeId INT NOT NULL,
+  PRIMARY KEY (DepartmentId, EmployeeId)
+);
+
+CREATE TABLE Devices (
+  DeviceId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceFName VARCHAR(100) NOT NULL DEFAULT '',
+  DeviceSName VARCHAR(50) NOT NULL DEFAULT '',
+  SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
+  DeviceLocation VARCHAR(100) NOT NULL DEFAULT '',
+  LastPing DATETIME NULL,
+  RecordStatus SMALLINT NOT NULL DEFAULT 1
+);
+
+-- Punches are kept a table a month, DeviceLogs_<M>_<YYYY>, each made from this one when first needed.
+CREATE TABLE DeviceLogs (
+  DeviceLogId INT AUTO_INCREMENT PRIMARY KEY,
+  DownloadDate DATETIME NOT NULL,
+  DeviceId INT NOT NULL DEFAULT 0,
+  UserId VARCHAR(50) NOT NULL DEFAULT '',
+  LogDate DATETIME NOT NULL,
+  Direction VARCHAR(10) NOT NULL DEFAULT '',
+  AttDirection VARCHAR(10) NOT NULL DEFAULT '',
+  WorkCode VARCHAR(20) NOT NULL DEFAULT '',
+  C1 VARCHAR(50) NOT NULL DEFAULT '',
+  C2 VARCHAR(50) NOT NULL DEFAULT '',
+  C3 VARCHAR(50) NOT NULL DEFAULT '',
+  C4 VARCHAR(50) NOT NULL DEFAULT '',
+  C5 VARCHAR(50) NOT NULL DEFAULT '',
+  C6 VARCHAR(50) NOT NULL DEFAULT '',
+  C7 VARCHAR(50) NOT NULL DEFAULT '',
+  UpdateFlag SMALLINT NOT NULL DEFAULT 0,
+  IsApproved SMALLINT NOT NULL DEFAULT -1,
+  KEY (UserId, LogDate)
+);
+
+CREATE TABLE AttendanceLogs (
+  AttendanceLogId INT AUTO_INCREMENT PRIMARY KEY,
+  AttendanceDate DATETIME NOT NULL,
+  EmployeeId INT NOT NULL,
+  InTime DATETIME NULL,
+  InDeviceId VARCHAR(50) NOT NULL DEFAULT '',
+  OutTime DATETIME NULL,
+  OutDeviceId VARCHAR(50) NOT NULL DEFAULT '',
+  ShiftId INT NOT NULL DEFAULT 0,
+  Duration INT NOT NULL DEFAULT 0,
+  LateBy INT NOT NULL DEFAULT 0,
+  EarlyBy INT NOT NULL DEFAULT 0,
+  OverTime INT NOT NULL DEFAULT 0,
+  IsOnLeave SMALLINT NOT NULL DEFAULT 0,
+  LeaveType VARCHAR(50) NOT NULL DEFAULT '',
+  IsonSpecialOff SMALLINT NOT NULL DEFAULT 0,
+  SpecialOffDuration INT NOT NULL DEFAULT 0,
+  Present DOUBLE NOT NULL DEFAULT 0,
+  Absent DOUBLE NOT NULL DEFAULT 0,
+  WeeklyOff DOUBLE NOT NULL DEFAULT 0,
+  Holiday DOUBLE NOT NULL DEFAULT 0,
+  Status VARCHAR(50) NOT NULL DEFAULT '',
+  StatusCode VARCHAR(20) NOT NULL DEFAULT '',
+  PunchRecords VARCHAR(1000) NOT NULL DEFAULT '',
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (EmployeeId, AttendanceDate)
+);
+
+CREATE TABLE LeaveEntries (
+  LeaveEntryId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  LeaveTypeId INT NOT NULL DEFAULT 0,
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  LeaveDuration DOUBLE NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  IsApproved SMALLINT NOT NULL DEFAULT 0,
+  CreatedDate DATETIME NULL
+);
+
+-- Out-door (OD) and other special entries.
+CREATE TABLE SpecialEntries (
+  SpecialEntryId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  IsApproved SMALLINT NOT NULL DEFAULT 0,
+  CreatedDate DATETIME NULL
+);
+
+CREATE TABLE ManualEntries (
+  ManualEntryId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  LogDate DATETIME NOT NULL,
+  Direction VARCHAR(10) NOT NULL DEFAULT '',
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  IsApproved SMALLINT NOT NULL DEFAULT 0,
+  CreatedDate DATETIME NULL
+);
+
+-- The permission tree's ids and the names pages check (PermissionNameList.Contains("...")).
+INSERT INTO Permissions (PermissionId, PermissionName) VALUES
+  (1, 'Users'),
+  (2, 'ViewUsers'),
+  (3, 'AddUsers'),
+  (4, 'EditUsers'),
+  (5, 'DeleteUsers'),
+  (6, 'MasterSettings'),
+  (7, 'MailSettings'),
+  (8, 'Companies'),
+  (9, 'ViewCompanies'),
+  (10, 'AddCompanies'),
+  (11, 'EditCompanies'),
+  (12, 'DeleteCompanies'),
+  (13, 'Departments'),
+  (14, 'ViewDepartments'),
+  (15, 'AddDepartments'),
+  (16, 'EditDepartments'),
+  (17, 'DeleteDepartments'),
+  (18, 'EmpCategories'),
+  (19, 'ViewEmpCategories'),
+  (20, 'AddEmpCategories'),
+  (21, 'EditEmpCategories'),
+  (22, 'DeleteEmpCategories'),
+  (23, 'Shifts'),
+  (24, 'ViewShifts'),
+  (25, 'AddShifts'),
+  (26, 'EditShifts'),
+  (27, 'DeleteShifts'),
+  (28, 'ShiftCalendars'),
+  (29, 'ViewShiftCalendars'),
+  (30, 'AddShiftCalendars'),
+  (31, 'EditShiftCalendars'),
+  (32, 'DeleteShiftCalendars'),
+  (33, 'Holidays'),
+  (34, 'ViewHolidays'),
+  (35, 'AddHolidays'),
+  (36, 'EditHolidays'),
+  (37, 'DeleteHolidays'),
+  (38, 'Employees'),
+  (39, 'ViewEmployees'),
+  (40, 'AddEmployees'),
+  (41, 'EditEmployees'),
+  (42, 'DeleteEmployees'),
+  (43, 'LeaveTypes'),
+  (44, 'ViewLeaveTypes'),
+  (45, 'AddLeaveTypes'),
+  (46, 'EditLeaveTypes'),
+  (47, 'DeleteLeaveTypes'),
+  (48, 'DepartmentShifts'),
+  (49, 'ViewDepartmentShifts'),
+  (50, 'AddDepartmentShifts'),
+  (51, 'EditDepartmentShifts'),
+  (52, 'DeleteDepartmentShifts'),
+  (53, 'EmployeeShifts'),
+  (54, 'ViewEmployeeShifts'),
+  (55, 'AddEmployeeShifts'),
+  (56, 'EditEmployeeShifts'),
+  (57, 'DeleteEmployeeShifts'),
+  (58, 'LeaveEntries'),
+  (59, 'ViewLeaveEntries'),
+  (60, 'AddLeaveEntries'),
+  (61, 'EditLeaveEntries'),
+  (62, 'DeleteLeaveEntries'),
+  (63, 'OutDoorEntries'),
+  (64, 'ViewOutDoorEntries'),
+  (65, 'AddOutDoorEntries'),
+  (66, 'EditOutDoorEntries'),
+  (67, 'DeleteOutDoorEntries'),
+  (68, 'LogRecords'),
+  (69, 'ViewLogRecords'),
+  (70, 'AddLogRecords'),
+  (71, 'EditLogRecords'),
+  (72, 'DeleteLogRecords'),
+  (73, 'OTRegister'),
+  (74, 'LeaveSummary'),
+  (75, 'AttendanceLogs'),
+  (76, 'DeviceManagement'),
+  (77, 'ImportEmployees'),
+  (78, 'ExportEmployees'),
+  (79, 'BackUpDatabase'),
+  (80, 'BackupRestoreOldLogs'),
+  (81, 'AttendanceRegister'),
+  (82, 'GenerateReports'),
+  (83, 'OnlineDownloader'),
+  (85, 'ManageWorkCode'),
+  (87, 'PayrollManagement'),
+  (88, 'AboutUs'),
+  (93, 'FTPUploadSettings'),
+  (94, 'AuditLogs'),
+  (95, 'Geofences'),
+  (96, 'ViewGeofences'),
+  (97, 'AddGeofences'),
+  (98, 'EditGeofences'),
+  (99, 'DeleteGeofences'),
+  (100, 'ImportEmployeeBioPhotos');

@@ -1,0 +1,41 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+    ''' <summary>Companies, and the lists of them a login may see.</summary>
+    Public Class CompanyManagement
+
+        Public Shared Sub AddCompany(ByVal objCompany As Company, ByVal intUserId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateCompany(ByVal objCompany As Company, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteCompany(ByVal intCompanyId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Function CheckCompanyIsVisibleOrNot(ByVal intCompanyId As Integer, ByRef objError As ErrorObj) As Boolean
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Sub GetCompanyDetails(ByRef dvCompanies As DataView, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetCompanyDetailsById(ByRef objCompany As Company, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub getCompanyIdbyCompanySName(ByRef objCompany As Company, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetCompanyNamesList(ByRef arrCompanies As ArrayList, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+    End Class
+End Namespace

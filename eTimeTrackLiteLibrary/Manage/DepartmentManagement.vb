@@ -1,0 +1,53 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+    ''' <summary>Departments and their heads.</summary>
+    Public Class DepartmentManagement
+
+#Region "Departments"
+        Public Shared Sub AddDepartment(ByVal objDepartment As Department, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDepartment(ByVal objDepartment As Department, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteDepartment(ByVal intDepartmentId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDepartmentDetailsById(ByRef objDepartment As Department, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDepartmentList(ByRef dvDepartments As DataView, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDepartmentNamesList(ByRef arrDepartments As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDepartmentNamesListESS(ByRef arrDepartments As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Department Heads"
+        Public Shared Sub AddEditDepartmentHeads(ByVal strDepartmentId As String, ByVal intEmployeeId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteDepartmentHeads(ByVal strDepartmentId As String, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDepartmentHeadsWeb(ByVal strDepartmentId As String, ByRef dvDepartmentHeads As DataView, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+    End Class
+End Namespace

@@ -1,0 +1,311 @@
+Imports eTimeTrackLiteLibrary.Data.Admin
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+    ''' <summary>Punch devices: the devices, their commands, users, logs, export formats and parallel databases.</summary>
+    Public Class DeviceManagement
+
+        ''' <summary>"start" while a manual export runs, "stop" when a stop is asked for, "" when idle.</summary>
+        Public Shared Property ThreadStatus As String = ""
+
+#Region "Devices"
+        Public Shared Sub AddDevice(ByRef intDeviceId As Integer, ByVal objDevice As Device, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceById(ByVal objDevice As Device, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteDeviceById(ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddSlaveDevices(ByVal strSlaveDeviceId As String, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteMasterDevice(ByVal strDeviceId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDashboardDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceDetailsById(ByRef objDevice As Device, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceIdByName(ByVal strDeviceName As String, ByRef intDeviceId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceIdBySerialNumber(ByVal strSerialNumber As String, ByRef intDeviceId As Integer, ByRef strMasterId As String, ByRef strFaceDeviceType As String, ByRef objError As ErrorObj, ByRef strDeviceActivationCode As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceNamesList(ByRef arrDevices As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetLocationlist(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetAllDeviceSerialNumbers(ByRef strSerialNumbers As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetSlaveDeviceListByMaster(ByRef dvSlaveDevices As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceIpAddressById(ByVal strIpAddress As String, ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceLastPingBySerialNumber(ByVal strSerialNumber As String, ByVal strLastPing As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceOpStampBySerialNumber(ByVal strSerialNumber As String, ByVal strOpStamp As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceTransactionStampBySerialNumber(ByVal strSerialNumber As String, ByVal strTransactionStamp As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceAttPhotoStampBySerialNumber(ByVal strSerialNumber As String, ByVal strAttPhotoStamp As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddDeviceConnectivityStatus(ByVal strStatusDateTime As String, ByVal intDeviceId As Integer, ByVal strDeviceStatus As String, ByVal strSource As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceConnectivityLogStatusWithFilterExpression(ByRef dvDeviceStatus As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddDeviceErrorMessage(ByVal strSerialNumber As String, ByVal strErrorMessage As String, ByVal strContent As String, ByVal strErrorDateTime As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceOperationLogs(ByRef dvDeviceOperationLogs As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Device Activation"
+        Public Shared Sub CreateMetaDatatableForDeviceActivationService(ByRef dtSource As DataTable, ByVal strSerialNumber As String, ByVal objMasterSettings As MasterSettings)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceActivationCodeByDeviceId(ByVal intDeviceId As Integer, ByVal strDeviceActivationCode As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceValidActivationStatus(ByVal intDeviceId As Integer, ByVal strActivationStatus As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Device Commands"
+        Public Shared Sub AddDeviceCommand(ByVal strSerialNumber As String, ByVal objDeviceCommand As DeviceCommand, ByVal strCreationDate As String, ByVal strExpiryDate As String, ByRef objError As ErrorObj, ByRef intDeviceCommandId As Integer, ByVal strFaceDeviceType As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteDeviceCommandById(ByVal intDeviceCommandId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceCommandById(ByRef objDeviceCommand As DeviceCommand, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceCommands(ByRef dvDeviceCommands As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceCommandsBySerialNumber(ByVal strSerialNumber As String, ByRef arrDeviceCommands As ArrayList, ByRef objError As ErrorObj, ByVal intMaxCommands As Integer)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceCommandStatus(ByVal intDeviceCommandId As Integer, ByVal strStatus As String, ByVal strExecutionDate As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Device Users and Bio"
+        Public Shared Sub GetDeviceUsersByMasterId(ByRef dvDeviceUsers As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceUsersListByDeviceIdNew(ByRef dsDeviceUsers As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeesByMasterId(ByRef dvEmployees As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub getEmployeeIdbyDeviceCodeForWeb(ByVal strEmployeeCodeInDevice As String, ByVal intUserId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByVal intDeviceEmployeeId As Integer, ByVal strDeviceId As String, ByVal strMasterId As String, ByVal strEmployeeName As String, ByVal intCompanyId As Integer)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub InsertIntoDeviceUsers(ByVal intDeviceId As Integer, ByVal intEmployeeId As Integer, ByVal strVerifyGroup As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub InsertIntoDeviceUsersMUAIDevice(ByVal intDeviceCommandId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeBioPicByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeCode As String, ByRef objError As ErrorObj, ByRef bytBioPic As Byte())
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub SaveEmployeeBioForWebMUAIDevice(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strCardNumber As String, ByVal strTemplate As String, ByVal strBioIndex As String, ByVal strBioVersion As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub SaveEmployeeBioSensorFromWeb(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strPassword As String, ByVal intPrivilege As Integer, ByVal arrTemplates As ArrayList, ByVal strCardNumber As String, ByVal strBioVersion As String, ByRef objError As ErrorObj, ByVal intBioIndex As Integer)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteEmployeeFingerBioFromWeb(ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Device Logs"
+        Public Shared Sub AddDeviceLogs(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddDeviceLogsForWeb(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetAttendanceStates(ByRef dictAttendanceState As Dictionary(Of String, String))
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetVerificationMode(ByRef dictVerifyMode As Dictionary(Of String, String), ByRef arrVerifyModes As ArrayList)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetBlacklistedLogList(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetCovid19DeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceLogList1(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal intPageIndex As Integer, ByVal intPageSize As Integer, ByVal intRecordCount As Integer)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Function GetDevicesCount(ByVal strMonth As String, ByVal strYear As String) As Long
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Sub GetDeviceLogListForESS(ByRef dsDeviceLogs As DataSet, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceLogPhotoById(ByRef bytPhoto As Byte(), ByVal strTableName As String, ByVal strDeviceLogId As String, ByRef objError As ErrorObj, ByRef strLongitude As String, ByRef strLatitude As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Function GetDeviceLogsNormalTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function GetDeviceLogsHighTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function GetDeviceLogsWithoutMaskCount(ByVal strLogDate As String) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function GetLastDirection(ByVal dtPunchDateTime As Date, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj) As String
+            Throw New NotImplementedException()
+        End Function
+#End Region
+
+#Region "Format Settings"
+        Public Shared Sub GetLogRecordsFormatSettings(ByRef blnUploadlogToTxtFile As Boolean, ByRef strFileName As String, ByRef strPrefixFileName As String, ByRef strFileExtension As String, ByRef strFieldSeperator As String, ByRef strField1Name As String, ByRef strField2Name As String, ByRef strField3Name As String, ByRef strField4Name As String, ByRef strField5Name As String, ByRef strField6Name As String, ByRef strField7Name As String, ByRef strField8Name As String, ByRef strInDirLabelName As String, ByRef strField1Format As String, ByRef strField2Format As String, ByRef strField3Format As String, ByRef strField4Format As String, ByRef strField5Format As String, ByRef strField6Format As String, ByRef strField7Format As String, ByRef strField8Format As String, ByRef strOutDirLabelName As String, ByRef strOutDirTextBoxName As String, ByRef strInDirTextBoxName As String, ByRef strInDirValue As String, ByRef strOutDirValue As String, ByRef strBreakInValue As String, ByRef strBreakOutValue As String, ByRef blnTimeText As Boolean, ByRef blnGetSettings As Boolean, ByRef blnSettingsExist As Boolean, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetFTPRecordsFormatSettings(ByRef blnUploadlogToTxtFile As Boolean, ByRef strFileName As String, ByRef strPrefixFileName As String, ByRef strFileExtension As String, ByRef strFieldSeperator As String, ByRef strField1Name As String, ByRef strField2Name As String, ByRef strField3Name As String, ByRef strField4Name As String, ByRef strField5Name As String, ByRef strField6Name As String, ByRef strField7Name As String, ByRef strField8Name As String, ByRef strField9Name As String, ByRef strField1Format As String, ByRef strField2Format As String, ByRef strField3Format As String, ByRef strField4Format As String, ByRef strField5Format As String, ByRef strField6Format As String, ByRef strField7Format As String, ByRef strField8Format As String, ByRef strField9Format As String, ByRef strOutDirLabelName As String, ByRef strOutDirTextBoxName As String, ByRef strInDirValue As String, ByRef strOutDirValue As String, ByRef strBreakInValue As String, ByRef strBreakOutValue As String, ByRef blnSqlStatus As Boolean, ByRef blnOracleStatus As Boolean, ByRef blnMSAccessStatus As Boolean, ByRef strEnableFTPSettings As String, ByRef strSettingsType As String, ByRef strHostName As String, ByRef strUserName As String, ByRef strUserPassword As String, ByRef strPort As String, ByRef strDirectory As String, ByRef strEnableProxy As String, ByRef strProxyAddress As String, ByRef strProxyUserName As String, ByRef strProxyPassword As String, ByRef strDailyRunTime As String, ByRef strFTPReportType As String, ByRef strLastRunTime As String, ByRef objError As ErrorObj, ByRef objFormatSettings As FormatSettings)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub SaveFormatSettings(ByVal objFormatSettings As FormatSettings, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub SaveFTPFormatSettings(ByVal objFormatSettings As FormatSettings, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Parallel Database"
+        Public Shared Sub GetParallelDatabaseDetailsForWeb(ByRef objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetAttendanceLogsParallelDatabaseDetails(ByRef objParallelAttLogExportDetails As ParallelAttLogExportDetails, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceLogListForParallelDB(ByRef dsDeviceLogs As DataSet, ByVal strFromDate As String, ByVal strToDate As String, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddDeviceLogsToParallelDatabase(ByVal strInsertQuery As String, ByVal strSelectQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddDeviceLogsToParallelMySqlDatabase(ByVal strInsertQuery As String, ByVal strSelectQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddAttendanceLogsToParallelDatabase(ByVal strInsertQuery As String, ByVal strCheckRecordExistsQuery As String, ByVal strDeleteQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub AddAttendanceLogsToParallelMySqlDatabase(ByVal strInsertQuery As String, ByVal strCheckRecordExistsQuery As String, ByVal strDeleteQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UploadAttPhotoToParallelDatabase(ByVal objDeviceLogs As DeviceLogs, ByVal bytPhoto As Byte(), ByVal objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef strErrorMessage As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateDeviceLogC6(ByVal strDeviceLogId As String, ByVal strTableName As String)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+    End Class
+End Namespace

@@ -1,0 +1,315 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+    ''' <summary>Employees: their details, logins, photos, pay details, lists for the filters and dashboard counts.</summary>
+    Public Class EmployeeManagement
+
+#Region "Add / Update / Delete"
+        Public Shared Sub AddEmployee(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteEmployeeById(ByVal intEmployeeId As Integer, ByVal strLoginUser As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeotherDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeRegistrationDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeLoginDetailsByEmployeeId(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateMultipleEmployee(ByVal arrEmployeeIds As ArrayList, ByVal strDetailField As String, ByVal strActionValue As String, ByVal strUserName As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateMultipleEmployeeEntries(ByVal arrRecordIds As ArrayList, ByVal intIsApproved As Integer, ByVal strRemarks As String, ByVal strEntryType As String, ByVal strApprovedBy As String, ByVal strModifiedBy As String, ByRef arrTableNames As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        ''' <summary>Returns "" when the employee is imported, otherwise the error.</summary>
+        Public Shared Function ImportEmployee(ByRef objEmployee As Employee, ByVal intUserId As Integer, ByVal blnValidateCompanyDepartment As Boolean, ByVal blnUpdateExisting As Boolean) As String
+            Throw New NotImplementedException()
+        End Function
+
+        ''' <summary>Returns "" when the employee's other details are imported, otherwise the error.</summary>
+        Public Shared Function ImportEmployeeOther(ByRef objEmployee As Employee, ByVal intUserId As Integer) As String
+            Throw New NotImplementedException()
+        End Function
+#End Region
+
+#Region "Photos"
+        Public Shared Sub UpdateEmployeePhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeAadhaarPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeIDCardPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeBioPhotoById(ByVal strEmployeeId As String, ByRef bytBioPhoto As Byte(), ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeBioPhoto(ByVal strEmployeeId As String, ByVal strBioPhoto As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Login and Password"
+        Public Shared Sub GetEmployeeLoginDetails(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub CheckForMigratedToOtherCryptography(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub ChangePassword(ByVal intEmployeeId As Integer, ByVal strPassword As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub ChangeEmployeePassword(ByVal intEmployeeId As Integer, ByVal strPassword As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub CheckValidEmployeeEmailID(ByRef objEmployee As Employee, ByVal strEmailId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateUniqueCodeToEmployeeValidateForgotPasswordLink(ByVal objEmployee As Employee, ByVal strUniqueCode As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateUniqueCodeToValidateForgotPasswordLink(ByVal objEmployee As Employee, ByVal strUniqueCode As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Function GetEmployeeDetailToResetPasswordViaMailLink(ByVal strEmployeeId As String, ByVal strEmailId As String, ByVal strUniqueCode As String) As String
+            Throw New NotImplementedException()
+        End Function
+#End Region
+
+#Region "Employee Details"
+        Public Shared Sub GetEmployeeDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeotherDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeotherDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeRegistrationDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDepartmentsList(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub getEmployeeIdbyEmployeeCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub getEmployeeIdbyDeviceCodeForWebAPI(ByVal strEmployeeCode As String, ByVal strCompanyCode As String, ByVal intUserId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByVal intDeviceEmployeeId As Integer, ByVal intPrivilege As Integer, ByVal strEmployeeName As String, ByRef intCompanyId As Integer)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Function getEmployeeEmailbyEmployeeCode(ByVal strEmployeeCode As String, ByRef objError As ErrorObj) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function getVerificationTypebyEmployeeCode(ByVal strEmployeeCode As String) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDetailsByLoginEmployeeId(ByRef dsEmployeeDetails As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDepartmentsListForESS(ByRef dsDepartments As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Employee Lists"
+        Public Shared Sub GetAllEmployees(ByRef dvEmployees As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDetailsWithFilterExperession_Payroll(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeBioDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal blnWithBioDetails As Boolean, ByVal strBioType As String, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDetailsInArraylist(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef arrEmployees As ArrayList, ByRef objError As ErrorObj, ByRef dtEmployees As DataTable)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeIdList(ByRef arrEmployeeIds As ArrayList, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeCodeList(ByRef arrEmployeeCodes As ArrayList, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeNamesListByFilterExpression(ByRef arrEmployees As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDepartmentHeadListByDepartmentId(ByRef arrDepartmentHeads As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDetailsForExport(ByRef dsEmployees As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeDetailsForExportOther(ByRef dsEmployees As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeesDesignationGroupwise(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef dtDesignationCounts As DataTable, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDeviceLogsasPerDate(ByRef dvDeviceLogs As DataView, ByVal strLogDate As String, ByVal strDeviceId As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Filter Lists"
+        Public Shared Sub GetDesignationFromEmployee(ByRef arrDesignations As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetDivisionFromEmployee(ByRef arrDivisions As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeementTypeFromEmployee(ByRef arrEmployementTypes As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetGradeFromEmployee(ByRef arrGrades As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetLocationFromEmployee(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetSubDepartmentFromEmployee(ByRef arrSubDepartments As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetTeamFromEmployee(ByRef arrTeams As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetBankNameList(ByRef arrBankNames As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Pay Details"
+        Public Shared Sub AddEmployeePayDetails(ByVal objEmployeePayDetails As EmployeePayDetails, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeePayDetailsByEmployeeId(ByVal objEmployeePayDetails As EmployeePayDetails, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeePayDetailsByEmployeeId(ByRef objEmployeePayDetails As EmployeePayDetails, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+#Region "Counts"
+        Public Shared Sub getEmployeeAndDeviceCount(ByRef intEmployeeCount As Integer, ByRef intDeviceCount As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Function GetRegisteredEmployeeCount(ByVal strCompanyIdList As String) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function GetActiveEmployeeCount(ByVal strCompanyIdList As String) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function GetPresentEmployeeCount(ByVal strCompanyIdList As String) As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function GetActiveDevicesCount() As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Function GetInActiveDevicesCount() As String
+            Throw New NotImplementedException()
+        End Function
+
+        Public Shared Sub GetEmployeesCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetPresentEmployeeCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetLeaveRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetODRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetManualRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+#End Region
+
+    End Class
+End Namespace

@@ -1,0 +1,49 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+
+    ''' <summary>The shifts and shift calendars assigned to employees for a period, and the monthly shift schedule.</summary>
+    Public Class EmployeeShiftManagement
+
+        #Region " Employee Shifts "
+
+        Public Shared Sub AddEmployeeShift(ByVal objEmployeeShift As EmployeeShift, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateEmployeeShiftById(ByVal objEmployeeShift As EmployeeShift, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteEmployeeShiftById(ByVal alEmployeeShiftIds As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteEmployeeShiftByEmployeeIdandDate(ByVal intEmployeeId As Integer, ByVal dtShiftDate As Date, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeShiftDetailsWithFilterExperession(ByRef dvEmployeeShifts As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        #End Region
+
+        #Region " Shift Schedule "
+
+        ''' <summary>One row an employee with the shift of each day of the month dtMonth falls in.</summary>
+        Public Shared Sub GetEmployeeShiftsSchedule(ByRef dsSchedule As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal dtMonth As Date)
+            Throw New NotImplementedException()
+        End Sub
+
+        ''' <summary>alSchedules holds "ShiftId'yyyy-MM-dd" entries, one a day.</summary>
+        Public Shared Sub UpdateEmployeeShiftScheduleShifts(ByVal intEmployeeId As Integer, ByVal alSchedules As ArrayList)
+            Throw New NotImplementedException()
+        End Sub
+
+        #End Region
+
+    End Class
+
+End Namespace

@@ -1,0 +1,40 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+
+    ''' <summary>The public holidays of the companies.</summary>
+    Public Class HolidayManagement
+
+        #Region " Holidays "
+
+        Public Shared Sub AddHoliday(ByVal objHoliday As Holiday, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateHoliday(ByVal objHoliday As Holiday, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteHoliday(ByVal intHolidayId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteHolidayByDateAndCompanyId(ByVal objHoliday As Holiday, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetHolidayDetailsWithFilterExperession(ByRef dvHolidays As DataView, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        ''' <summary>Checks a holiday before it is saved; returns "" or what is wrong with it.</summary>
+        Public Shared Function ValidateHoliday(ByVal objHoliday As Holiday) As String
+            Throw New NotImplementedException()
+        End Function
+
+        #End Region
+
+    End Class
+
+End Namespace

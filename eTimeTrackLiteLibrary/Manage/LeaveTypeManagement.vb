@@ -1,0 +1,44 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+
+    ''' <summary>The leave types and their yearly limits.</summary>
+    Public Class LeaveTypeManagement
+
+        #Region " Leave Types "
+
+        Public Shared Sub AddLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteLeaveType(ByVal intLeaveTypeId As Integer, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetLeaveTypeDetails(ByRef dvLeaveTypes As DataView, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetLeaveTypeDetailsById(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        ''' <summary>Sets LeaveTypeId of the leave type whose short name objLeaveType carries.</summary>
+        Public Shared Sub getLeaveTypeIdbyLeaveTypeSName(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetLeaveTypeNamesList(ByRef alLeaveTypes As ArrayList, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        #End Region
+
+    End Class
+
+End Namespace

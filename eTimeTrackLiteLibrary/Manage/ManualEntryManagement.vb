@@ -1,0 +1,74 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+
+Namespace Manage
+
+    ''' <summary>The punches entered by hand (manual entries) and the device lists and log views around them.</summary>
+    Public Class ManualEntryManagement
+
+        #Region " Manual Entries "
+
+        Public Shared Sub AddManualEntry(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        ''' <summary>A manual entry an employee applies for from the self-service site.</summary>
+        Public Shared Sub AddManualEntryESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateManualEntryById(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub UpdateManualEntryByIdESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub DeleteManualEntryById(ByVal intManualEntryId As Integer, ByRef objError As ErrorObj, ByVal strLogTableName As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetManualLogDetailsWithFilterExperession(ByRef dvManualLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal intMonth As Integer, ByVal strYear As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        #End Region
+
+        #Region " Devices "
+
+        ''' <summary>strCondition is a where clause the page builds, or "".</summary>
+        Public Shared Sub GetDeviceList(ByRef alDevices As ArrayList, ByRef objError As ErrorObj, ByVal strCondition As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        ''' <summary>The devices manual entries can be made on; strMode is "Add" or "".</summary>
+        Public Shared Sub GetManualEntriersDeviceList(ByRef alDevices As ArrayList, ByRef objError As ErrorObj, ByVal strMode As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        #End Region
+
+        #Region " Device Logs "
+
+        Public Shared Sub GetDeviceLogEntryDetailsByFromAndTodate(ByRef dvDeviceLogs As DataView, ByVal strFromDate As String, ByVal strToDate As String, ByRef objError As ErrorObj)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeLogDetailsWithFilterExperession(ByRef dvDeviceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strMonth As String, ByVal strYear As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetESSEmployeeLogDetailsWithFilterExperession(ByRef dvDeviceLogs As DataView, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strMonth As String, ByVal strYear As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        Public Shared Sub GetEmployeeLogsForCustomExport(ByRef dvDeviceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String)
+            Throw New NotImplementedException()
+        End Sub
+
+        #End Region
+
+    End Class
+
+End Namespace

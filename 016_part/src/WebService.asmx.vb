@@ -158,9 +158,9 @@ Public Class WebService
 
 
     <WebMethod()> _
-    Public Function GetDeviceStatusLogs(ByVal FilterExpression As String) As Data.DataTable
+    Public Function GetDeviceStatusLogs(ByVal FilterExpression As String) As System.Data.DataTable
         Dim objErr As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
-        Dim DView1 As New Data.DataView
+        Dim DView1 As New System.Data.DataView
         eTimeTrackLiteLibrary.Manage.DeviceManagement.GetDeviceConnectivityLogStatusWithFilterExpression(DView1, FilterExpression, objErr)
         Return DView1.Table
     End Function

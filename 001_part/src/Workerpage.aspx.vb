@@ -96,7 +96,7 @@ Public Class Workerpage
             ' The From date defaults to one month before today. DateAdd clamps the day to the end
             ' of a shorter month, so the 31st can become the 28th, 29th or 30th. That default
             ' stays within the 31-day limit checked in btn_Refresh_Click.
-            FromDate = DateAdd(DateInterval.Month, -1, Now.ToString("yyyy-MM-dd")).ToString("yyyy-MM-dd")
+            FromDate = DateAdd(DateInterval.Month, -1, CDate(Now.ToString("yyyy-MM-dd"))).ToString("yyyy-MM-dd")
             Drp_FromDateMM.SelectedValue = CInt(CDate(FromDate).ToString("MM"))
             Drp_FromDateDD.SelectedValue = CInt(CDate(FromDate).ToString("dd"))
             Drp_FromDateYYYY.SelectedValue = CInt(CDate(FromDate).ToString("yyyy"))

@@ -49,7 +49,7 @@ Partial Class Reports_SummaryReport
 
         ' The last day of the month is the first day plus one month, minus one day. For example,
         ' month 04 gives day 30, and month 02 gives 28 or 29.
-        Dim ReportCurrentMonthLastDate As String = (DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, PayGenerationDate))).ToString("yyyy-MM-dd")
+        Dim ReportCurrentMonthLastDate As String = (DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, CDate(PayGenerationDate)))).ToString("yyyy-MM-dd")
 
         ' Attendance data and leave types are loaded only for the two report types whose
         ' calculations take them. Other types pass nothing that uses ObjAttdataSet.
@@ -299,7 +299,7 @@ Partial Class Reports_SummaryReport
 
         Dim PayGenerationDate As String = drp_SelectYrear.SelectedValue & "-" & drp_SelectMonth.SelectedValue & "-01"
 
-        Dim CurrentMonthLastDate As String = (DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, PayGenerationDate))).ToString("yyyy-MM-dd")
+        Dim CurrentMonthLastDate As String = (DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, CDate(PayGenerationDate)))).ToString("yyyy-MM-dd")
 
         ' Only the first matching row is used. An employee without a row for the month is skipped
         ' entirely.

@@ -43,7 +43,7 @@ Partial Public Class Reports_LoanOrReimbrusment
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents MyHeader As Global.ASP.header
+    Protected WithEvents MyHeader As Global.header
 
     '''<summary>
     '''Drp_FromDateDD control.

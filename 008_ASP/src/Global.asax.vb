@@ -2260,7 +2260,7 @@ Public Class global_asax
                 If strfilename_datetime_empcode.Length = 2 Then
                     intSize = CType(strDevLines(2).Replace("size=", ""), Integer)
                     objDeviceLogs.DeviceEmpCode = strfilename_datetime_empcode(1).ToString.Replace(".jpg", "")
-                    Dim dt As DateTime = DateTime.ParseExact(strfilename_datetime_empcode(0).ToString, "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture)
+                    Dim dt As DateTime = DateTime.ParseExact(strfilename_datetime_empcode(0).ToString, "yyyyMMddHHmmss", System.Globalization.CultureInfo.InvariantCulture)
                     objDeviceLogs.LogDateInString = CType(dt, DateTime).ToString("yyyy-MM-dd HH:mm:ss")
                     objDeviceLogs.FileName = strDevLines(0).Replace("PIN=", "")
                     Dim strFromBuffer As String = ""
@@ -2282,7 +2282,7 @@ Public Class global_asax
                         objDeviceLogs.DeviceEmpCode = "0"
                         objDeviceLogs.DeviceId = DeviceId
                         objDeviceLogs.DownloadDate = Now.ToString("yyyy-MM-dd HH:mm:ss")
-                        Dim dt As DateTime = DateTime.ParseExact(strfilename_datetime_empcode(0).Replace(".jpg", "").ToString, "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture)
+                        Dim dt As DateTime = DateTime.ParseExact(strfilename_datetime_empcode(0).Replace(".jpg", "").ToString, "yyyyMMddHHmmss", System.Globalization.CultureInfo.InvariantCulture)
                         objDeviceLogs.LogDateInString = CType(dt, DateTime).ToString("yyyy-MM-dd HH:mm:ss")
                         objDeviceLogs.FileName = strDevLines(0).Replace("PIN=", "")
                         Dim strFromBuffer As String = ""

@@ -12,7 +12,7 @@ Public Class Manage_AttendenceLog
     Inherits System.Web.UI.Page
 
     Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
-    Protected WithEvents MyHeader As Global.ASP.header
+    Protected WithEvents MyHeader As Global.header
     Protected WithEvents lblError As Global.System.Web.UI.WebControls.Label
     Protected WithEvents drp_FromddDate As Global.System.Web.UI.WebControls.DropDownList
     Protected WithEvents drp_FromMMDate As Global.System.Web.UI.WebControls.DropDownList

@@ -6,12 +6,6 @@ Partial Public Class Manage_DeviceList
     ''' </summary>
     Protected WithEvents grid_Devices As Global.Obout.Grid.Grid
 
-    ''' <summary>
-    ''' The select-all branches and Rows.Find read this table, so it must be filled before any of
-    ''' the *New methods run.
-    ''' </summary>
-    Private Property dtTempDevices As DataTable
-
 
     Public Sub btn_UploadUsersToDevice_onserverclick(ByVal sender As Object, ByVal e As EventArgs)
         Dim SelectedDevices As String = ""

@@ -16,14 +16,6 @@ Partial Class Manage_DeviceList
 
 #Region "Functions"
 
-    Private Shared Function RemoveControlChars(ByVal strValue As String) As String
-        Dim sbValue As New System.Text.StringBuilder(strValue.Length)
-        For Each ch As Char In strValue
-            If Not Char.IsControl(ch) Then sbValue.Append(ch)
-        Next
-        Return sbValue.ToString()
-    End Function
-
 
     ''' <summary>
     ''' Queues a transaction stamp reset for each non-mobile device and then zeroes its stored

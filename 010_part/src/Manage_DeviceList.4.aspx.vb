@@ -7,12 +7,6 @@ Partial Public Class Manage_DeviceList
     Inherits System.Web.UI.Page
 
     ''' <summary>
-    ''' Row source for the select-all branches and for the serial lookups. It must be keyed on
-    ''' SerialNumber and hold the grid's rows in the same order.
-    ''' </summary>
-    Private WithEvents dtTempDevices As DataTable
-
-    ''' <summary>
     ''' Removes every control character so the value cannot carry its own line feed. Each command
     ''' ends with Chr(10), so a newline typed into the box would end the command early and start
     ''' another. For example, "8080" &amp; Chr(10) &amp; "X" becomes "8080X". Nothing passed in is

@@ -9,7 +9,6 @@ Imports eTimeTrackLiteLibrary.Utilities
 Partial Public Class Manage_DeviceList
     Inherits System.Web.UI.Page
 #Region "Declarations"
-    Private Property dtTempDevices() As DataTable
 
 #End Region
 #Region "Events"

@@ -1,5 +1,4 @@
 <%@ Page Language="C#" AutoEventWireup="false" Inherits="Main, 013_part" %>
-<%@ Register TagPrefix="uc" TagName="header" Src="~/header.ascx" %>
 <!DOCTYPE html>
 <html>
 <head id="Head1" runat="server">

@@ -1,5 +1,6 @@
 Namespace Data.Master
-    ''' <summary>Where and in which columns attendance is copied into a parallel database.</summary>
+    ''' <summary>Where and in which columns attendance is copied into a parallel database (kept in ViewState, so serializable).</summary>
+    <Serializable()>
     Public Class ParallelAttLogExportDetails
         Public Property AttendanceDate As String = ""
         Public Property AttendanceDateFormat As String = ""

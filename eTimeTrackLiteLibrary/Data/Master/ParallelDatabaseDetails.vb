@@ -1,5 +1,6 @@
 Namespace Data.Master
-    ''' <summary>Where and in which columns punch logs are copied into a parallel database.</summary>
+    ''' <summary>Where and in which columns punch logs are copied into a parallel database (kept in ViewState, so serializable).</summary>
+    <Serializable()>
     Public Class ParallelDatabaseDetails
         Public Property AttPhoto As String = ""
         Public Property DatabaseName As String = ""

@@ -13,18 +13,19 @@ Namespace Utilities
 
 #Region "Load Drop Downs"
         ''' <summary>
-        ''' Fills year, month and day lists. Values carry no leading zero (as Now.Month gives them),
-        ''' texts are two digits, years run from 1900 to ten years ahead.
+        ''' Fills year (1900 to ten years ahead), month and day lists, with today selected. Texts are
+        ''' two digits; values are two digits in HtmlSelect lists ("05", as the pages that set them
+        ''' pad) and without a leading zero in DropDownList lists ("5", as Now.Month gives it).
         ''' </summary>
         Public Sub LoadCalender(ByVal drpYear As HtmlSelect, ByVal drpMonth As HtmlSelect, ByVal drpDay As HtmlSelect)
-            FillCalenderItems(drpYear.Items, drpMonth.Items, drpDay.Items)
+            FillCalenderItems(drpYear.Items, drpMonth.Items, drpDay.Items, "00")
         End Sub
 
         Public Sub LoadCalender(ByVal drpYear As DropDownList, ByVal drpMonth As DropDownList, ByVal drpDay As DropDownList)
-            FillCalenderItems(drpYear.Items, drpMonth.Items, drpDay.Items)
+            FillCalenderItems(drpYear.Items, drpMonth.Items, drpDay.Items, "0")
         End Sub
 
-        Private Sub FillCalenderItems(ByVal lstYears As ListItemCollection, ByVal lstMonths As ListItemCollection, ByVal lstDays As ListItemCollection)
+        Private Sub FillCalenderItems(ByVal lstYears As ListItemCollection, ByVal lstMonths As ListItemCollection, ByVal lstDays As ListItemCollection, ByVal strValueFormat As String)
             Dim intCount As Integer
             lstYears.Clear()
             lstMonths.Clear()
@@ -33,11 +34,14 @@ Namespace Utilities
                 lstYears.Add(New ListItem(CStr(intCount), CStr(intCount)))
             Next
             For intCount = 1 To 12
-                lstMonths.Add(New ListItem(intCount.ToString("00"), CStr(intCount)))
+                lstMonths.Add(New ListItem(intCount.ToString("00"), intCount.ToString(strValueFormat)))
             Next
             For intCount = 1 To 31
-                lstDays.Add(New ListItem(intCount.ToString("00"), CStr(intCount)))
+                lstDays.Add(New ListItem(intCount.ToString("00"), intCount.ToString(strValueFormat)))
             Next
+            lstYears(Now.Year - 1900).Selected = True
+            lstMonths(Now.Month - 1).Selected = True
+            lstDays(Now.Day - 1).Selected = True
         End Sub
 
         ''' <summary>Fills an hour list "00" to "23" and a minute list "00" to "59", so that "HH:mm" is built from their values.</summary>

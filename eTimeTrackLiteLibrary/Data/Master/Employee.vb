@@ -27,7 +27,7 @@ Namespace Data.Master
         Public Property EmergencyContact As String = ""
         Public Property EmployeeAadhaarPhoto As Byte()
         Public Property EmployeeCode As String = ""
-        Public Property EmployeeDepartmentList As ArrayList = New ArrayList
+        Public Property EmployeeDepartmentList As New ArrayList
         Public Property EmployeeDeviceGroup As String = ""
         Public Property EmployeeDevicePassword As String = ""
         Public Property EmployeeEnrolledDevicePic As Byte()

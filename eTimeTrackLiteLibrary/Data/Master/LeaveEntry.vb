@@ -5,7 +5,7 @@ Namespace Data.Master
         Public Property CreatedDate As Date
         Public Property EmployeeCode As String = ""
         Public Property EmployeeId As Integer
-        Public Property EmployeeList As ArrayList = New ArrayList
+        Public Property EmployeeList As New ArrayList
         Public Property FromDate As Date
         Public Property IsApproved As String = ""
         Public Property LastModifiedBy As String = ""

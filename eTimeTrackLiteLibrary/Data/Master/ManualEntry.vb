@@ -6,7 +6,7 @@ Namespace Data.Master
         Public Property Direction As String = ""
         Public Property EmpDeviceId As String = ""
         Public Property EmployeeId As Integer
-        Public Property EmployeeList As ArrayList = New ArrayList
+        Public Property EmployeeList As New ArrayList
         Public Property EmployeeName As String = ""
         Public Property EntryBy As String = ""
         Public Property EntryStatus As String = ""

@@ -4,6 +4,6 @@ Namespace Data.Master
         Public Property ShiftGroupFName As String = ""
         Public Property ShiftGroupId As Integer
         Public Property ShiftGroupSName As String = ""
-        Public Property ShiftList As ArrayList = New ArrayList
+        Public Property ShiftList As New ArrayList
     End Class
 End Namespace

@@ -7,7 +7,7 @@ Namespace Data.Master
         Public Property CreatedDate As String = ""
         Public Property Duration As Integer
         Public Property EmployeeId As Integer
-        Public Property EmployeeList As ArrayList = New ArrayList
+        Public Property EmployeeList As New ArrayList
         Public Property EndTime As String = ""
         Public Property EndTime2 As String = ""
         Public Property FromDate As Date

@@ -278,7 +278,7 @@ Partial Class Manage_EmployeeLeaves
 
 
     Public Sub LoadYear()
-        Utilities.CommonFunctions.LoadYearsDropDown(drp_Year)
+        eTimeTrackLiteLibrary.Utilities.CommonFunctions.LoadYearsDropDown(drp_Year)
 
 
     End Sub

@@ -61,13 +61,6 @@ Partial Public Class AttendanceDetails
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
-            MyBase.New(info, context)
-            Me.InitVars
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public ReadOnly Property _1Column() As Global.System.Data.DataColumn
             Get
                 Return Me.column1
@@ -268,22 +261,6 @@ Partial Public Class AttendanceDetails
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property _26Column() As Global.System.Data.DataColumn
-            Get
-                Return Me.column26
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public ReadOnly Property _27Column() As Global.System.Data.DataColumn
-            Get
-                Return Me.column27
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public ReadOnly Property _28Column() As Global.System.Data.DataColumn
             Get
                 Return Me.column28
@@ -410,23 +387,6 @@ Partial Public Class AttendanceDetails
             End Get
         End Property
         
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
-         Global.System.ComponentModel.Browsable(false)>  _
-        Public ReadOnly Property Count() As Integer
-            Get
-                Return Me.Rows.Count
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Default ReadOnly Property Item(ByVal index As Integer) As DatesRow
-            Get
-                Return CType(Me.Rows(index),DatesRow)
-            End Get
-        End Property
-        
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event DatesRowChanging As DatesRowChangeEventHandler
         
@@ -438,154 +398,6 @@ Partial Public Class AttendanceDetails
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Public Event DatesRowDeleted As DatesRowChangeEventHandler
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Sub AddDatesRow(ByVal row As DatesRow)
-            Me.Rows.Add(row)
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Function AddDatesRow( _
-                    ByVal _1 As String,  _
-                    ByVal _2 As String,  _
-                    ByVal _3 As String,  _
-                    ByVal _4 As String,  _
-                    ByVal _5 As String,  _
-                    ByVal _6 As String,  _
-                    ByVal _7 As String,  _
-                    ByVal _8 As String,  _
-                    ByVal _9 As String,  _
-                    ByVal _10 As String,  _
-                    ByVal _11 As String,  _
-                    ByVal _12 As String,  _
-                    ByVal _13 As String,  _
-                    ByVal _14 As String,  _
-                    ByVal _15 As String,  _
-                    ByVal _16 As String,  _
-                    ByVal _17 As String,  _
-                    ByVal _18 As String,  _
-                    ByVal _19 As String,  _
-                    ByVal _20 As String,  _
-                    ByVal _21 As String,  _
-                    ByVal _22 As String,  _
-                    ByVal _23 As String,  _
-                    ByVal _24 As String,  _
-                    ByVal _25 As String,  _
-                    ByVal _26 As String,  _
-                    ByVal _27 As String,  _
-                    ByVal _28 As String,  _
-                    ByVal _29 As String,  _
-                    ByVal _30 As String,  _
-                    ByVal _31 As String,  _
-                    ByVal MonthName1 As String,  _
-                    ByVal MonthName2 As String,  _
-                    ByVal MonthName3 As String,  _
-                    ByVal MonthName4 As String,  _
-                    ByVal MonthName5 As String,  _
-                    ByVal MonthName6 As String,  _
-                    ByVal MonthName7 As String,  _
-                    ByVal MonthName8 As String,  _
-                    ByVal MonthName9 As String,  _
-                    ByVal MonthName10 As String,  _
-                    ByVal MonthName11 As String,  _
-                    ByVal MonthName12 As String) As DatesRow
-            Dim rowDatesRow As DatesRow = CType(Me.NewRow,DatesRow)
-            Dim columnValuesArray() As Object = New Object() {_1, _2, _3, _4, _5, _6, _7, _8, _9, _10, _11, _12, _13, _14, _15, _16, _17, _18, _19, _20, _21, _22, _23, _24, _25, _26, _27, _28, _29, _30, _31, MonthName1, MonthName2, MonthName3, MonthName4, MonthName5, MonthName6, MonthName7, MonthName8, MonthName9, MonthName10, MonthName11, MonthName12}
-            rowDatesRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowDatesRow)
-            Return rowDatesRow
-        End Function
-        
-    End Class
-    
-    Partial Public Class AttendanceLogRow
-        Inherits Global.System.Data.DataRow
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetStatusCodeNull()
-            Me(Me.tableAttendanceLog.StatusCodeColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsStatusNull() As Boolean
-            Return Me.IsNull(Me.tableAttendanceLog.StatusColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetStatusNull()
-            Me(Me.tableAttendanceLog.StatusColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsPresentNull() As Boolean
-            Return Me.IsNull(Me.tableAttendanceLog.PresentColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetPresentNull()
-            Me(Me.tableAttendanceLog.PresentColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsAbsentNull() As Boolean
-            Return Me.IsNull(Me.tableAttendanceLog.AbsentColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetAbsentNull()
-            Me(Me.tableAttendanceLog.AbsentColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsWeeklyOffNull() As Boolean
-            Return Me.IsNull(Me.tableAttendanceLog.WeeklyOffColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetWeeklyOffNull()
-            Me(Me.tableAttendanceLog.WeeklyOffColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsHolidayNull() As Boolean
-            Return Me.IsNull(Me.tableAttendanceLog.HolidayColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetHolidayNull()
-            Me(Me.tableAttendanceLog.HolidayColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsIsOnLeaveNull() As Boolean
-            Return Me.IsNull(Me.tableAttendanceLog.IsOnLeaveColumn)
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub SetIsOnLeaveNull()
-            Me(Me.tableAttendanceLog.IsOnLeaveColumn) = Global.System.Convert.DBNull
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Function IsLeaveTypeNull() As Boolean
-            Return Me.IsNull(Me.tableAttendanceLog.LeaveTypeColumn)
-        End Function
         
     End Class
     

@@ -11,12 +11,6 @@ Partial Public Class PayrollDetails
     Public Delegate Sub PayslipEarningsRowChangeEventHandler(ByVal sender As Object, ByVal e As PayslipEarningsRowChangeEvent)
     
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-    Public Delegate Sub PayslipDeductionsRowChangeEventHandler(ByVal sender As Object, ByVal e As PayslipDeductionsRowChangeEvent)
-    
-    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-    Public Delegate Sub ReportDetailsRowChangeEventHandler(ByVal sender As Object, ByVal e As ReportDetailsRowChangeEvent)
-    
-    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
     Public Delegate Sub LoanDetailsRowChangeEventHandler(ByVal sender As Object, ByVal e As LoanDetailsRowChangeEvent)
     
     <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
@@ -370,111 +364,6 @@ Partial Public Class PayrollDetails
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0"),  _
-         Global.System.ComponentModel.Browsable(false)>  _
-        Public ReadOnly Property Count() As Integer
-            Get
-                Return Me.Rows.Count
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Default ReadOnly Property Item(ByVal index As Integer) As PayslipDetailsRow
-            Get
-                Return CType(Me.Rows(index),PayslipDetailsRow)
-            End Get
-        End Property
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Sub AddPayslipDetailsRow(ByVal row As PayslipDetailsRow)
-            Me.Rows.Add(row)
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overloads Function AddPayslipDetailsRow( _
-                    ByVal EmployeeName As String,  _
-                    ByVal EmployeeCode As String,  _
-                    ByVal CompanyAddress As String,  _
-                    ByVal Company As String,  _
-                    ByVal Department As String,  _
-                    ByVal Designation As String,  _
-                    ByVal Location As String,  _
-                    ByVal EmployementType As String,  _
-                    ByVal BankName As String,  _
-                    ByVal BankAccountNumber As String,  _
-                    ByVal PANNumber As String,  _
-                    ByVal ESICNumber As String,  _
-                    ByVal PFNumber As String,  _
-                    ByVal LOPDays As String,  _
-                    ByVal PayslipMonthYear As String,  _
-                    ByVal TotalEarnings As String,  _
-                    ByVal TotalDeductions As String,  _
-                    ByVal NetSalary As String,  _
-                    ByVal NetSalaryInWords As String,  _
-                    ByVal EarningType As String,  _
-                    ByVal EarningAmount As String,  _
-                    ByVal DeductionType As String,  _
-                    ByVal DeductionAmount As String,  _
-                    ByVal Basic As String,  _
-                    ByVal HRA As String,  _
-                    ByVal DA As String,  _
-                    ByVal Conveyance As String,  _
-                    ByVal PT As String,  _
-                    ByVal TDS As String,  _
-                    ByVal PF As String,  _
-                    ByVal PFEmployerContribution As String,  _
-                    ByVal ESIC As String,  _
-                    ByVal ESICEmployerContribution As String,  _
-                    ByVal OTHours As String,  _
-                    ByVal OTPerHour As String,  _
-                    ByVal TotalOT As String,  _
-                    ByVal LOPPerDay As String,  _
-                    ByVal AbsentDays As String,  _
-                    ByVal LWOPDays As String,  _
-                    ByVal TotalLOP As String,  _
-                    ByVal WeeklyOff As String,  _
-                    ByVal Holidays As String,  _
-                    ByVal OtDays As String,  _
-                    ByVal DaysWorked As String,  _
-                    ByVal LeaveRecords As String,  _
-                    ByVal PLSanctionCount As String,  _
-                    ByVal CLSanctionCount As String,  _
-                    ByVal SLSanctionCount As String,  _
-                    ByVal OtherLeaveSanctionCount As String,  _
-                    ByVal PLConsumedCount As String,  _
-                    ByVal CLConsumedCount As String,  _
-                    ByVal SLConsumedCount As String,  _
-                    ByVal OtherLeaveConsumedCount As String,  _
-                    ByVal LoanBalance As String,  _
-                    ByVal AdvanceBalance As String,  _
-                    ByVal IsEarningTaxable As String,  _
-                    ByVal IsDeductionTaxable As String,  _
-                    ByVal CompanyLogo As String) As PayslipDetailsRow
-            Dim rowPayslipDetailsRow As PayslipDetailsRow = CType(Me.NewRow,PayslipDetailsRow)
-            Dim columnValuesArray() As Object = New Object() {EmployeeName, EmployeeCode, CompanyAddress, Company, Department, Designation, Location, EmployementType, BankName, BankAccountNumber, PANNumber, ESICNumber, PFNumber, LOPDays, PayslipMonthYear, TotalEarnings, TotalDeductions, NetSalary, NetSalaryInWords, EarningType, EarningAmount, DeductionType, DeductionAmount, Basic, HRA, DA, Conveyance, PT, TDS, PF, PFEmployerContribution, ESIC, ESICEmployerContribution, OTHours, OTPerHour, TotalOT, LOPPerDay, AbsentDays, LWOPDays, TotalLOP, WeeklyOff, Holidays, OtDays, DaysWorked, LeaveRecords, PLSanctionCount, CLSanctionCount, SLSanctionCount, OtherLeaveSanctionCount, PLConsumedCount, CLConsumedCount, SLConsumedCount, OtherLeaveConsumedCount, LoanBalance, AdvanceBalance, IsEarningTaxable, IsDeductionTaxable, CompanyLogo}
-            rowPayslipDetailsRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowPayslipDetailsRow)
-            Return rowPayslipDetailsRow
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Overrides Function Clone() As Global.System.Data.DataTable
-            Dim cln As PayslipDetailsDataTable = CType(MyBase.Clone,PayslipDetailsDataTable)
-            cln.InitVars
-            Return cln
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
-            Return New PayslipDetailsDataTable()
-        End Function
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
         Friend Sub InitVars()
             Me.columnEmployeeName = MyBase.Columns("EmployeeName")
@@ -535,44 +424,6 @@ Partial Public Class PayrollDetails
             Me.columnIsEarningTaxable = MyBase.Columns("IsEarningTaxable")
             Me.columnIsDeductionTaxable = MyBase.Columns("IsDeductionTaxable")
             Me.columnCompanyLogo = MyBase.Columns("CompanyLogo")
-        End Sub
-        
-    End Class
-    
-    Partial Public Class PayslipEarningsDataTable
-        Inherits Global.System.Data.TypedTableBase(Of PayslipEarningsRow)
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
-            MyBase.OnRowChanging(e)
-            If (Not (Me.PayslipEarningsRowChangingEvent) Is Nothing) Then
-                RaiseEvent PayslipEarningsRowChanging(Me, New PayslipEarningsRowChangeEvent(CType(e.Row,PayslipEarningsRow), e.Action))
-            End If
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
-            MyBase.OnRowDeleted(e)
-            If (Not (Me.PayslipEarningsRowDeletedEvent) Is Nothing) Then
-                RaiseEvent PayslipEarningsRowDeleted(Me, New PayslipEarningsRowChangeEvent(CType(e.Row,PayslipEarningsRow), e.Action))
-            End If
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
-            MyBase.OnRowDeleting(e)
-            If (Not (Me.PayslipEarningsRowDeletingEvent) Is Nothing) Then
-                RaiseEvent PayslipEarningsRowDeleting(Me, New PayslipEarningsRowChangeEvent(CType(e.Row,PayslipEarningsRow), e.Action))
-            End If
-        End Sub
-        
-        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
-        Public Sub RemovePayslipEarningsRow(ByVal row As PayslipEarningsRow)
-            Me.Rows.Remove(row)
         End Sub
         
     End Class

@@ -1,0 +1,58 @@
+Namespace Data.Master
+    ''' <summary>Where and in which columns attendance is copied into a parallel database (kept in ViewState, so serializable).</summary>
+    <Serializable()>
+    Public Class ParallelAttLogExportDetails
+        Public Property AttendanceDate As String = ""
+        Public Property AttendanceDateFormat As String = ""
+        Public Property Category As String = ""
+        Public Property Company As String = ""
+        Public Property DatabaseName As String = ""
+        Public Property DatabasePassword As String = ""
+        Public Property DatabaseType As String = ""
+        Public Property DatabaseUserName As String = ""
+        Public Property DBPath As String = ""
+        Public Property Department As String = ""
+        Public Property Designation As String = ""
+        Public Property Duration As String = ""
+        Public Property EarlyBy As String = ""
+        Public Property EmployeeCode As String = ""
+        Public Property EmployeeName As String = ""
+        Public Property EmployementType As String = ""
+        Public Property InDate As String = ""
+        Public Property InDateFormat As String = ""
+        Public Property InDevice As String = ""
+        Public Property InLocation As String = ""
+        Public Property InTime As String = ""
+        Public Property InTimeFormat As String = ""
+        Public Property IsOnLeave As String = ""
+        Public Property IsOnOD As String = ""
+        Public Property IsParallelDatabaseDowload As Integer
+        Public Property IsReservedField1 As Integer
+        Public Property IsReservedField2 As Integer
+        Public Property IsReservedField3 As Integer
+        Public Property LateBy As String = ""
+        Public Property LeaveType As String = ""
+        Public Property ODDuration As String = ""
+        Public Property outDate As String = ""
+        Public Property outDateFormat As String = ""
+        Public Property outDevice As String = ""
+        Public Property outLocation As String = ""
+        Public Property outTime As String = ""
+        Public Property outTimeFormat As String = ""
+        Public Property OverTime As String = ""
+        Public Property Port As String = ""
+        Public Property PunchRecords As String = ""
+        Public Property ReservedField1 As String = ""
+        Public Property ReservedField1Value As String = ""
+        Public Property ReservedField2 As String = ""
+        Public Property ReservedField2Value As String = ""
+        Public Property ReservedField3 As String = ""
+        Public Property ReservedField3Value As String = ""
+        Public Property ServerName As String = ""
+        Public Property Service As String = ""
+        Public Property ShiftName As String = ""
+        Public Property Status As String = ""
+        Public Property StatusCode As String = ""
+        Public Property TableName As String = ""
+    End Class
+End Namespace

@@ -124,6 +124,12 @@ Public Class DatabaseConnection
         Return Regex.Replace(strCondition, "#([0-9][0-9:/\- .APMapm]*)#", Function(m) "'" & CDate(m.Groups(1).Value).ToString("yyyy-MM-dd HH:mm:ss") & "'")
     End Function
 
+    ''' <summary>A list of ids ("1,4,7") made safe to put in an IN (...); an empty list matches nothing.</summary>
+    Friend Shared Function ToIdList(ByVal strIdList As String) As String
+        Dim arrIds As String() = strIdList.Split({","c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(strId) CLng(strId.Trim()).ToString()).ToArray()
+        Return If(arrIds.Length = 0, "NULL", String.Join(",", arrIds))
+    End Function
+
     Private Shared Function CreateCommand(ByVal objConnection As MySqlConnection, ByVal strSql As String, ByVal arrParameters As Object()) As MySqlCommand
         Dim objCommand As New MySqlCommand(strSql, objConnection)
         For nIndex As Integer = 0 To arrParameters.Length - 1 Step 2
@@ -158,10 +164,75 @@ Public Class DatabaseConnection
         End Using
     End Function
 
+    ''' <summary>Runs an INSERT and returns the id the database gave the new row.</summary>
+    Friend Shared Function ExecuteInsert(ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As Integer
+        Using objConnection As MySqlConnection = GetConnection()
+            Dim objCommand As MySqlCommand = CreateCommand(objConnection, strSql, arrParameters)
+            objCommand.ExecuteNonQuery()
+            Return CInt(objCommand.LastInsertedId)
+        End Using
+    End Function
+
     Friend Shared Function ExecuteScalar(ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As Object
         Using objConnection As MySqlConnection = GetConnection()
             Return CreateCommand(objConnection, strSql, arrParameters).ExecuteScalar()
         End Using
+    End Function
+
+#End Region
+
+#Region " Data classes "
+
+    ''' <summary>
+    ''' The columns of a table that a data class holds: those with a property of the same name, or
+    ''' of the name dictPropertyOfColumn gives the column.
+    ''' </summary>
+    Friend Shared Function StoredColumns(ByVal strTable As String, ByVal typData As Type, ByVal dictPropertyOfColumn As Dictionary(Of String, String)) As String()
+        Dim arrColumns As New List(Of String)
+        For Each dcColumn As DataColumn In GetDataTable("SELECT * FROM " & strTable & " LIMIT 0").Columns
+            If typData.GetProperty(PropertyOfColumn(dcColumn.ColumnName, dictPropertyOfColumn)) IsNot Nothing Then
+                arrColumns.Add(dcColumn.ColumnName)
+            End If
+        Next
+        Return arrColumns.ToArray()
+    End Function
+
+    Private Shared Function PropertyOfColumn(ByVal strColumn As String, ByVal dictPropertyOfColumn As Dictionary(Of String, String)) As String
+        If dictPropertyOfColumn IsNot Nothing AndAlso dictPropertyOfColumn.ContainsKey(strColumn) Then
+            Return dictPropertyOfColumn(strColumn)
+        End If
+        Return strColumn
+    End Function
+
+    ''' <summary>Copies a row into a data class: each column into its property; NULLs leave the default.</summary>
+    Friend Shared Sub LoadObject(ByVal drSource As DataRow, ByVal objTarget As Object, ByVal dictPropertyOfColumn As Dictionary(Of String, String))
+        For Each dcColumn As DataColumn In drSource.Table.Columns
+            Dim piProperty As Reflection.PropertyInfo = objTarget.GetType().GetProperty(PropertyOfColumn(dcColumn.ColumnName, dictPropertyOfColumn))
+            If piProperty Is Nothing OrElse IsDBNull(drSource(dcColumn)) Then
+                Continue For
+            End If
+            Dim objValue As Object = drSource(dcColumn)
+            If piProperty.PropertyType Is GetType(Boolean) Then
+                objValue = CInt(objValue) <> 0
+            ElseIf Not piProperty.PropertyType.IsInstanceOfType(objValue) Then
+                objValue = Convert.ChangeType(objValue, piProperty.PropertyType)
+            End If
+            piProperty.SetValue(objTarget, objValue, Nothing)
+        Next
+    End Sub
+
+    ''' <summary>The parameters (@Column, value) of a data class's columns; an unset date is NULL.</summary>
+    Friend Shared Function ObjectParameters(ByVal objSource As Object, ByVal arrColumns As String(), ByVal dictPropertyOfColumn As Dictionary(Of String, String)) As Object()
+        Dim arrParameters As New List(Of Object)
+        For Each strColumn As String In arrColumns
+            Dim objValue As Object = objSource.GetType().GetProperty(PropertyOfColumn(strColumn, dictPropertyOfColumn)).GetValue(objSource, Nothing)
+            If TypeOf objValue Is Date AndAlso CDate(objValue) = Date.MinValue Then
+                objValue = Nothing
+            End If
+            arrParameters.Add("@" & strColumn)
+            arrParameters.Add(objValue)
+        Next
+        Return arrParameters.ToArray()
     End Function
 
 #End Region

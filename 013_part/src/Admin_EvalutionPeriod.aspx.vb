@@ -41,7 +41,7 @@ Partial Class Admin_EvalutionPeriod
 
         End Try
         CType(Session("MasterSettings"), eTimeTrackLiteLibrary.Data.Admin.MasterSettings).IsTrialLicense = True
-        Response.Redirect("~/main.aspx")
+        Response.Redirect("~/Main.aspx")
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)

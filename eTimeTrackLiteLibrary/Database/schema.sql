@@ -7,6 +7,7 @@ CREATE TABLE Companies (
   CompanySName VARCHAR(50) NOT NULL DEFAULT '',
   CompanyAddress VARCHAR(255) NOT NULL DEFAULT '',
   CompanyLogo LONGBLOB NULL,
+  IsVisible SMALLINT NOT NULL DEFAULT -1,
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
 
@@ -14,6 +15,7 @@ CREATE TABLE Departments (
   DepartmentId INT AUTO_INCREMENT PRIMARY KEY,
   DepartmentFName VARCHAR(100) NOT NULL DEFAULT '',
   DepartmentSName VARCHAR(50) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
 

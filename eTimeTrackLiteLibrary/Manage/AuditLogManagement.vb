@@ -6,7 +6,15 @@ Namespace Manage
     Public Class AuditLogManagement
 
         Public Shared Sub AddAuditLogDetails(ByVal objAuditLog As AuditLogs)
-            Throw New NotImplementedException()
+            ' Each site keeps its own log: AdminAuditLogs or ESSAuditLogs, as AuditLogType names it. A log
+            ' that can't be written doesn't stop the operation it records.
+            Try
+                Dim strTable As String = If(objAuditLog.AuditLogType = "ESSAuditLogs", "ESSAuditLogs", "AdminAuditLogs")
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO " & strTable & " (UserName, OperationType, Description, IPAddress, LogDateTime, URLDetail) VALUES (@UserName, @OperationType, @Description, @IPAddress, @LogDateTime, @URLDetail)",
+                    "@UserName", objAuditLog.UserName, "@OperationType", objAuditLog.OperationType, "@Description", objAuditLog.Description,
+                    "@IPAddress", objAuditLog.IPAddress, "@LogDateTime", CDate(objAuditLog.LogDateTime), "@URLDetail", objAuditLog.URLDetail)
+            Catch ex As Exception
+            End Try
         End Sub
 
         Public Shared Sub GetAuditLogList(ByRef dvAuditLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strModuleName As String, ByRef objError As ErrorObj, ByVal strDataLimit As String, ByVal strSqlSearch As String)

@@ -7,7 +7,12 @@ Namespace Manage
 
 #Region "Departments"
         Public Shared Sub AddDepartment(ByVal objDepartment As Department, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objDepartment.DepartmentId = DatabaseConnection.ExecuteInsert("INSERT INTO Departments (DepartmentFName, DepartmentSName, Description) VALUES (@DepartmentFName, @DepartmentSName, @Description)",
+                    "@DepartmentFName", objDepartment.DepartmentFullName, "@DepartmentSName", objDepartment.DepartmentShortName, "@Description", objDepartment.Description)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDepartment(ByVal objDepartment As Department, ByRef objError As ErrorObj)
@@ -37,7 +42,11 @@ Namespace Manage
 
 #Region "Department Heads"
         Public Shared Sub AddEditDepartmentHeads(ByVal strDepartmentId As String, ByVal intEmployeeId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT IGNORE INTO DepartmentHeads (DepartmentId, EmployeeId) VALUES (@DepartmentId, @EmployeeId)", "@DepartmentId", CInt(strDepartmentId), "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteDepartmentHeads(ByVal strDepartmentId As String, ByVal strEmployeeId As String, ByRef objError As ErrorObj)

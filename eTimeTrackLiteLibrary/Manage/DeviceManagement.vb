@@ -227,7 +227,23 @@ Namespace Manage
         End Function
 
         Public Shared Sub GetDeviceLogListForESS(ByRef dsDeviceLogs As DataSet, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The home page's latest punches: the last ten of this month and the month before.
+            Try
+                Dim arrSelects As New List(Of String)
+                For Each strTable As String In DeviceLogTables(Today.AddMonths(-1), Today)
+                    arrSelects.Add("SELECT LogDate, Direction FROM " & strTable & " WHERE UserId=@UserId")
+                Next
+                dsDeviceLogs = New DataSet
+                If arrSelects.Count = 0 Then
+                    dsDeviceLogs.Tables.Add(New DataTable)
+                    dsDeviceLogs.Tables(0).Columns.Add("LogDate", GetType(Date))
+                    dsDeviceLogs.Tables(0).Columns.Add("Direction", GetType(String))
+                Else
+                    dsDeviceLogs.Tables.Add(DatabaseConnection.GetDataTable(String.Join(" UNION ALL ", arrSelects) & " ORDER BY LogDate DESC LIMIT 10", "@UserId", strEmployeeCodeInDevice))
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceLogPhotoById(ByRef bytPhoto As Byte(), ByVal strTableName As String, ByVal strDeviceLogId As String, ByRef objError As ErrorObj, ByRef strLongitude As String, ByRef strLatitude As String)
@@ -305,6 +321,26 @@ Namespace Manage
         Public Shared Sub UpdateDeviceLogC6(ByVal strDeviceLogId As String, ByVal strTableName As String)
             Throw New NotImplementedException()
         End Sub
+#End Region
+
+#Region "Monthly log tables"
+        ''' <summary>
+        ''' The monthly punch tables (DeviceLogs_M_YYYY) that exist for the months from dtFromDate to
+        ''' dtToDate; a month without punches has no table.
+        ''' </summary>
+        Friend Shared Function DeviceLogTables(ByVal dtFromDate As Date, ByVal dtToDate As Date) As List(Of String)
+            Dim arrTables As New List(Of String)
+            Dim dtExisting As DataTable = DatabaseConnection.GetDataTable("SELECT TABLE_NAME FROM information_schema.TABLES WHERE TABLE_SCHEMA=DATABASE() AND TABLE_NAME LIKE 'devicelogs\_%'")
+            Dim dtMonth As New Date(dtFromDate.Year, dtFromDate.Month, 1)
+            While dtMonth <= dtToDate
+                Dim strTable As String = "DeviceLogs_" & dtMonth.Month & "_" & dtMonth.Year
+                If dtExisting.Select("TABLE_NAME='" & strTable.ToLower() & "'").Length > 0 Then
+                    arrTables.Add(strTable)
+                End If
+                dtMonth = dtMonth.AddMonths(1)
+            End While
+            Return arrTables
+        End Function
 #End Region
 
     End Class

@@ -5,9 +5,19 @@ Namespace Manage
     ''' <summary>Employees: their details, logins, photos, pay details, lists for the filters and dashboard counts.</summary>
     Public Class EmployeeManagement
 
+        ' Columns of Employees whose property in Employee has another name.
+        Private Shared ReadOnly dictEmployeeFields As New Dictionary(Of String, String) From {
+            {"EmployeeCodeInDevice", "DeviceCode"}, {"EmployeePhoto", "EmployeePic"},
+            {"DeviceExpiryStartDate", "DeviceExpirySartDate"}, {"LastVisited", "C1"}}
+
 #Region "Add / Update / Delete"
         Public Shared Sub AddEmployee(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Employees", GetType(Employee), dictEmployeeFields).Where(Function(strColumn) strColumn <> "EmployeeId" AndAlso strColumn <> "LastVisited").ToArray()
+                objEmployee.EmployeeId = DatabaseConnection.ExecuteInsert("INSERT INTO Employees (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objEmployee, arrColumns, dictEmployeeFields))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
@@ -27,7 +37,16 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateEmployeeLoginDetailsByEmployeeId(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginName=@LoginName, LoginPassword=@LoginPassword WHERE EmployeeId=@EmployeeId", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword, "@EmployeeId", objEmployee.EmployeeId)
+                ' The departments whose entries the login may see and approve.
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM DepartmentHeads WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                For Each objDepartmentId As Object In objEmployee.EmployeeDepartmentList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO DepartmentHeads (DepartmentId, EmployeeId) VALUES (@DepartmentId, @EmployeeId)", "@DepartmentId", CInt(objDepartmentId), "@EmployeeId", objEmployee.EmployeeId)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateMultipleEmployee(ByVal arrEmployeeIds As ArrayList, ByVal strDetailField As String, ByVal strActionValue As String, ByVal strUserName As String, ByRef objError As ErrorObj)
@@ -73,11 +92,38 @@ Namespace Manage
 
 #Region "Login and Password"
         Public Shared Sub GetEmployeeLoginDetails(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId WHERE e.LoginName=@LoginName AND e.LoginPassword=@LoginPassword AND e.RecordStatus=1", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword)
+                If dtEmployees.Rows.Count = 0 Then
+                    Exit Sub
+                End If
+                Dim strLoginNewPassword As String = objEmployee.LoginNewPassword
+                DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                objEmployee.EmployeeDepartmentList = New ArrayList
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId FROM DepartmentHeads WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId).Rows
+                    objEmployee.EmployeeDepartmentList.Add(CInt(drDepartment("DepartmentId")))
+                Next
+
+                ' A login that matched the old form of its password is moved to the new one.
+                If objEmployee.MigrateToOtherCryptography = 0 AndAlso strLoginNewPassword <> "" Then
+                    DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE EmployeeId=@EmployeeId", "@LoginPassword", strLoginNewPassword, "@EmployeeId", objEmployee.EmployeeId)
+                End If
+                ' C1 holds the previous visit, which the portal shows; this one is kept for the next.
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LastVisited=@LastVisited WHERE EmployeeId=@EmployeeId", "@LastVisited", Now.ToString("dd-MMM-yyyy hh:mm:ss tt"), "@EmployeeId", objEmployee.EmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub CheckForMigratedToOtherCryptography(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objMigrated As Object = DatabaseConnection.ExecuteScalar("SELECT MigrateToOtherCryptography FROM Employees WHERE LoginName=@LoginName AND RecordStatus=1", "@LoginName", objEmployee.LoginName)
+                If objMigrated IsNot Nothing Then
+                    objEmployee.MigrateToOtherCryptography = CInt(objMigrated)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub ChangePassword(ByVal intEmployeeId As Integer, ByVal strPassword As String, ByRef objError As ErrorObj)
@@ -155,7 +201,12 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeDepartmentsListForESS(ByRef dsDepartments As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsDepartments = New DataSet
+                dsDepartments.Tables.Add(DatabaseConnection.GetDataTable("SELECT d.DepartmentId, d.DepartmentSName FROM DepartmentHeads dh INNER JOIN Departments d ON d.DepartmentId=dh.DepartmentId WHERE dh.EmployeeId=@EmployeeId ORDER BY d.DepartmentSName", "@EmployeeId", CInt(strEmployeeId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
@@ -267,7 +318,12 @@ Namespace Manage
 
 #Region "Counts"
         Public Shared Sub getEmployeeAndDeviceCount(ByRef intEmployeeCount As Integer, ByRef intDeviceCount As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                intEmployeeCount = CInt(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1"))
+                intDeviceCount = CInt(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Function GetRegisteredEmployeeCount(ByVal strCompanyIdList As String) As String
@@ -291,23 +347,38 @@ Namespace Manage
         End Function
 
         Public Shared Sub GetEmployeesCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetCountForESS(strTotalCount, "SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")", objError)
         End Sub
 
         Public Shared Sub GetPresentEmployeeCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetCountForESS(strTotalCount, "SELECT COUNT(DISTINCT EmployeeId) FROM AttendanceLogs WHERE AttendanceDate=CURDATE() AND Present>0 AND " & SubordinatesCondition(strFilterExpression), objError)
         End Sub
 
         Public Shared Sub GetLeaveRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetCountForESS(strTotalCount, "SELECT COUNT(*) FROM LeaveEntries WHERE IsApproved=0 AND " & SubordinatesCondition(strFilterExpression), objError)
         End Sub
 
         Public Shared Sub GetODRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetCountForESS(strTotalCount, "SELECT COUNT(*) FROM SpecialEntries WHERE IsApproved=0 AND " & SubordinatesCondition(strFilterExpression), objError)
         End Sub
 
         Public Shared Sub GetManualRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetCountForESS(strTotalCount, "SELECT COUNT(*) FROM ManualEntries WHERE IsApproved=0 AND " & SubordinatesCondition(strFilterExpression), objError)
+        End Sub
+#End Region
+
+#Region "Self-service counts"
+        ''' <summary>The condition of the rows of the employees the department head's filter selects.</summary>
+        Private Shared Function SubordinatesCondition(ByVal strFilterExpression As String) As String
+            Return "EmployeeId IN (SELECT EmployeeId FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & "))"
+        End Function
+
+        Private Shared Sub GetCountForESS(ByRef strTotalCount As String, ByVal strSql As String, ByRef objError As ErrorObj)
+            Try
+                strTotalCount = DatabaseConnection.ExecuteScalar(strSql).ToString()
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

@@ -10,16 +10,72 @@ Namespace Manage
 
         ''' <summary>Loads the user whose Login and Password objUser carries; UserId stays 0 when none matches.</summary>
         Public Shared Sub GetLoginDetails(ByRef objUser As User, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtUsers As DataTable = DatabaseConnection.GetDataTable("SELECT UserId, Role, C1, AccessI, IsAdmin, IsWebAPI, MigrateToOtherCryptography FROM Users WHERE LoginName=@LoginName AND LoginPassword=@LoginPassword", "@LoginName", objUser.Login, "@LoginPassword", objUser.Password)
+                If dtUsers.Rows.Count = 0 Then
+                    Exit Sub
+                End If
+                Dim drUser As DataRow = dtUsers.Rows(0)
+                objUser.UserId = CInt(drUser("UserId"))
+                objUser.RoleName = drUser("Role").ToString()
+                objUser.C1Email = drUser("C1").ToString()
+                objUser.AccessInvisible = CInt(drUser("AccessI")) <> 0
+                objUser.IsAdmin = CInt(drUser("IsAdmin")) <> 0
+                objUser.ISWebAPI = CInt(drUser("IsWebAPI")) <> 0
+
+                ' A login that matched the old form of its password is moved to the new one.
+                If CInt(drUser("MigrateToOtherCryptography")) = 0 AndAlso objUser.NewPassword <> "" Then
+                    DatabaseConnection.ExecuteNonQuery("UPDATE Users SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE UserId=@UserId", "@LoginPassword", objUser.NewPassword, "@UserId", objUser.UserId)
+                End If
+
+                ' An administrator holds every permission; other users the ones given to them.
+                Dim strPermissionSql As String = "SELECT p.PermissionId, p.PermissionName FROM Permissions p"
+                If Not objUser.IsAdmin Then
+                    strPermissionSql &= " INNER JOIN UserPermissions up ON up.PermissionId=p.PermissionId WHERE up.UserId=@UserId"
+                End If
+                objUser.PermissionList = New ArrayList
+                objUser.PermissionNameList = New ArrayList
+                For Each drPermission As DataRow In DatabaseConnection.GetDataTable(strPermissionSql, "@UserId", objUser.UserId).Rows
+                    objUser.PermissionList.Add(CInt(drPermission("PermissionId")))
+                    objUser.PermissionNameList.Add(drPermission("PermissionName").ToString())
+                Next
+
+                ' A user who may access the invisible companies sees every company, and company 0, which
+                ' stands for what is common to all of them (as holidays use it), so such a user has company
+                ' access before the first company is made. Other users see the companies given to them.
+                Dim arrCompanyIds As New List(Of String)
+                Dim strCompanySql As String = "SELECT CompanyId FROM UserCompanies WHERE UserId=@UserId"
+                If objUser.AccessInvisible Then
+                    arrCompanyIds.Add("0")
+                    strCompanySql = "SELECT CompanyId FROM Companies"
+                End If
+                For Each drCompany As DataRow In DatabaseConnection.GetDataTable(strCompanySql, "@UserId", objUser.UserId).Rows
+                    arrCompanyIds.Add(drCompany("CompanyId").ToString())
+                Next
+                objUser.CompanyIdList = String.Join(",", arrCompanyIds)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets objUser.MigrateToOtherCryptography for the login objUser carries.</summary>
         Public Shared Sub CheckForMigratedToOtherCryptography(ByRef objUser As User, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objMigrated As Object = DatabaseConnection.ExecuteScalar("SELECT MigrateToOtherCryptography FROM Users WHERE LoginName=@LoginName", "@LoginName", objUser.Login)
+                If objMigrated IsNot Nothing Then
+                    objUser.MigrateToOtherCryptography = CInt(objMigrated)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AutoUpdateProductVersion(ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE MasterSettings SET ProductVersion=@Version", "@Version", GetType(UserManagement).Assembly.GetName().Version.ToString())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Loads the user of the mail address; Login stays "" when none has it.</summary>

@@ -77,8 +77,8 @@ Public Class global_asax
 
             ' DateTime.MaxValue is Cache.NoAbsoluteExpiration, so this item lives on a 10-second
             ' sliding expiry only. Cache.Add leaves an existing item with the same key in place.
-            HttpContext.Current.Cache.Add(torraNiaCacheItemKey, "torraNiaService", Nothing, DateTime.MaxValue, TimeSpan.FromSeconds(10), CacheItemPriority.Normal, New CacheItemRemovedCallback(AddressOf CacheItemRemovedCallback))
-            OnCacheRemove = New CacheItemRemovedCallback(AddressOf CacheItemRemovedCallback)
+            HttpContext.Current.Cache.Add(torraNiaCacheItemKey, "torraNiaService", Nothing, DateTime.MaxValue, TimeSpan.FromSeconds(10), CacheItemPriority.Normal, New CacheItemRemovedCallback(Sub(k, v, r) System.Threading.ThreadPool.QueueUserWorkItem(Sub(o) CacheItemRemovedCallback(k, v, r))))
+            OnCacheRemove = New CacheItemRemovedCallback(Sub(k, v, r) System.Threading.ThreadPool.QueueUserWorkItem(Sub(o) CacheItemRemovedCallback(k, v, r)))
 
             'The item is put in cache with a expiration time that depends
             'of the number of seconds passed in and it will call
@@ -86,7 +86,8 @@ Public Class global_asax
             writetoLogs("eTimeWebService")
             ' Absolute expiry after the given seconds, with NotRemovable priority. The item is
             ' therefore not scavenged under memory pressure and leaves only by timing out. The
-            ' timeout calls CacheItemRemovedCallback on a cache thread, which has no HttpContext.
+            ' timeout starts CacheItemRemovedCallback on a pool thread, which has no HttpContext,
+            ' so the loop doesn't hold the cache while it runs.
             HttpRuntime.Cache.Insert("eTimeWebService", seconds, Nothing, DateTime.Now.AddSeconds(seconds), Cache.NoSlidingExpiration, CacheItemPriority.NotRemovable, OnCacheRemove)
             writetoLogs("eTimeWebService1")
             ' Run flag for the loop. It has no expiry, NotRemovable priority and no callback, so
@@ -100,8 +101,8 @@ Public Class global_asax
     End Function
 
     ''' <summary>
-    ''' Background loop. It never returns while "eTimeWebService1" is in the cache, and it holds the
-    ''' cache thread for the whole life of the application. Each pass mirrors the punches of the
+    ''' Background loop. It never returns while "eTimeWebService1" is in the cache, and it holds its
+    ''' pool thread for the whole life of the application. Each pass mirrors the punches of the
     ''' last 31 days to the parallel database, then runs ProcessDeviceLogs, then waits one second;
     ''' ProcessDeviceLogs adds five more.
     ''' </summary>

@@ -13,7 +13,9 @@ rm -rf "$DATA" "$RUN"
 mkdir -p "$RUN"
 cp -r "$ROOT/web" "$WEB"
 cp -r "$ROOT/ess" "$ESS"
-rm -f "$WEB/Random.dat" "$WEB/Settings.txt" "$ESS/Settings.txt"
+rm -f "$WEB/Random.dat" "$WEB/Settings.txt" "$ESS/Settings.txt" "$WEB/Logs.txt"
+# The application logs its start and its background loop's passes while this file is there.
+touch "$WEB/WriteLogs.txt"
 trap '"$ROOT/start.sh" stop' EXIT
 SKIP_BUILD=1 "$ROOT/start.sh"
 

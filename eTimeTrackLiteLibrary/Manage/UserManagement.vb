@@ -101,7 +101,19 @@ Namespace Manage
         #Region " Users "
 
         Public Shared Sub AddUser(ByVal objUser As User, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objUser.UserId = DatabaseConnection.ExecuteInsert("INSERT INTO Users (LoginName, LoginPassword, Role, C1, AccessI, IsAdmin, IsWebAPI, MigrateToOtherCryptography) VALUES (@LoginName, @LoginPassword, @Role, @C1, @AccessI, @IsAdmin, @IsWebAPI, 1)",
+                    "@LoginName", objUser.Login, "@LoginPassword", objUser.Password, "@Role", objUser.RoleName, "@C1", objUser.C1Email,
+                    "@AccessI", objUser.AccessInvisible, "@IsAdmin", objUser.IsAdmin, "@IsWebAPI", objUser.ISWebAPI)
+                For Each objCompanyId As Object In objUser.CompanyList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO UserCompanies (UserId, CompanyId) VALUES (@UserId, @CompanyId)", "@UserId", objUser.UserId, "@CompanyId", CInt(objCompanyId))
+                Next
+                For Each objPermissionId As Object In objUser.PermissionList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO UserPermissions (UserId, PermissionId) VALUES (@UserId, @PermissionId)", "@UserId", objUser.UserId, "@PermissionId", CInt(objPermissionId))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateUser(ByVal objUser As User, ByVal objLoginUser As User, ByRef objError As ErrorObj)

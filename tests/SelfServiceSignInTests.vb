@@ -1,0 +1,95 @@
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+Imports eTimeTrackLiteLibrary.Manage
+
+''' <summary>The employee self-service site's sign-in, portal frame, menu, home page and sign-out (001).</summary>
+Public Class SelfServiceSignInTests
+
+    <Fact>
+    Public Sub Login_OpensThePortal_AndAWrongPasswordIsRefused()
+        Dim strLogin As String = UniqueName("emp")
+        MakeEmployee(strLogin, "pass1")
+        Dim objClient As New SiteClient
+
+        EssLogin(objClient, strLogin, "wrong")
+        Assert.Equal("Can't Login, Invalid UserName or Password.", objClient.Text("lbl_InValidError"))
+
+        EssLogin(objClient, strLogin, "pass1")
+        Assert.EndsWith("/ESS/Main.aspx", objClient.Url.AbsolutePath)
+        Assert.Contains("name=""RightContent"" src=""Workerpage.aspx""", objClient.Html)
+        Assert.Contains("Powered by", objClient.Text("lblFooter"))
+    End Sub
+
+    <Fact>
+    Public Sub Main_WelcomesBack_WithTheLastVisit()
+        Dim strLogin As String = UniqueName("emp")
+        MakeEmployee(strLogin, "pass2")
+        EssLogin(New SiteClient, strLogin, "pass2")
+        Dim objClient As New SiteClient
+        EssLogin(objClient, strLogin, "pass2")
+
+        Assert.Matches("^Welcome, Employee " & strLogin & "\. You Last Visited the site on \d{2}-\w{3}-\d{4} ", objClient.Text("lbl_LoginDetails"))
+    End Sub
+
+    <Fact>
+    Public Sub LeftMenu_ShowsDepartmentEntries_OnlyToDepartmentHeads()
+        Dim strHead As String = UniqueName("head")
+        MakeEmployee(strHead, "pass3", MakeDepartment(UniqueName("D")))
+        Dim strStaff As String = UniqueName("staff")
+        MakeEmployee(strStaff, "pass3")
+
+        Dim objClient As New SiteClient
+        EssLogin(objClient, strHead, "pass3")
+        objClient.Get("/ESS/LeftMenu1.aspx")
+        Assert.Contains("Department Entries", objClient.Html)
+        Assert.Contains("LoadMainPageWithQueryString(&#39;DepartmentEntries/LeaveRecords.aspx&#39;)", objClient.Html)
+
+        objClient = New SiteClient
+        EssLogin(objClient, strStaff, "pass3")
+        objClient.Get("/ESS/LeftMenu1.aspx")
+        Assert.DoesNotContain("Department Entries", objClient.Html)
+    End Sub
+
+    <Fact>
+    Public Sub Workerpage_OnAnEmptyDatabase_ShowsNoPunches()
+        Dim strLogin As String = UniqueName("emp")
+        MakeEmployee(strLogin, "pass4")
+        Dim objClient As New SiteClient
+        EssLogin(objClient, strLogin, "pass4")
+        objClient.Get("/ESS/Workerpage.aspx")
+
+        Assert.Equal(String.Concat(Enumerable.Repeat("---", 10)), objClient.Text("tdSwipes"))
+        Assert.Equal("0", objClient.Text("lbl_ProcessedDays"))
+        Assert.Contains("display:none", objClient.Html.Substring(objClient.Html.IndexOf("id=""tblSubordinates""")))
+    End Sub
+
+    <Fact>
+    Public Sub Workerpage_ForADepartmentHead_CountsTheDepartment()
+        Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
+        Dim strHead As String = UniqueName("head")
+        MakeEmployee(strHead, "pass5", intDepartmentId)
+        Dim objError As New ErrorObj
+        EmployeeManagement.AddEmployee(New Employee With {.EmployeeName = "Staff", .EmployeeCode = UniqueName("c"), .DepartmentId = intDepartmentId}, objError)
+        Assert.Equal("", objError.Message)
+
+        Dim objClient As New SiteClient
+        EssLogin(objClient, strHead, "pass5")
+        objClient.Get("/ESS/Workerpage.aspx")
+        Assert.Equal("1", objClient.Text("lbl_TotalEmployees"))
+        Assert.Equal("0", objClient.Text("lnk_Leave"))
+    End Sub
+
+    <Fact>
+    Public Sub LogOut_ClearsTheSession_SoMainSendsBackToSignIn()
+        Dim strLogin As String = UniqueName("emp")
+        MakeEmployee(strLogin, "pass6")
+        Dim objClient As New SiteClient
+        EssLogin(objClient, strLogin, "pass6")
+
+        objClient.Get("/ESS/LogOut.aspx")
+        Assert.True(String.IsNullOrEmpty(objClient.Cookie("AuthToken")))
+        objClient.Get("/ESS/Main.aspx")
+        Assert.EndsWith("/ESS/Default.aspx", objClient.Url.AbsolutePath)
+    End Sub
+
+End Class

@@ -1,0 +1,72 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+Imports eTimeTrackLiteLibrary.Manage
+Imports eTimeTrackLiteLibrary.Utilities
+
+''' <summary>
+''' The running test sites (test.sh starts them) and the data tests make through the library, which
+''' reaches the same database through the administrator site's Settings.txt.
+''' </summary>
+Public Module TestSite
+
+    Public ReadOnly SettingsFile As String = If(Environment.GetEnvironmentVariable("SITE_SETTINGS"), "")
+    Public ReadOnly WebFolder As String = Path.GetDirectoryName(SettingsFile)
+
+    Sub New()
+        File.Copy(SettingsFile, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings.txt"), True)
+    End Sub
+
+    ''' <summary>A name no other test uses.</summary>
+    Public Function UniqueName(ByVal strPrefix As String) As String
+        Return strPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
+    ''' <summary>Signs the administrator in; the browser ends on the page the login sends it to.</summary>
+    Public Function AdminLogin(ByVal objClient As SiteClient, Optional ByVal strLogin As String = "admin", Optional ByVal strPassword As String = "admin") As String
+        objClient.Get("/Default.aspx")
+        Dim strKey As String = objClient.InputValue("txtKey")
+        Return objClient.PostBack("", "txt_LoginName", strLogin, "Txt_Password", If(strPassword = "", "", SiteClient.EncryptLoginPassword(strPassword, strKey)), "Btn_Ok", "Sign In")
+    End Function
+
+    ''' <summary>Signs the administrator in and through the evaluation notice, into Main.</summary>
+    Public Function AdminMain(ByVal objClient As SiteClient) As String
+        AdminLogin(objClient)
+        Return objClient.PostBack("", "btn_EvalutionOk", "OK")
+    End Function
+
+    ''' <summary>An employee with a self-service login, made through the library.</summary>
+    Public Function MakeEmployee(ByVal strLoginName As String, ByVal strPassword As String, ByVal ParamArray arrHeadOfDepartmentIds As Integer()) As Employee
+        Dim objEmployee As New Employee With {.EmployeeName = "Employee " & strLoginName, .EmployeeCode = strLoginName, .DeviceCode = strLoginName, .Status = "Working", .MigrateToOtherCryptography = 1}
+        Dim objError As New ErrorObj
+        EmployeeManagement.AddEmployee(objEmployee, objError)
+        Assert.Equal("", objError.Message)
+        objEmployee.LoginName = strLoginName
+        objEmployee.LoginPassword = EncryptPassword.getEncryptedPassword(strPassword)
+        objEmployee.EmployeeDepartmentList = New ArrayList(arrHeadOfDepartmentIds)
+        EmployeeManagement.UpdateEmployeeLoginDetailsByEmployeeId(objEmployee, objError)
+        Assert.Equal("", objError.Message)
+        Return objEmployee
+    End Function
+
+    Public Function MakeDepartment(ByVal strShortName As String) As Integer
+        Dim objDepartment As New Department With {.DepartmentShortName = strShortName, .DepartmentFullName = strShortName}
+        Dim objError As New ErrorObj
+        DepartmentManagement.AddDepartment(objDepartment, objError)
+        Assert.Equal("", objError.Message)
+        Return objDepartment.DepartmentId
+    End Function
+
+    ''' <summary>Signs an employee in to the self-service site.</summary>
+    Public Function EssLogin(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String) As String
+        objClient.Get("/ESS/Default.aspx")
+        Return objClient.PostBack("", "Txt_UserLogin", strLoginName, "Txt_Password", strPassword, "Btn_Ok", "Sign In")
+    End Function
+
+    ''' <summary>The ids of the menu items rendered disabled.</summary>
+    Public Function DisabledMenuItems(ByVal strHtml As String) As List(Of String)
+        Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
+    End Function
+
+End Module

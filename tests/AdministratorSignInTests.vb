@@ -17,7 +17,7 @@ Public Class AdministratorSignInTests
     End Sub
 
     <Fact>
-    Public Sub Login_WithAWrongPasswordOrNoName_IsRefused()
+    Public Sub Login_WithAWrongPasswordOrNoNameOrPassword_IsRefused()
         Dim objClient As New SiteClient
         AdminLogin(objClient, "admin", "not-the-password")
         Assert.Equal("Can't Login, Invalid UserName or Password.", objClient.Text("lbl_InValidError"))
@@ -25,6 +25,9 @@ Public Class AdministratorSignInTests
 
         AdminLogin(objClient, " ", "admin")
         Assert.Equal("Error:-Please Enter Login Name.", objClient.Text("lbl_InValidError"))
+
+        AdminLogin(objClient, "admin", "")
+        Assert.Equal("Error:-Please Enter Password.", objClient.Text("lbl_InValidError"))
     End Sub
 
     <Fact>

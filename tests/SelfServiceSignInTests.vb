@@ -1,6 +1,7 @@
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
+Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>The employee self-service site's sign-in, portal frame, menu, home page and sign-out (001).</summary>
 Public Class SelfServiceSignInTests
@@ -18,6 +19,23 @@ Public Class SelfServiceSignInTests
         Assert.EndsWith("/ESS/Main.aspx", objClient.Url.AbsolutePath)
         Assert.Contains("name=""RightContent"" src=""Workerpage.aspx""", objClient.Html)
         Assert.Contains("Powered by", objClient.Text("lblFooter"))
+    End Sub
+
+    ''' <summary>
+    ''' A login not yet moved to the new password form is checked through the activation service,
+    ''' which refuses here as an unreachable service does, so the login falls back to a refusal.
+    ''' </summary>
+    <Fact>
+    Public Sub Login_NotYetMigrated_IsRefusedWhenTheActivationServiceIsUnreachable()
+        Dim strLogin As String = UniqueName("old")
+        Dim objError As New ErrorObj
+        EmployeeManagement.AddEmployee(New Employee With {.EmployeeName = "Old", .EmployeeCode = strLogin, .LoginName = strLogin,
+            .LoginPassword = EncryptPassword.getEncryptedPassword("pass7"), .MigrateToOtherCryptography = 0}, objError)
+        Assert.Equal("", objError.Message)
+
+        Dim objClient As New SiteClient
+        EssLogin(objClient, strLogin, "pass7")
+        Assert.Equal("Can't Login, Invalid UserName or Password.", objClient.Text("lbl_InValidError"))
     End Sub
 
     <Fact>

@@ -27,7 +27,7 @@ Public Module TestSite
     Public Function AdminLogin(ByVal objClient As SiteClient, Optional ByVal strLogin As String = "admin", Optional ByVal strPassword As String = "admin") As String
         objClient.Get("/Default.aspx")
         Dim strKey As String = objClient.InputValue("txtKey")
-        Return objClient.PostBack("", "txt_LoginName", strLogin, "Txt_Password", If(strPassword = "", "", SiteClient.EncryptLoginPassword(strPassword, strKey)), "Btn_Ok", "Sign In")
+        Return objClient.PostBack("", "txt_LoginName", strLogin, "Txt_Password", SiteClient.EncryptLoginPassword(strPassword, strKey), "Btn_Ok", "Sign In")
     End Function
 
     ''' <summary>Signs the administrator in and through the evaluation notice, into Main.</summary>

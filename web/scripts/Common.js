@@ -38,7 +38,7 @@ function EncryptLoginPassword(button, passwordId, keyId) {
             results.forEach(function (result) {
                 new Uint8Array(result).slice(0, 16).forEach(function (b) { binary += String.fromCharCode(b); });
             });
-            password.value = password.value === "" ? "" : btoa(binary);
+            password.value = btoa(binary);
             button.setAttribute("data-encrypted", "1");
             button.click();
         });

@@ -356,3 +356,28 @@ INSERT INTO Permissions (PermissionId, PermissionName) VALUES
   (98, 'EditGeofences'),
   (99, 'DeleteGeofences'),
   (100, 'ImportEmployeeBioPhotos');
+
+-- pj-geo: the mobile app's sign-in and attendance punch (MobileAppService.asmx CheckAuthorisedUser,
+-- MarkEmployeeAttendance). A geofence's Locations are up to five "latitude,longitude,radius in
+-- metres" entries joined by ":" (Manage_Geofences); an employee's GeofenceId names it.
+CREATE TABLE Geofences (
+  GeofenceId INT AUTO_INCREMENT PRIMARY KEY,
+  GeofenceName VARCHAR(100) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  Locations VARCHAR(1000) NOT NULL DEFAULT ''
+);
+
+-- The device whose short name is "Mobile" stands for the app; its TimeZone is in minutes ("+330").
+ALTER TABLE Devices ADD COLUMN TimeZone VARCHAR(20) NOT NULL DEFAULT '';
+
+-- A mobile punch keeps its photo, place and photo file name (NULL for a device's punches). A punch
+-- sent twice (same device, user and second) is a PRIMARY KEY violation, which the callers treat as
+-- "already stored".
+ALTER TABLE DeviceLogs
+  ADD COLUMN FileName VARCHAR(255) NULL,
+  ADD COLUMN Latitude VARCHAR(50) NULL,
+  ADD COLUMN Longitude VARCHAR(50) NULL,
+  ADD COLUMN LocationAddress VARCHAR(1000) NULL,
+  ADD COLUMN EmployeeImage LONGBLOB NULL,
+  ADD COLUMN IsInGeofence SMALLINT NOT NULL DEFAULT 0,
+  DROP PRIMARY KEY, ADD UNIQUE KEY (DeviceLogId), ADD PRIMARY KEY (DeviceId, UserId, LogDate);

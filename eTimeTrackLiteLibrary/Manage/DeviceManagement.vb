@@ -341,6 +341,13 @@ Namespace Manage
             End While
             Return arrTables
         End Function
+
+        ''' <summary>The punch table of dtLogDate's month, made from the DeviceLogs template if it is not there yet.</summary>
+        Friend Shared Function DeviceLogTable(ByVal dtLogDate As Date) As String
+            Dim strTable As String = "DeviceLogs_" & dtLogDate.Month & "_" & dtLogDate.Year
+            DatabaseConnection.ExecuteNonQuery("CREATE TABLE IF NOT EXISTS " & strTable & " LIKE DeviceLogs")
+            Return strTable
+        End Function
 #End Region
 
     End Class

@@ -9,7 +9,12 @@ Namespace Manage
         #Region " Geofences "
 
         Public Shared Sub AddGeofence(ByVal objGeofence As Geofence, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objGeofence.GeofenceId = DatabaseConnection.ExecuteInsert("INSERT INTO Geofences (GeofenceName, Description, Locations) VALUES (@GeofenceName, @Description, @Locations)",
+                    "@GeofenceName", objGeofence.GeofenceName, "@Description", objGeofence.Description, "@Locations", objGeofence.Locations)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateGeofence(ByVal objGeofence As Geofence, ByRef objError As ErrorObj)
@@ -20,8 +25,16 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Loads the geofence; its Locations are "latitude,longitude,radius in metres" entries joined by ":".</summary>
         Public Shared Sub GetGeofenceDetailsById(ByRef objGeofence As Geofence, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtGeofences As DataTable = DatabaseConnection.GetDataTable("SELECT GeofenceId, GeofenceName, Description, Locations FROM Geofences WHERE GeofenceId=@GeofenceId", "@GeofenceId", objGeofence.GeofenceId)
+                If dtGeofences.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtGeofences.Rows(0), objGeofence, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetGeofenceList(ByRef dvGeofences As DataView, ByRef objError As ErrorObj)

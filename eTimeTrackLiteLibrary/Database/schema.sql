@@ -356,3 +356,7 @@ INSERT INTO Permissions (PermissionId, PermissionName) VALUES
   (98, 'EditGeofences'),
   (99, 'DeleteGeofences'),
   (100, 'ImportEmployeeBioPhotos');
+
+-- Employee login and own attendance logs (EmployeeLogin, Manage/EmployeeAttendanceLogs): an
+-- overtime set by hand can be kept when the attendance is calculated again.
+ALTER TABLE AttendanceLogs ADD COLUMN PreserveOverTime SMALLINT NOT NULL DEFAULT 0;

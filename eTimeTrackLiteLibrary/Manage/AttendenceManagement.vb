@@ -30,7 +30,9 @@ Namespace Manage
                 If strFilterExpression.Trim() <> "" Then
                     strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
                 End If
-                dvAttendanceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY AttendanceDate, EmployeeCode", "@FromDate", dtFromDate.Date, "@ToDate", dtToDate.Date))
+                Dim dtAttendanceLogs As DataTable = DatabaseConnection.GetDataTable(strSql & " ORDER BY AttendanceDate, EmployeeCode", "@FromDate", dtFromDate.Date, "@ToDate", dtToDate.Date)
+                TimesAsText(dtAttendanceLogs, "InTime", "OutTime")
+                dvAttendanceLogs = New DataView(dtAttendanceLogs)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -46,8 +48,39 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Sets the overtime (minutes) of the given logs; a preserved overtime is kept when the
+        ''' attendance is calculated again.
+        ''' </summary>
         Public Shared Sub UpdateOverTime(ByVal arrAttendanceLogIds As ArrayList, ByVal strOverTime As String, ByVal blnPreserveOverTime As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim intOverTime As Integer = CInt(strOverTime)
+                For Each objAttendanceLogId As Object In arrAttendanceLogIds
+                    DatabaseConnection.ExecuteNonQuery("UPDATE AttendanceLogs SET OverTime=@OverTime, PreserveOverTime=@PreserveOverTime WHERE AttendanceLogId=@AttendanceLogId", "@OverTime", intOverTime, "@PreserveOverTime", blnPreserveOverTime, "@AttendanceLogId", CInt(objAttendanceLogId))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+#End Region
+
+#Region "Helpers"
+        ''' <summary>
+        ''' Turns time columns into text ("yyyy-MM-dd HH:mm:ss", 1900-01-01 for a missing punch), as
+        ''' the pages read them with CDate and write back "HH:mm" or "".
+        ''' </summary>
+        Private Shared Sub TimesAsText(ByVal dtAttendanceLogs As DataTable, ByVal ParamArray arrColumns As String())
+            For Each strColumn As String In arrColumns
+                Dim dcTime As DataColumn = dtAttendanceLogs.Columns(strColumn)
+                Dim dcText As DataColumn = dtAttendanceLogs.Columns.Add(strColumn & "Text", GetType(String))
+                For Each drAttendanceLog As DataRow In dtAttendanceLogs.Rows
+                    drAttendanceLog(dcText) = If(IsDBNull(drAttendanceLog(dcTime)), "1900-01-01 00:00:00", CDate(drAttendanceLog(dcTime)).ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture))
+                Next
+                Dim intOrdinal As Integer = dcTime.Ordinal
+                dtAttendanceLogs.Columns.Remove(dcTime)
+                dcText.ColumnName = strColumn
+                dcText.SetOrdinal(intOrdinal)
+            Next
         End Sub
 #End Region
 

@@ -381,3 +381,7 @@ ALTER TABLE DeviceLogs
   ADD COLUMN EmployeeImage LONGBLOB NULL,
   ADD COLUMN IsInGeofence SMALLINT NOT NULL DEFAULT 0,
   DROP PRIMARY KEY, ADD UNIQUE KEY (DeviceLogId), ADD PRIMARY KEY (DeviceId, UserId, LogDate);
+
+-- Employee login and own attendance logs (EmployeeLogin, Manage/EmployeeAttendanceLogs): an
+-- overtime set by hand can be kept when the attendance is calculated again.
+ALTER TABLE AttendanceLogs ADD COLUMN PreserveOverTime SMALLINT NOT NULL DEFAULT 0;

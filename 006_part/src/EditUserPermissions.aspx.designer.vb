@@ -1,4 +1,4 @@
-Partial Class Manage_EditUserPermissions
+Partial Public Class Manage_EditUserPermissions
 
     Protected WithEvents txt_EditLogin As Global.System.Web.UI.WebControls.TextBox
 

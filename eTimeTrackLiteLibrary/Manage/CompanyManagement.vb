@@ -5,8 +5,15 @@ Namespace Manage
     ''' <summary>Companies, and the lists of them a login may see.</summary>
     Public Class CompanyManagement
 
+        ''' <summary>Adds the company and gives the login that made it access to it.</summary>
         Public Shared Sub AddCompany(ByVal objCompany As Company, ByVal intUserId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objCompany.CompanyId = DatabaseConnection.ExecuteInsert("INSERT INTO Companies (CompanyFName, CompanySName, CompanyAddress, IsVisible) VALUES (@CompanyFName, @CompanySName, @CompanyAddress, @IsVisible)",
+                    "@CompanyFName", objCompany.CompanyFName, "@CompanySName", objCompany.CompanySName, "@CompanyAddress", objCompany.Address, "@IsVisible", objCompany.IsVisible)
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO UserCompanies (UserId, CompanyId) VALUES (@UserId, @CompanyId)", "@UserId", intUserId, "@CompanyId", objCompany.CompanyId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateCompany(ByVal objCompany As Company, ByRef objError As ErrorObj)
@@ -17,8 +24,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>True when the company is visible; False when it is invisible or there is none.</summary>
         Public Shared Function CheckCompanyIsVisibleOrNot(ByVal intCompanyId As Integer, ByRef objError As ErrorObj) As Boolean
-            Throw New NotImplementedException()
+            Try
+                Dim objIsVisible As Object = DatabaseConnection.ExecuteScalar("SELECT IsVisible FROM Companies WHERE CompanyId=@CompanyId", "@CompanyId", intCompanyId)
+                Return objIsVisible IsNot Nothing AndAlso CInt(objIsVisible) <> 0
+            Catch ex As Exception
+                objError.Message = ex.Message
+                Return False
+            End Try
         End Function
 
         Public Shared Sub GetCompanyDetails(ByRef dvCompanies As DataView, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByRef objError As ErrorObj)
@@ -33,8 +47,22 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The companies of the id list (a login's CompanyIdList) as RecordList items (Id, Name: the
+        ''' full name); the invisible ones only for a login that may access invisible items.
+        ''' </summary>
         Public Shared Sub GetCompanyNamesList(ByRef arrCompanies As ArrayList, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT CompanyId, CompanyFName FROM Companies WHERE CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND IsVisible<>0"
+                End If
+                For Each drCompany As DataRow In DatabaseConnection.GetDataTable(strSql & " ORDER BY CompanyFName").Rows
+                    arrCompanies.Add(New RecordList With {.Id = CInt(drCompany("CompanyId")), .Name = drCompany("CompanyFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
     End Class

@@ -116,29 +116,98 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the user as UpdateUserWithoutPassword does, and the new (encrypted) password.</summary>
         Public Shared Sub UpdateUser(ByVal objUser As User, ByVal objLoginUser As User, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateUserWithoutPassword(objUser, objLoginUser, objError)
+            If objError.Message <> "" Then
+                Exit Sub
+            End If
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Users SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE UserId=@UserId", "@LoginPassword", objUser.Password, "@UserId", objUser.UserId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' Saves the user's login, role, mail address, flags and permissions. Of the user's companies,
+        ''' those the editing login was shown (objLoginUser.CompanyList, as the page loaded it) become
+        ''' the ones chosen; companies the editor can't see stay as they were.
+        ''' </summary>
         Public Shared Sub UpdateUserWithoutPassword(ByVal objUser As User, ByVal objLoginUser As User, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Users SET LoginName=@LoginName, Role=@Role, C1=@C1, AccessI=@AccessI, IsAdmin=@IsAdmin, IsWebAPI=@IsWebAPI WHERE UserId=@UserId",
+                    "@LoginName", objUser.Login, "@Role", objUser.RoleName, "@C1", objUser.C1Email,
+                    "@AccessI", objUser.AccessInvisible, "@IsAdmin", objUser.IsAdmin, "@IsWebAPI", objUser.ISWebAPI, "@UserId", objUser.UserId)
+
+                Dim arrShownCompanyIds As New List(Of String)
+                For Each objCompany As RecordList In objLoginUser.CompanyList
+                    arrShownCompanyIds.Add(objCompany.Id.ToString())
+                Next
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM UserCompanies WHERE UserId=@UserId AND CompanyId IN (" & DatabaseConnection.ToIdList(String.Join(",", arrShownCompanyIds)) & ")", "@UserId", objUser.UserId)
+                For Each objCompanyId As Object In objUser.CompanyList
+                    DatabaseConnection.ExecuteNonQuery("INSERT IGNORE INTO UserCompanies (UserId, CompanyId) VALUES (@UserId, @CompanyId)", "@UserId", objUser.UserId, "@CompanyId", CInt(objCompanyId))
+                Next
+
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM UserPermissions WHERE UserId=@UserId", "@UserId", objUser.UserId)
+                For Each objPermissionId As Object In objUser.PermissionList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO UserPermissions (UserId, PermissionId) VALUES (@UserId, @PermissionId)", "@UserId", objUser.UserId, "@PermissionId", CInt(objPermissionId))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteUser(ByVal intUserId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM UserPermissions WHERE UserId=@UserId", "@UserId", intUserId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM UserCompanies WHERE UserId=@UserId", "@UserId", intUserId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Users WHERE UserId=@UserId", "@UserId", intUserId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Returns "" when no other user has the mail address, otherwise the message to show.</summary>
         Public Shared Function CheckExistingEmailId(ByVal strUserId As String, ByVal strEmail As String) As String
-            Throw New NotImplementedException()
+            Try
+                Dim objCount As Object = DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Users WHERE C1=@C1 AND UserId<>@UserId", "@C1", strEmail, "@UserId", CInt(Val(strUserId)))
+                If CInt(objCount) > 0 Then
+                    Return "eMail Address already exists for another user."
+                End If
+                Return ""
+            Catch ex As Exception
+                Return ex.Message
+            End Try
         End Function
 
+        ''' <summary>
+        ''' The users, a row for each of their companies (CompanyId NULL for a user with none): UserId,
+        ''' LoginName, LoginPassword, Role, IsAdmin, AccessI, IsWebAPI, CompanyId. Invisible companies
+        ''' are left out for a login that may not access invisible items.
+        ''' </summary>
         Public Shared Sub GetUsersListForWeb1(ByRef dvUsers As DataView, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strCompanyJoin As String = "UserCompanies uc INNER JOIN Companies c ON c.CompanyId=uc.CompanyId"
+                If Not blnAccessInvisible Then
+                    strCompanyJoin &= " AND c.IsVisible<>0"
+                End If
+                dvUsers = DatabaseConnection.GetDataTable("SELECT u.UserId, u.LoginName, u.LoginPassword, u.Role, u.IsAdmin, u.AccessI, u.IsWebAPI, uc.CompanyId FROM Users u LEFT JOIN (" & strCompanyJoin & ") ON uc.UserId=u.UserId ORDER BY u.UserId, uc.CompanyId").DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' The user's account, a row for each of its permissions (PermissionId NULL for a user with
+        ''' none): LoginName, LoginPassword, Role, C1, AccessI, IsAdmin, IsWebAPI, PermissionId.
+        ''' </summary>
         Public Shared Sub GetUsersPermissionsForWeb(ByRef dvPermissions As DataView, ByRef objError As ErrorObj, ByVal strUserId As String)
-            Throw New NotImplementedException()
+            Try
+                dvPermissions = DatabaseConnection.GetDataTable("SELECT u.LoginName, u.LoginPassword, u.Role, u.C1, u.AccessI, u.IsAdmin, u.IsWebAPI, up.PermissionId FROM Users u LEFT JOIN UserPermissions up ON up.UserId=u.UserId WHERE u.UserId=@UserId ORDER BY up.PermissionId", "@UserId", CInt(Val(strUserId))).DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

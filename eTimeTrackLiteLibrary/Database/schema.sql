@@ -356,3 +356,29 @@ INSERT INTO Permissions (PermissionId, PermissionName) VALUES
   (98, 'EditGeofences'),
   (99, 'DeleteGeofences'),
   (100, 'ImportEmployeeBioPhotos');
+
+-- PayRoll_Loan (014): the loans and salary advances given to employees, and their monthly
+-- repayments (a loan belongs to an employee, so one for no employee is refused).
+CREATE TABLE Loans (
+  LoanId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  LoanType VARCHAR(100) NOT NULL DEFAULT '',
+  LoanDate DATETIME NOT NULL,
+  LoanAmount DOUBLE NOT NULL DEFAULT 0,
+  InterestRate DOUBLE NOT NULL DEFAULT 0,
+  TotalAmount DOUBLE NOT NULL DEFAULT 0,
+  IsSalaryAdvance SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
+);
+
+CREATE TABLE LoanRepayments (
+  LoanRepaymentId INT AUTO_INCREMENT PRIMARY KEY,
+  LoanId INT NOT NULL,
+  RepaymentMonth INT NOT NULL,
+  RepaymentYear INT NOT NULL,
+  TotalAmount DOUBLE NOT NULL DEFAULT 0,
+  IsAutoDeduct SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (LoanId)
+);

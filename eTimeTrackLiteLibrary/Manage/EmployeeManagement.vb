@@ -176,8 +176,16 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Sets the EmployeeId of the employee with objEmployee's EmployeeCode; it stays as it is when there is none.</summary>
         Public Shared Sub getEmployeeIdbyEmployeeCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objEmployeeId As Object = DatabaseConnection.ExecuteScalar("SELECT EmployeeId FROM Employees WHERE EmployeeCode=@EmployeeCode AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@EmployeeCode", objEmployee.EmployeeCode)
+                If objEmployeeId IsNot Nothing Then
+                    objEmployee.EmployeeId = CInt(objEmployeeId)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub getEmployeeIdbyDeviceCodeForWebAPI(ByVal strEmployeeCode As String, ByVal strCompanyCode As String, ByVal intUserId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByVal intDeviceEmployeeId As Integer, ByVal intPrivilege As Integer, ByVal strEmployeeName As String, ByRef intCompanyId As Integer)
@@ -239,8 +247,20 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The employees of the given companies, each as Id and "EmployeeCode:EmployeeName", by code.</summary>
         Public Shared Sub GetEmployeeCodeList(ByRef arrEmployeeCodes As ArrayList, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT e.EmployeeId, e.EmployeeCode, e.EmployeeName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable(strSql & " ORDER BY e.EmployeeCode").Rows
+                    arrEmployeeCodes.Add(New RecordList With {.Id = CInt(drEmployee("EmployeeId")), .Name = drEmployee("EmployeeCode").ToString() & ":" & drEmployee("EmployeeName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeNamesListByFilterExpression(ByRef arrEmployees As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

@@ -9,7 +9,13 @@ Namespace Manage
         #Region " Loan Repayments "
 
         Public Shared Sub AddLoanRepayment(ByVal objLoanRepayment As LoanRepayment, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO LoanRepayments (LoanId, RepaymentMonth, RepaymentYear, TotalAmount, IsAutoDeduct, Remarks) VALUES (@LoanId, @RepaymentMonth, @RepaymentYear, @TotalAmount, @IsAutoDeduct, @Remarks)",
+                    "@LoanId", objLoanRepayment.LoanId, "@RepaymentMonth", objLoanRepayment.RepaymentMonth, "@RepaymentYear", objLoanRepayment.RepaymentYear,
+                    "@TotalAmount", objLoanRepayment.TotalAmount, "@IsAutoDeduct", objLoanRepayment.IsAutoDeduct, "@Remarks", objLoanRepayment.Remarks)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLoanRepayment(ByVal objLoanRepayment As LoanRepayment, ByRef objError As ErrorObj)
@@ -21,7 +27,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetLoanRepaymentsByLoanId(ByVal intLoanId As Integer, ByRef dvLoanRepayments As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvLoanRepayments = New DataView(DatabaseConnection.GetDataTable("SELECT LoanRepaymentId, LoanId, RepaymentMonth, RepaymentYear, TotalAmount, IsAutoDeduct, Remarks FROM LoanRepayments WHERE LoanId=@LoanId ORDER BY RepaymentYear, RepaymentMonth, LoanRepaymentId", "@LoanId", intLoanId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetLoanRepaymentsWithFilterExpression(ByRef dvLoanRepayments As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

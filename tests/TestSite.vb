@@ -5,6 +5,10 @@ Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
 Imports eTimeTrackLiteLibrary.Utilities
 
+' The tests share one running site, whose sign-in keeps its evaluation state in Shared fields (013
+' Default.aspx.vb), so they run one at a time as its users' sign-ins would not overlap.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The running test sites (test.sh starts them) and the data tests make through the library, which
 ''' reaches the same database through the administrator site's Settings.txt.

@@ -356,3 +356,27 @@ INSERT INTO Permissions (PermissionId, PermissionName) VALUES
   (98, 'EditGeofences'),
   (99, 'DeleteGeofences'),
   (100, 'ImportEmployeeBioPhotos');
+
+-- Job: the Log Records report (Reports/LogRecords.aspx). The settings a device is added with, and
+-- the employee categories the report's filter lists and its rows name.
+ALTER TABLE Devices
+  ADD COLUMN DeviceDirection VARCHAR(10) NOT NULL DEFAULT '',
+  ADD COLUMN DeviceType VARCHAR(50) NOT NULL DEFAULT '',
+  ADD COLUMN FaceDeviceType VARCHAR(50) NOT NULL DEFAULT '',
+  ADD COLUMN ConnectionType VARCHAR(20) NOT NULL DEFAULT '',
+  ADD COLUMN IpAddress VARCHAR(50) NOT NULL DEFAULT '',
+  ADD COLUMN ComPort VARCHAR(20) NOT NULL DEFAULT '',
+  ADD COLUMN BaudRate VARCHAR(20) NOT NULL DEFAULT '',
+  ADD COLUMN CommKey VARCHAR(20) NOT NULL DEFAULT '',
+  ADD COLUMN TimeOut VARCHAR(20) NOT NULL DEFAULT '',
+  ADD COLUMN TimeZone VARCHAR(50) NOT NULL DEFAULT '',
+  ADD COLUMN DeviceActivationCode VARCHAR(255) NOT NULL DEFAULT '',
+  ADD COLUMN C5 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN C6 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN C7 VARCHAR(100) NOT NULL DEFAULT '';
+
+CREATE TABLE Categories (
+  CategoryId INT AUTO_INCREMENT PRIMARY KEY,
+  CategoryFName VARCHAR(100) NOT NULL DEFAULT '',
+  CategorySName VARCHAR(50) NOT NULL DEFAULT ''
+);

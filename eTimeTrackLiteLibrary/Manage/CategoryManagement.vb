@@ -25,8 +25,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every category as a RecordList item (Id, Name: the full name), added after what the list holds.</summary>
         Public Shared Sub GetCategoryNamesList(ByRef arrCategories As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drCategory As DataRow In DatabaseConnection.GetDataTable("SELECT CategoryId, CategoryFName FROM Categories ORDER BY CategoryFName").Rows
+                    arrCategories.Add(New RecordList With {.Id = CInt(drCategory("CategoryId")), .Name = drCategory("CategoryFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
     End Class

@@ -33,8 +33,22 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The companies of the id list (a login's CompanyIdList) as RecordList items (Id, Name: the
+        ''' full name); the invisible ones only for a login that may access invisible items.
+        ''' </summary>
         Public Shared Sub GetCompanyNamesList(ByRef arrCompanies As ArrayList, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT CompanyId, CompanyFName FROM Companies WHERE CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND IsVisible<>0"
+                End If
+                For Each drCompany As DataRow In DatabaseConnection.GetDataTable(strSql & " ORDER BY CompanyFName").Rows
+                    arrCompanies.Add(New RecordList With {.Id = CInt(drCompany("CompanyId")), .Name = drCompany("CompanyFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
     End Class

@@ -31,8 +31,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every department as a RecordList item (Id, Name: the full name).</summary>
         Public Shared Sub GetDepartmentNamesList(ByRef arrDepartments As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentFName FROM Departments WHERE RecordStatus=1 ORDER BY DepartmentFName").Rows
+                    arrDepartments.Add(New RecordList With {.Id = CInt(drDepartment("DepartmentId")), .Name = drDepartment("DepartmentFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDepartmentNamesListESS(ByRef arrDepartments As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

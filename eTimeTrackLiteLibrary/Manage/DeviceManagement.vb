@@ -11,7 +11,13 @@ Namespace Manage
 
 #Region "Devices"
         Public Shared Sub AddDevice(ByRef intDeviceId As Integer, ByVal objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Devices", GetType(Device), Nothing).Where(Function(strColumn) strColumn <> "DeviceId").ToArray()
+                intDeviceId = DatabaseConnection.ExecuteInsert("INSERT INTO Devices (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objDevice, arrColumns, Nothing))
+                objDevice.DeviceId = intDeviceId
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceById(ByVal objDevice As Device, ByRef objError As ErrorObj)
@@ -31,7 +37,18 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM Devices WHERE RecordStatus=1"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                If strSortBy.Trim() <> "" Then
+                    strSql &= " ORDER BY " & strSortBy
+                End If
+                dvDevices = New DataView(DatabaseConnection.GetDataTable(strSql))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDashboardDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
@@ -190,8 +207,29 @@ Namespace Manage
 #End Region
 
 #Region "Device Logs"
+        ''' <summary>
+        ''' Stores a punch in its month's table (made from the DeviceLogs table by the month's first
+        ''' punch). The device's direction is kept in Direction, AttDirection and C1, the punch
+        ''' direction id in C4 and the verification mode in C5, where the log lists read them.
+        ''' </summary>
         Public Shared Sub AddDeviceLogs(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLogDate As Date = objDeviceLogs.LogDate
+                If objDeviceLogs.LogDateInString <> "" Then
+                    dtLogDate = CDate(objDeviceLogs.LogDateInString)
+                End If
+                Dim dtDownloadDate As Date = Now
+                If objDeviceLogs.DownloadDate <> "" Then
+                    dtDownloadDate = CDate(objDeviceLogs.DownloadDate)
+                End If
+                Dim strTable As String = "DeviceLogs_" & dtLogDate.Month & "_" & dtLogDate.Year
+                DatabaseConnection.ExecuteNonQuery("CREATE TABLE IF NOT EXISTS " & strTable & " LIKE DeviceLogs")
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO " & strTable & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, WorkCode, C1, C4, C5) VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @WorkCode, @Direction, @C4, @C5)",
+                    "@DownloadDate", dtDownloadDate, "@DeviceId", objDeviceLogs.DeviceId, "@UserId", objDeviceLogs.DeviceEmpCode, "@LogDate", dtLogDate,
+                    "@Direction", objDeviceLogs.DeviceDirection, "@WorkCode", objDeviceLogs.WorkCode, "@C4", objDeviceLogs.PunchDirectionId.ToString(), "@C5", objDeviceLogs.VerifyMode.ToString())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AddDeviceLogsForWeb(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)

@@ -231,8 +231,31 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The employees of the login's companies that the condition selects, by code, as Employee
+        ''' objects with their company, department and category names; dtEmployees gets the rows.
+        ''' </summary>
         Public Shared Sub GetEmployeeDetailsInArraylist(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef arrEmployees As ArrayList, ByRef objError As ErrorObj, ByRef dtEmployees As DataTable)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dtEmployees = DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode")
+                For Each drEmployee As DataRow In dtEmployees.Rows
+                    Dim objEmployee As New Employee
+                    DatabaseConnection.LoadObject(drEmployee, objEmployee, dictEmployeeFields)
+                    arrEmployees.Add(objEmployee)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeIdList(ByRef arrEmployeeIds As ArrayList, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal strSortOrder As String)
@@ -270,7 +293,7 @@ Namespace Manage
 
 #Region "Filter Lists"
         Public Shared Sub GetDesignationFromEmployee(ByRef arrDesignations As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrDesignations, "Designation", objError)
         End Sub
 
         Public Shared Sub GetDivisionFromEmployee(ByRef arrDivisions As ArrayList, ByRef objError As ErrorObj)
@@ -278,7 +301,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeementTypeFromEmployee(ByRef arrEmployementTypes As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrEmployementTypes, "EmployementType", objError)
         End Sub
 
         Public Shared Sub GetGradeFromEmployee(ByRef arrGrades As ArrayList, ByRef objError As ErrorObj)
@@ -286,7 +309,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetLocationFromEmployee(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrLocations, "Location", objError)
         End Sub
 
         Public Shared Sub GetSubDepartmentFromEmployee(ByRef arrSubDepartments As ArrayList, ByRef objError As ErrorObj)
@@ -299,6 +322,17 @@ Namespace Manage
 
         Public Shared Sub GetBankNameList(ByRef arrBankNames As ArrayList, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
+        End Sub
+
+        ''' <summary>The values the employees have in the column, each once, in order; empty ones left out.</summary>
+        Private Shared Sub GetValuesFromEmployee(ByRef arrValues As ArrayList, ByVal strColumn As String, ByRef objError As ErrorObj)
+            Try
+                For Each drValue As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT " & strColumn & " FROM Employees WHERE RecordStatus=1 AND " & strColumn & "<>'' ORDER BY " & strColumn).Rows
+                    arrValues.Add(drValue(0).ToString())
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

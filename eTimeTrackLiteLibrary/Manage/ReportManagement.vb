@@ -40,8 +40,33 @@ Namespace Manage
 
         #Region " Logs "
 
+        ''' <summary>
+        ''' The punches of the months from strFromDate to strToDate (#...# dates) that the condition
+        ''' selects, with their employees' details, company logo (Logo) and device names, ordered by
+        ''' LogDate in strSortOrder; added to dsReport as a table.
+        ''' </summary>
         Public Shared Sub GetEmployeeLogDetailsByDatasset(ByRef dsReport As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(CDate(strFromDate), CDate(strToDate))
+                ' Months without punches have no table; the empty DeviceLogs table then gives the columns.
+                If arrTables.Count = 0 Then
+                    arrTables.Add("DeviceLogs")
+                End If
+                Dim arrSelects As New List(Of String)
+                For Each strTable As String In arrTables
+                    arrSelects.Add("SELECT dl.*, '" & strTable & "' AS TableName, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.Location, e.EmployementType, e.Status, e.RecordStatus," &
+                        " c.CompanySName, c.CompanyLogo AS Logo, d.DepartmentSName, cat.CategorySName, dev.DeviceSName, dev.DeviceFName, dev.SerialNumber" &
+                        " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                        " LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId LEFT JOIN Devices dev ON dev.DeviceId=dl.DeviceId")
+                Next
+                Dim strSql As String = "SELECT * FROM (" & String.Join(" UNION ALL ", arrSelects) & ") AS dl"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dsReport.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate " & strSortOrder))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeCanteenLogsInDatasset(ByRef dsReport As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String, ByVal strSortOrder As String)

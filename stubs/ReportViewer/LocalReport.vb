@@ -2,14 +2,17 @@
 ' report processed on the server from its .rdlc definition (ReportPath, relative to the site
 ' folder) and the data sources and parameters the page gives. The stand-in reads the report's
 ' title from the definition and lays out each bound data source as a plain table under the title
-' and the parameters: as HTML in the viewer, as PDF or as an Excel workbook from Render. A
-' ReportPath that names no file fails when the report is processed (SetParameters, Render).
+' and the parameters: as HTML in the viewer, as PDF (iTextSharp) or as an Excel workbook (ClosedXML)
+' from Render. A ReportPath that names no file fails when the report is processed (SetParameters,
+' Render).
 
 Imports System.Collections.ObjectModel
 Imports System.Data
 Imports System.IO
 Imports System.Xml.Linq
 Imports ClosedXML.Excel
+Imports iTextSharp.text
+Imports iTextSharp.text.pdf
 
 Namespace Microsoft.Reporting.WebForms
 
@@ -146,30 +149,42 @@ Namespace Microsoft.Reporting.WebForms
             Next
         End Sub
 
+        ''' <summary>
+        ''' An A4 landscape document: the title, the parameters, then each data source's name and
+        ''' a table of its columns and rows.
+        ''' </summary>
         Private Function RenderPdf(ByVal Title As String) As Byte()
-            Dim objPdf As New PdfDocument
-            objPdf.AddLine(Title)
-            For Each objParameter As ReportParameter In _Parameters
-                objPdf.AddLine(ParameterText(objParameter))
-            Next
-            For Each objDataSource As ReportDataSource In _DataSources
-                Dim dtRows As DataTable = GetTable(objDataSource)
-                objPdf.AddLine("")
-                objPdf.AddLine(objDataSource.Name)
-                Dim ColumnNames As New List(Of String)
-                For Each objColumn As DataColumn In dtRows.Columns
-                    ColumnNames.Add(objColumn.ColumnName)
+            Dim CellFont As Font = FontFactory.GetFont(FontFactory.HELVETICA, 6)
+            Dim HeadFont As Font = FontFactory.GetFont(FontFactory.HELVETICA_BOLD, 6)
+            Using objStream As New MemoryStream
+                Dim objDocument As New Document(PageSize.A4.Rotate(), 20, 20, 20, 20)
+                PdfWriter.GetInstance(objDocument, objStream)
+                objDocument.Open()
+                objDocument.Add(New Paragraph(Title, FontFactory.GetFont(FontFactory.HELVETICA_BOLD, 12)))
+                For Each objParameter As ReportParameter In _Parameters
+                    objDocument.Add(New Paragraph(ParameterText(objParameter), FontFactory.GetFont(FontFactory.HELVETICA, 8)))
                 Next
-                objPdf.AddLine(String.Join(" | ", ColumnNames.ToArray()))
-                For Each drRow As DataRow In dtRows.Rows
-                    Dim Cells As New List(Of String)
-                    For Each objValue As Object In drRow.ItemArray
-                        Cells.Add(CellText(objValue))
-                    Next
-                    objPdf.AddLine(String.Join(" | ", Cells.ToArray()))
+                For Each objDataSource As ReportDataSource In _DataSources
+                    Dim dtRows As DataTable = GetTable(objDataSource)
+                    objDocument.Add(New Paragraph(objDataSource.Name, FontFactory.GetFont(FontFactory.HELVETICA_BOLD, 8)))
+                    If dtRows.Columns.Count > 0 Then
+                        Dim objTable As New PdfPTable(dtRows.Columns.Count)
+                        objTable.WidthPercentage = 100
+                        objTable.HeaderRows = 1
+                        For Each objColumn As DataColumn In dtRows.Columns
+                            objTable.AddCell(New Phrase(objColumn.ColumnName, HeadFont))
+                        Next
+                        For Each drRow As DataRow In dtRows.Rows
+                            For Each objValue As Object In drRow.ItemArray
+                                objTable.AddCell(New Phrase(CellText(objValue), CellFont))
+                            Next
+                        Next
+                        objDocument.Add(objTable)
+                    End If
                 Next
-            Next
-            Return objPdf.GetBytes()
+                objDocument.Close()
+                Return objStream.ToArray()
+            End Using
         End Function
 
         Private Function RenderExcel(ByVal Title As String) As Byte()

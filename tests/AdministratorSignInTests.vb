@@ -4,6 +4,7 @@ Imports eTimeTrackLiteLibrary.Manage
 Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>The administrator site's sign-in, evaluation notice, main frame and sign-out (013).</summary>
+<Collection("Administrator sign-in")>
 Public Class AdministratorSignInTests
 
     <Fact>

@@ -1,0 +1,211 @@
+Imports System.Net
+Imports System.Net.Http
+Imports System.Text.RegularExpressions
+Imports eTimeTrackLiteLibrary.Data.Admin
+Imports eTimeTrackLiteLibrary.Data.Common
+Imports eTimeTrackLiteLibrary.Data.Master
+Imports eTimeTrackLiteLibrary.Manage
+Imports eTimeTrackLiteLibrary.Utilities
+
+''' <summary>
+''' The Log Records report (004 Reports/LogRecords.aspx): the punches a device recorded, chosen in
+''' the report's options and shown in the report viewer, which exports them as PDF or Excel.
+''' The administrator login page keeps the trial's state in Shared fields, so two sign-ins at once
+''' can take each other's way: the classes that sign the administrator in run one at a time.
+''' </summary>
+<Collection("Administrator sign-in")>
+Public Class ReportTests
+
+    ''' <summary>
+    ''' One device for every test: the trial allows five, and the licence check of the report pages
+    ''' counts all of them.
+    ''' </summary>
+    Private Shared ReadOnly objDeviceId As New Lazy(Of Integer)(AddressOf MakeDevice)
+
+    <Fact>
+    Public Sub Generate_ShowsTheEmployeesPunchesUnderTheTitle_AndExportsThemAsPdfAndExcel()
+        Dim strCode As String = UniqueName("lr")
+        Dim dtDay As Date = Today.AddDays(-2)
+        MakePunchingEmployee(strCode)
+        Punch(strCode, dtDay.AddHours(9), "in")
+        Punch(strCode, dtDay.AddHours(18), "out")
+
+        Dim objClient As SiteClient = OpenLogRecords()
+        objClient.PostBack("drp_ReportType", "drp_ReportType", "Employee Wise")
+        objClient.PostBack("", DateFields(dtDay, dtDay, "btn_GenerateReport", "Generate Report", "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", strCode, "chk_ShowCompanyLogo", "on"))
+
+        Assert.Equal("", objClient.Text("lblStatus"))
+        Assert.Contains("<h3>Log Records (Employee Wise)</h3><div>ShowLogo: Y</div>", objClient.Html)
+        Assert.Equal(2, PunchRows(objClient.Html, strCode).Count)
+        Assert.Contains("<td>Employee " & strCode & "</td>", PunchRows(objClient.Html, strCode)(0))
+        Assert.Contains("<td>in</td>", PunchRows(objClient.Html, strCode)(0))
+        Assert.Contains("<td>out</td>", PunchRows(objClient.Html, strCode)(1))
+
+        Dim objPdf As HttpResponseMessage = Export(objClient, "PDF")
+        Assert.Equal("application/pdf", objPdf.Content.Headers.ContentType.MediaType)
+        Assert.StartsWith("%PDF-", Head(objPdf.Content.ReadAsByteArrayAsync().Result, 5))
+        Dim objExcel As HttpResponseMessage = Export(objClient, "EXCELOPENXML")
+        Assert.Equal("application/vnd.openxmlformats-officedocument.spreadsheetml.sheet", objExcel.Content.Headers.ContentType.MediaType)
+        Assert.StartsWith("PK", Head(objExcel.Content.ReadAsByteArrayAsync().Result, 2))
+    End Sub
+
+    ''' <summary>Punches are kept a table a month: a range across two months reads both, and stops at its ends.</summary>
+    <Fact>
+    Public Sub Generate_OverTwoMonths_ListsThePunchesOfBoth_AndNoneOutsideTheRange()
+        Dim strCode As String = UniqueName("lr")
+        MakePunchingEmployee(strCode)
+        Punch(strCode, #1/30/2024 23:59:00#, "out")
+        Punch(strCode, #1/31/2024 8:00:00#, "in")
+        Punch(strCode, #2/1/2024 23:59:00#, "out")
+        Punch(strCode, #2/2/2024 0:00:00#, "in")
+
+        Dim objClient As SiteClient = OpenLogRecords()
+        objClient.PostBack("", DateFields(#1/31/2024#, #2/1/2024#, "btn_GenerateReport", "Generate Report", "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", strCode))
+
+        Assert.Equal(2, PunchRows(objClient.Html, strCode).Count)
+    End Sub
+
+    <Fact>
+    Public Sub Generate_WithBadDates_SaysWhatIsWrong()
+        Dim objClient As SiteClient = OpenLogRecords()
+
+        objClient.PostBack("", "Drp_FromDateDD", "31", "Drp_FromDateMM", "2", "btn_GenerateReport", "Generate Report")
+        Assert.Equal("Error:Invalid From Date.", objClient.Text("lblStatus"))
+
+        objClient.PostBack("", DateFields(Today, Today, "Drp_ToDateDD", "31", "Drp_ToDateMM", "4", "btn_GenerateReport", "Generate Report"))
+        Assert.Equal("Error:Invalid To Date.", objClient.Text("lblStatus"))
+
+        objClient.PostBack("", DateFields(Today, Today.AddDays(-1), "btn_GenerateReport", "Generate Report"))
+        Assert.Equal("Error:To Date  must be Greater than From Date.", objClient.Text("lblStatus"))
+        Assert.DoesNotContain("Export:", objClient.Html)
+    End Sub
+
+    <Fact>
+    Public Sub Generate_WhenTheOptionsSelectNothing_SaysSo()
+        Dim strCode As String = UniqueName("lr")
+        MakePunchingEmployee(strCode)
+        Dim objClient As SiteClient = OpenLogRecords()
+
+        PostBackWithNothingSelectedIn(objClient, "Lst_FilterDevice", "chk_FilterDevice", "on", "btn_GenerateReport", "Generate Report")
+        Assert.Equal("Error:Please select Atleast One Device.", objClient.Text("lblStatus"))
+
+        objClient.PostBack("", "chk_FilterDevice", "", "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", UniqueName("nobody"), "btn_GenerateReport", "Generate Report")
+        Assert.Equal("Error:No Record Found", objClient.Text("lblStatus"))
+
+        objClient.PostBack("", "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", strCode, "btn_GenerateReport", "Generate Report")
+        Assert.Equal("Error:No LogRecords exists .", objClient.Text("lblStatus"))
+        Assert.DoesNotContain("Export:", objClient.Html)
+    End Sub
+
+    <Fact>
+    Public Sub Open_WithoutTheReportPermission_ShowsThePermissionNotice()
+        Dim strLogin As String = UniqueName("clerk")
+        Dim objUser As New User With {.Login = strLogin, .Password = EncryptPassword.getEncryptedPassword("clerk-pass"), .AccessInvisible = True}
+        objUser.PermissionList.Add(69)
+        Dim objError As New ErrorObj
+        UserManagement.AddUser(objUser, objError)
+        Assert.Equal("", objError.Message)
+
+        Dim objClient As New SiteClient
+        AdminLogin(objClient, strLogin, "clerk-pass")
+        objClient.PostBack("", "btn_EvalutionOk", "OK")
+        objClient.Get("/Reports/LogRecords.aspx")
+
+        Assert.EndsWith("/UserPermissions.aspx", objClient.Url.AbsolutePath)
+    End Sub
+
+#Region "Helpers"
+
+    Private Shared Function MakeDevice() As Integer
+        Dim intDeviceId As Integer = 0
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDevice(intDeviceId, New Device With {.DeviceFName = "Report Gate", .DeviceSName = "RGate", .SerialNumber = UniqueName("SN"), .DeviceDirection = "altinout"}, objError)
+        Assert.Equal("", objError.Message)
+        Return intDeviceId
+    End Function
+
+    ''' <summary>An employee whose code in the devices is his employee code.</summary>
+    Private Shared Sub MakePunchingEmployee(ByVal strCode As String)
+        Dim objError As New ErrorObj
+        EmployeeManagement.AddEmployee(New Employee With {.EmployeeName = "Employee " & strCode, .EmployeeCode = strCode, .DeviceCode = strCode, .Status = "Working"}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>A punch as the background loop stores what a device sends.</summary>
+    Private Shared Sub Punch(ByVal strDeviceCode As String, ByVal dtWhen As Date, ByVal strDirection As String)
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = objDeviceId.Value, .DeviceEmpCode = strDeviceCode, .DeviceDirection = strDirection,
+            .PunchDirectionId = If(strDirection = "out", 1, 0), .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"), .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = "0", .VerifyMode = 15}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>The administrator opens the report from the main frame.</summary>
+    Private Shared Function OpenLogRecords() As SiteClient
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get("/Reports/LogRecords.aspx")
+        Assert.EndsWith("/Reports/LogRecords.aspx", objClient.Url.AbsolutePath)
+        Return objClient
+    End Function
+
+    ''' <summary>The date drop-downs' fields for the range, then the other fields given.</summary>
+    Private Shared Function DateFields(ByVal dtFrom As Date, ByVal dtTo As Date, ByVal ParamArray arrFields As String()) As String()
+        Return {"Drp_FromDateDD", CStr(dtFrom.Day), "Drp_FromDateMM", CStr(dtFrom.Month), "Drp_FromDateYYYY", CStr(dtFrom.Year),
+                "Drp_ToDateDD", CStr(dtTo.Day), "Drp_ToDateMM", CStr(dtTo.Month), "Drp_ToDateYYYY", CStr(dtTo.Year)}.Concat(arrFields).ToArray()
+    End Function
+
+    ''' <summary>The report's table rows of the employee's punches.</summary>
+    Private Shared Function PunchRows(ByVal strHtml As String, ByVal strCode As String) As List(Of String)
+        Return Regex.Matches(strHtml, "<tr><td>" & Regex.Escape(strCode) & "</td>.*?</tr>").Cast(Of Match)().Select(Function(m) m.Value).ToList()
+    End Function
+
+    ''' <summary>
+    ''' Follows one of the viewer's export links (a postback of the viewer with the format); the
+    ''' answer is a download, so its headers are kept.
+    ''' </summary>
+    Private Shared Function Export(ByVal objClient As SiteClient, ByVal strFormat As String) As HttpResponseMessage
+        Dim dictFields As Dictionary(Of String, String) = objClient.FormFields()
+        dictFields("__EVENTTARGET") = "ReportViewer1"
+        dictFields("__EVENTARGUMENT") = strFormat
+        Return Send(objClient, dictFields)
+    End Function
+
+    ''' <summary>
+    ''' A postback in which the list posts nothing, as a browser sends a multiple-selection list
+    ''' with no item selected (SiteClient posts a list's first item then).
+    ''' </summary>
+    Private Shared Sub PostBackWithNothingSelectedIn(ByVal objClient As SiteClient, ByVal strListName As String, ByVal ParamArray arrFields As String())
+        Dim dictFields As Dictionary(Of String, String) = objClient.FormFields()
+        dictFields.Remove(strListName)
+        dictFields("__EVENTTARGET") = ""
+        dictFields("__EVENTARGUMENT") = ""
+        For nIndex As Integer = 0 To arrFields.Length - 1 Step 2
+            dictFields(arrFields(nIndex)) = arrFields(nIndex + 1)
+        Next
+        Using objResponse As HttpResponseMessage = Send(objClient, dictFields)
+            objClient.Html = objResponse.Content.ReadAsStringAsync().Result
+            objClient.Url = objResponse.RequestMessage.RequestUri
+        End Using
+    End Sub
+
+    ''' <summary>Posts the page's form with the browser's cookies and referer.</summary>
+    Private Shared Function Send(ByVal objClient As SiteClient, ByVal dictFields As Dictionary(Of String, String)) As HttpResponseMessage
+        Dim strAction As String = WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<form[^>]*action=""([^""]*)""").Groups(1).Value)
+        Dim objRequest As New HttpRequestMessage(HttpMethod.Post, New Uri(objClient.Url, strAction))
+        objRequest.Content = New FormUrlEncodedContent(dictFields)
+        objRequest.Headers.Referrer = objClient.Url
+        objRequest.Headers.Add("Cookie", "ASP.NET_SessionId=" & objClient.Cookie("ASP.NET_SessionId") & "; AuthToken=" & objClient.Cookie("AuthToken"))
+        Using objHttp As New HttpClient(New HttpClientHandler With {.UseCookies = False})
+            Dim objResponse As HttpResponseMessage = objHttp.SendAsync(objRequest).Result
+            objResponse.Content.LoadIntoBufferAsync().Wait()
+            Return objResponse
+        End Using
+    End Function
+
+    Private Shared Function Head(ByVal arrBytes As Byte(), ByVal intLength As Integer) As String
+        Return System.Text.Encoding.ASCII.GetString(arrBytes, 0, Math.Min(intLength, arrBytes.Length))
+    End Function
+
+#End Region
+
+End Class

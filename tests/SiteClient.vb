@@ -16,9 +16,11 @@ Public Class SiteClient
     Private ReadOnly objCookies As New CookieContainer()
     Private ReadOnly objHttp As HttpClient
 
-    ''' <summary>The page last loaded, and its address after redirects.</summary>
+    ''' <summary>The page last loaded, and its address after redirects; a download's type and bytes.</summary>
     Public Property Html As String = ""
     Public Property Url As Uri
+    Public Property ContentType As String = ""
+    Public Property Content As Byte()
 
     Public Sub New()
         objHttp = New HttpClient(New HttpClientHandler With {.CookieContainer = objCookies, .AllowAutoRedirect = True})
@@ -59,9 +61,11 @@ Public Class SiteClient
             objRequest.Headers.Referrer = Url
         End If
         Using objResponse As HttpResponseMessage = objHttp.SendAsync(objRequest).Result
-            Html = objResponse.Content.ReadAsStringAsync().Result
+            Content = objResponse.Content.ReadAsByteArrayAsync().Result
+            ContentType = If(objResponse.Content.Headers.ContentType Is Nothing, "", objResponse.Content.Headers.ContentType.MediaType)
             Url = objResponse.RequestMessage.RequestUri
         End Using
+        Html = Encoding.UTF8.GetString(Content)
         Return Html
     End Function
 
@@ -84,9 +88,11 @@ Public Class SiteClient
         Next
         For Each objSelect As Match In Regex.Matches(Html, "<select\b([^>]*)>(.*?)</select>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             Dim strName As String = Attribute(objSelect.Groups(1).Value, "name")
+            ' A list shows its first item when none is selected, unless it allows several.
+            Dim blnMultiple As Boolean = Regex.IsMatch(objSelect.Groups(1).Value, "\bmultiple\b", RegexOptions.IgnoreCase)
             Dim objOptions As MatchCollection = Regex.Matches(objSelect.Groups(2).Value, "<option\b([^>]*)>", RegexOptions.IgnoreCase)
             For Each objOption As Match In objOptions
-                If Regex.IsMatch(objOption.Value, "\bselected\b", RegexOptions.IgnoreCase) OrElse Not dictFields.ContainsKey(strName) Then
+                If Regex.IsMatch(objOption.Value, "\bselected\b", RegexOptions.IgnoreCase) OrElse Not (blnMultiple OrElse dictFields.ContainsKey(strName)) Then
                     dictFields(strName) = Attribute(objOption.Groups(1).Value, "value")
                 End If
             Next

@@ -174,12 +174,29 @@ CREATE TABLE Devices (
   SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
   DeviceLocation VARCHAR(100) NOT NULL DEFAULT '',
   LastPing DATETIME NULL,
+  DeviceDirection VARCHAR(10) NOT NULL DEFAULT '',
+  DeviceType VARCHAR(50) NOT NULL DEFAULT '',
+  FaceDeviceType VARCHAR(50) NOT NULL DEFAULT '',
+  ConnectionType VARCHAR(20) NOT NULL DEFAULT '',
+  IpAddress VARCHAR(50) NOT NULL DEFAULT '',
+  ComPort VARCHAR(20) NOT NULL DEFAULT '',
+  BaudRate VARCHAR(20) NOT NULL DEFAULT '',
+  CommKey VARCHAR(20) NOT NULL DEFAULT '',
+  TimeOut VARCHAR(20) NOT NULL DEFAULT '',
+  -- In minutes ("+330"); the device named "Mobile" stands for the mobile app.
+  TimeZone VARCHAR(50) NOT NULL DEFAULT '',
+  DeviceActivationCode VARCHAR(255) NOT NULL DEFAULT '',
+  C5 VARCHAR(100) NOT NULL DEFAULT '',
+  C6 VARCHAR(100) NOT NULL DEFAULT '',
+  C7 VARCHAR(100) NOT NULL DEFAULT '',
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
 
 -- Punches are kept a table a month, DeviceLogs_<M>_<YYYY>, each made from this one when first needed.
+-- A punch sent twice (same device, user and second) breaks the primary key, which the callers take
+-- as "already stored". A mobile punch keeps its place and photo (NULL for a device's punches).
 CREATE TABLE DeviceLogs (
-  DeviceLogId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceLogId INT AUTO_INCREMENT UNIQUE KEY,
   DownloadDate DATETIME NOT NULL,
   DeviceId INT NOT NULL DEFAULT 0,
   UserId VARCHAR(50) NOT NULL DEFAULT '',
@@ -196,6 +213,13 @@ CREATE TABLE DeviceLogs (
   C7 VARCHAR(50) NOT NULL DEFAULT '',
   UpdateFlag SMALLINT NOT NULL DEFAULT 0,
   IsApproved SMALLINT NOT NULL DEFAULT -1,
+  FileName VARCHAR(255) NULL,
+  Latitude VARCHAR(50) NULL,
+  Longitude VARCHAR(50) NULL,
+  LocationAddress VARCHAR(1000) NULL,
+  EmployeeImage LONGBLOB NULL,
+  IsInGeofence SMALLINT NOT NULL DEFAULT 0,
+  PRIMARY KEY (DeviceId, UserId, LogDate),
   KEY (UserId, LogDate)
 );
 
@@ -212,6 +236,8 @@ CREATE TABLE AttendanceLogs (
   LateBy INT NOT NULL DEFAULT 0,
   EarlyBy INT NOT NULL DEFAULT 0,
   OverTime INT NOT NULL DEFAULT 0,
+  -- An overtime set by hand is kept when the attendance is calculated again.
+  PreserveOverTime SMALLINT NOT NULL DEFAULT 0,
   IsOnLeave SMALLINT NOT NULL DEFAULT 0,
   LeaveType VARCHAR(50) NOT NULL DEFAULT '',
   IsonSpecialOff SMALLINT NOT NULL DEFAULT 0,
@@ -258,6 +284,47 @@ CREATE TABLE ManualEntries (
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   CreatedDate DATETIME NULL
+);
+
+-- A geofence's Locations are up to five "latitude,longitude,radius in metres" entries joined by ":";
+-- an employee's GeofenceId names it.
+CREATE TABLE Geofences (
+  GeofenceId INT AUTO_INCREMENT PRIMARY KEY,
+  GeofenceName VARCHAR(100) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  Locations VARCHAR(1000) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE Categories (
+  CategoryId INT AUTO_INCREMENT PRIMARY KEY,
+  CategoryFName VARCHAR(100) NOT NULL DEFAULT '',
+  CategorySName VARCHAR(50) NOT NULL DEFAULT ''
+);
+
+-- The loans and salary advances given to employees, and their monthly
+-- repayments (a loan belongs to an employee, so one for no employee is refused).
+CREATE TABLE Loans (
+  LoanId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  LoanType VARCHAR(100) NOT NULL DEFAULT '',
+  LoanDate DATETIME NOT NULL,
+  LoanAmount DOUBLE NOT NULL DEFAULT 0,
+  InterestRate DOUBLE NOT NULL DEFAULT 0,
+  TotalAmount DOUBLE NOT NULL DEFAULT 0,
+  IsSalaryAdvance SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
+);
+
+CREATE TABLE LoanRepayments (
+  LoanRepaymentId INT AUTO_INCREMENT PRIMARY KEY,
+  LoanId INT NOT NULL,
+  RepaymentMonth INT NOT NULL,
+  RepaymentYear INT NOT NULL,
+  TotalAmount DOUBLE NOT NULL DEFAULT 0,
+  IsAutoDeduct SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (LoanId)
 );
 
 -- The permission tree's ids and the names pages check (PermissionNameList.Contains("...")).
@@ -356,58 +423,3 @@ INSERT INTO Permissions (PermissionId, PermissionName) VALUES
   (98, 'EditGeofences'),
   (99, 'DeleteGeofences'),
   (100, 'ImportEmployeeBioPhotos');
-
--- pj-geo: the mobile app's sign-in and attendance punch (MobileAppService.asmx CheckAuthorisedUser,
--- MarkEmployeeAttendance). A geofence's Locations are up to five "latitude,longitude,radius in
--- metres" entries joined by ":" (Manage_Geofences); an employee's GeofenceId names it.
-CREATE TABLE Geofences (
-  GeofenceId INT AUTO_INCREMENT PRIMARY KEY,
-  GeofenceName VARCHAR(100) NOT NULL DEFAULT '',
-  Description VARCHAR(255) NOT NULL DEFAULT '',
-  Locations VARCHAR(1000) NOT NULL DEFAULT ''
-);
-
--- The device whose short name is "Mobile" stands for the app; its TimeZone is in minutes ("+330").
-ALTER TABLE Devices ADD COLUMN TimeZone VARCHAR(20) NOT NULL DEFAULT '';
-
--- A mobile punch keeps its photo, place and photo file name (NULL for a device's punches). A punch
--- sent twice (same device, user and second) is a PRIMARY KEY violation, which the callers treat as
--- "already stored".
-ALTER TABLE DeviceLogs
-  ADD COLUMN FileName VARCHAR(255) NULL,
-  ADD COLUMN Latitude VARCHAR(50) NULL,
-  ADD COLUMN Longitude VARCHAR(50) NULL,
-  ADD COLUMN LocationAddress VARCHAR(1000) NULL,
-  ADD COLUMN EmployeeImage LONGBLOB NULL,
-  ADD COLUMN IsInGeofence SMALLINT NOT NULL DEFAULT 0,
-  DROP PRIMARY KEY, ADD UNIQUE KEY (DeviceLogId), ADD PRIMARY KEY (DeviceId, UserId, LogDate);
-
--- Employee login and own attendance logs (EmployeeLogin, Manage/EmployeeAttendanceLogs): an
--- overtime set by hand can be kept when the attendance is calculated again.
-ALTER TABLE AttendanceLogs ADD COLUMN PreserveOverTime SMALLINT NOT NULL DEFAULT 0;
-
--- PayRoll_Loan (014): the loans and salary advances given to employees, and their monthly
--- repayments (a loan belongs to an employee, so one for no employee is refused).
-CREATE TABLE Loans (
-  LoanId INT AUTO_INCREMENT PRIMARY KEY,
-  EmployeeId INT NOT NULL,
-  LoanType VARCHAR(100) NOT NULL DEFAULT '',
-  LoanDate DATETIME NOT NULL,
-  LoanAmount DOUBLE NOT NULL DEFAULT 0,
-  InterestRate DOUBLE NOT NULL DEFAULT 0,
-  TotalAmount DOUBLE NOT NULL DEFAULT 0,
-  IsSalaryAdvance SMALLINT NOT NULL DEFAULT 0,
-  Remarks VARCHAR(255) NOT NULL DEFAULT '',
-  FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
-);
-
-CREATE TABLE LoanRepayments (
-  LoanRepaymentId INT AUTO_INCREMENT PRIMARY KEY,
-  LoanId INT NOT NULL,
-  RepaymentMonth INT NOT NULL,
-  RepaymentYear INT NOT NULL,
-  TotalAmount DOUBLE NOT NULL DEFAULT 0,
-  IsAutoDeduct SMALLINT NOT NULL DEFAULT 0,
-  Remarks VARCHAR(255) NOT NULL DEFAULT '',
-  KEY (LoanId)
-);

@@ -356,3 +356,11 @@ INSERT INTO Permissions (PermissionId, PermissionName) VALUES
   (98, 'EditGeofences'),
   (99, 'DeleteGeofences'),
   (100, 'ImportEmployeeBioPhotos');
+
+-- Manage_WorkCode (005): list, add, edit and delete work codes. A work code is the code a device
+-- sends with a punch (DeviceLogs.WorkCode, 0..254), with the name the reports show for it.
+CREATE TABLE WorkCodes (
+  WorkCode VARCHAR(20) NOT NULL PRIMARY KEY,
+  WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT ''
+);

@@ -8,20 +8,47 @@ Namespace Manage
 
         #Region " Work Codes "
 
+        ' A work code is known by the code the device sends with a punch (DeviceLogs.WorkCode): the
+        ' pages edit and delete it by that code, and the names lists give it as the Id.
+
         Public Shared Sub AddWorkCode(ByVal objWorkCode As WorkCode, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                If CInt(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM WorkCodes WHERE WorkCode=@WorkCode", "@WorkCode", objWorkCode.WorkCode)) > 0 Then
+                    objError.Message = "WorkCode " & objWorkCode.WorkCode & " already exists."
+                    Exit Sub
+                End If
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO WorkCodes (WorkCode, WorkCodeName, Description) VALUES (@WorkCode, @WorkCodeName, @Description)",
+                    "@WorkCode", objWorkCode.WorkCode, "@WorkCodeName", objWorkCode.WorkCodeName, "@Description", objWorkCode.Description)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateWorkCode(ByVal objWorkCode As WorkCode, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                If DatabaseConnection.ExecuteNonQuery("UPDATE WorkCodes SET WorkCodeName=@WorkCodeName, Description=@Description WHERE WorkCode=@WorkCode",
+                        "@WorkCodeName", objWorkCode.WorkCodeName, "@Description", objWorkCode.Description, "@WorkCode", objWorkCode.WorkCode) = 0 Then
+                    objError.Message = "WorkCode " & objWorkCode.WorkCode & " does not exist."
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteWorkCode(ByVal strWorkCodeId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM WorkCodes WHERE WorkCode=@WorkCode", "@WorkCode", strWorkCodeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetWorkCodeList(ByRef dvWorkCodes As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvWorkCodes = DatabaseConnection.GetDataTable("SELECT WorkCode, WorkCodeName, Description FROM WorkCodes ORDER BY CAST(WorkCode AS UNSIGNED), WorkCode").DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetWorkCodeNamesList(ByRef alWorkCodes As ArrayList, ByRef objError As ErrorObj)

@@ -31,10 +31,6 @@
             return false;
         }
         function SaveWorkCode(grid) {
-            if (document.getElementById('txt_WorkCodeName').value.trim() == '') {
-                document.getElementById('Lbl_InvalidError').innerHTML = 'Please Enter Work Code Name.';
-                return;
-            }
             __doPostBack(grid, 'Insert');
         }
     </script>

@@ -34,14 +34,6 @@ Public Class EmployeeLoginTests
         Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
     End Function
 
-    ''' <summary>An attendance log of one day; times "HH:mm", or "" for a missing punch (kept as 1900-01-01).</summary>
-    Private Shared Function MakeAttendanceLog(ByVal intEmployeeId As Integer, ByVal dtDate As Date, ByVal strInTime As String, ByVal strOutTime As String) As Integer
-        Return DatabaseConnection.ExecuteInsert("INSERT INTO AttendanceLogs (AttendanceDate, EmployeeId, InTime, OutTime, Duration, Present, Status, StatusCode) VALUES (@AttendanceDate, @EmployeeId, @InTime, @OutTime, 480, 1, 'Present', 'P')",
-            "@AttendanceDate", dtDate.Date, "@EmployeeId", intEmployeeId,
-            "@InTime", If(strInTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strInTime))),
-            "@OutTime", If(strOutTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strOutTime))))
-    End Function
-
     ''' <summary>The text the grid shows above its rows after a command.</summary>
     Private Shared Function GridMessage(ByVal objClient As SiteClient) As String
         Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value).Trim()

@@ -1,3 +1,4 @@
+Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
@@ -79,6 +80,23 @@ Public Class SelfServiceSignInTests
         Assert.Equal(String.Concat(Enumerable.Repeat("---", 10)), objClient.Text("tdSwipes"))
         Assert.Equal("0", objClient.Text("lbl_ProcessedDays"))
         Assert.Contains("display:none", objClient.Html.Substring(objClient.Html.IndexOf("id=""tblSubordinates""")))
+    End Sub
+
+    <Fact>
+    Public Sub Workerpage_SummarizesAndChartsTheDaysAttendance()
+        Dim strLogin As String = UniqueName("emp")
+        Dim objEmployee As Employee = MakeEmployee(strLogin, "pass8")
+        MakeAttendanceLog(objEmployee.EmployeeId, Today.AddDays(-1), "09:00", "17:00")
+        Dim objClient As New SiteClient
+        EssLogin(objClient, strLogin, "pass8")
+        objClient.Get("/ESS/Workerpage.aspx")
+
+        Assert.Equal("1", objClient.Text("lbl_ProcessedDays"))
+        Assert.Equal("1", objClient.Text("lbl_Presents"))
+        ' One bar a day from a month ago to today; the day present shows its 8 hours and status.
+        Dim strChart As String = objClient.Html.Substring(objClient.Html.IndexOf("id=""Chart1"""))
+        Assert.Equal(CInt((Today - Today.AddMonths(-1)).TotalDays) + 1, Regex.Matches(strChart.Substring(0, strChart.IndexOf("</table>")), "<div title=").Count)
+        Assert.Matches("<div title=""8"" style=""[^""]*background-color:MediumAquamarine;[^""]*"">P</div>", strChart)
     End Sub
 
     <Fact>

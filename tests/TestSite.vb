@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Text.RegularExpressions
+Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
@@ -60,6 +61,18 @@ Public Module TestSite
         DepartmentManagement.AddDepartment(objDepartment, objError)
         Assert.Equal("", objError.Message)
         Return objDepartment.DepartmentId
+    End Function
+
+    ''' <summary>
+    ''' An attendance log of one day, as the attendance calculation stores it (no page or library
+    ''' member writes one otherwise): 8 hours present; times "HH:mm", or "" for a missing punch (kept
+    ''' as 1900-01-01).
+    ''' </summary>
+    Public Function MakeAttendanceLog(ByVal intEmployeeId As Integer, ByVal dtDate As Date, ByVal strInTime As String, ByVal strOutTime As String) As Integer
+        Return DatabaseConnection.ExecuteInsert("INSERT INTO AttendanceLogs (AttendanceDate, EmployeeId, InTime, OutTime, Duration, Present, Status, StatusCode) VALUES (@AttendanceDate, @EmployeeId, @InTime, @OutTime, 480, 1, 'Present', 'P')",
+            "@AttendanceDate", dtDate.Date, "@EmployeeId", intEmployeeId,
+            "@InTime", If(strInTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strInTime))),
+            "@OutTime", If(strOutTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strOutTime))))
     End Function
 
     ''' <summary>Signs an employee in to the self-service site.</summary>

@@ -32,7 +32,13 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDepartmentNamesList(ByRef arrDepartments As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentSName FROM Departments WHERE RecordStatus=1 ORDER BY DepartmentSName").Rows
+                    arrDepartments.Add(New RecordList With {.Id = CInt(drDepartment("DepartmentId")), .Name = drDepartment("DepartmentSName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDepartmentNamesListESS(ByRef arrDepartments As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

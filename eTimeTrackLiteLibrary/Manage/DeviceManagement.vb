@@ -11,7 +11,12 @@ Namespace Manage
 
 #Region "Devices"
         Public Shared Sub AddDevice(ByRef intDeviceId As Integer, ByVal objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Devices", GetType(Device), Nothing).Where(Function(strColumn) strColumn <> "DeviceId").ToArray()
+                intDeviceId = DatabaseConnection.ExecuteInsert("INSERT INTO Devices (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objDevice, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceById(ByVal objDevice As Device, ByRef objError As ErrorObj)
@@ -71,7 +76,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDeviceLastPingBySerialNumber(ByVal strSerialNumber As String, ByVal strLastPing As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET LastPing=@LastPing WHERE SerialNumber=@SerialNumber", "@LastPing", CDate(strLastPing), "@SerialNumber", strSerialNumber)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceOpStampBySerialNumber(ByVal strSerialNumber As String, ByVal strOpStamp As String, ByRef objError As ErrorObj)
@@ -194,8 +203,19 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Adds a punch to the table of its month, made from the DeviceLogs template when it is the month's first.</summary>
         Public Shared Sub AddDeviceLogsForWeb(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLogDate As Date = CDate(objDeviceLogs.LogDateInString)
+                Dim strTable As String = "DeviceLogs_" & dtLogDate.Month & "_" & dtLogDate.Year
+                DatabaseConnection.ExecuteNonQuery("CREATE TABLE IF NOT EXISTS " & strTable & " LIKE DeviceLogs")
+                ' C5 keeps the verification mode, which the log lists filter on.
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO " & strTable & " (DownloadDate, DeviceId, UserId, LogDate, Direction, WorkCode, C5) VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @WorkCode, @C5)",
+                    "@DownloadDate", CDate(objDeviceLogs.DownloadDate), "@DeviceId", objDeviceLogs.DeviceId, "@UserId", objDeviceLogs.DeviceEmpCode, "@LogDate", dtLogDate,
+                    "@Direction", objDeviceLogs.DeviceDirection, "@WorkCode", objDeviceLogs.WorkCode, "@C5", objDeviceLogs.VerifyMode.ToString())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetAttendanceStates(ByRef dictAttendanceState As Dictionary(Of String, String))

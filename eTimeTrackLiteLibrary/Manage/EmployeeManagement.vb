@@ -212,7 +212,11 @@ Namespace Manage
 
 #Region "Employee Lists"
         Public Shared Sub GetAllEmployees(ByRef dvEmployees As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable("SELECT EmployeeId, EmployeeName, EmployeeCode, EmployeeCodeInDevice, CompanyId, DepartmentId, Designation, Status FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ") ORDER BY EmployeeName " & strSortOrder))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
@@ -263,14 +267,30 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The punches of one device on one day (strLogDate yyyy-MM-dd), in the order they were made.</summary>
         Public Shared Sub GetDeviceLogsasPerDate(ByRef dvDeviceLogs As DataView, ByVal strLogDate As String, ByVal strDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLogDate As Date = CDate(strLogDate).Date
+                ' A month without punches has no table; the empty template then gives the columns.
+                Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtLogDate, dtLogDate)
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM " & strTable & " WHERE DeviceId=@DeviceId AND LogDate>=@FromDate AND LogDate<@ToDate ORDER BY LogDate", "@DeviceId", CInt(strDeviceId), "@FromDate", dtLogDate, "@ToDate", dtLogDate.AddDays(1)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
 #Region "Filter Lists"
+        ''' <summary>The designations employees hold, each once.</summary>
         Public Shared Sub GetDesignationFromEmployee(ByRef arrDesignations As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drDesignation As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT Designation FROM Employees WHERE RecordStatus=1 AND Designation<>'' ORDER BY Designation").Rows
+                    arrDesignations.Add(drDesignation("Designation").ToString())
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDivisionFromEmployee(ByRef arrDivisions As ArrayList, ByRef objError As ErrorObj)
@@ -326,20 +346,23 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The employees on record in the given companies.</summary>
         Public Shared Function GetRegisteredEmployeeCount(ByVal strCompanyIdList As String) As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
         Public Shared Function GetActiveEmployeeCount(ByVal strCompanyIdList As String) As String
             Throw New NotImplementedException()
         End Function
 
+        ''' <summary>The employees of the given companies whose attendance today counts them present.</summary>
         Public Shared Function GetPresentEmployeeCount(ByVal strCompanyIdList As String) As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(DISTINCT a.EmployeeId) FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId WHERE a.AttendanceDate=CURDATE() AND a.Present>0 AND e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
+        ''' <summary>The devices online: those that pinged the server in the last five minutes.</summary>
         Public Shared Function GetActiveDevicesCount() As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1 AND LastPing>=@Since", "@Since", Now.AddMinutes(-5)).ToString()
         End Function
 
         Public Shared Function GetInActiveDevicesCount() As String

@@ -39,7 +39,13 @@ Namespace Manage
 
         ''' <summary>strCondition is a where clause the page builds, or "".</summary>
         Public Shared Sub GetDeviceList(ByRef alDevices As ArrayList, ByRef objError As ErrorObj, ByVal strCondition As String)
-            Throw New NotImplementedException()
+            Try
+                For Each drDevice As DataRow In DatabaseConnection.GetDataTable("SELECT DeviceId, DeviceSName FROM (SELECT * FROM Devices WHERE RecordStatus=1) AS Devices " & DatabaseConnection.ToSqlCondition(strCondition) & " ORDER BY DeviceSName").Rows
+                    alDevices.Add(New RecordList With {.Id = CInt(drDevice("DeviceId")), .Name = drDevice("DeviceSName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The devices manual entries can be made on; strMode is "Add" or "".</summary>

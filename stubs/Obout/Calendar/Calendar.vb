@@ -1,6 +1,6 @@
 ' Stand-in for the obout Calendar control (OboutInc.Calendar2.Calendar): a date box (a date input)
-' that writes the picked date, as yyyy-MM-dd, into the page's TextBox named by TextBoxId; the page
-' reads that TextBox.
+' that shows the date the page's TextBox named by TextBoxId holds (as yyyy-MM-dd) and writes the
+' picked date, as yyyy-MM-dd, into that TextBox; the page reads that TextBox.
 ' Markup: <asp:TextBox ID="txtFromDate" runat="server" />
 '         <obout:Calendar ID="fromDateCal" runat="server" TextBoxId="txtFromDate" />
 
@@ -34,6 +34,11 @@ Namespace OboutInc.Calendar2
         Protected Overrides Sub Render(ByVal writer As HtmlTextWriter)
             writer.AddAttribute(HtmlTextWriterAttribute.Type, "date")
             If TextBoxId <> "" Then
+                Dim objTextBox As TextBox = TryCast(NamingContainer.FindControl(TextBoxId), TextBox)
+                Dim dtValue As Date
+                If objTextBox IsNot Nothing AndAlso Date.TryParseExact(objTextBox.Text, "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dtValue) Then
+                    writer.AddAttribute(HtmlTextWriterAttribute.Value, objTextBox.Text)
+                End If
                 writer.AddAttribute("onchange", "var t=document.getElementById('" & ClientScript.FindClientId(Me, TextBoxId) & "');if(t)t.value=this.value;")
             End If
             AddAttributesToRender(writer)

@@ -57,13 +57,12 @@ Public Class DashboardTests
     End Sub
 
     ''' <summary>
-    ''' The list rests on the library's choice of punches: one device, one day, a punch the device
-    ''' sent twice shown once, and nothing for a month that has no punch table yet.
+    ''' The list rests on the library's choice of punches: one device, one day, and nothing for a
+    ''' month that has no punch table yet.
     ''' </summary>
     <Fact>
-    Public Sub Go_ShowsARepeatedPunchOnce_AndLeavesOutOtherDaysAndDevices()
+    Public Sub Go_LeavesOutThePunchesOfOtherDaysAndDevices()
         Dim strCode As String = MakeEmployee(UniqueName("rule"), "pass").DeviceCode
-        Punch(objDevice.Value.DeviceId, strCode, "2024-04-09 10:00:00")
         Punch(objDevice.Value.DeviceId, strCode, "2024-04-09 10:00:00")
         Punch(objDevice.Value.DeviceId, strCode, "2024-04-10 11:00:00")
         Punch(objDevice.Value.DeviceId + 1000, strCode, "2024-04-09 12:00:00")

@@ -207,10 +207,8 @@ Namespace Manage
         Public Shared Sub AddDeviceLogsForWeb(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)
             Try
                 Dim dtLogDate As Date = CDate(objDeviceLogs.LogDateInString)
-                Dim strTable As String = "DeviceLogs_" & dtLogDate.Month & "_" & dtLogDate.Year
-                DatabaseConnection.ExecuteNonQuery("CREATE TABLE IF NOT EXISTS " & strTable & " LIKE DeviceLogs")
                 ' C5 keeps the verification mode, which the log lists filter on.
-                DatabaseConnection.ExecuteNonQuery("INSERT INTO " & strTable & " (DownloadDate, DeviceId, UserId, LogDate, Direction, WorkCode, C5) VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @WorkCode, @C5)",
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceLogTable(dtLogDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, WorkCode, C5) VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @WorkCode, @C5)",
                     "@DownloadDate", CDate(objDeviceLogs.DownloadDate), "@DeviceId", objDeviceLogs.DeviceId, "@UserId", objDeviceLogs.DeviceEmpCode, "@LogDate", dtLogDate,
                     "@Direction", objDeviceLogs.DeviceDirection, "@WorkCode", objDeviceLogs.WorkCode, "@C5", objDeviceLogs.VerifyMode.ToString())
             Catch ex As Exception

@@ -28,7 +28,7 @@ Public Class DashboardTests
         Assert.Matches("^\d+$", objClient.Text("lblPrEmployees"))
         Assert.Equal(Today.ToString("yyyy-MM-dd"), objClient.InputValue("txtFromDate"))
         Assert.Equal("0:--Select--", DeviceOptions(objClient)(0))
-        Assert.Contains(objDevice.Value.DeviceId & ":" & objDevice.Value.DeviceSName, DeviceOptions(objClient))
+        Assert.Contains(objDevice.Value.DeviceId & ":" & objDevice.Value.DeviceFName, DeviceOptions(objClient))
 
         MakeEmployee(UniqueName("reg"), "pass")
         Ping(Now)
@@ -109,7 +109,7 @@ Public Class DashboardTests
 #Region "Helpers"
 
     Private Shared Function MakeDevice() As Device
-        Dim objNew As New Device With {.DeviceSName = UniqueName("Gate"), .DeviceFName = "Main gate", .SerialNumber = UniqueName("SN")}
+        Dim objNew As New Device With {.DeviceSName = UniqueName("Gate"), .DeviceFName = UniqueName("Main gate "), .SerialNumber = UniqueName("SN")}
         Dim objError As New ErrorObj
         Dim intDeviceId As Integer
         DeviceManagement.AddDevice(intDeviceId, objNew, objError)
@@ -125,10 +125,10 @@ Public Class DashboardTests
         Assert.Equal("", objError.Message)
     End Sub
 
-    ''' <summary>A punch as the web service adds it.</summary>
+    ''' <summary>A punch as the background loop adds a device's.</summary>
     Private Shared Sub Punch(ByVal intDeviceId As Integer, ByVal strCodeInDevice As String, ByVal strLogDate As String)
         Dim objError As New ErrorObj
-        DeviceManagement.AddDeviceLogsForWeb(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = strLogDate,
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = strLogDate,
             .DeviceDirection = "in", .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = "0"}, objError)
         Assert.Equal("", objError.Message)
     End Sub

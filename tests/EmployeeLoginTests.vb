@@ -15,14 +15,8 @@ Public Class EmployeeLoginTests
 
 #Region "Helpers"
 
-    ''' <summary>
-    ''' The employee login opened in a browser the administrator has signed in: the attendance page
-    ''' checks the sign-in token, which only the administrator's login gives (the employee login
-    ''' gives none).
-    ''' </summary>
     Private Shared Function OpenEmployeeLogin() As SiteClient
         Dim objClient As New SiteClient
-        AdminLogin(objClient)
         objClient.Get("/EmployeeLogin.aspx")
         Return objClient
     End Function
@@ -115,14 +109,17 @@ Public Class EmployeeLoginTests
     Public Sub AttendanceLogs_WithoutTheSignInTokenOrAnEmployee_AreNotShown()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("gat"), "gat-pass")
 
-        ' A browser the administrator has not signed in has no token: a right login ends signed out.
-        Dim objClient As New SiteClient
-        objClient.Get("/EmployeeLogin.aspx")
+        ' A right login gives the sign-in token; without it the attendance page signs the browser out.
+        Dim objClient As SiteClient = OpenEmployeeLogin()
         EmployeeSignIn(objClient, objEmployee.LoginName, "gat-pass")
+        Assert.EndsWith("/Manage/EmployeeAttendanceLogs.aspx", objClient.Url.AbsolutePath)
+        objClient.Get("/LogOut.aspx")
+        objClient.Get(AttendancePage)
         Assert.EndsWith("/LogOut.aspx", objClient.Url.AbsolutePath)
 
         ' With the token but no employee signed in, the page sends the window to the employee login.
-        Dim objAdminClient As SiteClient = OpenEmployeeLogin()
+        Dim objAdminClient As New SiteClient
+        AdminLogin(objAdminClient)
         objAdminClient.Get(AttendancePage)
         Assert.Contains("window.parent.location.href='../EmployeeLogin.aspx'", objAdminClient.Html)
     End Sub

@@ -40,6 +40,9 @@ Partial Class EmployeeLogin
                     Exit Sub
                 Else
                     ' Response.Redirect ends the response, so nothing after it runs.
+                    Dim LoginToken As String = System.Guid.NewGuid().ToString()
+                    Session("AuthToken") = LoginToken
+                    Response.Cookies.Add(New HttpCookie("AuthToken", LoginToken))
                     Session.Add("LoginEmployee", objEmployee)
                     Response.Redirect("Manage/EmployeeAttendanceLogs.aspx")
                 End If

@@ -31,10 +31,11 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every department as a RecordList item (Id, Name: the full name).</summary>
         Public Shared Sub GetDepartmentNamesList(ByRef arrDepartments As ArrayList, ByRef objError As ErrorObj)
             Try
-                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentSName FROM Departments WHERE RecordStatus=1 ORDER BY DepartmentSName").Rows
-                    arrDepartments.Add(New RecordList With {.Id = CInt(drDepartment("DepartmentId")), .Name = drDepartment("DepartmentSName").ToString()})
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentFName FROM Departments WHERE RecordStatus=1 ORDER BY DepartmentFName").Rows
+                    arrDepartments.Add(New RecordList With {.Id = CInt(drDepartment("DepartmentId")), .Name = drDepartment("DepartmentFName").ToString()})
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message

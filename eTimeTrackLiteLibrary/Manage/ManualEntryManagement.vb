@@ -39,9 +39,10 @@ Namespace Manage
 
         ''' <summary>strCondition is a where clause the page builds, or "".</summary>
         Public Shared Sub GetDeviceList(ByRef alDevices As ArrayList, ByRef objError As ErrorObj, ByVal strCondition As String)
+            ' The devices as RecordList items (Id, Name: the full name).
             Try
-                For Each drDevice As DataRow In DatabaseConnection.GetDataTable("SELECT DeviceId, DeviceSName FROM (SELECT * FROM Devices WHERE RecordStatus=1) AS Devices " & DatabaseConnection.ToSqlCondition(strCondition) & " ORDER BY DeviceSName").Rows
-                    alDevices.Add(New RecordList With {.Id = CInt(drDevice("DeviceId")), .Name = drDevice("DeviceSName").ToString()})
+                For Each drDevice As DataRow In DatabaseConnection.GetDataTable("SELECT DeviceId, DeviceFName FROM (SELECT * FROM Devices WHERE RecordStatus=1) AS Devices " & strCondition & " ORDER BY DeviceFName").Rows
+                    alDevices.Add(New RecordList With {.Id = CInt(drDevice("DeviceId")), .Name = drDevice("DeviceFName").ToString()})
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message

@@ -4,16 +4,7 @@ Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
 
-''' <summary>
-''' The dashboard tests count employees and devices, so they run apart, after the tests that make
-''' employees in parallel.
-''' </summary>
-<CollectionDefinition("Dashboard", DisableParallelization:=True)>
-Public Class DashboardCollection
-End Class
-
 ''' <summary>The administrator's dashboard (013): statistics, and the punches of one device on one date.</summary>
-<Collection("Dashboard")>
 Public Class DashboardTests
 
     ''' <summary>The one device of these tests (the trial allows five, and the main menu counts them).</summary>

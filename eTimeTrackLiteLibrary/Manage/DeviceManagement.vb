@@ -88,7 +88,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDeviceLastPingBySerialNumber(ByVal strSerialNumber As String, ByVal strLastPing As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET LastPing=@LastPing WHERE SerialNumber=@SerialNumber", "@LastPing", CDate(strLastPing), "@SerialNumber", strSerialNumber)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceOpStampBySerialNumber(ByVal strSerialNumber As String, ByVal strOpStamp As String, ByRef objError As ErrorObj)

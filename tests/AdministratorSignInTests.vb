@@ -1,7 +1,3 @@
-Imports eTimeTrackLiteLibrary.Data.Admin
-Imports eTimeTrackLiteLibrary.Data.Common
-Imports eTimeTrackLiteLibrary.Manage
-Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>The administrator site's sign-in, evaluation notice, main frame and sign-out (013).</summary>
 Public Class AdministratorSignInTests
@@ -44,16 +40,7 @@ Public Class AdministratorSignInTests
 
     <Fact>
     Public Sub Main_WithoutTheReportAndPayrollPermissions_DisablesThoseMenus()
-        Dim strLogin As String = UniqueName("clerk")
-        Dim objUser As New User With {.Login = strLogin, .Password = EncryptPassword.getEncryptedPassword("clerk-pass"), .AccessInvisible = True}
-        objUser.PermissionList.Add(39)
-        Dim objError As New ErrorObj
-        UserManagement.AddUser(objUser, objError)
-        Assert.Equal("", objError.Message)
-
-        Dim objClient As New SiteClient
-        AdminLogin(objClient, strLogin, "clerk-pass")
-        objClient.PostBack("", "btn_EvalutionOk", "OK")
+        Dim objClient As SiteClient = UserMain(39)
 
         Assert.EndsWith("/Main.aspx", objClient.Url.AbsolutePath)
         Assert.Equal({"PayRoll", "Reports"}, DisabledMenuItems(objClient.Html).OrderBy(Function(s) s).ToArray())

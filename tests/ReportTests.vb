@@ -1,9 +1,7 @@
 Imports System.Text.RegularExpressions
-Imports eTimeTrackLiteLibrary.Data.Admin
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
-Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>
 ''' The Log Records report (004 Reports/LogRecords.aspx): the punches a device recorded, chosen in
@@ -96,16 +94,7 @@ Public Class ReportTests
 
     <Fact>
     Public Sub Open_WithoutTheReportPermission_ShowsThePermissionNotice()
-        Dim strLogin As String = UniqueName("clerk")
-        Dim objUser As New User With {.Login = strLogin, .Password = EncryptPassword.getEncryptedPassword("clerk-pass"), .AccessInvisible = True}
-        objUser.PermissionList.Add(69)
-        Dim objError As New ErrorObj
-        UserManagement.AddUser(objUser, objError)
-        Assert.Equal("", objError.Message)
-
-        Dim objClient As New SiteClient
-        AdminLogin(objClient, strLogin, "clerk-pass")
-        objClient.PostBack("", "btn_EvalutionOk", "OK")
+        Dim objClient As SiteClient = UserMain(69)
         objClient.Get("/Reports/LogRecords.aspx")
 
         Assert.EndsWith("/UserPermissions.aspx", objClient.Url.AbsolutePath)

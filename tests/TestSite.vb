@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary
+Imports eTimeTrackLiteLibrary.Data.Admin
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
@@ -39,6 +40,23 @@ Public Module TestSite
     Public Function AdminMain(ByVal objClient As SiteClient) As String
         AdminLogin(objClient)
         Return objClient.PostBack("", "btn_EvalutionOk", "OK")
+    End Function
+
+    ''' <summary>
+    ''' A user (not an administrator) who may see every company and holds only these permissions,
+    ''' made through the library, signed in and in Main.
+    ''' </summary>
+    Public Function UserMain(ByVal ParamArray arrPermissionIds As Integer()) As SiteClient
+        Dim strLogin As String = UniqueName("clerk")
+        Dim objUser As New User With {.Login = strLogin, .Password = EncryptPassword.getEncryptedPassword("clerk-pass"), .AccessInvisible = True}
+        objUser.PermissionList.AddRange(arrPermissionIds)
+        Dim objError As New ErrorObj
+        UserManagement.AddUser(objUser, objError)
+        Assert.Equal("", objError.Message)
+        Dim objClient As New SiteClient
+        AdminLogin(objClient, strLogin, "clerk-pass")
+        objClient.PostBack("", "btn_EvalutionOk", "OK")
+        Return objClient
     End Function
 
     ''' <summary>An employee with a self-service login, made through the library.</summary>

@@ -1,11 +1,9 @@
 Imports System.Data
 Imports System.Net
 Imports System.Text.RegularExpressions
-Imports eTimeTrackLiteLibrary.Data.Admin
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
-Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>
 ''' The work codes page (005, Manage/WorkCode.aspx): its grid lists the work codes, the form in its
@@ -97,11 +95,11 @@ Public Class WorkCodeTests
 
     <Fact>
     Public Sub Page_NeedsTheManageWorkCodePermission()
-        Dim objClient As SiteClient = SignInWith()
+        Dim objClient As SiteClient = UserMain()
         objClient.Get(PagePath)
         Assert.EndsWith("/UserPermissions.aspx", objClient.Url.AbsolutePath)
 
-        objClient = SignInWith(85)
+        objClient = UserMain(85)
         objClient.Get(PagePath)
         Assert.EndsWith(PagePath, objClient.Url.AbsolutePath)
         Assert.Contains("class=""ob_grid""", objClient.Html)
@@ -117,20 +115,6 @@ Public Class WorkCodeTests
         AdminMain(objClient)
         objClient.Get(PagePath)
         Assert.EndsWith(PagePath, objClient.Url.AbsolutePath)
-        Return objClient
-    End Function
-
-    ''' <summary>A user with only these permissions, signed in and in Main.</summary>
-    Private Function SignInWith(ByVal ParamArray arrPermissionIds As Integer()) As SiteClient
-        Dim strLogin As String = UniqueName("wc")
-        Dim objUser As New User With {.Login = strLogin, .Password = EncryptPassword.getEncryptedPassword("wc-pass"), .AccessInvisible = True}
-        objUser.PermissionList.AddRange(arrPermissionIds)
-        Dim objError As New ErrorObj
-        UserManagement.AddUser(objUser, objError)
-        Assert.Equal("", objError.Message)
-        Dim objClient As New SiteClient
-        AdminLogin(objClient, strLogin, "wc-pass")
-        objClient.PostBack("", "btn_EvalutionOk", "OK")
         Return objClient
     End Function
 

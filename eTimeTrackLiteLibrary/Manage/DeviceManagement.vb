@@ -226,9 +226,7 @@ Namespace Manage
                 If objDeviceLogs.DownloadDate <> "" Then
                     dtDownloadDate = CDate(objDeviceLogs.DownloadDate)
                 End If
-                Dim strTable As String = "DeviceLogs_" & dtLogDate.Month & "_" & dtLogDate.Year
-                DatabaseConnection.ExecuteNonQuery("CREATE TABLE IF NOT EXISTS " & strTable & " LIKE DeviceLogs")
-                DatabaseConnection.ExecuteNonQuery("INSERT INTO " & strTable & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, WorkCode, C1, C4, C5) VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @WorkCode, @Direction, @C4, @C5)",
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceLogTable(dtLogDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, WorkCode, C1, C4, C5) VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @WorkCode, @Direction, @C4, @C5)",
                     "@DownloadDate", dtDownloadDate, "@DeviceId", objDeviceLogs.DeviceId, "@UserId", objDeviceLogs.DeviceEmpCode, "@LogDate", dtLogDate,
                     "@Direction", objDeviceLogs.DeviceDirection, "@WorkCode", objDeviceLogs.WorkCode, "@C4", objDeviceLogs.PunchDirectionId.ToString(), "@C5", objDeviceLogs.VerifyMode.ToString())
             Catch ex As Exception

@@ -65,7 +65,7 @@ for site in "$WEB" "$ESS"; do
 Provider=MS SQL Server
 Server=127.0.0.1,$DBPORT
 Database=$DBNAME
-Authentication=SQL Server Authentication
+Authentication=Sql Server Authentication
 UserName=$DBUSER
 Password=$DBPASS
 DBTypeCode=

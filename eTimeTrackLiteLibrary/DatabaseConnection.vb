@@ -40,7 +40,7 @@ Public Class DatabaseConnection
     ''' </summary>
     Friend Shared Function ReadSettings(ByVal strSettingsFilePath As String) As Dictionary(Of String, String)
         Dim dictSettings As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        For Each strKey As String In {"Provider", "Server", "Database", "Authentication", "UserName", "Password", "DBTypeCode"}
+        For Each strKey As String In {"Provider", "Server", "Database", "Authentication", "UserName", "Password", "DBTypeCode", "PortNumber", "ServiceName"}
             dictSettings(strKey) = ""
         Next
         If strSettingsFilePath = "" Then
@@ -87,6 +87,9 @@ Public Class DatabaseConnection
     ''' <summary>An open connection to the database the settings file names.</summary>
     Friend Shared Function GetConnection(Optional ByVal strSettingsFilePath As String = "") As MySqlConnection
         Dim dictSettings As Dictionary(Of String, String) = ReadSettings(strSettingsFilePath)
+        If dictSettings("Provider") = "Oracle" Then
+            Throw New InvalidOperationException("No Oracle client is installed; the Oracle database " & dictSettings("ServiceName") & " on " & dictSettings("Server") & " can't be reached.")
+        End If
         Dim objConnection As New MySqlConnection(BuildConnectionString(dictSettings("Server"), dictSettings("Database"), dictSettings("UserName"), dictSettings("Password")))
         objConnection.Open()
         Return objConnection
@@ -104,9 +107,22 @@ Public Class DatabaseConnection
         End Try
     End Function
 
-    ''' <summary>No Oracle client is installed with this library, so an Oracle database can't be reached.</summary>
+    ''' <summary>
+    ''' No Oracle client is installed with this library, so the attempt goes as far as the server's
+    ''' listener (port 1521 when none is given) and returns the reason it stopped there.
+    ''' </summary>
     Public Shared Function TestOracleDB(ByVal strServer As String, ByVal strUserName As String, ByVal strPassword As String, ByVal strPortNumber As String, ByVal strServiceName As String) As String
-        Return "No Oracle client is installed; " & strServiceName & " on " & strServer & ":" & strPortNumber & " can't be reached."
+        Try
+            Dim intPort As Integer = If(strPortNumber.Trim() = "", 1521, CInt(strPortNumber))
+            Using objClient As New Net.Sockets.TcpClient()
+                If Not objClient.ConnectAsync(strServer, intPort).Wait(10000) Then
+                    Return "No answer from " & strServer & ":" & intPort & "."
+                End If
+            End Using
+            Return "No Oracle client is installed to sign in to " & strServiceName & " on " & strServer & ":" & intPort & "."
+        Catch ex As Exception
+            Return ex.GetBaseException().Message
+        End Try
     End Function
 
 #End Region

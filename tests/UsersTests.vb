@@ -72,6 +72,11 @@ Public Class UsersTests
         Return Regex.Match(strHtml, "data-id=""(\d+)"" data-name=""" & Regex.Escape(strLogin) & """").Groups(1).Value
     End Function
 
+    ''' <summary>A data- attribute of the login's row, which the page's script copies into the form.</summary>
+    Private Shared Function RowData(ByVal strHtml As String, ByVal strLogin As String, ByVal strName As String) As String
+        Return WebUtility.HtmlDecode(Regex.Match(strHtml, "data-name=""" & Regex.Escape(strLogin) & """[^>]*\bdata-" & strName & "=""([^""]*)""").Groups(1).Value)
+    End Function
+
     ''' <summary>Signs the login in, through the evaluation notice, into Main.</summary>
     Private Shared Function SignIn(ByVal strLogin As String, ByVal strPassword As String) As SiteClient
         Dim objClient As New SiteClient
@@ -139,6 +144,35 @@ Public Class UsersTests
         Assert.Empty(DisabledMenuItems(objUser.Html))
         objUser.Get("/Admin/Users2.aspx")
         Assert.Matches(DeleteLink, objUser.Html)
+    End Sub
+
+    <Fact>
+    Public Sub QuickEditUser_SavesTheFormOverTheRowsUser_ButNotYourself()
+        Dim intCompanyId As Integer = MakeCompany(True)
+        Dim strLogin As String = UniqueName("clerk")
+        Dim objAdmin As New SiteClient
+        OpenUsers(objAdmin)
+        AddUser(objAdmin, strLogin, StrongPassword, "", {intCompanyId}, {"View Users"})
+        Dim strReports As String = PermissionId(objAdmin.Html, "Generate Reports")
+
+        ' The row's Quick Edit fills the form from the row (EditUser), and Save posts the grid's Update.
+        Dim arrForm As String() = {"txt_Password", "", "txt_RoleName", "Supervisor", "txt_Email", "", "Hdn_PermissionsId", strReports, strReports, "on",
+            "Hdn_CompaniesId", intCompanyId.ToString(), "chkAccessInvisible", If(RowData(objAdmin.Html, strLogin, "access") = "-1", "on", "")}
+        objAdmin.PostBack("grid_SystemUsers", arrForm.Concat({"__EVENTARGUMENT", "Update:" & UserRow(objAdmin.Html, "admin"), "Hdn_UserId", UserId(objAdmin.Html, "admin"), "txt_Login", "admin"}).ToArray())
+        Assert.Equal("You can't edit yourself.", GridMessage(objAdmin.Html))
+
+        Dim strNewLogin As String = UniqueName("clerk")
+        objAdmin.PostBack("grid_SystemUsers", arrForm.Concat({"__EVENTARGUMENT", "Update:" & UserRow(objAdmin.Html, strLogin), "Hdn_UserId", UserId(objAdmin.Html, strLogin),
+            "Hdn_LoginPassword", RowData(objAdmin.Html, strLogin, "password"), "txt_Login", strNewLogin}).ToArray())
+        Assert.Equal("User Updated Successfully.", GridMessage(objAdmin.Html).Trim())
+        Assert.Equal(-1, UserRow(objAdmin.Html, strLogin))
+        Assert.Equal("Supervisor", RowData(objAdmin.Html, strNewLogin, "role"))
+
+        ' The password is kept; the login now has the reports and no longer the users page.
+        Dim objUser As SiteClient = SignIn(strNewLogin, StrongPassword)
+        Assert.DoesNotContain("Reports", DisabledMenuItems(objUser.Html))
+        objUser.Get("/Admin/Users2.aspx")
+        Assert.EndsWith("/UserPermissions.aspx", objUser.Url.AbsolutePath)
     End Sub
 
     <Fact>

@@ -17,8 +17,24 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The latest strDataLimit lines of the log strModuleName names (AdminAuditLogs or ESSAuditLogs)
+        ''' of the month, that meet the condition on "dl": Id, LogDateTime, UserName, IPAddress,
+        ''' OperationType, Description, AuditLogType.
+        ''' </summary>
         Public Shared Sub GetAuditLogList(ByRef dvAuditLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strModuleName As String, ByRef objError As ErrorObj, ByVal strDataLimit As String, ByVal strSqlSearch As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strTable As String = If(strModuleName = "ESSAuditLogs", "ESSAuditLogs", "AdminAuditLogs")
+                Dim strSql As String = "SELECT dl.AuditLogId AS Id, dl.LogDateTime, dl.UserName, dl.IPAddress, dl.OperationType, dl.Description, @AuditLogType AS AuditLogType FROM " & strTable & " dl" &
+                    " WHERE MONTH(dl.LogDateTime)=@Month AND YEAR(dl.LogDateTime)=@Year"
+                If strSqlSearch.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strSqlSearch) & ")"
+                End If
+                strSql &= " ORDER BY dl.LogDateTime DESC, dl.AuditLogId DESC LIMIT " & CInt(strDataLimit)
+                dvAuditLogs = DatabaseConnection.GetDataTable(strSql, "@AuditLogType", strTable, "@Month", CInt(strMonth), "@Year", CInt(strYear)).DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
     End Class

@@ -89,11 +89,24 @@ Namespace Manage
 
         ''' <summary>Returns "" when the (encrypted) password is the user's, otherwise the reason.</summary>
         Public Shared Function CheckOldPassword(ByVal strUserId As String, ByVal strPassword As String) As String
-            Throw New NotImplementedException()
+            Try
+                Dim objCount As Object = DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Users WHERE UserId=@UserId AND LoginPassword=@LoginPassword", "@UserId", CInt(Val(strUserId)), "@LoginPassword", strPassword)
+                If CInt(objCount) = 0 Then
+                    Return "Old Password is not correct."
+                End If
+                Return ""
+            Catch ex As Exception
+                Return ex.Message
+            End Try
         End Function
 
+        ''' <summary>Saves the user's new (encrypted) password.</summary>
         Public Shared Sub ChangePassword(ByVal intUserId As Integer, ByVal strNewPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Users SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE UserId=@UserId", "@LoginPassword", strNewPassword, "@UserId", intUserId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -18,13 +18,17 @@
                 <obout:Column DataField="AccessI" HeaderText="Access Invisible" />
                 <obout:Column DataField="IsWebAPI" HeaderText="Web API" />
                 <obout:Column DataField="CompaniesIds" Visible="false" />
+                <obout:Column DataField="LoginPassword" Visible="false" />
                 <obout:Column HeaderText="Edit" TemplateId="tplEditBtn" HeaderTemplateId="tplAddBtn" />
                 <obout:Column HeaderText="Delete" AllowDelete="true" />
             </Columns>
             <Templates>
                 <obout:GridTemplate ID="tplEditBtn" runat="server"><Template>
                     <a id="user_<%# Container.RowIndex %>" data-id="<%# Eval("UserId") %>" data-name="<%# Eval("LoginName") %>"
-                        href="../Manage/EditUserPermissions.aspx?Id=<%# Eval("UserId") %>&amp;CompanyIds=<%# Eval("CompaniesIds") %>">Edit</a>
+                        href="../Manage/EditUserPermissions.aspx?Id=<%# Eval("UserId") %>&amp;CompanyIds=<%# Eval("CompaniesIds") %>"
+                        data-role="<%# Eval("Role") %>" data-admin="<%# Eval("IsAdmin") %>" data-access="<%# Eval("AccessI") %>"
+                        data-webapi="<%# Eval("IsWebAPI") %>" data-password="<%# Eval("LoginPassword") %>">Edit</a>
+                    <a href="#" onclick="return EditUser(<%# Container.RowIndex %>);">Quick Edit</a>
                 </Template></obout:GridTemplate>
                 <obout:GridTemplate ID="tplAddBtn" runat="server"><Template>
                     <a href="#" onclick="NewUser();return false;">Add New</a>
@@ -96,16 +100,40 @@
                 var boxes = document.getElementById('div_tree').getElementsByTagName('input');
                 for (var i = 0; i < boxes.length; i++) { if (boxes[i].type == 'checkbox') { boxes[i].checked = checked; } }
             }
+            var editRow = -1;
             function NewUser() {
                 var fields = ['txt_Login', 'txt_Password', 'txt_RoleName', 'txt_Email'];
                 for (var i = 0; i < fields.length; i++) { document.getElementById(fields[i]).value = ''; }
+                editRow = -1;
                 SelectCompanies(false);
                 CheckPermissions(false);
                 document.getElementById('txt_Login').focus();
             }
-            // The form adds a user (Hdn_UserId 0; a user is edited on EditUserPermissions): the ids of the
-            // chosen companies and of the ticked permission boxes (their names) go in the hidden fields
-            // the page reads, and the grid's Insert command posts them.
+            function CheckBox(id, value) {
+                var box = document.getElementById(id);
+                if (box) { box.checked = value == '-1'; }
+            }
+            // The form edits the row's user (Hdn_UserId its id): its login, role, flags and companies
+            // from the row; the permissions ticked anew replace the user's, and its stored password
+            // (Hdn_LoginPassword) stays unless a new one is typed.
+            function EditUser(row) {
+                var user = document.getElementById('user_' + row);
+                NewUser();
+                editRow = row;
+                document.getElementById('Hdn_UserId').value = user.getAttribute('data-id');
+                document.getElementById('Hdn_LoginPassword').value = user.getAttribute('data-password');
+                document.getElementById('txt_Login').value = user.getAttribute('data-name');
+                document.getElementById('txt_RoleName').value = user.getAttribute('data-role');
+                CheckBox('chkIsAdmin', user.getAttribute('data-admin'));
+                CheckBox('chkAccessInvisible', user.getAttribute('data-access'));
+                CheckBox('chkIsWebAPI', user.getAttribute('data-webapi'));
+                var ids = ',' + user.href.split('CompanyIds=')[1], options = document.getElementById('lst_Companies').options;
+                for (var i = 0; i < options.length; i++) { options[i].selected = ids.indexOf(',' + options[i].value + ',') >= 0; }
+                return false;
+            }
+            // The form adds a user (Hdn_UserId 0) or edits the row's: the ids of the chosen companies and
+            // of the ticked permission boxes (their names) go in the hidden fields the page reads, and
+            // the grid's Insert or Update command posts them.
             function SaveUser() {
                 var ids = [], boxes = document.getElementById('div_tree').getElementsByTagName('input');
                 for (var i = 0; i < boxes.length; i++) {
@@ -116,8 +144,8 @@
                 var options = document.getElementById('lst_Companies').options;
                 for (i = 0; i < options.length; i++) { if (options[i].selected) { ids.push(options[i].value); } }
                 document.getElementById('Hdn_CompaniesId').value = ids.join(',');
-                document.getElementById('Hdn_UserId').value = '0';
-                __doPostBack('grid_SystemUsers', 'Insert');
+                if (editRow < 0) { document.getElementById('Hdn_UserId').value = '0'; }
+                __doPostBack('grid_SystemUsers', editRow < 0 ? 'Insert' : 'Update:' + editRow);
             }
             // The grid's Delete link names the row; the page deletes the user the hidden fields name.
             var grid_doPostBack = __doPostBack;

@@ -98,6 +98,32 @@ CREATE TABLE AdminAuditLogs (
 
 CREATE TABLE ESSAuditLogs LIKE AdminAuditLogs;
 
+-- The SMTP server the mails go through (MailManagement), one row once saved.
+CREATE TABLE MailSettings (
+  MailSettingsId INT PRIMARY KEY,
+  email VARCHAR(255) NOT NULL DEFAULT '',
+  EnableSSL SMALLINT NOT NULL DEFAULT 0,
+  Port INT NOT NULL DEFAULT 0,
+  SMTPHost VARCHAR(255) NOT NULL DEFAULT '',
+  SMTPPassword VARCHAR(500) NOT NULL DEFAULT '',
+  SMTPUserName VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- The SMS gateway and what is sent through it (SMSManagement), one row once saved.
+CREATE TABLE SMSSettings (
+  SMSSettingsId INT PRIMARY KEY,
+  SMSURL VARCHAR(2000) NOT NULL DEFAULT '',
+  SMSEnable SMALLINT NOT NULL DEFAULT 0,
+  SMSTextFormat VARCHAR(1000) NOT NULL DEFAULT '',
+  NewLogDiffTimeinHr INT NOT NULL DEFAULT 0,
+  SMSForSinglePunch SMALLINT NOT NULL DEFAULT 0,
+  SMSForAbsentees SMALLINT NOT NULL DEFAULT 0,
+  AbsentBeginTime VARCHAR(10) NOT NULL DEFAULT '',
+  AbsentEndTime VARCHAR(10) NOT NULL DEFAULT '',
+  AbsentTextFormat VARCHAR(1000) NOT NULL DEFAULT '',
+  LastRunDate DATETIME NULL
+);
+
 CREATE TABLE Employees (
   EmployeeId INT AUTO_INCREMENT PRIMARY KEY,
   EmployeeName VARCHAR(100) NOT NULL DEFAULT '',

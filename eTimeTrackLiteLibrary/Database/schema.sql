@@ -457,3 +457,133 @@ CREATE TABLE WorkCodes (
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
+
+-- Payroll (014): each employee's salary structures (the monthly amounts from an effective date,
+-- with their extra earning and deduction lines), the payroll formulas (HRA, DA, PF... as
+-- expressions of B, H, D and C), the employee's pay and bank details, the monthly payslips (copied
+-- from the structure, the attendance, the loan repayments and the reimbursements, with their own
+-- lines) and the reimbursements.
+CREATE TABLE SalaryStructures (
+  SalaryStructureId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  EffectiveDate DATETIME NOT NULL,
+  Basic DOUBLE NOT NULL DEFAULT 0,
+  HRA DOUBLE NOT NULL DEFAULT 0,
+  DA DOUBLE NOT NULL DEFAULT 0,
+  Conveyance DOUBLE NOT NULL DEFAULT 0,
+  TDS DOUBLE NOT NULL DEFAULT 0,
+  TDSApplicable SMALLINT NOT NULL DEFAULT 0,
+  PF DOUBLE NOT NULL DEFAULT 0,
+  PFEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  PFApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPFFloating SMALLINT NOT NULL DEFAULT 0,
+  ESIC DOUBLE NOT NULL DEFAULT 0,
+  ESICEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  ESICApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsESICFloating SMALLINT NOT NULL DEFAULT 0,
+  PT DOUBLE NOT NULL DEFAULT 0,
+  PTApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPTFloating SMALLINT NOT NULL DEFAULT 0,
+  OTPerHour DOUBLE NOT NULL DEFAULT 0,
+  OTApplicable SMALLINT NOT NULL DEFAULT 0,
+  -- The loss of pay a day (SalaryStructure.LOPPerHour); a fixed one is for a month of 31 days.
+  LOP DOUBLE NOT NULL DEFAULT 0,
+  LOPApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsLOPFixed SMALLINT NOT NULL DEFAULT 0,
+  KEY (EmployeeId)
+);
+
+CREATE TABLE SalaryStructureEarnings (
+  SalaryStructureEarningId INT AUTO_INCREMENT PRIMARY KEY,
+  SalaryStructureId INT NOT NULL,
+  EarningType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (SalaryStructureId)
+);
+
+CREATE TABLE SalaryStructureDeductions (
+  SalaryStructureDeductionId INT AUTO_INCREMENT PRIMARY KEY,
+  SalaryStructureId INT NOT NULL,
+  DeductionType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (SalaryStructureId)
+);
+
+CREATE TABLE PayrollFormulas (
+  FormulaName VARCHAR(50) NOT NULL PRIMARY KEY,
+  FormulaValue VARCHAR(500) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE EmployeePayDetails (
+  EmployeePayDetailId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL UNIQUE,
+  BankName VARCHAR(100) NOT NULL DEFAULT '',
+  BankAccountNumber VARCHAR(50) NOT NULL DEFAULT '',
+  ISCECode VARCHAR(50) NOT NULL DEFAULT '',
+  PANCardNumber VARCHAR(50) NOT NULL DEFAULT '',
+  PaymentType VARCHAR(20) NOT NULL DEFAULT '',
+  PFNumber VARCHAR(50) NOT NULL DEFAULT '',
+  PFScheme VARCHAR(50) NOT NULL DEFAULT '',
+  ESICNumber VARCHAR(50) NOT NULL DEFAULT ''
+);
+
+-- PaySlipDate is the first of the payslip's month; OTHours "hh:mm".
+CREATE TABLE PaySlips (
+  PaySlipRecordId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  PaySlipDate DATETIME NOT NULL,
+  Basic DOUBLE NOT NULL DEFAULT 0,
+  HRA DOUBLE NOT NULL DEFAULT 0,
+  DA DOUBLE NOT NULL DEFAULT 0,
+  Conveyance DOUBLE NOT NULL DEFAULT 0,
+  TDS DOUBLE NOT NULL DEFAULT 0,
+  PF DOUBLE NOT NULL DEFAULT 0,
+  PFEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  ESIC DOUBLE NOT NULL DEFAULT 0,
+  ESICEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  PT DOUBLE NOT NULL DEFAULT 0,
+  OTHours VARCHAR(10) NOT NULL DEFAULT '',
+  OTPerHour DOUBLE NOT NULL DEFAULT 0,
+  TotalOT DOUBLE NOT NULL DEFAULT 0,
+  AbsentDays DOUBLE NOT NULL DEFAULT 0,
+  LWOPDays DOUBLE NOT NULL DEFAULT 0,
+  LOPPerDay DOUBLE NOT NULL DEFAULT 0,
+  TotalLOP DOUBLE NOT NULL DEFAULT 0,
+  IsFreezed SMALLINT NOT NULL DEFAULT 0,
+  KEY (EmployeeId, PaySlipDate)
+);
+
+CREATE TABLE PaySlipEarnings (
+  PaySlipEarningId INT AUTO_INCREMENT PRIMARY KEY,
+  PaySlipRecordId INT NOT NULL,
+  EarningType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (PaySlipRecordId)
+);
+
+CREATE TABLE PaySlipDeductions (
+  PaySlipDeductionId INT AUTO_INCREMENT PRIMARY KEY,
+  PaySlipRecordId INT NOT NULL,
+  DeductionType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (PaySlipRecordId)
+);
+
+CREATE TABLE Reimbursements (
+  ReimbursementId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ReimbursementDate DATETIME NOT NULL,
+  ReimbursementAmount DOUBLE NOT NULL DEFAULT 0,
+  ReimbursementReason VARCHAR(100) NOT NULL DEFAULT '',
+  IsApproved SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
+);

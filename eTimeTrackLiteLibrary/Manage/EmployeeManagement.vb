@@ -231,8 +231,25 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The employees of the given companies that the condition selects, by code, as the payroll
+        ''' lists them: the condition may name the status EmployeesStatus, and DOJ and DOR, a missing
+        ''' joining or resignation date counting as joined long ago or not resigned.
+        ''' </summary>
         Public Shared Sub GetEmployeeDetailsWithFilterExperession_Payroll(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.EmployementType, e.Location, e.Status AS EmployeesStatus," &
+                    " IFNULL(e.DOJ, CAST('1900-01-01' AS DATETIME)) AS DOJ, IFNULL(e.DOR, CAST('9999-12-31' AS DATETIME)) AS DOR, c.CompanySName, d.DepartmentSName" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeBioDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal blnWithBioDetails As Boolean, ByVal strBioType As String, ByVal strSortOrder As String)
@@ -353,8 +370,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The banks the employees' pay details name, each once, in order.</summary>
         Public Shared Sub GetBankNameList(ByRef arrBankNames As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drBank As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT BankName FROM EmployeePayDetails WHERE BankName<>'' ORDER BY BankName").Rows
+                    arrBankNames.Add(drBank("BankName").ToString())
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The values the employees have in the column, each once, in order; empty ones left out.</summary>
@@ -371,15 +395,33 @@ Namespace Manage
 
 #Region "Pay Details"
         Public Shared Sub AddEmployeePayDetails(ByVal objEmployeePayDetails As EmployeePayDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("EmployeePayDetails", GetType(EmployeePayDetails), Nothing).Where(Function(strColumn) strColumn <> "EmployeePayDetailId").ToArray()
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeePayDetails (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objEmployeePayDetails, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeePayDetailsByEmployeeId(ByVal objEmployeePayDetails As EmployeePayDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("EmployeePayDetails", GetType(EmployeePayDetails), Nothing).Where(Function(strColumn) strColumn <> "EmployeePayDetailId").ToArray()
+                DatabaseConnection.ExecuteNonQuery("UPDATE EmployeePayDetails SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId", DatabaseConnection.ObjectParameters(objEmployeePayDetails, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Loads the pay details of objEmployeePayDetails's EmployeeId; they stay empty (EmployeePayDetailId 0) when it has none.</summary>
         Public Shared Sub GetEmployeePayDetailsByEmployeeId(ByRef objEmployeePayDetails As EmployeePayDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtPayDetails As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM EmployeePayDetails WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployeePayDetails.EmployeeId)
+                If dtPayDetails.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtPayDetails.Rows(0), objEmployeePayDetails, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

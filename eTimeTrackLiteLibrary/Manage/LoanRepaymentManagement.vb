@@ -19,11 +19,21 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateLoanRepayment(ByVal objLoanRepayment As LoanRepayment, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE LoanRepayments SET RepaymentMonth=@RepaymentMonth, RepaymentYear=@RepaymentYear, TotalAmount=@TotalAmount, IsAutoDeduct=@IsAutoDeduct, Remarks=@Remarks WHERE LoanRepaymentId=@LoanRepaymentId",
+                    "@RepaymentMonth", objLoanRepayment.RepaymentMonth, "@RepaymentYear", objLoanRepayment.RepaymentYear, "@TotalAmount", objLoanRepayment.TotalAmount,
+                    "@IsAutoDeduct", objLoanRepayment.IsAutoDeduct, "@Remarks", objLoanRepayment.Remarks, "@LoanRepaymentId", objLoanRepayment.LoanRepaymentId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteLoanRepayment(ByVal intLoanRepaymentId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM LoanRepayments WHERE LoanRepaymentId=@LoanRepaymentId", "@LoanRepaymentId", intLoanRepaymentId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetLoanRepaymentsByLoanId(ByVal intLoanId As Integer, ByRef dvLoanRepayments As DataView, ByRef objError As ErrorObj)
@@ -34,8 +44,17 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The repayments the condition selects (it names the columns of the list, among them the
+        ''' loan's EmployeeId and LoanType).
+        ''' </summary>
         Public Shared Sub GetLoanRepaymentsWithFilterExpression(ByRef dvLoanRepayments As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvLoanRepayments = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM (SELECT r.*, l.EmployeeId, l.LoanType FROM LoanRepayments r INNER JOIN Loans l ON l.LoanId=r.LoanId) AS LoanRepayments" &
+                    " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY RepaymentYear, RepaymentMonth, LoanRepaymentId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

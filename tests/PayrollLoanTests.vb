@@ -86,6 +86,74 @@ Public Class PayrollLoanTests
 
 #End Region
 
+#Region "Repayments"
+
+    ''' <summary>The loan's repayments page, opened from the loan's count link, lists them with the employee.</summary>
+    <Fact>
+    Public Sub Repayments_OfTheLoan_AreListedFromItsLink()
+        Dim objEmployee As Employee = MakePayrollEmployee()
+        Dim objClient As New SiteClient
+        OpenLoans(objClient)
+        SaveLoan(objClient, EmployeeOption(objEmployee), "Vehicle", "2024-03-05", "10000", "0", "10000")
+        AddAutoRepayment(objClient, LoanIdOf(LoanRow(objClient, EmployeeOption(objEmployee))), New Date(2024, 4, 1), New Date(2024, 5, 1), "3000")
+        objClient.Get("/PayRoll/Loan.aspx")
+
+        OpenRepayments(objClient, objEmployee)
+
+        Assert.Equal("Employee Name:- " & EmployeeOption(objEmployee), objClient.Text("lbl_LoanDetails"))
+        Assert.Equal({"04|2024|1500|", "05|2024|1500|"}, RepaymentRows(objClient))
+    End Sub
+
+    <Fact>
+    Public Sub AddRepayment_IsListedAndCountedOnTheLoan()
+        Dim objEmployee As Employee = MakePayrollEmployee()
+        Dim objClient As New SiteClient
+        OpenLoans(objClient)
+        SaveLoan(objClient, EmployeeOption(objEmployee), "Vehicle", "2024-03-05", "10000", "0", "10000")
+        OpenRepayments(objClient, objEmployee)
+
+        SaveRepayment(objClient, "0", "6", "2024", "2500", True, "June")
+
+        Assert.Equal("Loan Repayment Added Successfully.", GridMessage(objClient))
+        Assert.Equal({"06|2024|2500|June"}, RepaymentRows(objClient))
+        Assert.Contains("data-autodeduct=""-1""", objClient.Html)
+        objClient.Get("/PayRoll/Loan.aspx")
+        Assert.Equal({"1", "7500"}, RowCells(LoanRow(objClient, EmployeeOption(objEmployee))).Skip(7).Take(2).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub EditRepayment_SavesTheFormOverIt()
+        Dim objEmployee As Employee = MakePayrollEmployee()
+        Dim objClient As New SiteClient
+        OpenLoans(objClient)
+        SaveLoan(objClient, EmployeeOption(objEmployee), "Vehicle", "2024-03-05", "10000", "0", "10000")
+        OpenRepayments(objClient, objEmployee)
+        SaveRepayment(objClient, "0", "6", "2024", "2500", False, "June")
+
+        SaveRepayment(objClient, RepaymentIdOf(objClient), "7", "2024", "2000", True, "July")
+
+        Assert.Equal("Loan Repayment Updated Successfully.", GridMessage(objClient))
+        Assert.Equal({"07|2024|2000|July"}, RepaymentRows(objClient))
+        Assert.Contains("data-autodeduct=""-1""", objClient.Html)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRepayment_RemovesItFromTheList()
+        Dim objEmployee As Employee = MakePayrollEmployee()
+        Dim objClient As New SiteClient
+        OpenLoans(objClient)
+        SaveLoan(objClient, EmployeeOption(objEmployee), "Vehicle", "2024-03-05", "10000", "0", "10000")
+        OpenRepayments(objClient, objEmployee)
+        SaveRepayment(objClient, "0", "6", "2024", "2500", True, "")
+
+        objClient.PostBack("Dg_LoanRepayment", "Hdn_LoanRepaymentId", RepaymentIdOf(objClient), "__EVENTARGUMENT", "Delete:0")
+
+        Assert.Equal("Loan Repayment Deleted Successfully.", GridMessage(objClient))
+        Assert.Empty(RepaymentRows(objClient))
+    End Sub
+
+#End Region
+
 #Region "Rules"
 
     <Fact>
@@ -271,6 +339,32 @@ Public Class PayrollLoanTests
 
     Private Function LoanIdOf(ByVal strRow As String) As String
         Return Regex.Match(strRow, "data-loanid=""(\d+)""").Groups(1).Value
+    End Function
+
+    ''' <summary>Follows the repayment count link of the employee's loan on the loans page.</summary>
+    Private Sub OpenRepayments(ByVal objClient As SiteClient, ByVal objEmployee As Employee)
+        Dim strRow As String = LoanRow(objClient, EmployeeOption(objEmployee))
+        objClient.Get("/PayRoll/" & WebUtility.HtmlDecode(Regex.Match(strRow, "href=""(LoanRepayment\.aspx[^""]*)""").Groups(1).Value))
+        Assert.EndsWith("/PayRoll/LoanRepayment.aspx", objClient.Url.AbsolutePath)
+    End Sub
+
+    ''' <summary>Fills the repayment form and presses Save (the grid's Insert); strId "0" adds one.</summary>
+    Private Sub SaveRepayment(ByVal objClient As SiteClient, ByVal strId As String, ByVal strMonth As String, ByVal strYear As String, ByVal strAmount As String, ByVal blnAutoDeduct As Boolean, ByVal strRemarks As String)
+        Dim lstFields As New List(Of String) From {"Hdn_LoanRepaymentId", strId, "drp_RepaymentMonth", strMonth, "drp_RepaymentYear", strYear,
+            "txt_Amount", strAmount, "txt_Remarks", strRemarks, "__EVENTARGUMENT", "Insert"}
+        If blnAutoDeduct Then
+            lstFields.AddRange({"Chk_AutoDeduct", "on"})
+        End If
+        objClient.PostBack("Dg_LoanRepayment", lstFields.ToArray())
+    End Sub
+
+    ''' <summary>The repayments listed: month|year|amount|remarks.</summary>
+    Private Function RepaymentRows(ByVal objClient As SiteClient) As String()
+        Return Regex.Matches(objClient.Html, "<tr>(?:(?!</tr>).)*?data-month=(?:(?!</tr>).)*</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) String.Join("|", RowCells(m.Value).Take(4))).ToArray()
+    End Function
+
+    Private Function RepaymentIdOf(ByVal objClient As SiteClient) As String
+        Return Regex.Match(objClient.Html, "data-id=""(\d+)"" data-month").Groups(1).Value
     End Function
 
 #End Region

@@ -104,4 +104,20 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    ''' <summary>The message the grid shows after a command (the handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal objClient As SiteClient) As String
+        Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The first row (its HTML) of the obout grids on the page that holds the text; Nothing when none does.</summary>
+    Public Function RowWith(ByVal objClient As SiteClient, ByVal strText As String) As String
+        Dim strGrids As String = String.Concat(Regex.Matches(objClient.Html, "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value))
+        Return Regex.Matches(strGrids, "<tr[^>]*>(?:(?!</tr>).)*</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value).FirstOrDefault(Function(strRow) strRow.Contains(strText))
+    End Function
+
+    ''' <summary>The text of a row's td cells, the grid's selection and "no records" cells left out.</summary>
+    Public Function Cells(ByVal strRow As String) As String()
+        Return Regex.Matches(strRow, "<td([^>]*)>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) Not m.Groups(1).Value.Contains("colspan") AndAlso Not m.Groups(2).Value.Contains("$sel""")).Select(Function(m) Net.WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim()).ToArray()
+    End Function
+
 End Module

@@ -1,5 +1,4 @@
 Imports System.Data
-Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
@@ -111,13 +110,6 @@ Public Class PayrollFormulaTests
         lstFields.AddRange({"btn_OK", "Save"})
         objClient.PostBack("", lstFields.ToArray())
     End Sub
-
-    ''' <summary>The option a list shows: the one selected, else the first.</summary>
-    Private Function SelectedOption(ByVal objClient As SiteClient, ByVal strId As String) As String
-        Dim strSelect As String = Regex.Match(objClient.Html, "<select[^>]*id=""" & strId & """.*?</select>", RegexOptions.Singleline).Value
-        Dim objSelected As Match = Regex.Match(strSelect, "<option selected=""selected"" value=""([^""]*)""")
-        Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
-    End Function
 
     Private Sub AddFormula(ByVal strName As String, ByVal strValue As String)
         Dim objError As New ErrorObj

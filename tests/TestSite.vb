@@ -120,4 +120,11 @@ Public Module TestSite
         Return Regex.Matches(strRow, "<td([^>]*)>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) Not m.Groups(1).Value.Contains("colspan") AndAlso Not m.Groups(2).Value.Contains("$sel""")).Select(Function(m) Net.WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim()).ToArray()
     End Function
 
+    ''' <summary>The option a list shows: the one selected, else the first.</summary>
+    Public Function SelectedOption(ByVal objClient As SiteClient, ByVal strId As String) As String
+        Dim strSelect As String = Regex.Match(objClient.Html, "<select[^>]*id=""" & strId & """.*?</select>", RegexOptions.Singleline).Value
+        Dim objSelected As Match = Regex.Match(strSelect, "<option selected=""selected"" value=""([^""]*)""")
+        Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
+    End Function
+
 End Module

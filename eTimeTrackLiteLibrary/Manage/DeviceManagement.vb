@@ -51,8 +51,20 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The devices as GetDeviceDetails gives them, with DeviceStatus "Online" when the device pinged in the last five minutes, else "Offline".</summary>
         Public Shared Sub GetDashboardDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT *, IF(LastPing>=@Since, 'Online', 'Offline') AS DeviceStatus FROM Devices WHERE RecordStatus=1"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                If strSortBy.Trim() <> "" Then
+                    strSql &= " ORDER BY " & strSortBy
+                End If
+                dvDevices = New DataView(DatabaseConnection.GetDataTable(strSql, "@Since", Now.AddMinutes(-5)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceDetailsById(ByRef objDevice As Device, ByRef objError As ErrorObj)
@@ -71,8 +83,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The locations the devices are given, each once.</summary>
         Public Shared Sub GetLocationlist(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drLocation As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT DeviceLocation FROM Devices WHERE RecordStatus=1 AND DeviceLocation<>'' ORDER BY DeviceLocation").Rows
+                    arrLocations.Add(drLocation("DeviceLocation").ToString())
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetAllDeviceSerialNumbers(ByRef strSerialNumbers As String, ByRef objError As ErrorObj)

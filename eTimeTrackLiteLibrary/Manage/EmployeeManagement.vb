@@ -398,8 +398,9 @@ Namespace Manage
             Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
+        ''' <summary>The employees of the companies who still work (Status "Working").</summary>
         Public Shared Function GetActiveEmployeeCount(ByVal strCompanyIdList As String) As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND Status='Working' AND CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
         ''' <summary>The employees of the given companies whose attendance today counts them present.</summary>
@@ -412,8 +413,9 @@ Namespace Manage
             Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1 AND LastPing>=@Since", "@Since", Now.AddMinutes(-5)).ToString()
         End Function
 
+        ''' <summary>The devices that have not pinged in the last five minutes (or never).</summary>
         Public Shared Function GetInActiveDevicesCount() As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1 AND (LastPing IS NULL OR LastPing<@Since)", "@Since", Now.AddMinutes(-5)).ToString()
         End Function
 
         Public Shared Sub GetEmployeesCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

@@ -104,4 +104,21 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    ''' <summary>
+    ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
+    ''' pages that need a device (the trial allows five in all).
+    ''' </summary>
+    Public Function RootPagesDevice() As Device
+        Return objRootPagesDevice.Value
+    End Function
+
 End Module

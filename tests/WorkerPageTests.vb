@@ -8,9 +8,6 @@ Imports eTimeTrackLiteLibrary.Manage
 ''' <summary>The device monitor Main opens first (013 WorkerPage): statistics, and the devices online or offline.</summary>
 Public Class WorkerPageTests
 
-    ''' <summary>The one device of these tests, at a location of its own.</summary>
-    Private Shared ReadOnly objDevice As New Lazy(Of Device)(AddressOf MakeDevice)
-
     <Fact>
     Public Sub Statistics_CountEmployeesAndDevices()
         Ping(Now.AddMinutes(-6))
@@ -34,16 +31,16 @@ Public Class WorkerPageTests
     Public Sub Devices_AreListedOnlineOrOffline_ByTheirLastPing_AndFilteredByLocationAndStatus()
         Ping(Now)
         Dim objClient As SiteClient = OpenWorkerPage()
-        Assert.Contains(objDevice.Value.DeviceLocation, LocationOptions(objClient))
+        Assert.Contains(RootPagesDevice().DeviceLocation, LocationOptions(objClient))
         Assert.Equal("Online", DeviceStatus(objClient))
 
-        objClient.Get("/WorkerPage.aspx?Location=" & objDevice.Value.DeviceLocation & "&Status=Offline&Interval=60")
+        objClient.Get("/WorkerPage.aspx?Location=" & RootPagesDevice().DeviceLocation & "&Status=Offline&Interval=60")
         Assert.Null(DeviceStatus(objClient))
-        objClient.Get("/WorkerPage.aspx?Location=" & objDevice.Value.DeviceLocation & "&Status=Online&Interval=60")
+        objClient.Get("/WorkerPage.aspx?Location=" & RootPagesDevice().DeviceLocation & "&Status=Online&Interval=60")
         Assert.Equal("Online", DeviceStatus(objClient))
 
         Ping(Now.AddMinutes(-6))
-        objClient.Get("/WorkerPage.aspx?Location=" & objDevice.Value.DeviceLocation & "&Status=Offline&Interval=60")
+        objClient.Get("/WorkerPage.aspx?Location=" & RootPagesDevice().DeviceLocation & "&Status=Offline&Interval=60")
         Assert.Equal("Offline", DeviceStatus(objClient))
     End Sub
 
@@ -51,9 +48,9 @@ Public Class WorkerPageTests
     Public Sub Update_ReopensThePageWithTheFilters_AndAtLeastTenSeconds()
         Ping(Now)
         Dim objClient As SiteClient = OpenWorkerPage()
-        objClient.PostBack("", "drp_Location", objDevice.Value.DeviceLocation, "drp_Status", "Online", "txt_Interval", "3", "btnUpdate", "Update")
+        objClient.PostBack("", "drp_Location", RootPagesDevice().DeviceLocation, "drp_Status", "Online", "txt_Interval", "3", "btnUpdate", "Update")
 
-        Assert.Equal("?Location=" & objDevice.Value.DeviceLocation & "&Status=Online&Interval=3", objClient.Url.Query)
+        Assert.Equal("?Location=" & RootPagesDevice().DeviceLocation & "&Status=Online&Interval=3", objClient.Url.Query)
         Assert.Equal("10", objClient.InputValue("txt_Interval"))
         Assert.Equal("Online", DeviceStatus(objClient))
         Assert.Equal(1, Regex.Matches(objClient.Html, "<span class=""(Online|Offline)"">").Count)
@@ -71,17 +68,9 @@ Public Class WorkerPageTests
 
 #Region "Helpers"
 
-    Private Shared Function MakeDevice() As Device
-        Dim objNew As New Device With {.DeviceSName = UniqueName("Mon"), .DeviceFName = UniqueName("Monitor "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall")}
-        Dim objError As New ErrorObj
-        DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
-        Assert.Equal("", objError.Message)
-        Return objNew
-    End Function
-
     Private Shared Sub Ping(ByVal dtWhen As Date)
         Dim objError As New ErrorObj
-        DeviceManagement.UpdateDeviceLastPingBySerialNumber(objDevice.Value.SerialNumber, dtWhen.ToString("yyyy-MM-dd HH:mm:ss"), objError)
+        DeviceManagement.UpdateDeviceLastPingBySerialNumber(RootPagesDevice().SerialNumber, dtWhen.ToString("yyyy-MM-dd HH:mm:ss"), objError)
         Assert.Equal("", objError.Message)
     End Sub
 
@@ -101,7 +90,7 @@ Public Class WorkerPageTests
 
     ''' <summary>The status the grid shows for the device of these tests, Nothing when it is not listed.</summary>
     Private Shared Function DeviceStatus(ByVal objClient As SiteClient) As String
-        Dim objRow As Match = Regex.Match(objClient.Html, "<tr[^>]*>((?:(?!</tr>).)*" & objDevice.Value.SerialNumber & ".*?)</tr>", RegexOptions.Singleline)
+        Dim objRow As Match = Regex.Match(objClient.Html, "<tr[^>]*>((?:(?!</tr>).)*" & RootPagesDevice().SerialNumber & ".*?)</tr>", RegexOptions.Singleline)
         If Not objRow.Success Then Return Nothing
         Return Regex.Match(objRow.Groups(1).Value, "<span class=""\w+"">(\w+)</span>").Groups(1).Value
     End Function

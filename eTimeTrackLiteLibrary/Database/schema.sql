@@ -219,6 +219,9 @@ CREATE TABLE DeviceLogs (
   LocationAddress VARCHAR(1000) NULL,
   EmployeeImage LONGBLOB NULL,
   IsInGeofence SMALLINT NOT NULL DEFAULT 0,
+  -- A temperature device's (FaceTMP, ExternalTMP) reading and mask check.
+  BodyTemperature DECIMAL(5,2) NOT NULL DEFAULT 0,
+  IsMaskOn SMALLINT NOT NULL DEFAULT 0,
   PRIMARY KEY (DeviceId, UserId, LogDate),
   KEY (UserId, LogDate)
 );

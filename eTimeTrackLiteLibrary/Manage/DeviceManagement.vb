@@ -309,16 +309,33 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The punches of the day on temperature devices (FaceTMP, ExternalTMP) at or below the normal
+        ''' temperature, leaving out the users with an approved reading above it that day, as the Covid-19
+        ''' log list shows them.
+        ''' </summary>
         Public Shared Function GetDeviceLogsNormalTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.BodyTemperature<=@Temperature AND dl.UserId NOT IN (SELECT UserId FROM {0} WHERE BodyTemperature>@Temperature AND IsApproved=-1 AND LogDate>=@From AND LogDate<@To)", strNormalTemperature)
         End Function
 
+        ''' <summary>The punches of the day on temperature devices above the normal temperature.</summary>
         Public Shared Function GetDeviceLogsHighTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.BodyTemperature>@Temperature", strNormalTemperature)
         End Function
 
+        ''' <summary>The punches of the day on temperature devices without a mask.</summary>
         Public Shared Function GetDeviceLogsWithoutMaskCount(ByVal strLogDate As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.IsMaskOn=0", "0")
+        End Function
+
+        Private Shared Function CountTemperatureDeviceLogs(ByVal strLogDate As String, ByVal strCondition As String, ByVal strTemperature As String) As String
+            Dim dtFrom As Date = CDate(strLogDate).Date
+            Dim arrTables As List(Of String) = DeviceLogTables(dtFrom, dtFrom)
+            If arrTables.Count = 0 Then
+                Return "0"
+            End If
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0) & " dl INNER JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE dl.LogDate>=@From AND dl.LogDate<@To AND d.FaceDeviceType IN ('FaceTMP', 'ExternalTMP') AND " & String.Format(strCondition, arrTables(0)),
+                "@From", dtFrom, "@To", dtFrom.AddDays(1), "@Temperature", Double.Parse(strTemperature, Globalization.CultureInfo.InvariantCulture)).ToString()
         End Function
 
         Public Shared Function GetLastDirection(ByVal dtPunchDateTime As Date, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj) As String

@@ -24,6 +24,8 @@ Namespace Manage
                     .LiecenecKey = drSettings("LicenseKey").ToString()
                     .License = .LiecenecKey
                     .ActivationCode = drSettings("ActivationCode").ToString()
+                    ' The installation's activation code, which the maker's setup keeps for the licence; here the one saved with it.
+                    .ActivationCodeFromFile = .ActivationCode
                     .ExpiryDate = If(IsDBNull(drSettings("ExpiryDate")), Date.MinValue, CDate(drSettings("ExpiryDate")))
                     .CloudExpiryDate = If(IsDBNull(drSettings("CloudExpiryDate")), Date.MinValue, CDate(drSettings("CloudExpiryDate")))
                     .IsCloud = CInt(drSettings("IsCloud")) <> 0
@@ -104,12 +106,17 @@ Namespace Manage
             Return False
         End Function
 
+        ''' <summary>Saves the licence key, the activation code it was issued for and the licence status.</summary>
         Public Shared Sub SaveLicenseKey(ByVal objMasterSettings As MasterSettings)
-            Throw New NotImplementedException()
+            DatabaseConnection.ExecuteNonQuery("UPDATE MasterSettings SET LicenseKey=@LicenseKey, ActivationCode=@ActivationCode, LicenseStatus=@LicenseStatus WHERE MasterSettingsId=1",
+                "@LicenseKey", objMasterSettings.License, "@ActivationCode", objMasterSettings.ActivationCode, "@LicenseStatus", objMasterSettings.LicenseStatus)
         End Sub
 
+        ''' <summary>Extends the evaluation period with a verification code; returns whether the code was accepted.</summary>
         Public Shared Function ExtendExpiryDate(ByVal strDays As String) As Boolean
-            Throw New NotImplementedException()
+            ' Verification codes are issued by the maker's licensing, as licence keys are (see
+            ' ValidateLicense), so no code is accepted here and the evaluation keeps its period.
+            Return False
         End Function
 
         #End Region

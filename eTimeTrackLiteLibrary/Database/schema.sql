@@ -28,7 +28,9 @@ CREATE TABLE Users (
   AccessI SMALLINT NOT NULL DEFAULT 0,
   IsAdmin SMALLINT NOT NULL DEFAULT 0,
   IsWebAPI SMALLINT NOT NULL DEFAULT 0,
-  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1
+  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
+  -- The code of the user's password-reset link.
+  UniqueCode VARCHAR(100) NOT NULL DEFAULT ''
 );
 
 -- The permissions a user may be given (the ids of the permission tree of the user pages).

@@ -80,11 +80,25 @@ Namespace Manage
 
         ''' <summary>Loads the user of the mail address; Login stays "" when none has it.</summary>
         Public Shared Sub CheckValidEmailID(ByRef objUser As User, ByVal strEmail As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtUsers As DataTable = DatabaseConnection.GetDataTable("SELECT UserId, LoginName, C1 FROM Users WHERE C1=@C1 AND C1<>''", "@C1", strEmail.Trim())
+                If dtUsers.Rows.Count > 0 Then
+                    objUser.UserId = CInt(dtUsers.Rows(0)("UserId"))
+                    objUser.Login = dtUsers.Rows(0)("LoginName").ToString()
+                    objUser.C1Email = dtUsers.Rows(0)("C1").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Keeps the code the user's password-reset link carries ("" when the link is used up).</summary>
         Public Shared Sub UpdateUniqueCodeToValidateForgotPasswordLink(ByVal objUser As User, ByVal strUniqueCode As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Users SET UniqueCode=@UniqueCode WHERE UserId=@UserId", "@UniqueCode", strUniqueCode, "@UserId", objUser.UserId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Returns "" when the (encrypted) password is the user's, otherwise the reason.</summary>

@@ -14,10 +14,13 @@ mkdir -p "$RUN"
 cp -r "$ROOT/web" "$WEB"
 cp -r "$ROOT/ess" "$ESS"
 rm -f "$WEB/Random.dat" "$WEB/Settings.txt" "$ESS/Settings.txt" "$WEB/Logs.txt"
+# The outside hosts' proxy (web.config) is the tests' listener on PROXYPORT.
+PROXYPORT=${TEST_PROXYPORT:-$((FCGIPORT + 1000))}
+sed -i "s|http://127.0.0.1:9\"|http://127.0.0.1:$PROXYPORT\"|" "$WEB/web.config"
 # The application logs its start and its background loop's passes while this file is there.
 touch "$WEB/WriteLogs.txt"
 trap '"$ROOT/start.sh" stop' EXIT
 SKIP_BUILD=1 "$ROOT/start.sh"
 
-export SITE_URL="http://127.0.0.1:$PORT" SITE_SETTINGS="$WEB/Settings.txt"
+export SITE_URL="http://127.0.0.1:$PORT" SITE_SETTINGS="$WEB/Settings.txt" SITE_PROXY_PORT=$PROXYPORT
 dotnet test "$ROOT/tests/Tests.vbproj" --no-build -nologo "$@"

@@ -21,9 +21,11 @@ Public Class Listener
     Public Property HttpResponse As String = "OK"
     Public ReadOnly Received As New List(Of String)
 
-    Private Sub New(ByVal strServerKind As String)
+    Private Sub New(ByVal strServerKind As String, Optional ByVal nPort As Integer = 0)
         strKind = strServerKind
-        objListener = New TcpListener(IPAddress.Loopback, 0)
+        objListener = New TcpListener(IPAddress.Loopback, nPort)
+        ' A fixed port is taken again by the next test, while the last one's connections still wait out.
+        objListener.Server.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         objListener.Start()
         Dim objThread As New Thread(AddressOf AcceptLoop) With {.IsBackground = True}
         objThread.Start()
@@ -33,8 +35,9 @@ Public Class Listener
         Return New Listener("SMTP")
     End Function
 
-    Public Shared Function Http(Optional ByVal strResponse As String = "OK") As Listener
-        Return New Listener("HTTP") With {.HttpResponse = strResponse}
+    ''' <summary>An HTTP server on a free port, or on nPort (the site's proxy for the outside hosts is on SITE_PROXY_PORT).</summary>
+    Public Shared Function Http(Optional ByVal strResponse As String = "OK", Optional ByVal nPort As Integer = 0) As Listener
+        Return New Listener("HTTP", nPort) With {.HttpResponse = strResponse}
     End Function
 
     Public Shared Function Ftp() As Listener

@@ -60,4 +60,14 @@ Public Class TestPagesTests
         Assert.Contains("<h3>Punch Monitor</h3>", objClient.Html)
     End Sub
 
+    ''' <summary>The page asks Google to geocode its fixed place; the site's proxy setting sends that to the tests' listener.</summary>
+    <Fact>
+    Public Sub TestGoogleApi_AsksGoogleForTheAddressOfItsPlace()
+        Using objProxy As Listener = Listener.Http(nPort:=CInt(Environment.GetEnvironmentVariable("SITE_PROXY_PORT")))
+            Dim objClient As New SiteClient
+            objClient.Get("/testgoogleapi.aspx")
+            Assert.Equal("CONNECT maps.googleapis.com:443", objProxy.WaitFor().First().TrimEnd())
+        End Using
+    End Sub
+
 End Class

@@ -94,8 +94,13 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The serial numbers of the devices, separated by commas.</summary>
         Public Shared Sub GetAllDeviceSerialNumbers(ByRef strSerialNumbers As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                strSerialNumbers = String.Join(",", DatabaseConnection.GetDataTable("SELECT SerialNumber FROM Devices WHERE RecordStatus=1 ORDER BY DeviceId").Rows.Cast(Of DataRow)().Select(Function(drDevice) drDevice("SerialNumber").ToString()))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetSlaveDeviceListByMaster(ByRef dvSlaveDevices As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)

@@ -462,3 +462,23 @@ CREATE TABLE WorkCodes (
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
+
+-- The users each device holds (the device's verification group with them).
+CREATE TABLE DeviceUsers (
+  DeviceId INT NOT NULL,
+  EmployeeId INT NOT NULL,
+  VerifyGroup VARCHAR(20) NOT NULL DEFAULT '',
+  PRIMARY KEY (DeviceId, EmployeeId)
+);
+
+-- The employees' templates as the devices send them: BioType Fingerprint (BioId the finger), Palm,
+-- Face (BioId 121 the face photo).
+CREATE TABLE EmployeesBio (
+  EmployeeBioId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  BioType VARCHAR(20) NOT NULL DEFAULT '',
+  BioId INT NOT NULL DEFAULT 0,
+  Bio LONGTEXT NULL,
+  BioVersion VARCHAR(10) NOT NULL DEFAULT '',
+  UNIQUE KEY (EmployeeId, BioType, BioId)
+);

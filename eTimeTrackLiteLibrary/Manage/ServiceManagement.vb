@@ -1,6 +1,7 @@
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Data.Admin
+Imports MySqlConnector
 
 Namespace Manage
 
@@ -175,23 +176,79 @@ Namespace Manage
 
         ''' <summary>The employee of the device code (added when none has it); intPrivilege comes back as stored for the employee.</summary>
         Public Shared Sub getEmployeeIdbyDeviceCodeForWeb(ByVal strSource As String, ByVal strDeviceCode As String, ByVal intCompanyId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByRef intPrivilege As Integer, ByVal strRequestURL As String, ByVal intDeviceId As Integer, ByVal intMasterId As Integer, ByVal strEmployeeName As String, ByVal intEmployeeDeviceId As Integer)
-            Throw New NotImplementedException()
+            Try
+                Using objConnection As MySqlConnection = DatabaseConnection.GetConnection(strSource)
+                    Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable(objConnection, "SELECT EmployeeId, Privilege FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@Code", strDeviceCode)
+                    If dtEmployees.Rows.Count = 0 Then
+                        DatabaseConnection.ExecuteNonQuery(objConnection, "INSERT INTO Employees (EmployeeName, EmployeeCode, EmployeeCodeInDevice, CompanyId, Privilege) VALUES (@Name, @Code, @Code, @CompanyId, @Privilege)",
+                            "@Name", If(strEmployeeName = "", strDeviceCode, strEmployeeName), "@Code", strDeviceCode, "@CompanyId", intCompanyId, "@Privilege", intPrivilege.ToString())
+                        intEmployeeId = CInt(DatabaseConnection.GetDataTable(objConnection, "SELECT LAST_INSERT_ID()").Rows(0)(0))
+                    Else
+                        intEmployeeId = CInt(dtEmployees.Rows(0)("EmployeeId"))
+                        Integer.TryParse(dtEmployees.Rows(0)("Privilege").ToString(), intPrivilege)
+                    End If
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Records that the employee is a user of the device, in the device's verification group.</summary>
         Public Shared Sub InsertToDeviceUsers(ByVal strSource As String, ByVal intDeviceId As Integer, ByVal intEmployeeId As Integer, ByVal strGroup As String, ByRef objError As ErrorObj, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            Try
+                Using objConnection As MySqlConnection = DatabaseConnection.GetConnection(strSource)
+                    DatabaseConnection.ExecuteNonQuery(objConnection, "INSERT INTO DeviceUsers (DeviceId, EmployeeId, VerifyGroup) VALUES (@DeviceId, @EmployeeId, @VerifyGroup) ON DUPLICATE KEY UPDATE VerifyGroup=@VerifyGroup",
+                        "@DeviceId", intDeviceId, "@EmployeeId", intEmployeeId, "@VerifyGroup", strGroup)
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' Saves what a device keeps of its user: for a user line (an expiry rule other than "-1") the
+        ''' device password, card, group and expiry, and the name when the employee has only its device
+        ''' code for one; then the fingerprint templates, numbered from intFingerIndex.
+        ''' </summary>
         Public Shared Sub SaveEmployeeBioForWeb(ByVal strSource As String, ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strPassword As String, ByVal strCard As String, ByVal intGroup As Integer, ByVal alTemplates As ArrayList, ByVal strTemplate As String, ByVal strVersion As String, ByRef objError As ErrorObj, ByVal strRequestURL As String, ByVal dvSlaveDevices As DataView, ByVal strDeviceCode As String, ByVal strDeviceExpiryRule As String, ByVal strDeviceExpiryStartDate As String, ByVal strDeviceExpiryEndDate As String, ByVal intFingerIndex As Integer)
-            Throw New NotImplementedException()
+            Try
+                Using objConnection As MySqlConnection = DatabaseConnection.GetConnection(strSource)
+                    If strDeviceExpiryRule <> "-1" Then
+                        DatabaseConnection.ExecuteNonQuery(objConnection, "UPDATE Employees SET EmployeeName=IF(@Name<>'' AND EmployeeName=EmployeeCodeInDevice, @Name, EmployeeName), EmployeeDevicePassword=@Password, EmployeeRFIDNumber=@Card, EmployeeDeviceGroup=@Group, " &
+                            "DeviceExpiryRule=@Rule, DeviceExpiryStartDate=@Start, DeviceExpiryEndDate=@End WHERE EmployeeId=@EmployeeId",
+                            "@Name", strEmployeeName, "@Password", strPassword, "@Card", strCard, "@Group", intGroup.ToString(), "@Rule", CInt(Val(strDeviceExpiryRule)),
+                            "@Start", strDeviceExpiryStartDate, "@End", strDeviceExpiryEndDate, "@EmployeeId", intEmployeeId)
+                    End If
+                    For nIndex As Integer = 0 To alTemplates.Count - 1
+                        SaveEmployeeBio(objConnection, intEmployeeId, "Fingerprint", intFingerIndex + nIndex, alTemplates(nIndex).ToString(), strVersion)
+                    Next
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub SaveEmployeeFace(ByVal strSource As String, ByVal intEmployeeId As Integer, ByVal lstTemplates As List(Of BioDataBioTemplate), ByRef objError As ErrorObj, ByVal strRequestURL As String, ByVal dvSlaveDevices As DataView, ByVal strDeviceCode As String)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Saves the face photos of an Android device's user (each template as the device sends it).</summary>
         Public Shared Sub SaveEmployeeAndroidFace(ByVal strSource As String, ByVal intEmployeeId As Integer, ByVal lstTemplates As List(Of BioDataBioTemplate), ByRef objError As ErrorObj, ByVal strRequestURL As String, ByVal dvSlaveDevices As DataView, ByVal strDeviceCode As String)
-            Throw New NotImplementedException()
+            Try
+                Using objConnection As MySqlConnection = DatabaseConnection.GetConnection(strSource)
+                    For Each objTemplate As BioDataBioTemplate In lstTemplates
+                        SaveEmployeeBio(objConnection, intEmployeeId, objTemplate.Biotype, objTemplate.BiodataIndex, objTemplate.BiodataTemplate, objTemplate.Version)
+                    Next
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        ''' <summary>Keeps one template of an employee (EmployeesBio), replacing the one of the same type and index.</summary>
+        Private Shared Sub SaveEmployeeBio(ByVal objConnection As MySqlConnection, ByVal intEmployeeId As Integer, ByVal strBioType As String, ByVal intBioId As Integer, ByVal strBio As String, ByVal strBioVersion As String)
+            DatabaseConnection.ExecuteNonQuery(objConnection, "INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@EmployeeId, @BioType, @BioId, @Bio, @BioVersion) ON DUPLICATE KEY UPDATE Bio=@Bio, BioVersion=@BioVersion",
+                "@EmployeeId", intEmployeeId, "@BioType", strBioType, "@BioId", intBioId, "@Bio", strBio, "@BioVersion", strBioVersion)
         End Sub
 
         Public Shared Sub SaveEmployeeBioData(ByVal strSource As String, ByVal intEmployeeId As Integer, ByVal lstTemplates As List(Of BioDataBioTemplate), ByRef objError As ErrorObj, ByVal strRequestURL As String, ByVal dvSlaveDevices As DataView, ByVal strDeviceCode As String)

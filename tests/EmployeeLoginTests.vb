@@ -21,19 +21,6 @@ Public Class EmployeeLoginTests
         Return objClient
     End Function
 
-    ''' <summary>The answer to the captcha's question on the current page ("What is a + b?").</summary>
-    Private Shared Function CaptchaAnswer(ByVal objClient As SiteClient) As String
-        Dim objQuestion As Match = Regex.Match(objClient.Html, "What is (\d+) \+ (\d+)\?")
-        Assert.True(objQuestion.Success, "The page asks no captcha question.")
-        Return CStr(CInt(objQuestion.Groups(1).Value) + CInt(objQuestion.Groups(2).Value))
-    End Function
-
-    ''' <summary>Fills in the login and the captcha's answer (by default the right one) and signs in.</summary>
-    Private Shared Function EmployeeSignIn(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String, Optional ByVal strAnswer As String = Nothing) As String
-        Dim strAnswerField As String = Regex.Match(objClient.Html, "<input[^>]*name=""([^""]+)""[^>]*id=""CaptchaControl1_Answer""").Groups(1).Value
-        Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
-    End Function
-
     ''' <summary>The text the grid shows above its rows after a command.</summary>
     Private Shared Function GridMessage(ByVal objClient As SiteClient) As String
         Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value).Trim()

@@ -121,4 +121,20 @@ Public Module TestSite
         Return objRootPagesDevice.Value
     End Function
 
+    ''' <summary>The answer to the captcha's question on the current page ("What is a + b?").</summary>
+    Public Function CaptchaAnswer(ByVal objClient As SiteClient) As String
+        Dim objQuestion As Match = Regex.Match(objClient.Html, "What is (\d+) \+ (\d+)\?")
+        Assert.True(objQuestion.Success, "The page asks no captcha question.")
+        Return CStr(CInt(objQuestion.Groups(1).Value) + CInt(objQuestion.Groups(2).Value))
+    End Function
+
+    ''' <summary>
+    ''' On the administrator site's employee login (EmployeeLogin.aspx), fills in the login and the
+    ''' captcha's answer (by default the right one) and signs in.
+    ''' </summary>
+    Public Function EmployeeSignIn(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String, Optional ByVal strAnswer As String = Nothing) As String
+        Dim strAnswerField As String = Regex.Match(objClient.Html, "<input[^>]*name=""([^""]+)""[^>]*id=""CaptchaControl1_Answer""").Groups(1).Value
+        Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
+    End Function
+
 End Module

@@ -186,6 +186,14 @@ CREATE TABLE Devices (
   -- In minutes ("+330"); the device named "Mobile" stands for the mobile app.
   TimeZone VARCHAR(50) NOT NULL DEFAULT '',
   DeviceActivationCode VARCHAR(255) NOT NULL DEFAULT '',
+  -- "Valid", or "W-Error" when the device failed the activation check.
+  ValidActivationStatus VARCHAR(20) NOT NULL DEFAULT '',
+  -- 1 for a master device, whose users go on to its slave devices.
+  MasterId INT NOT NULL DEFAULT 0,
+  -- How far a push device has uploaded its punches, operations and photos.
+  TransactionStamp VARCHAR(50) NOT NULL DEFAULT '0',
+  OPStamp VARCHAR(50) NOT NULL DEFAULT '0',
+  PhotoStamp VARCHAR(50) NOT NULL DEFAULT '0',
   C5 VARCHAR(100) NOT NULL DEFAULT '',
   C6 VARCHAR(100) NOT NULL DEFAULT '',
   C7 VARCHAR(100) NOT NULL DEFAULT '',
@@ -430,4 +438,40 @@ CREATE TABLE WorkCodes (
   WorkCode VARCHAR(20) NOT NULL PRIMARY KEY,
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- The commands queued for the devices: a device fetches its pending ones (getrequest.aspx,
+-- DeviceCommandGet.aspx) and reports each one's result in Status (devicecmd.aspx,
+-- DeviceCommandPost.aspx). A face or photo sent apart from the command line is in DeviceFaceBio.
+CREATE TABLE DeviceCommands (
+  DeviceCommandId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceId INT NOT NULL DEFAULT 0,
+  SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
+  Title VARCHAR(255) NOT NULL DEFAULT '',
+  Type VARCHAR(100) NOT NULL DEFAULT '',
+  DeviceCommand LONGTEXT NULL,
+  DeviceFaceBio LONGTEXT NULL,
+  DeviceFaceBioId VARCHAR(20) NOT NULL DEFAULT '',
+  FaceDeviceType VARCHAR(50) NOT NULL DEFAULT '',
+  CreationDate DATETIME NOT NULL,
+  ExecutionDate DATETIME NULL,
+  Status VARCHAR(50) NOT NULL DEFAULT 'Pending',
+  KEY (SerialNumber, Status)
+);
+
+-- What went wrong with a device's request, and what it sent.
+CREATE TABLE DeviceErrorMessages (
+  DeviceErrorMessageId INT AUTO_INCREMENT PRIMARY KEY,
+  SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
+  ErrorMessage TEXT NULL,
+  Content LONGTEXT NULL,
+  ErrorDateTime DATETIME NOT NULL
+);
+
+-- The employees enrolled on each device.
+CREATE TABLE DeviceUsers (
+  DeviceId INT NOT NULL,
+  EmployeeId INT NOT NULL,
+  VerifyGroup VARCHAR(20) NOT NULL DEFAULT '',
+  PRIMARY KEY (DeviceId, EmployeeId)
 );

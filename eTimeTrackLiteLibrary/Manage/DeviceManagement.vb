@@ -63,8 +63,20 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The device of the serial number (0 when none), whether it is a master ("1"), its face-device type and its stored activation code.</summary>
         Public Shared Sub GetDeviceIdBySerialNumber(ByVal strSerialNumber As String, ByRef intDeviceId As Integer, ByRef strMasterId As String, ByRef strFaceDeviceType As String, ByRef objError As ErrorObj, ByRef strDeviceActivationCode As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDevices As DataTable = DatabaseConnection.GetDataTable("SELECT DeviceId, MasterId, FaceDeviceType, DeviceActivationCode FROM Devices WHERE SerialNumber=@SerialNumber AND RecordStatus=1", "@SerialNumber", strSerialNumber)
+                intDeviceId = 0
+                If dtDevices.Rows.Count > 0 Then
+                    intDeviceId = CInt(dtDevices.Rows(0)("DeviceId"))
+                    strMasterId = dtDevices.Rows(0)("MasterId").ToString()
+                    strFaceDeviceType = dtDevices.Rows(0)("FaceDeviceType").ToString()
+                    strDeviceActivationCode = dtDevices.Rows(0)("DeviceActivationCode").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceNamesList(ByRef arrDevices As ArrayList, ByRef objError As ErrorObj)
@@ -115,8 +127,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Keeps what went wrong with a device's request, and what it sent.</summary>
         Public Shared Sub AddDeviceErrorMessage(ByVal strSerialNumber As String, ByVal strErrorMessage As String, ByVal strContent As String, ByVal strErrorDateTime As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO DeviceErrorMessages (SerialNumber, ErrorMessage, Content, ErrorDateTime) VALUES (@SerialNumber, @ErrorMessage, @Content, @ErrorDateTime)",
+                    "@SerialNumber", If(strSerialNumber, ""), "@ErrorMessage", strErrorMessage, "@Content", strContent, "@ErrorDateTime", CDate(strErrorDateTime))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceOperationLogs(ByRef dvDeviceOperationLogs As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
@@ -125,42 +143,119 @@ Namespace Manage
 #End Region
 
 #Region "Device Activation"
+        ''' <summary>What the activation service is asked about: the device's serial number and the installation's licence.</summary>
         Public Shared Sub CreateMetaDatatableForDeviceActivationService(ByRef dtSource As DataTable, ByVal strSerialNumber As String, ByVal objMasterSettings As MasterSettings)
-            Throw New NotImplementedException()
+            For Each strColumn As String In {"SerialNumber", "LicenseKey", "ActivationCode", "ProductVersion"}
+                dtSource.Columns.Add(strColumn, GetType(String))
+            Next
+            dtSource.Rows.Add(strSerialNumber, objMasterSettings.LiecenecKey, objMasterSettings.ActivationCode, objMasterSettings.Version)
         End Sub
 
         Public Shared Sub UpdateDeviceActivationCodeByDeviceId(ByVal intDeviceId As Integer, ByVal strDeviceActivationCode As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET DeviceActivationCode=@DeviceActivationCode WHERE DeviceId=@DeviceId", "@DeviceActivationCode", strDeviceActivationCode, "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>"Valid", or "W-Error" for a device that failed the activation check.</summary>
         Public Shared Sub UpdateDeviceValidActivationStatus(ByVal intDeviceId As Integer, ByVal strActivationStatus As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET ValidActivationStatus=@ValidActivationStatus WHERE DeviceId=@DeviceId", "@ValidActivationStatus", strActivationStatus, "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
 #Region "Device Commands"
+        ''' <summary>
+        ''' Queues a command ("Pending") for the device of the serial number; the device fetches it
+        ''' (getrequest.aspx, DeviceCommandGet.aspx) and reports its result (devicecmd.aspx,
+        ''' DeviceCommandPost.aspx). The new command's id comes back in intDeviceCommandId.
+        ''' </summary>
         Public Shared Sub AddDeviceCommand(ByVal strSerialNumber As String, ByVal objDeviceCommand As DeviceCommand, ByVal strCreationDate As String, ByVal strExpiryDate As String, ByRef objError As ErrorObj, ByRef intDeviceCommandId As Integer, ByVal strFaceDeviceType As String)
-            Throw New NotImplementedException()
+            Try
+                intDeviceCommandId = DatabaseConnection.ExecuteInsert("INSERT INTO DeviceCommands (DeviceId, SerialNumber, Title, Type, DeviceCommand, DeviceFaceBio, DeviceFaceBioId, FaceDeviceType, CreationDate, ExecutionDate) " &
+                    "VALUES ((SELECT COALESCE(MAX(DeviceId), 0) FROM Devices WHERE SerialNumber=@SerialNumber AND RecordStatus=1), @SerialNumber, @Title, @Type, @DeviceCommand, @DeviceFaceBio, @DeviceFaceBioId, @FaceDeviceType, @CreationDate, @ExecutionDate)",
+                    "@SerialNumber", strSerialNumber, "@Title", objDeviceCommand.Title, "@Type", objDeviceCommand.Type, "@DeviceCommand", objDeviceCommand.DeviceCommand,
+                    "@DeviceFaceBio", objDeviceCommand.DeviceFaceBio, "@DeviceFaceBioId", objDeviceCommand.DeviceFaceBioId, "@FaceDeviceType", strFaceDeviceType,
+                    "@CreationDate", CDate(strCreationDate), "@ExecutionDate", CDate(strExpiryDate))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteDeviceCommandById(ByVal intDeviceCommandId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM DeviceCommands WHERE DeviceCommandId=@DeviceCommandId", "@DeviceCommandId", intDeviceCommandId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The command of objDeviceCommand.DeviceCommandId.</summary>
         Public Shared Sub GetDeviceCommandById(ByRef objDeviceCommand As DeviceCommand, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtCommands As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM DeviceCommands WHERE DeviceCommandId=@DeviceCommandId", "@DeviceCommandId", objDeviceCommand.DeviceCommandId)
+                If dtCommands.Rows.Count = 0 Then
+                    objError.Message = "The device command does not exist."
+                    Exit Sub
+                End If
+                LoadDeviceCommand(dtCommands.Rows(0), objDeviceCommand)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The queued commands, with their device's names, that match the filter (DeviceId, CreationDate, Status...).</summary>
         Public Shared Sub GetDeviceCommands(ByRef dvDeviceCommands As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT c.DeviceCommandId, c.DeviceId, c.SerialNumber, c.Title, c.Type, c.DeviceCommand, c.Status, c.CreationDate, c.ExecutionDate, d.DeviceFName, d.DeviceSName FROM DeviceCommands c LEFT JOIN Devices d ON d.DeviceId=c.DeviceId) DeviceCommands"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDeviceCommands = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY DeviceCommandId DESC"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The device's pending commands, oldest first, at most intMaxCommands of them.</summary>
         Public Shared Sub GetDeviceCommandsBySerialNumber(ByVal strSerialNumber As String, ByRef arrDeviceCommands As ArrayList, ByRef objError As ErrorObj, ByVal intMaxCommands As Integer)
-            Throw New NotImplementedException()
+            Try
+                For Each drCommand As DataRow In DatabaseConnection.GetDataTable("SELECT * FROM DeviceCommands WHERE SerialNumber=@SerialNumber AND Status='Pending' ORDER BY DeviceCommandId LIMIT @MaxCommands",
+                        "@SerialNumber", strSerialNumber, "@MaxCommands", intMaxCommands).Rows
+                    Dim objDeviceCommand As New DeviceCommand
+                    LoadDeviceCommand(drCommand, objDeviceCommand)
+                    arrDeviceCommands.Add(objDeviceCommand)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The command's result ("Success", "Failure", "Time Expired"...) and when it came.</summary>
         Public Shared Sub UpdateDeviceCommandStatus(ByVal intDeviceCommandId As Integer, ByVal strStatus As String, ByVal strExecutionDate As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE DeviceCommands SET Status=@Status, ExecutionDate=@ExecutionDate WHERE DeviceCommandId=@DeviceCommandId",
+                    "@Status", strStatus, "@ExecutionDate", CDate(strExecutionDate), "@DeviceCommandId", intDeviceCommandId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' A command row into a DeviceCommand. A face or photo kept apart from the command line
+        ''' (DeviceFaceBio) comes back in DeviceCommandFace with the line's closing LF, for the
+        ''' endpoints to append.
+        ''' </summary>
+        Private Shared Sub LoadDeviceCommand(ByVal drCommand As DataRow, ByVal objDeviceCommand As DeviceCommand)
+            DatabaseConnection.LoadObject(drCommand, objDeviceCommand, Nothing)
+            If objDeviceCommand.DeviceFaceBio <> "" Then
+                objDeviceCommand.DeviceCommandFace = objDeviceCommand.DeviceFaceBio & vbLf
+            End If
         End Sub
 #End Region
 
@@ -185,8 +280,23 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' After a face device carried out an ADDUSER command, the command's user (its first field,
+        ''' the Base64 of the code in device) is one of the device's users.
+        ''' </summary>
         Public Shared Sub InsertIntoDeviceUsersMUAIDevice(ByVal intDeviceCommandId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objDeviceCommand As New DeviceCommand With {.DeviceCommandId = intDeviceCommandId}
+                GetDeviceCommandById(objDeviceCommand, objError)
+                If objError.Message <> "" OrElse objDeviceCommand.Type <> "ADDUSER" Then
+                    Exit Sub
+                End If
+                Dim strCodeInDevice As String = Text.Encoding.UTF8.GetString(Convert.FromBase64String(objDeviceCommand.DeviceCommand.Split(";"c)(0)))
+                DatabaseConnection.ExecuteNonQuery("INSERT IGNORE INTO DeviceUsers (DeviceId, EmployeeId) SELECT c.DeviceId, e.EmployeeId FROM DeviceCommands c JOIN Employees e ON e.EmployeeCodeInDevice=@EmployeeCodeInDevice AND e.RecordStatus=1 WHERE c.DeviceCommandId=@DeviceCommandId",
+                    "@EmployeeCodeInDevice", strCodeInDevice, "@DeviceCommandId", intDeviceCommandId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

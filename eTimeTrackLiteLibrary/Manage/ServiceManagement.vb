@@ -51,7 +51,10 @@ Namespace Manage
 
         ''' <summary>The activation code that belongs to the serial number.</summary>
         Public Shared Sub GetActualDeviceActivationCode(ByVal strSerialNumber As String, ByRef strActivationCode As String)
-            Throw New NotImplementedException()
+            ' Device activation codes are issued by the maker's activation service, which is not part
+            ' of this library, so none belongs to a serial number here; a device whose stored code
+            ' differs is checked with that service.
+            strActivationCode = ""
         End Sub
 
         Public Shared Sub UpdateDeviceActivationCodeBySerialNumber(ByVal intDeviceId As Integer, ByVal strDeviceActivationCode As String, ByRef objError As ErrorObj, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
@@ -82,8 +85,9 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Queues a command for the device, as DeviceManagement.AddDeviceCommand does (the loop's settings file is the site's own).</summary>
         Public Shared Sub AddDeviceCommand(ByVal strSerialNumber As String, ByVal objDeviceCommand As DeviceCommand, ByVal strCreationDate As String, ByVal strExecutionDate As String, ByRef objError As ErrorObj, ByVal strSettingsFilePath As String, ByVal strRequestURL As String, ByRef intDeviceCommandId As Integer)
-            Throw New NotImplementedException()
+            DeviceManagement.AddDeviceCommand(strSerialNumber, objDeviceCommand, strCreationDate, strExecutionDate, objError, intDeviceCommandId, "")
         End Sub
 
         Public Shared Sub AddDeviceOperationLogs(ByVal intLogType As Integer, ByVal strLogDateTime As String, ByVal strSerialNumber As String, ByRef objError As ErrorObj, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)

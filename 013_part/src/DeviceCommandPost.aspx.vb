@@ -27,7 +27,7 @@ Public Partial Class DeviceCommandPost
         ReDim buffer(length)
         intdata = 0
         Do While intdata < length
-            intread = Request.InputStream.Read(buffer, intdata, 2048)
+            intread = Request.InputStream.Read(buffer, intdata, Math.Min(2048, length - intdata))
             intdata = intdata + intread
         Loop
         Content = System.Text.Encoding.ASCII.GetString(buffer)

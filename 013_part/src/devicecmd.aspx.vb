@@ -17,7 +17,7 @@ Public Partial Class devicecmd
             ReDim buffer(Length)
             intdata = 0
             Do While intdata < Length
-                intread = Request.InputStream.Read(buffer, intdata, 2048)
+                intread = Request.InputStream.Read(buffer, intdata, Math.Min(2048, Length - intdata))
                 intdata = intdata + intread
             Loop
             Content = System.Text.Encoding.ASCII.GetString(buffer)

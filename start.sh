@@ -59,8 +59,10 @@ $SQL -e "create user if not exists '$DBUSER'@'127.0.0.1' identified by '$DBPASS'
   alter user '$DBUSER'@'127.0.0.1' identified by '$DBPASS';
   grant all on *.* to '$DBUSER'@'127.0.0.1'; flush privileges"
 
-# The library reads its connection from Settings.txt in each site folder.
-for site in "$WEB" "$ESS"; do
+# The library reads its connection from Settings.txt in each site folder (the device user upload
+# looks for it in the site's Log folder).
+mkdir -p "$WEB/Log"
+for site in "$WEB" "$ESS" "$WEB/Log"; do
   cat >"$site/Settings.txt" <<EOF
 Provider=MS SQL Server
 Server=127.0.0.1,$DBPORT

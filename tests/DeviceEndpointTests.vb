@@ -74,6 +74,11 @@ Public Class DeviceEndpointTests
         Assert.Equal("OK" & vbLf, Device("GET", "/getrequest.aspx?SN=" & UniqueName("NOSUCH"), Nothing))
     End Sub
 
+<Fact>
+    Public Sub Exchange_TakesTheUpload_AndAnswersOK()
+        Assert.Equal("OK" & vbCr, Device("POST", "/exchange.aspx?SN=" & objDevice.Value.SerialNumber, "OPTIONS" & vbTab & "~DeviceName=Door" & vbLf))
+    End Sub
+
 #Region "Helpers"
 
     Private Shared Function MakeDevice() As Device

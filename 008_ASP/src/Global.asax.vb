@@ -262,7 +262,7 @@ Public Class global_asax
 
             Try
                 Dim strPath As String = System.AppDomain.CurrentDomain.BaseDirectory
-                strPath = strPath.Substring(1, strPath.LastIndexOf("\"))
+                strPath = strPath.Substring(1, strPath.LastIndexOf("/"))
                 ' The application folder itself; ProcessDeviceLogs looks for Settings.txt inside
                 ' it.
                 strServiceSettingsFilePath = AppDomain.CurrentDomain.BaseDirectory & ""

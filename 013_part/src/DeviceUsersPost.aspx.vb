@@ -20,7 +20,7 @@ Partial Public Class DeviceUsersPost
             Dim SettingsPathNew As String = ""
             Dim pageName As String = AppDomain.CurrentDomain.BaseDirectory
 
-            pageName = pageName.Substring(1, pageName.LastIndexOf("\"))
+            pageName = pageName.Substring(1, pageName.LastIndexOf("/"))
 
             SettingsPathNew = AppDomain.CurrentDomain.BaseDirectory & "\Log"
 

@@ -33,7 +33,7 @@ Partial Public Class fdata
                     Dim HomeDir As String = ""
                     Dim ProcessPath As String = AppDomain.CurrentDomain.BaseDirectory
 
-                    ProcessPath = ProcessPath.Substring(1, ProcessPath.LastIndexOf("\"))
+                    ProcessPath = ProcessPath.Substring(1, ProcessPath.LastIndexOf("/"))
                     HomeDir = AppDomain.CurrentDomain.BaseDirectory & ""
                     Dim FolderDirectory As New IO.DirectoryInfo(HomeDir)
                     Dim vFiles As IO.FileInfo() = FolderDirectory.GetFiles("*Settings.txt")

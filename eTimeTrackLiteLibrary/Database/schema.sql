@@ -152,6 +152,8 @@ CREATE TABLE Employees (
   DeviceExpiryEndDate VARCHAR(20) NOT NULL DEFAULT '',
   IsRecieveNotification SMALLINT NOT NULL DEFAULT 0,
   EmployeePhoto LONGBLOB NULL,
+  -- The picture a device enrolled for the employee.
+  EmployeeEnrolledDevicePic LONGBLOB NULL,
   LoginName VARCHAR(50) NOT NULL DEFAULT '',
   LoginPassword VARCHAR(255) NOT NULL DEFAULT '',
   MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
@@ -475,3 +477,72 @@ CREATE TABLE DeviceUsers (
   VerifyGroup VARCHAR(20) NOT NULL DEFAULT '',
   PRIMARY KEY (DeviceId, EmployeeId)
 );
+
+-- What the devices upload, queued until the background loop imports it (DeviceType "" for push
+-- devices, "MUAI" for face devices); each row is named "<kind>_<stamp or serial>_..." by the page
+-- that queued it.
+CREATE TABLE DeviceTransactionDump (
+  DeviceTransactionId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceTransactionName VARCHAR(255) NOT NULL,
+  DeviceTransactionData LONGTEXT NOT NULL,
+  DeviceType VARCHAR(20) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE DeviceUserDump (
+  DeviceUserId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceUserName VARCHAR(255) NOT NULL,
+  DeviceUserData LONGTEXT NOT NULL,
+  DeviceType VARCHAR(20) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE AttendancePhotoDump (
+  AttendancePhotoId INT AUTO_INCREMENT PRIMARY KEY,
+  AttendancePhotoName VARCHAR(255) NOT NULL,
+  AttendancePhotoData LONGBLOB NOT NULL
+);
+
+-- The slave devices of a master device (Devices.MasterId 1), which get the users enrolled on it.
+CREATE TABLE SlaveDevices (
+  MasterDeviceId INT NOT NULL,
+  SlaveDeviceId INT NOT NULL,
+  PRIMARY KEY (MasterDeviceId, SlaveDeviceId)
+);
+
+-- The operations the devices logged (OPLOG).
+CREATE TABLE DeviceOperationLogs (
+  DeviceOperationLogId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceId INT NOT NULL DEFAULT 0,
+  SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
+  LogType INT NOT NULL,
+  LogDateTime DATETIME NOT NULL
+);
+
+-- The employees' biometric templates: BioType "Fingerprint", "Palm" or "Face", BioId the finger,
+-- palm or face index (121: face photo). A face is kept in Bio and in FaceBio1 (FaceBio1 and FaceBio2
+-- together hold it where a database splits it).
+CREATE TABLE EmployeeBio (
+  EmployeeBioId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  BioType VARCHAR(20) NOT NULL DEFAULT '',
+  BioId INT NOT NULL DEFAULT 0,
+  Bio LONGTEXT NULL,
+  BioVersion VARCHAR(20) NOT NULL DEFAULT '',
+  FaceBio1 LONGTEXT NULL,
+  FaceBio2 LONGTEXT NULL,
+  BiodataType VARCHAR(10) NOT NULL DEFAULT '',
+  UNIQUE KEY (EmployeeId, BioType, BioId)
+);
+
+-- The devices' verification modes by code (the codes the employee pages and imports use).
+CREATE TABLE VerificationModes (
+  VerifyMode INT PRIMARY KEY,
+  VerifyModeName VARCHAR(100) NOT NULL
+);
+INSERT INTO VerificationModes (VerifyMode, VerifyModeName) VALUES
+  (0, 'Finger or Face or Card or Password'), (1, 'Finger'), (2, 'User ID'), (3, 'Password'), (4, 'Card'),
+  (5, 'Finger or Password'), (6, 'Finger or Card'), (7, 'Card or Password'), (8, 'User ID and Finger'),
+  (9, 'Finger and Password'), (10, 'Card and Finger'), (11, 'Card and Password'), (12, 'Finger and Card and Password'),
+  (13, 'User ID and Finger and Password'), (14, 'User ID and Finger or Card and Finger'), (15, 'Face'),
+  (16, 'Face and Finger'), (17, 'Face and Password'), (18, 'Face and Card'), (19, 'Face and Finger and Card'),
+  (20, 'Face and Finger and Password'), (25, 'Palm'), (26, 'Palm and Card'), (27, 'Palm and Face'),
+  (28, 'Palm and Finger'), (29, 'Palm and Finger and Face'), (200, 'Other');

@@ -91,8 +91,13 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The slave devices of a master device (SlaveDevices), with their serial numbers.</summary>
         Public Shared Sub GetSlaveDeviceListByMaster(ByRef dvSlaveDevices As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvSlaveDevices = New DataView(DatabaseConnection.GetDataTable("SELECT d.* FROM SlaveDevices s JOIN Devices d ON d.DeviceId=s.SlaveDeviceId WHERE s.MasterDeviceId=@MasterDeviceId AND d.RecordStatus=1 ORDER BY d.DeviceId", "@MasterDeviceId", CInt(strMasterDeviceId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceIpAddressById(ByVal strIpAddress As String, ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
@@ -108,15 +113,24 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDeviceOpStampBySerialNumber(ByVal strSerialNumber As String, ByVal strOpStamp As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateDeviceBySerialNumber(strSerialNumber, "OPStamp", strOpStamp, objError)
         End Sub
 
         Public Shared Sub UpdateDeviceTransactionStampBySerialNumber(ByVal strSerialNumber As String, ByVal strTransactionStamp As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateDeviceBySerialNumber(strSerialNumber, "TransactionStamp", strTransactionStamp, objError)
         End Sub
 
         Public Shared Sub UpdateDeviceAttPhotoStampBySerialNumber(ByVal strSerialNumber As String, ByVal strAttPhotoStamp As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateDeviceBySerialNumber(strSerialNumber, "PhotoStamp", strAttPhotoStamp, objError)
+        End Sub
+
+        ''' <summary>Sets one column (a stamp or the activation status) of the device of the serial number.</summary>
+        Friend Shared Sub UpdateDeviceBySerialNumber(ByVal strSerialNumber As String, ByVal strColumn As String, ByVal strValue As String, ByRef objError As ErrorObj)
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET " & strColumn & "=@Value WHERE SerialNumber=@SerialNumber", "@Value", strValue, "@SerialNumber", strSerialNumber)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AddDeviceConnectivityStatus(ByVal strStatusDateTime As String, ByVal intDeviceId As Integer, ByVal strDeviceStatus As String, ByVal strSource As String, ByRef objError As ErrorObj)
@@ -272,12 +286,45 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The employee whose code in device is the device's user code; a user the device knows and
+        ''' no employee has becomes a new employee (code and code in device alike, in the company given).
+        ''' </summary>
         Public Shared Sub getEmployeeIdbyDeviceCodeForWeb(ByVal strEmployeeCodeInDevice As String, ByVal intUserId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByVal intDeviceEmployeeId As Integer, ByVal strDeviceId As String, ByVal strMasterId As String, ByVal strEmployeeName As String, ByVal intCompanyId As Integer)
-            Throw New NotImplementedException()
+            Dim intPrivilege As Integer = intDeviceEmployeeId
+            EmployeeOfDeviceCode(strEmployeeCodeInDevice, strEmployeeName, intCompanyId, intEmployeeId, intPrivilege, objError)
+        End Sub
+
+        ''' <summary>
+        ''' The employee of the code in device, added (with the device's privilege) when there is
+        ''' none; intPrivilege comes back as the employee has it.
+        ''' </summary>
+        Friend Shared Sub EmployeeOfDeviceCode(ByVal strEmployeeCodeInDevice As String, ByVal strEmployeeName As String, ByVal intCompanyId As Integer, ByRef intEmployeeId As Integer, ByRef intPrivilege As Integer, ByRef objError As ErrorObj)
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeId, Privilege FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCodeInDevice)
+                If dtEmployees.Rows.Count > 0 Then
+                    intEmployeeId = CInt(dtEmployees.Rows(0)("EmployeeId"))
+                    If IsNumeric(dtEmployees.Rows(0)("Privilege")) Then
+                        intPrivilege = CInt(dtEmployees.Rows(0)("Privilege"))
+                    End If
+                    Exit Sub
+                End If
+                Dim objEmployee As New Employee With {.EmployeeCode = strEmployeeCodeInDevice, .DeviceCode = strEmployeeCodeInDevice, .EmployeeName = strEmployeeName,
+                    .CompanyId = intCompanyId, .Privilege = intPrivilege.ToString(), .Status = "Working"}
+                EmployeeManagement.AddEmployee(objEmployee, objError)
+                intEmployeeId = objEmployee.EmployeeId
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub InsertIntoDeviceUsers(ByVal intDeviceId As Integer, ByVal intEmployeeId As Integer, ByVal strVerifyGroup As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO DeviceUsers (DeviceId, EmployeeId, VerifyGroup) VALUES (@DeviceId, @EmployeeId, @VerifyGroup) ON DUPLICATE KEY UPDATE VerifyGroup=@VerifyGroup",
+                    "@DeviceId", intDeviceId, "@EmployeeId", intEmployeeId, "@VerifyGroup", strVerifyGroup)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -303,12 +350,47 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The picture a device enrolled for the employee of the code in device, and the employee's code.</summary>
         Public Shared Sub GetEmployeeBioPicByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeCode As String, ByRef objError As ErrorObj, ByRef bytBioPic As Byte())
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeCode, EmployeeEnrolledDevicePic FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCodeInDevice)
+                If dtEmployees.Rows.Count > 0 Then
+                    strEmployeeCode = dtEmployees.Rows(0)("EmployeeCode").ToString()
+                    If Not IsDBNull(dtEmployees.Rows(0)("EmployeeEnrolledDevicePic")) Then
+                        bytBioPic = CType(dtEmployees.Rows(0)("EmployeeEnrolledDevicePic"), Byte())
+                    End If
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' A face device's user: its name (for an employee who has none yet), card and face photo
+        ''' (strTemplate, encrypted; kept as the face template of index strBioIndex).
+        ''' </summary>
         Public Shared Sub SaveEmployeeBioForWebMUAIDevice(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strCardNumber As String, ByVal strTemplate As String, ByVal strBioIndex As String, ByVal strBioVersion As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET EmployeeName=IF(EmployeeName='', @Name, EmployeeName), EmployeeRFIDNumber=@Card WHERE EmployeeId=@EmployeeId",
+                    "@Name", strEmployeeName, "@Card", strCardNumber, "@EmployeeId", intEmployeeId)
+                If strTemplate <> "" Then
+                    SaveEmployeeBio(intEmployeeId, "Face", CInt(strBioIndex), strTemplate, strBioVersion, "")
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Keeps a template of the employee (EmployeeBio: BioType "Fingerprint", "Palm" or "Face", its
+        ''' index BioId), replacing the one of the same type and index. A face is also kept in FaceBio1
+        ''' (FaceBio1 and FaceBio2 together hold the face where the database splits it).
+        ''' </summary>
+        Friend Shared Sub SaveEmployeeBio(ByVal intEmployeeId As Integer, ByVal strBioType As String, ByVal intBioId As Integer, ByVal strBio As String, ByVal strBioVersion As String, ByVal strBiodataType As String)
+            DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeBio (EmployeeId, BioType, BioId, Bio, BioVersion, FaceBio1, BiodataType) VALUES (@EmployeeId, @BioType, @BioId, @Bio, @BioVersion, @FaceBio1, @BiodataType) " &
+                "ON DUPLICATE KEY UPDATE Bio=@Bio, BioVersion=@BioVersion, FaceBio1=@FaceBio1, FaceBio2='', BiodataType=@BiodataType",
+                "@EmployeeId", intEmployeeId, "@BioType", strBioType, "@BioId", intBioId, "@Bio", strBio, "@BioVersion", strBioVersion,
+                "@FaceBio1", If(strBioType = "Face", strBio, ""), "@BiodataType", strBiodataType)
         End Sub
 
         Public Shared Sub SaveEmployeeBioSensorFromWeb(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strPassword As String, ByVal intPrivilege As Integer, ByVal arrTemplates As ArrayList, ByVal strCardNumber As String, ByVal strBioVersion As String, ByRef objError As ErrorObj, ByVal intBioIndex As Integer)
@@ -352,8 +434,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The verification modes (VerificationModes) by code, and as a list (Id, Name) when one is given.</summary>
         Public Shared Sub GetVerificationMode(ByRef dictVerifyMode As Dictionary(Of String, String), ByRef arrVerifyModes As ArrayList)
-            Throw New NotImplementedException()
+            For Each drMode As DataRow In DatabaseConnection.GetDataTable("SELECT VerifyMode, VerifyModeName FROM VerificationModes ORDER BY VerifyMode").Rows
+                dictVerifyMode(drMode("VerifyMode").ToString()) = drMode("VerifyModeName").ToString()
+                If arrVerifyModes IsNot Nothing Then
+                    arrVerifyModes.Add(New RecordList With {.Id = CInt(drMode("VerifyMode")), .Name = drMode("VerifyModeName").ToString()})
+                End If
+            Next
         End Sub
 
         Public Shared Sub GetDeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)

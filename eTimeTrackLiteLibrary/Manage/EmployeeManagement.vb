@@ -196,8 +196,9 @@ Namespace Manage
             Throw New NotImplementedException()
         End Function
 
+        ''' <summary>How the employee of the code in device verifies on the devices (a verification mode code), "" when unknown.</summary>
         Public Shared Function getVerificationTypebyEmployeeCode(ByVal strEmployeeCode As String) As String
-            Throw New NotImplementedException()
+            Return If(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCode), "").ToString()
         End Function
 
         Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)

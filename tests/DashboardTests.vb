@@ -8,7 +8,7 @@ Imports eTimeTrackLiteLibrary.Manage
 Public Class DashboardTests
 
     ''' <summary>The one device of these tests (the trial allows five, and the main menu counts them).</summary>
-    Private Shared ReadOnly objDevice As New Lazy(Of Device)(AddressOf MakeDevice)
+    Private Shared ReadOnly objDevice As New Lazy(Of Device)(AddressOf TestDevice)
 
     <Fact>
     Public Sub Statistics_CountTheEmployees_AndTheDevicesThatPingedInTheLastFiveMinutes()
@@ -98,16 +98,6 @@ Public Class DashboardTests
     End Sub
 
 #Region "Helpers"
-
-    Private Shared Function MakeDevice() As Device
-        Dim objNew As New Device With {.DeviceSName = UniqueName("Gate"), .DeviceFName = UniqueName("Main gate "), .SerialNumber = UniqueName("SN")}
-        Dim objError As New ErrorObj
-        Dim intDeviceId As Integer
-        DeviceManagement.AddDevice(intDeviceId, objNew, objError)
-        Assert.Equal("", objError.Message)
-        objNew.DeviceId = intDeviceId
-        Return objNew
-    End Function
 
     ''' <summary>The device calls in, as the device endpoints record it.</summary>
     Private Shared Sub Ping(ByVal dtWhen As Date)

@@ -13,7 +13,7 @@ Imports eTimeTrackLiteLibrary.Utilities
 Public Class DeviceEndpointTests
 
     ''' <summary>The one device of these tests (the trial allows five).</summary>
-    Private Shared ReadOnly objDevice As New Lazy(Of Device)(AddressOf MakeDevice)
+    Private Shared ReadOnly objDevice As New Lazy(Of Device)(AddressOf TestDevice)
 
     <Fact>
     Public Sub GetRequest_HandsOutThePendingCommands_AndDeviceCmd_RecordsTheirResults()
@@ -80,15 +80,6 @@ Public Class DeviceEndpointTests
     End Sub
 
 #Region "Helpers"
-
-    Private Shared Function MakeDevice() As Device
-        Dim objNew As New Device With {.DeviceSName = UniqueName("Door"), .DeviceFName = UniqueName("Door "), .SerialNumber = UniqueName("SN")}
-        Dim objError As New ErrorObj
-        Dim intDeviceId As Integer
-        DeviceManagement.AddDevice(intDeviceId, objNew, objError)
-        Assert.Equal("", objError.Message)
-        Return objNew
-    End Function
 
     ''' <summary>A command queued for the device now, as the device pages queue them.</summary>
     Private Shared Function QueueCommand(ByVal strType As String, ByVal strCommand As String, ByVal strFaceDeviceType As String) As Integer

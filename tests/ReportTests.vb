@@ -13,7 +13,7 @@ Public Class ReportTests
     ''' One device for every test: the trial allows five, and the licence check of the report pages
     ''' counts all of them.
     ''' </summary>
-    Private Shared ReadOnly objDeviceId As New Lazy(Of Integer)(AddressOf MakeDevice)
+    Private Shared ReadOnly objDeviceId As New Lazy(Of Integer)(Function() TestDevice().DeviceId)
 
     <Fact>
     Public Sub Generate_ShowsTheEmployeesPunchesUnderTheTitle_AndExportsThemAsPdfAndExcel()
@@ -101,14 +101,6 @@ Public Class ReportTests
     End Sub
 
 #Region "Helpers"
-
-    Private Shared Function MakeDevice() As Integer
-        Dim intDeviceId As Integer = 0
-        Dim objError As New ErrorObj
-        DeviceManagement.AddDevice(intDeviceId, New Device With {.DeviceFName = "Report Gate", .DeviceSName = "RGate", .SerialNumber = UniqueName("SN"), .DeviceDirection = "altinout"}, objError)
-        Assert.Equal("", objError.Message)
-        Return intDeviceId
-    End Function
 
     ''' <summary>An employee whose code in the devices is his employee code.</summary>
     Private Shared Sub MakePunchingEmployee(ByVal strCode As String)

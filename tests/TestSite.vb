@@ -137,4 +137,21 @@ Public Module TestSite
         Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
     End Function
 
+    ''' <summary>
+    ''' The push device the tests share (the trial allows 5 devices in all, and the reports refuse to
+    ''' run past that): its punches are read in and out in turn ("altinout").
+    ''' </summary>
+    Private ReadOnly objTestDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Gate"), .DeviceFName = UniqueName("Main gate "), .SerialNumber = UniqueName("SN"), .DeviceDirection = "altinout"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    Public Function TestDevice() As Device
+        Return objTestDevice.Value
+    End Function
+
 End Module

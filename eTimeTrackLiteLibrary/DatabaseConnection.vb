@@ -164,6 +164,10 @@ Public Class DatabaseConnection
         End Using
     End Function
 
+    Friend Shared Function ExecuteNonQuery(ByVal objConnection As MySqlConnection, ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As Integer
+        Return CreateCommand(objConnection, strSql, arrParameters).ExecuteNonQuery()
+    End Function
+
     ''' <summary>Runs an INSERT and returns the id the database gave the new row.</summary>
     Friend Shared Function ExecuteInsert(ByVal strSql As String, ByVal ParamArray arrParameters As Object()) As Integer
         Using objConnection As MySqlConnection = GetConnection()

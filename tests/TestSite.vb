@@ -104,4 +104,12 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
+    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0)
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
+            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = "0"}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
 End Module

@@ -266,8 +266,15 @@ CREATE TABLE AttendanceLogs (
   PreserveOverTime SMALLINT NOT NULL DEFAULT 0,
   IsOnLeave SMALLINT NOT NULL DEFAULT 0,
   LeaveType VARCHAR(50) NOT NULL DEFAULT '',
+  LeaveTypeId INT NOT NULL DEFAULT 0,
+  -- The part of the day on leave (1, 0.75, 0.5, 0.25).
+  LeaveDuration DOUBLE NOT NULL DEFAULT 0,
   IsonSpecialOff SMALLINT NOT NULL DEFAULT 0,
+  SpecialOffType VARCHAR(20) NOT NULL DEFAULT '',
   SpecialOffDuration INT NOT NULL DEFAULT 0,
+  -- The shift's minutes less its breaks; -1 in MissedOutPunch when the day's last punch is an in.
+  ShiftDuration INT NOT NULL DEFAULT 0,
+  MissedOutPunch SMALLINT NOT NULL DEFAULT 0,
   Present DOUBLE NOT NULL DEFAULT 0,
   Absent DOUBLE NOT NULL DEFAULT 0,
   WeeklyOff DOUBLE NOT NULL DEFAULT 0,
@@ -286,8 +293,12 @@ CREATE TABLE LeaveEntries (
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
   LeaveDuration DOUBLE NOT NULL DEFAULT 0,
+  -- FullDay, 3/4Day, HalfDay or QuarterDay.
+  LeaveStatus VARCHAR(20) NOT NULL DEFAULT 'FullDay',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   CreatedDate DATETIME NULL
 );
 
@@ -297,8 +308,17 @@ CREATE TABLE SpecialEntries (
   EmployeeId INT NOT NULL,
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
+  -- "OD"; times "HH:mm" ("" for the whole day), Duration in minutes.
+  SpecialType VARCHAR(20) NOT NULL DEFAULT 'OD',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  BeginTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  Duration INT NOT NULL DEFAULT 0,
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   CreatedDate DATETIME NULL
 );
 
@@ -321,11 +341,53 @@ CREATE TABLE Geofences (
   Locations VARCHAR(1000) NOT NULL DEFAULT ''
 );
 
+-- A category holds the attendance rules of its employees (minutes; flags -1/0): grace times, half
+-- and absent days by work minutes (P...: on a shift's partial day), half days for late coming or
+-- early going, the overtime formula with its minimum and maximum, which punches count, and the
+-- weekly offs (WeeklyOff1 and WeeklyOff2 are days of the week, Sunday 0; WhichSaturday the weeks of
+-- the month of the second, "2,4," or "Every", "Alt(2,4)", "1st"...). Category 1 is the default one.
 CREATE TABLE Categories (
   CategoryId INT AUTO_INCREMENT PRIMARY KEY,
   CategoryFName VARCHAR(100) NOT NULL DEFAULT '',
-  CategorySName VARCHAR(50) NOT NULL DEFAULT ''
+  CategorySName VARCHAR(50) NOT NULL DEFAULT '',
+  OvertimeFormula VARCHAR(50) NOT NULL DEFAULT 'OT Not Applicable',
+  MinOT INT NOT NULL DEFAULT 0,
+  MaxOT INT NOT NULL DEFAULT 0,
+  GraceTime INT NOT NULL DEFAULT 0,
+  EarlyGoingGraceTime INT NOT NULL DEFAULT 0,
+  ConsiderFirstLastPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderEarlyPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderLatePunch SMALLINT NOT NULL DEFAULT 0,
+  DeductBreakHours SMALLINT NOT NULL DEFAULT 0,
+  ForMissedPunch SMALLINT NOT NULL DEFAULT 0,
+  CalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  HalfDayMins INT NOT NULL DEFAULT 0,
+  CalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  AbsentDayMins INT NOT NULL DEFAULT 0,
+  PCalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  PHalfDayMins INT NOT NULL DEFAULT 0,
+  PCalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  PAbsentDayMins INT NOT NULL DEFAULT 0,
+  ChkMarkHalfDayLate SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayLateMins INT NOT NULL DEFAULT 0,
+  ChkMarkEarlyGoing SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayEarlyGoingMins INT NOT NULL DEFAULT 0,
+  MarkWOandHAsAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsPreDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsBothDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkAsAbsentForLate SMALLINT NOT NULL DEFAULT 0,
+  ContiousLateDay INT NOT NULL DEFAULT 0,
+  AbsentDayType VARCHAR(20) NOT NULL DEFAULT '',
+  TransferHPintoCompOff SMALLINT NOT NULL DEFAULT 0,
+  TransferWOPintoCompOff SMALLINT NOT NULL DEFAULT 0,
+  SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff1 INT NOT NULL DEFAULT 0,
+  SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff2 INT NOT NULL DEFAULT 6,
+  WhichSaturday VARCHAR(20) NOT NULL DEFAULT ''
 );
+
+INSERT INTO Categories (CategoryId, CategoryFName, CategorySName, SundayWeeklyOff) VALUES (1, 'Default', 'Default', -1);
 
 -- The loans and salary advances given to employees, and their monthly
 -- repayments (a loan belongs to an employee, so one for no employee is refused).
@@ -456,4 +518,104 @@ CREATE TABLE WorkCodes (
   WorkCode VARCHAR(20) NOT NULL PRIMARY KEY,
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- The attendance calculation (CalculateAttendenceManagement) and what it reads.
+-- Shifts and shift calendars share one table and one id space (ShiftType 'Shift' or 'ShiftCalendar');
+-- times are "HH:mm", durations minutes, PartialDay a day of the week (Sunday 0). Shift 1 is the
+-- weekly off the rosters give to off days; 2 the General shift a day without one works.
+CREATE TABLE Shifts (
+  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  Break1 SMALLINT NOT NULL DEFAULT 0,
+  Break1BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2 SMALLINT NOT NULL DEFAULT 0,
+  Break2BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1Duration INT AS (IF(Break1<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break1EndTime, Break1BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  Break2Duration INT AS (IF(Break2<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break2EndTime, Break2BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  -- How many minutes before the shift begins its day's punches start.
+  PunchBeginDuration INT NOT NULL DEFAULT 0,
+  PunchEndDuration INT NOT NULL DEFAULT 0,
+  IsGraceTimeApplicable SMALLINT NOT NULL DEFAULT 0,
+  GraceTime VARCHAR(10) NOT NULL DEFAULT '',
+  IsPartialDayApplicable SMALLINT NOT NULL DEFAULT 0,
+  PartialDay VARCHAR(10) NOT NULL DEFAULT '',
+  PartialDayBeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  PartialDayEndTime VARCHAR(5) NOT NULL DEFAULT '',
+  FlexibleShift INT NOT NULL DEFAULT 0
+);
+
+INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName, BeginTime, EndTime) VALUES
+  (1, 'Weekly Off', 'WO', '00:00', '00:00'),
+  (2, 'General', 'GS', '09:00', '18:00');
+
+-- The shift of each date of a shift calendar.
+CREATE TABLE ShiftCalendarShifts (
+  ShiftCalendarId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftCalendarId, ShiftDate)
+);
+
+-- The shift or shift calendar an employee, or a department of a company, works between two dates,
+-- and an employee's shift of one date (the shift schedule), which comes first.
+CREATE TABLE EmployeeShifts (
+  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  KEY (EmployeeId)
+);
+
+CREATE TABLE CompanyDepartmentShifts (
+  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  CompanyId INT NOT NULL,
+  DepartmentId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL
+);
+
+CREATE TABLE EmployeeShiftSchedules (
+  EmployeeId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (EmployeeId, ShiftDate)
+);
+
+-- A holiday of one company (CompanyId 0: of all) for the holiday groups listed ("1,3"; "" for every
+-- employee; an employee in group -1 has only the holidays of every group).
+CREATE TABLE Holidays (
+  HolidayId INT AUTO_INCREMENT PRIMARY KEY,
+  HolidayName VARCHAR(100) NOT NULL DEFAULT '',
+  HolidayDate DATETIME NOT NULL,
+  CompanyId INT NOT NULL DEFAULT 0,
+  HolidayGroups VARCHAR(255) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- A leave type; a leave taken on a weekly off or holiday counts only where ConsiderWeeklyOff or
+-- ConsiderHoliday says so; MarkedAs "Absent" for leave without pay.
+CREATE TABLE LeaveTypes (
+  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
+  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
+  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
+  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
+  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
+  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
+  MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
+  Gender VARCHAR(10) NOT NULL DEFAULT ''
 );

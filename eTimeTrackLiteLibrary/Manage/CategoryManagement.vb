@@ -6,7 +6,12 @@ Namespace Manage
     Public Class CategoryManagement
 
         Public Shared Sub AddCategory(ByVal objCategory As Category, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Categories", GetType(Category), Nothing).Where(Function(strColumn) strColumn <> "CategoryId").ToArray()
+                objCategory.CategoryId = DatabaseConnection.ExecuteInsert("INSERT INTO Categories (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objCategory, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateCategoryById(ByVal objCategory As Category, ByRef objError As ErrorObj)

@@ -270,9 +270,26 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The ids of the employees of the given companies that the condition selects, by code.</summary>
         Public Shared Sub GetEmployeeIdList(ByRef arrEmployeeIds As ArrayList, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable(EmployeeIdsSql(strCompanyIdList, strFilterExpression) & " ORDER BY EmployeeCode " & strSortOrder).Rows
+                    arrEmployeeIds.Add(CInt(drEmployee("EmployeeId")))
+                Next
+            Catch ex As Exception
+            End Try
         End Sub
+
+        ''' <summary>The query of the ids (and codes) of the employees of the given companies that the condition selects.</summary>
+        Friend Shared Function EmployeeIdsSql(ByVal strCompanyIdList As String, ByVal strFilterExpression As String) As String
+            Dim strSql As String = "SELECT EmployeeId, EmployeeCode FROM (SELECT e.*, c.CompanySName, d.DepartmentSName, cat.CategorySName, e.Status AS EmployeesStatus" &
+                " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS Employees"
+            If strFilterExpression.Trim() <> "" Then
+                strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+            End If
+            Return strSql
+        End Function
 
         ''' <summary>The employees of the given companies, each as Id and "EmployeeCode:EmployeeName", by code.</summary>
         Public Shared Sub GetEmployeeCodeList(ByRef arrEmployeeCodes As ArrayList, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)

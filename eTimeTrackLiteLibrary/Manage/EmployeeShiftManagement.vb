@@ -8,8 +8,18 @@ Namespace Manage
 
         #Region " Employee Shifts "
 
+        ''' <summary>Gives the shift (or shift calendar, by ShiftType) from FromDate to ToDate to each employee of EmployeeList, or to EmployeeId when the list is empty.</summary>
         Public Shared Sub AddEmployeeShift(ByVal objEmployeeShift As EmployeeShift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrEmployeeIds As ArrayList = If(objEmployeeShift.EmployeeList.Count > 0, objEmployeeShift.EmployeeList, New ArrayList From {objEmployeeShift.EmployeeId})
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    objEmployeeShift.EmployeeShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO EmployeeShifts (EmployeeId, ShiftId, ShiftType, FromDate, ToDate, LastModifiedBy) VALUES (@EmployeeId, @ShiftId, @ShiftType, @FromDate, @ToDate, @LastModifiedBy)",
+                        "@EmployeeId", CInt(objEmployeeId), "@ShiftId", objEmployeeShift.ShiftId, "@ShiftType", If(objEmployeeShift.ShiftType = "", "Shift", objEmployeeShift.ShiftType),
+                        "@FromDate", objEmployeeShift.FromDate.Date, "@ToDate", objEmployeeShift.ToDate.Date, "@LastModifiedBy", objEmployeeShift.LastModifiedBy)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeShiftById(ByVal objEmployeeShift As EmployeeShift, ByRef objError As ErrorObj)

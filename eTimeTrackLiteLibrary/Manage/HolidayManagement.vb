@@ -9,7 +9,12 @@ Namespace Manage
         #Region " Holidays "
 
         Public Shared Sub AddHoliday(ByVal objHoliday As Holiday, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objHoliday.HolidayId = DatabaseConnection.ExecuteInsert("INSERT INTO Holidays (HolidayName, HolidayDate, CompanyId, HolidayGroups, Description) VALUES (@HolidayName, @HolidayDate, @CompanyId, @HolidayGroups, @Description)",
+                    "@HolidayName", objHoliday.HolidayName, "@HolidayDate", CDate(objHoliday.HolidayDate).Date, "@CompanyId", objHoliday.CompanyId, "@HolidayGroups", objHoliday.HolidayGroups, "@Description", objHoliday.Description)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateHoliday(ByVal objHoliday As Holiday, ByRef objError As ErrorObj)

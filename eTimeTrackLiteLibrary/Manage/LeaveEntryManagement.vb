@@ -9,8 +9,43 @@ Namespace Manage
         #Region " Leave Entries "
 
         ''' <summary>Adds the leave for each employee of objLeaveEntry.EmployeeList; the ids of employees whose balance would go negative come back in alNegativeBalanceEmployees.</summary>
+        ''' <remarks>A leave of a type that allows no negative balance is not added for an employee whose
+        ''' leaves of the type in the year would pass its yearly limit.</remarks>
         Public Shared Sub AddLeaveEntry(ByVal objLeaveEntry As LeaveEntry, ByRef alNegativeBalanceEmployees As ArrayList, ByRef objError As ErrorObj, ByVal blnFromWebAPI As Boolean)
-            Throw New NotImplementedException()
+            Try
+                Dim arrEmployeeIds As ArrayList = If(objLeaveEntry.EmployeeList.Count > 0, objLeaveEntry.EmployeeList, New ArrayList From {objLeaveEntry.EmployeeId})
+                Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
+                Dim dblDays As Double
+                Select Case strLeaveStatus
+                    Case "3/4Day"
+                        dblDays = 0.75
+                    Case "HalfDay"
+                        dblDays = 0.5
+                    Case "QuarterDay"
+                        dblDays = 0.25
+                    Case Else
+                        dblDays = (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
+                End Select
+                Dim dtLeaveType As DataTable = DatabaseConnection.GetDataTable("SELECT YearlyLimit, IsAllowNegativeBalance FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveEntry.LeaveTypeId)
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    If dtLeaveType.Rows.Count > 0 AndAlso CInt(dtLeaveType.Rows(0)("IsAllowNegativeBalance")) = 0 AndAlso CDbl(dtLeaveType.Rows(0)("YearlyLimit")) > 0 Then
+                        Dim dblTaken As Double = CDbl(DatabaseConnection.ExecuteScalar("SELECT COALESCE(SUM(LeaveDuration), 0) FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND YEAR(FromDate)=@Year",
+                            "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@Year", objLeaveEntry.FromDate.Year))
+                        If dblTaken + dblDays > CDbl(dtLeaveType.Rows(0)("YearlyLimit")) Then
+                            If alNegativeBalanceEmployees IsNot Nothing Then
+                                alNegativeBalanceEmployees.Add(CInt(objEmployeeId))
+                            End If
+                            Continue For
+                        End If
+                    End If
+                    objLeaveEntry.LeaveEntryId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveEntries (EmployeeId, LeaveTypeId, FromDate, ToDate, LeaveDuration, LeaveStatus, Remarks, IsApproved, ApprovedBy, LastModifiedBy, CreatedDate)" &
+                        " VALUES (@EmployeeId, @LeaveTypeId, @FromDate, @ToDate, @LeaveDuration, @LeaveStatus, @Remarks, @IsApproved, @ApprovedBy, @LastModifiedBy, @CreatedDate)",
+                        "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", dblDays,
+                        "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy, "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@CreatedDate", Now)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLeaveEntryById(ByVal objLeaveEntry As LeaveEntry, ByRef objError As ErrorObj)

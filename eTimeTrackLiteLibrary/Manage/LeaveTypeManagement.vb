@@ -9,7 +9,12 @@ Namespace Manage
         #Region " Leave Types "
 
         Public Shared Sub AddLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("LeaveTypes", GetType(LeaveType), Nothing).Where(Function(strColumn) strColumn <> "LeaveTypeId").ToArray()
+                objLeaveType.LeaveTypeId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objLeaveType, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)

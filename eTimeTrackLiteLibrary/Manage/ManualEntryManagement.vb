@@ -8,8 +8,21 @@ Namespace Manage
 
         #Region " Manual Entries "
 
+        ''' <summary>
+        ''' Adds the punch for each device code of EmployeeList to its month's punch table, marked
+        ''' "Manual" in C7, with who entered it (EntryBy) in C2 and EntryStatus in C3.
+        ''' </summary>
         Public Shared Sub AddManualEntry(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each objCode As Object In objManualEntry.EmployeeList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceManagement.DeviceLogTable(objManualEntry.ManualEntryDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, WorkCode, C1, C2, C3, C7, IsApproved)" &
+                        " VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @WorkCode, @Direction, @C2, @C3, 'Manual', @IsApproved)",
+                        "@DownloadDate", Now, "@DeviceId", objManualEntry.DeviceId, "@UserId", objCode.ToString(), "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction,
+                        "@WorkCode", objManualEntry.WorkCode, "@C2", objManualEntry.EntryBy, "@C3", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>A manual entry an employee applies for from the self-service site.</summary>

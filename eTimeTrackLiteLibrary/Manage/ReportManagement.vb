@@ -7,9 +7,25 @@ Namespace Manage
 
         #Region " Attendance "
 
-        ''' <summary>The attendance logs the condition selects, with their employees.</summary>
+        ''' <summary>
+        ''' The calculated days the condition selects, with their employees' details, company logo
+        ''' (Logo) and shift (its short name, times, breaks and partial day); added to dsReport as a table.
+        ''' </summary>
         Public Shared Sub LoadReportData(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT a.*, a.InTime AS InDateTime, a.OutTime AS OutDateTime, GREATEST(a.ShiftDuration - a.Duration, 0) AS LossOfHours," &
+                    " e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.EmployementType, e.Location, e.Division, e.SubDepartment, e.Team, e.Grade, e.Gender, e.ContactNo, e.DOJ, e.Status AS EmployeesStatus," &
+                    " c.CompanySName, c.CompanyFName, c.CompanyAddress, c.CompanyLogo AS Logo, d.DepartmentSName, d.DepartmentFName, cat.CategorySName," &
+                    " s.ShiftSName, s.ShiftFName, s.BeginTime, s.EndTime, COALESCE(s.Break1Duration, 0) AS Break1Duration, COALESCE(s.Break2Duration, 0) AS Break2Duration, s.IsPartialDayApplicable, s.PartialDay, s.PartialDayBeginTime, s.PartialDayEndTime" &
+                    " FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId LEFT JOIN Shifts s ON s.ShiftId=a.ShiftId WHERE e.RecordStatus=1) AS AttendanceLogs"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dsReport.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY AttendanceDate, EmployeeCode"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub LoadReportDataForMatrix(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)

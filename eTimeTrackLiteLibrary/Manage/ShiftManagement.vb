@@ -8,8 +8,21 @@ Namespace Manage
 
         #Region " Shifts "
 
+        ' Columns of Shifts whose property in Shift has another name.
+        Private Shared ReadOnly dictShiftFields As New Dictionary(Of String, String) From {
+            {"ShiftFName", "ShiftFullName"}, {"ShiftSName", "ShiftShortName"}, {"BeginTime", "ShiftBeginTime"}, {"EndTime", "ShiftEndTime"}, {"PunchEndDuration", "punchEndDuration"}}
+
+        ''' <summary>Adds the shift (a shift calendar is added as a shift of type ShiftCalendar); its new id is set in objShift.</summary>
         Public Shared Sub AddShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                If objShift.ShiftType = "" Then
+                    objShift.ShiftType = "Shift"
+                End If
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Shifts", GetType(Shift), dictShiftFields).Where(Function(strColumn) strColumn <> "ShiftId").ToArray()
+                objShift.ShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objShift, arrColumns, dictShiftFields))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateShift(ByVal objShift As Shift, ByRef objError As ErrorObj)

@@ -105,11 +105,19 @@ Public Module TestSite
     End Function
 
     ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
-    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0)
+    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0, Optional ByVal strWorkCode As String = "0")
         Dim objError As New ErrorObj
         DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
-            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = "0"}, objError)
+            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = strWorkCode}, objError)
         Assert.Equal("", objError.Message)
     End Sub
+
+    ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
+    Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
+        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
+        Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
+            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
+    End Function
 
 End Module

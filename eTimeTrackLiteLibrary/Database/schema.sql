@@ -619,3 +619,35 @@ CREATE TABLE LeaveTypes (
   MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
   Gender VARCHAR(10) NOT NULL DEFAULT ''
 );
+
+-- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
+CREATE TABLE CustomOTSettings (
+  CustomOTSettingsId INT PRIMARY KEY,
+  WorkDurationTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  HolidayOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  WeeklyOffOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  HolidayOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  WeekOffOTMultiplyBy DOUBLE NOT NULL DEFAULT 1
+);
+
+-- The canteen: its items (CanteenItemCode is the work code a canteen device sends with a punch) with
+-- what the employee and the employer pay, and its sessions, each with the item it serves by default.
+CREATE TABLE CanteenItems (
+  CanteenItemId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenItemName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenItemSName VARCHAR(50) NOT NULL DEFAULT '',
+  CanteenItemCode VARCHAR(20) NOT NULL DEFAULT '',
+  EmployeeContribution DOUBLE NOT NULL DEFAULT 0,
+  EmployerContribution DOUBLE NOT NULL DEFAULT 0
+);
+
+CREATE TABLE CanteenTimings (
+  CanteenTimingId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenTimingName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenTimingCode VARCHAR(50) NOT NULL DEFAULT '',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  DefaultItem INT NOT NULL DEFAULT 0
+);

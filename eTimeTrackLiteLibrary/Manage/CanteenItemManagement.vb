@@ -6,7 +6,13 @@ Namespace Manage
     Public Class CanteenItemManagement
 
         Public Shared Sub AddCanteenItem(ByVal objCanteenItem As CanteenItem, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objCanteenItem.CanteenItemId = DatabaseConnection.ExecuteInsert("INSERT INTO CanteenItems (CanteenItemName, CanteenItemSName, CanteenItemCode, EmployeeContribution, EmployerContribution) VALUES (@CanteenItemName, @CanteenItemSName, @CanteenItemCode, @EmployeeContribution, @EmployerContribution)",
+                    "@CanteenItemName", objCanteenItem.CanteenItemName, "@CanteenItemSName", objCanteenItem.CanteenItemSName, "@CanteenItemCode", objCanteenItem.CanteenItemCode,
+                    "@EmployeeContribution", Val(objCanteenItem.EmployeeContribution), "@EmployerContribution", Val(objCanteenItem.EmployerContribution))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateCanteenItem(ByVal objCanteenItem As CanteenItem, ByRef objError As ErrorObj)

@@ -6,7 +6,12 @@ Namespace Manage
     Public Class CanteenTimingManagement
 
         Public Shared Sub AddCanteenTiming(ByVal objCanteenTiming As CanteenTiming, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objCanteenTiming.CanteenTimingId = DatabaseConnection.ExecuteInsert("INSERT INTO CanteenTimings (CanteenTimingName, CanteenTimingCode, BeginTime, EndTime, DefaultItem) VALUES (@CanteenTimingName, @CanteenTimingCode, @BeginTime, @EndTime, @DefaultItem)",
+                    "@CanteenTimingName", objCanteenTiming.CanteenTimingName, "@CanteenTimingCode", objCanteenTiming.CanteenTimingCode, "@BeginTime", objCanteenTiming.BeginTime, "@EndTime", objCanteenTiming.EndTime, "@DefaultItem", objCanteenTiming.DefaultItem)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateCanteenTiming(ByVal objCanteenTiming As CanteenTiming, ByRef objError As ErrorObj)
@@ -17,8 +22,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The timings by begin time, with their default item's short name and contributions.</summary>
         Public Shared Sub GetCanteenTimingDetails(ByRef dvCanteenTimings As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvCanteenTimings = DatabaseConnection.GetDataTable("SELECT t.*, i.CanteenItemName, i.CanteenItemSName, COALESCE(i.EmployeeContribution, 0) AS EmployeeContribution, COALESCE(i.EmployerContribution, 0) AS EmployerContribution" &
+                    " FROM CanteenTimings t LEFT JOIN CanteenItems i ON i.CanteenItemId=t.DefaultItem ORDER BY t.BeginTime").DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
     End Class

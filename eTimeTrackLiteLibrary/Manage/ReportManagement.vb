@@ -36,8 +36,13 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The punches of dtCheckTime's day up to that time, with their employees and in/out (AttDirection); added to dsReport as a table.</summary>
         Public Shared Sub LoadRandomCheckReportData(ByRef dsReport As DataSet, ByVal dtCheckTime As Date, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsReport.Tables.Add(LogsTable(dtCheckTime.Date, dtCheckTime, "", "", "LogDate >= #" & dtCheckTime.ToString("yyyy-MM-dd") & " 00:00# AND LogDate <= #" & dtCheckTime.ToString("yyyy-MM-dd HH:mm:ss") & "# AND IsApproved<>0", ""))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Function GetDayStatusByEmployeeIdAndAttDate(ByVal intEmployeeId As Integer, ByVal dtAttendanceDate As Date, ByRef objError As ErrorObj) As String
@@ -85,29 +90,93 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The punches (as GetEmployeeLogDetailsByDatasset) with their device's type and the canteen
+        ''' item whose code is the punch's work code (CanteenItemSName and the employee's and employer's
+        ''' contributions).
+        ''' </summary>
         Public Shared Sub GetEmployeeCanteenLogsInDatasset(ByRef dsReport As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                dsReport.Tables.Add(LogsTable(CDate(strFromDate), CDate(strToDate), CanteenColumns, CanteenJoin, strFilterExpression, strSortOrder))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeCanteenWorkCodeLogsInDatasset(ByRef dsReport As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            GetEmployeeCanteenLogsInDatasset(dsReport, strFilterExpression, objError, strFromDate, strToDate, strSortOrder)
         End Sub
 
-        ''' <summary>strLogType "GPSLogsOnly" keeps the punches of the mobile application only.</summary>
+        ''' <summary>
+        ''' The manual entries (punches marked "Manual" in C7; DC2 who entered them, DC3 their status)
+        ''' of the months from strFromDate to strToDate that the condition selects; strLogType
+        ''' "GPSLogsOnly" keeps instead the punches of the mobile application, those with a place.
+        ''' </summary>
         Public Shared Sub GetManualEntryDetailsWithFilterExperession(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet, ByVal strFromDate As String, ByVal strToDate As String, ByVal strLogType As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strKind As String = If(strLogType = "GPSLogsOnly", "Latitude IS NOT NULL AND Latitude<>''", "C7='Manual'")
+                dsReport.Tables.Add(LogsTable(CDate(strFromDate), CDate(strToDate), ", dl.C2 AS DC2, dl.C3 AS DC3", "", strKind & If(strFilterExpression.Trim() = "", "", " AND (" & strFilterExpression & ")"), " Asc"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
+
+        Private Const CanteenColumns As String = ", dev.DeviceType, ci.CanteenItemSName, ci.EmployeeContribution, ci.EmployerContribution"
+        Private Const CanteenJoin As String = " LEFT JOIN CanteenItems ci ON ci.CanteenItemCode=dl.WorkCode"
+
+        ''' <summary>
+        ''' The punches of the months from dtFromDate to dtToDate with their employees and devices (and
+        ''' the columns and joins given) that the condition selects, by LogDate in strSortOrder.
+        ''' </summary>
+        Private Shared Function LogsTable(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strColumns As String, ByVal strJoins As String, ByVal strFilterExpression As String, ByVal strSortOrder As String) As DataTable
+            Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtFromDate, dtToDate)
+            If arrTables.Count = 0 Then
+                arrTables.Add("DeviceLogs")
+            End If
+            Dim arrSelects As New List(Of String)
+            For Each strTable As String In arrTables
+                arrSelects.Add("SELECT dl.*, '" & strTable & "' AS TableName, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.Location, e.EmployementType, e.Status AS EmployeesStatus," &
+                    " c.CompanySName, d.DepartmentSName, dev.DeviceSName, dev.DeviceFName" & strColumns &
+                    " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " LEFT JOIN Devices dev ON dev.DeviceId=dl.DeviceId" & strJoins & " WHERE e.RecordStatus=1")
+            Next
+            Dim strSql As String = "SELECT * FROM (" & String.Join(" UNION ALL ", arrSelects) & ") AS dl"
+            If strFilterExpression.Trim() <> "" Then
+                strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+            End If
+            Return DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate " & strSortOrder)
+        End Function
 
         #End Region
 
         #Region " Leave And Out Door "
 
+        ''' <summary>
+        ''' The leave entries the condition selects (on the entries' dates, approval and their
+        ''' employees' details), with their type's short name and Remarks as LeaveRemarks.
+        ''' </summary>
         Public Shared Sub GetLeaveEntryDetailsWithFilterExperession(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
-            Throw New NotImplementedException()
+            EntriesTable("SELECT l.*, l.Remarks AS LeaveRemarks, t.LeaveTypeSName, t.LeaveTypeFName" & EntryEmployeeColumns & " FROM LeaveEntries l LEFT JOIN LeaveTypes t ON t.LeaveTypeId=l.LeaveTypeId" & EntryEmployeeJoin.Replace("{0}", "l"), strFilterExpression, objError, dsReport)
         End Sub
 
+        ''' <summary>The out door entries the condition selects, with Remarks as SpecialEntriesRemarks.</summary>
         Public Shared Sub GetOutDoorEntryDetailsWithFilterExperession(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
-            Throw New NotImplementedException()
+            EntriesTable("SELECT s.*, s.Remarks AS SpecialEntriesRemarks" & EntryEmployeeColumns & " FROM SpecialEntries s" & EntryEmployeeJoin.Replace("{0}", "s"), strFilterExpression, objError, dsReport)
+        End Sub
+
+        Private Const EntryEmployeeColumns As String = ", e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.Location, e.EmployementType, c.CompanySName, d.DepartmentSName"
+        Private Const EntryEmployeeJoin As String = " INNER JOIN Employees e ON e.EmployeeId={0}.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId WHERE e.RecordStatus=1"
+
+        Private Shared Sub EntriesTable(ByVal strSelect As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
+            Try
+                Dim strSql As String = "SELECT * FROM (" & strSelect & ") AS Entries"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dsReport.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region
@@ -138,12 +207,24 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The custom overtime report's settings: a table of their one row, or none before they are first saved.</summary>
         Public Shared Sub GetCustomOTSettings(ByRef objError As ErrorObj, ByRef dsSettings As DataSet)
-            Throw New NotImplementedException()
+            Try
+                dsSettings.Tables.Add(DatabaseConnection.GetDataTable("SELECT * FROM CustomOTSettings"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateCustomOTSettings(ByVal strWorkDurationCode As String, ByVal strNormalOTCode As String, ByVal strHolidayCode As String, ByVal strWeeklyOffCode As String, ByVal dblNormalOTValue As Double, ByVal dblHolidayValue As Double, ByVal dblWeeklyOffValue As Double, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("REPLACE INTO CustomOTSettings (CustomOTSettingsId, WorkDurationTransactionCode, NormalOTTransactionCode, HolidayOTTransactionCode, WeeklyOffOTTransactionCode, NormalOTMultiplyBy, HolidayOTMultiplyBy, WeekOffOTMultiplyBy)" &
+                    " VALUES (1, @WorkDurationCode, @NormalOTCode, @HolidayCode, @WeeklyOffCode, @NormalOTValue, @HolidayValue, @WeeklyOffValue)",
+                    "@WorkDurationCode", strWorkDurationCode, "@NormalOTCode", strNormalOTCode, "@HolidayCode", strHolidayCode, "@WeeklyOffCode", strWeeklyOffCode,
+                    "@NormalOTValue", dblNormalOTValue, "@HolidayValue", dblHolidayValue, "@WeeklyOffValue", dblWeeklyOffValue)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -55,8 +55,9 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The work codes (WorkCode, WorkCodeName) the work code reports count the punches of, by code.</summary>
         Public Shared Sub GetWorkCodeForCanteenList(ByRef dvWorkCodes As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetWorkCodeList(dvWorkCodes, objError)
         End Sub
 
         #End Region

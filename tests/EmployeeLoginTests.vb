@@ -168,14 +168,14 @@ Public Class EmployeeLoginTests
     <Fact>
     Public Sub OverTime_SavedFromTheForm_IsShownAndKeptPreserved_AndOneThatIsNoNumberIsRefused()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("ovt"), "ovt-pass")
-        Dim intAttendanceLogId As Integer = MakeAttendanceLog(objEmployee.EmployeeId, Today, "09:00", "19:15")
+        Dim intAttendanceLogId As Integer = MakeAttendanceLog(objEmployee.EmployeeId, Today, "09:00", "17:00")
 
         Dim objClient As SiteClient = OpenEmployeeLogin()
         EmployeeSignIn(objClient, objEmployee.LoginName, "ovt-pass")
         objClient.PostBack("dg_EmployeeAttendeanceLogs", "__EVENTARGUMENT", "Insert", "hdn_AttendanceLogId", CStr(intAttendanceLogId), "txt_OverTime", "75", "chk_PreservedOverTime", "on")
 
         Assert.Equal("OverTime Updated Successfully.", GridMessage(objClient))
-        Assert.Contains("<td>480</td><td>0</td><td>0</td><td>75</td>", objClient.Html)
+        Assert.Contains("<td>480</td><td>0</td><td>60</td><td>75</td>", objClient.Html)
         Dim dvAttendanceLogs As New DataView
         Dim objError As New ErrorObj
         AttendenceManagement.GetEmployeeAttendenceDetails(Today, Today, dvAttendanceLogs, "0", "AttendanceLogId=" & intAttendanceLogId, True, objError)
@@ -186,7 +186,7 @@ Public Class EmployeeLoginTests
         objClient.PostBack("dg_EmployeeAttendeanceLogs", "__EVENTARGUMENT", "Insert", "hdn_AttendanceLogId", CStr(intAttendanceLogId), "txt_OverTime", "1h")
         Assert.NotEqual("OverTime Updated Successfully.", GridMessage(objClient))
         Assert.Contains("1h", GridMessage(objClient))
-        Assert.Contains("<td>480</td><td>0</td><td>0</td><td>75</td>", objClient.Html)
+        Assert.Contains("<td>480</td><td>0</td><td>60</td><td>75</td>", objClient.Html)
     End Sub
 
 #End Region

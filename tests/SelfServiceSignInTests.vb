@@ -86,7 +86,8 @@ Public Class SelfServiceSignInTests
     Public Sub Workerpage_SummarizesAndChartsTheDaysAttendance()
         Dim strLogin As String = UniqueName("emp")
         Dim objEmployee As Employee = MakeEmployee(strLogin, "pass8")
-        MakeAttendanceLog(objEmployee.EmployeeId, Today.AddDays(-1), "09:00", "17:00")
+        ' A day before today that is no weekly off (Sundays are).
+        MakeAttendanceLog(objEmployee.EmployeeId, Today.AddDays(If(Today.DayOfWeek = DayOfWeek.Monday, -2, -1)), "09:00", "17:00")
         Dim objClient As New SiteClient
         EssLogin(objClient, strLogin, "pass8")
         objClient.Get("/ESS/Workerpage.aspx")

@@ -82,15 +82,17 @@ Public Module TestSite
     End Function
 
     ''' <summary>
-    ''' An attendance log of one day, as the attendance calculation stores it (no page or library
-    ''' member writes one otherwise): 8 hours present; times "HH:mm", or "" for a missing punch (kept
-    ''' as 1900-01-01).
+    ''' An attendance log of one day, as the attendance calculation stores it from the employee's
+    ''' punches at these times "HH:mm" ("" for none); returns its id.
     ''' </summary>
     Public Function MakeAttendanceLog(ByVal intEmployeeId As Integer, ByVal dtDate As Date, ByVal strInTime As String, ByVal strOutTime As String) As Integer
-        Return DatabaseConnection.ExecuteInsert("INSERT INTO AttendanceLogs (AttendanceDate, EmployeeId, InTime, OutTime, Duration, Present, Status, StatusCode) VALUES (@AttendanceDate, @EmployeeId, @InTime, @OutTime, 480, 1, 'Present', 'P')",
-            "@AttendanceDate", dtDate.Date, "@EmployeeId", intEmployeeId,
-            "@InTime", If(strInTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strInTime))),
-            "@OutTime", If(strOutTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strOutTime))))
+        Dim strCodeInDevice As String = DatabaseConnection.ExecuteScalar("SELECT EmployeeCodeInDevice FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", intEmployeeId).ToString()
+        For Each strTime As String In {strInTime, strOutTime}.Where(Function(strPunch) strPunch <> "")
+            Punch(strCodeInDevice, dtDate.Date.Add(TimeSpan.Parse(strTime)))
+        Next
+        Dim dsAttendance As System.Data.DataSet = Nothing
+        Assert.Equal("", CalculateAttendenceManagement.CalculateEmployeeAttendance(intEmployeeId, dtDate, dtDate, dsAttendance, " EmployeeId>0 ", Nothing))
+        Return CInt(dsAttendance.Tables(0).Rows(0)("AttendanceLogId"))
     End Function
 
     ''' <summary>Signs an employee in to the self-service site.</summary>

@@ -82,15 +82,17 @@ Public Module TestSite
     End Function
 
     ''' <summary>
-    ''' An attendance log of one day, as the attendance calculation stores it (no page or library
-    ''' member writes one otherwise): 8 hours present; times "HH:mm", or "" for a missing punch (kept
-    ''' as 1900-01-01).
+    ''' An attendance log of one day, as the attendance calculation stores it from the employee's
+    ''' punches at these times "HH:mm" ("" for none); returns its id.
     ''' </summary>
     Public Function MakeAttendanceLog(ByVal intEmployeeId As Integer, ByVal dtDate As Date, ByVal strInTime As String, ByVal strOutTime As String) As Integer
-        Return DatabaseConnection.ExecuteInsert("INSERT INTO AttendanceLogs (AttendanceDate, EmployeeId, InTime, OutTime, Duration, Present, Status, StatusCode) VALUES (@AttendanceDate, @EmployeeId, @InTime, @OutTime, 480, 1, 'Present', 'P')",
-            "@AttendanceDate", dtDate.Date, "@EmployeeId", intEmployeeId,
-            "@InTime", If(strInTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strInTime))),
-            "@OutTime", If(strOutTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strOutTime))))
+        Dim strCodeInDevice As String = DatabaseConnection.ExecuteScalar("SELECT EmployeeCodeInDevice FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", intEmployeeId).ToString()
+        For Each strTime As String In {strInTime, strOutTime}.Where(Function(strPunch) strPunch <> "")
+            Punch(strCodeInDevice, dtDate.Date.Add(TimeSpan.Parse(strTime)))
+        Next
+        Dim dsAttendance As System.Data.DataSet = Nothing
+        Assert.Equal("", CalculateAttendenceManagement.CalculateEmployeeAttendance(intEmployeeId, dtDate, dtDate, dsAttendance, " EmployeeId>0 ", Nothing))
+        Return CInt(dsAttendance.Tables(0).Rows(0)("AttendanceLogId"))
     End Function
 
     ''' <summary>Signs an employee in to the self-service site.</summary>
@@ -102,6 +104,72 @@ Public Module TestSite
     ''' <summary>The ids of the menu items rendered disabled.</summary>
     Public Function DisabledMenuItems(ByVal strHtml As String) As List(Of String)
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
+    End Function
+
+    ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
+    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0, Optional ByVal strWorkCode As String = "0")
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
+            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = strWorkCode}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
+    Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
+        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
+        Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
+            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
+    End Function
+
+    Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    ''' <summary>
+    ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
+    ''' pages that need a device (the trial allows five in all).
+    ''' </summary>
+    Public Function RootPagesDevice() As Device
+        Return objRootPagesDevice.Value
+    End Function
+
+    ''' <summary>The answer to the captcha's question on the current page ("What is a + b?").</summary>
+    Public Function CaptchaAnswer(ByVal objClient As SiteClient) As String
+        Dim objQuestion As Match = Regex.Match(objClient.Html, "What is (\d+) \+ (\d+)\?")
+        Assert.True(objQuestion.Success, "The page asks no captcha question.")
+        Return CStr(CInt(objQuestion.Groups(1).Value) + CInt(objQuestion.Groups(2).Value))
+    End Function
+
+    ''' <summary>
+    ''' On the administrator site's employee login (EmployeeLogin.aspx), fills in the login and the
+    ''' captcha's answer (by default the right one) and signs in.
+    ''' </summary>
+    Public Function EmployeeSignIn(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String, Optional ByVal strAnswer As String = Nothing) As String
+        Dim strAnswerField As String = Regex.Match(objClient.Html, "<input[^>]*name=""([^""]+)""[^>]*id=""CaptchaControl1_Answer""").Groups(1).Value
+        Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
+    End Function
+
+    ''' <summary>
+    ''' The push device the tests share (the trial allows 5 devices in all, and the reports refuse to
+    ''' run past that): its punches are read in and out in turn ("altinout").
+    ''' </summary>
+    Private ReadOnly objTestDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Gate"), .DeviceFName = UniqueName("Main gate "), .SerialNumber = UniqueName("SN"), .DeviceDirection = "altinout"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    Public Function TestDevice() As Device
+        Return objTestDevice.Value
     End Function
 
     ''' <summary>The message the grid shows after a command (the handler's e.Record("Error")).</summary>

@@ -76,6 +76,28 @@ Public Class PayrollPayslipTests
         Assert.Equal({"Canteen|300", "Vehicle|2500"}, Lines(objClient, "Dg_Deductions"))
     End Sub
 
+    ''' <summary>The part of a day on leave of a type marked Absent is leave without pay, lost as an absent day is; a paid leave is not.</summary>
+    <Fact>
+    Public Sub List_CountsLeaveMarkedAbsentAsLossOfPay()
+        Dim objNew As Employee = MakePayrollEmployee()
+        AddStructure(New SalaryStructure With {.EmployeeId = objNew.EmployeeId, .EffectiveDate = New Date(2025, 1, 1), .Basic = 12000, .LOPPerHour = 400, .LOPApplicable = True})
+        Dim arrLeaveTypes As New List(Of Integer)
+        For Each strMarkedAs As String In {"Absent", "Present"}
+            Dim objLeaveType As New LeaveType With {.LeaveTypeSName = UniqueName("L").Substring(0, 6), .LeaveTypeFName = UniqueName("Leave "), .MarkedAs = strMarkedAs}
+            LeaveTypeManagement.AddLeaveType(objLeaveType, New ErrorObj)
+            arrLeaveTypes.Add(objLeaveType.LeaveTypeId)
+        Next
+        For Each objLeave As Object() In {New Object() {2, arrLeaveTypes(0), 1}, New Object() {3, arrLeaveTypes(0), 0.5}, New Object() {4, arrLeaveTypes(1), 1}}
+            DatabaseConnection.ExecuteNonQuery("INSERT INTO AttendanceLogs (AttendanceDate, EmployeeId, IsOnLeave, LeaveTypeId, LeaveDuration, Status) VALUES (@Date, @EmployeeId, -1, @LeaveTypeId, @LeaveDuration, 'Leave')",
+                "@Date", New Date(2025, 6, CInt(objLeave(0))), "@EmployeeId", objNew.EmployeeId, "@LeaveTypeId", objLeave(1), "@LeaveDuration", objLeave(2))
+        Next
+
+        Dim objClient As SiteClient = OpenMonth(objNew, 6)
+
+        Assert.Equal({"600", "600", "11400"}, PayslipCells(objClient).Skip(15).Take(3).ToArray())
+        Assert.Equal({0, 1.5}, {LoadPaySlip(PaySlipId(objClient)).AbsentDays, LoadPaySlip(PaySlipId(objClient)).LWOPDays})
+    End Sub
+
     ''' <summary>Recalculating makes the selected payslip again from the structure as it is now.</summary>
     <Fact>
     Public Sub Recalculate_MakesTheSelectedPayslipAgain()

@@ -9,7 +9,12 @@ Namespace Manage
         #Region " Leave Types "
 
         Public Shared Sub AddLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("LeaveTypes", GetType(LeaveType), Nothing).Where(Function(strColumn) strColumn <> "LeaveTypeId").ToArray()
+                objLeaveType.LeaveTypeId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objLeaveType, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
@@ -25,7 +30,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetLeaveTypeDetailsById(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLeaveTypes As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveType.LeaveTypeId)
+                If dtLeaveTypes.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtLeaveTypes.Rows(0), objLeaveType, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets LeaveTypeId of the leave type whose short name objLeaveType carries.</summary>

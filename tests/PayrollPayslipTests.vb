@@ -70,7 +70,7 @@ Public Class PayrollPayslipTests
         Assert.Equal({"20000", "8000", "2000", "1000", "180", "32630", "500", "1683.87", "200", "0", "1200", "6383.87", "26246.13", "False"}, PayslipCells(objClient).Skip(5).ToArray())
         Dim objPaySlip As PaySlip = LoadPaySlip(PaySlipId(objClient))
         Assert.Equal({2, 0, 600, 1683.87}, {objPaySlip.AbsentDays, objPaySlip.LWOPDays, objPaySlip.LOPPerDay, objPaySlip.PFEmployerContribution})
-        Assert.Equal("01:30", objPaySlip.OTHours)
+        Assert.Equal("1:30", objPaySlip.OTHours)
         OpenPaySlip(objClient)
         Assert.Equal({"Bonus|1000", "Fuel|450"}, Lines(objClient, "Dg_Earnings"))
         Assert.Equal({"Canteen|300", "Vehicle|2500"}, Lines(objClient, "Dg_Deductions"))

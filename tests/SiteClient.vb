@@ -44,7 +44,9 @@ Public Class SiteClient
     ''' A button is "clicked" by passing its name with its caption.
     ''' </summary>
     Public Function PostBack(ByVal strEventTarget As String, ByVal ParamArray arrFields As String()) As String
-        Return Post(New FormUrlEncodedContent(PostedFields(strEventTarget, arrFields)))
+        ' Encoded here, as Mono's FormUrlEncodedContent refuses a value of over 32766 characters (a large __VIEWSTATE).
+        Return Post(New StringContent(String.Join("&", PostedFields(strEventTarget, arrFields).Select(Function(kv) WebUtility.UrlEncode(kv.Key) & "=" & WebUtility.UrlEncode(kv.Value))),
+            Encoding.UTF8, "application/x-www-form-urlencoded"))
     End Function
 
     ''' <summary>PostBack as a form with a file input sends it (multipart), the file in strFileField.</summary>

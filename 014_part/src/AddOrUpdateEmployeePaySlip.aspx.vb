@@ -323,7 +323,7 @@ Partial Public Class PayRoll_AddOrUpdateEmployeePaySlip
             Otyear = objPaySlip.OTHours
         End If
 
-        drp_Hour.SelectedValue = Otyear.Split(":")(0)
+        drp_Hour.SelectedValue = Format(CInt(Otyear.Split(":")(0)), "00")
         drp_Minuts.SelectedValue = Otyear.Split(":")(1)
         txt_OTPerHour.Text = objPaySlip.OTPerHour
         txt_totalOT.Text = objPaySlip.TotalOT

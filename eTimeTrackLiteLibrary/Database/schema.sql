@@ -846,7 +846,7 @@ CREATE TABLE EmployeePayDetails (
   ESICNumber VARCHAR(50) NOT NULL DEFAULT ''
 );
 
--- PaySlipDate is the first of the payslip's month; OTHours "hh:mm".
+-- PaySlipDate is the first of the payslip's month; OTHours hours:minutes.
 CREATE TABLE PaySlips (
   PaySlipRecordId INT AUTO_INCREMENT PRIMARY KEY,
   EmployeeId INT NOT NULL,

@@ -23,4 +23,22 @@ trap '"$ROOT/start.sh" stop' EXIT
 SKIP_BUILD=1 "$ROOT/start.sh"
 
 export SITE_URL="http://127.0.0.1:$PORT" SITE_SETTINGS="$WEB/Settings.txt" SITE_PROXY_PORT=$PROXYPORT
-dotnet test "$ROOT/tests/Tests.vbproj" --no-build -nologo "$@"
+if [ $# -gt 0 ]; then
+  dotnet test "$ROOT/tests/Tests.vbproj" --no-build -nologo "$@"
+  exit
+fi
+# The trial allows 200 employees and 5 devices, and the pages refuse to run past them: the test
+# classes run a few at a time, each batch on a fresh database (the site keeps running).
+BATCH=${TEST_BATCH:-6}
+mapfile -t CLASSES < <(grep -ho "^Public Class [A-Za-z0-9_]*Tests\b" "$ROOT"/tests/*.vb | awk '{print $3}' | sort)
+status=0
+for ((i = 0; i < ${#CLASSES[@]}; i += BATCH)); do
+  if [ "$i" -gt 0 ]; then
+    mariadb --socket="$RUN/mysqld.sock" -uroot -e "drop database \`$DBNAME\`; create database \`$DBNAME\` character set utf8mb4"
+    mariadb --socket="$RUN/mysqld.sock" -uroot "$DBNAME" <"$ROOT/eTimeTrackLiteLibrary/Database/schema.sql"
+    mariadb --socket="$RUN/mysqld.sock" -uroot "$DBNAME" <"$ROOT/eTimeTrackLiteLibrary/Database/seed.sql"
+  fi
+  filter=$(printf '|FullyQualifiedName~Tests.%s.' "${CLASSES[@]:i:BATCH}")
+  dotnet test "$ROOT/tests/Tests.vbproj" --no-build -nologo --filter "${filter:1}" || status=1
+done
+exit $status

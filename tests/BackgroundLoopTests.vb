@@ -10,7 +10,8 @@ Imports eTimeTrackLiteLibrary.Utilities
 ''' <summary>
 ''' Global.asax (008): the application's start and its background loop, which imports what the
 ''' devices uploaded. The tests put an upload where the device's request would (the queues), or send
-''' it to the device page that queues it, and wait for the loop's next passes.
+''' it to the device page that queues it, and wait for the loop's next passes. Two loops run (each
+''' of the application's two cache entries starts one), so an upload may be handled twice.
 ''' </summary>
 Public Class BackgroundLoopTests
 
@@ -37,6 +38,16 @@ Public Class BackgroundLoopTests
         Assert.True(CountPasses(strLogFile) > intPassesBefore, "the loop made no pass in 7 seconds")
     End Sub
 
+    ''' <summary>Application_Error: a form value that fails the request validation sends the browser back to the page.</summary>
+    <Fact>
+    Public Sub RequestValidationError_SendsBackToThePage()
+        Dim objClient As New SiteClient
+        objClient.Get("/Default.aspx")
+        objClient.PostBack("", "txt_LoginName", "<script>alert(1)</script>", "Btn_Ok", "Sign In")
+        Assert.Equal("/Default.aspx?app_error=Error", objClient.Url.PathAndQuery)
+        Assert.NotNull(objClient.InputValue("txtKey"))
+    End Sub
+
     <Fact>
     Public Sub Transactions_OfAPushDevice_BecomeItsPunches_AndThoseOfAnUnknownDeviceAreDropped()
         Dim strPin As String = UniqueName("t")
@@ -56,14 +67,14 @@ Public Class BackgroundLoopTests
               "FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Size=4" & vbTab & "Valid=1" & vbTab & "TMP=ABCD" & vbLf &
               "OPLOG 4" & vbTab & "0" & vbTab & "2024-05-06 08:00:00" & vbTab & "1" & vbLf, "")
 
-        WaitFor(Function() CommandsFor(strPin).Count = 2)
+        WaitFor(Function() CommandsFor(strPin).Count >= 2)
         Dim intEmployeeId As Integer = CInt(Scalar("SELECT EmployeeId FROM Employees WHERE EmployeeCodeInDevice=@Id", strPin))
         Assert.Equal("Jo Bloggs 12 2", Scalar("SELECT CONCAT(EmployeeName, ' ', EmployeeDevicePassword, ' ', EmployeeDeviceGroup) FROM Employees WHERE EmployeeId=@Id", intEmployeeId))
         Assert.Equal("Fingerprint 3 ABCD 9", Scalar("SELECT CONCAT(BioType, ' ', BioId, ' ', Bio, ' ', BioVersion) FROM EmployeeBio WHERE EmployeeId=@Id", intEmployeeId))
         Assert.Equal(1, Count("DeviceUsers", "EmployeeId", intEmployeeId))
         Assert.Equal("815", Scalar("SELECT OPStamp FROM Devices WHERE DeviceId=@Id", objDevice.Value.DeviceId))
-        Assert.StartsWith("Add User:C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=Jo Bloggs" & vbTab & "Pri=0" & vbTab & "Passwd=12", CommandsFor(strPin)(0))
-        Assert.Equal("Add User Fingerprint:C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Valid=1" & vbTab & "Size=4" & vbTab & "TMP=ABCD" & vbLf, CommandsFor(strPin)(1))
+        Assert.Contains(CommandsFor(strPin), Function(strCommand) strCommand.StartsWith("Add User:C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=Jo Bloggs" & vbTab & "Pri=0" & vbTab & "Passwd=12"))
+        Assert.Contains("Add User Fingerprint:C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Valid=1" & vbTab & "Size=4" & vbTab & "TMP=ABCD" & vbLf, CommandsFor(strPin))
     End Sub
 
     ''' <summary>
@@ -110,11 +121,94 @@ Public Class BackgroundLoopTests
         Assert.Equal("Ann Face 5551", Scalar("SELECT CONCAT(EmployeeName, ' ', EmployeeRFIDNumber) FROM Employees WHERE EmployeeId=@Id", intEmployeeId))
         Assert.Equal(1, Count("DeviceUsers", "EmployeeId", intEmployeeId))
         Assert.Equal("UEhPVE8=", Encryption64.Decrypt(Scalar("SELECT Bio FROM EmployeeBio WHERE BioType='Face' AND BioId=121 AND EmployeeId=@Id", intEmployeeId).ToString(), "ENCRYPTION_KEY"))
-        Assert.Equal({"ADDUSER:" & CommonFunctions.Base64Encode(strPin) & ";" & CommonFunctions.Base64Encode("Ann Face") & ";5551;0;UEhPVE8=;;" & CommonFunctions.Base64Encode("2000-01-01 00:01:01") & ";" & CommonFunctions.Base64Encode("2035-01-01 00:01:01") & ";;"},
-                     CommandsFor(CommonFunctions.Base64Encode(strPin)))
+        Assert.Contains("ADDUSER:" & CommonFunctions.Base64Encode(strPin) & ";" & CommonFunctions.Base64Encode("Ann Face") & ";5551;0;UEhPVE8=;;" & CommonFunctions.Base64Encode("2000-01-01 00:01:01") & ";" & CommonFunctions.Base64Encode("2035-01-01 00:01:01") & ";;",
+                        CommandsFor(CommonFunctions.Base64Encode(strPin)))
+    End Sub
+
+    ''' <summary>
+    ''' Each pass copies the last 31 days' punches not yet copied, with their photos, into the
+    ''' parallel database (here a second database on the same server), and marks them copied.
+    ''' </summary>
+    <Fact>
+    Public Sub ParallelDatabase_GetsThePunchesWithTheirPhotos()
+        Dim strPin As String = UniqueName("p")
+        Dim strDatabase As String = DatabaseConnection.DBName & "_parallel"
+        DatabaseConnection.ExecuteNonQuery("CREATE DATABASE IF NOT EXISTS " & strDatabase)
+        DatabaseConnection.ExecuteNonQuery("CREATE TABLE IF NOT EXISTS " & strDatabase & ".Punches (EmpCode VARCHAR(50), PunchTime VARCHAR(30), Dir VARCHAR(5), Photo LONGBLOB)")
+        Dim dtPunch As Date = Now.AddDays(-1).Date.AddHours(9)
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = objDevice.Value.DeviceId, .DeviceEmpCode = strPin, .LogDateInString = dtPunch.ToString("yyyy-MM-dd HH:mm:ss"), .DeviceDirection = "out", .PunchDirectionId = 1}, objError)
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = objDevice.Value.DeviceId, .DeviceEmpCode = strPin, .LogDateInString = dtPunch.AddHours(1).ToString("yyyy-MM-dd HH:mm:ss"), .DeviceDirection = "in"}, objError)
+        Assert.Equal("", objError.Message)
+        DatabaseConnection.ExecuteNonQuery("UPDATE " & DeviceManagement.DeviceLogTable(dtPunch) & " SET EmployeeImage='JPG' WHERE UserId=@Id AND LogDate=@LogDate", "@Id", strPin, "@LogDate", dtPunch)
+
+        Dim dictSettings As Dictionary(Of String, String) = DatabaseConnection.ReadSettings(SettingsFile)
+        DatabaseConnection.ExecuteNonQuery("REPLACE INTO ParallelDatabaseDetails (ParallelDatabaseDetailsId, IsParallelDatabaseDowload, DatabaseType, ServerName, Port, DatabaseName, DatabaseUserName, DatabasePassword, TableName, " &
+            "EmployeeCodeInDevice, LogDateTime, LogDateTimeFormat, Direction, InValue, OutValue, AttPhoto) VALUES (1, 1, 'My Sql', '127.0.0.1', @Port, @Database, @User, @Password, 'Punches', 'EmpCode', 'PunchTime', 'dd/MM/yyyy HH:mm', 'Dir', 'I', 'O', 'Photo')",
+            "@Port", dictSettings("Server").Split(","c)(1), "@Database", strDatabase, "@User", dictSettings("UserName"), "@Password", Encryption64.Encrypt(dictSettings("Password"), "ENCRYPTION_KEY"))
+        Try
+            WaitFor(Function() Count(strDatabase & ".Punches", "EmpCode", strPin) > 0)
+        Finally
+            DatabaseConnection.ExecuteNonQuery("UPDATE ParallelDatabaseDetails SET IsParallelDatabaseDowload=0")
+        End Try
+        Assert.Equal(dtPunch.ToString("dd/MM/yyyy HH:mm") & " O JPG", Scalar("SELECT CONCAT(PunchTime, ' ', Dir, ' ', CAST(Photo AS CHAR)) FROM " & strDatabase & ".Punches WHERE EmpCode=@Id", strPin))
+        Assert.Equal("1", Scalar("SELECT C6 FROM " & DeviceManagement.DeviceLogTable(dtPunch) & " WHERE UserId=@Id AND LogDate='" & dtPunch.ToString("yyyy-MM-dd HH:mm:ss") & "'", strPin))
+        Assert.Equal("", Scalar("SELECT C6 FROM " & DeviceManagement.DeviceLogTable(dtPunch) & " WHERE UserId=@Id AND LogDate='" & dtPunch.AddHours(1).ToString("yyyy-MM-dd HH:mm:ss") & "'", strPin))
+    End Sub
+
+    ''' <summary>The export due since the day after its last run sends a file a day, laid out as set, to the FTP server the settings name.</summary>
+    <Fact>
+    Public Sub ScheduledExport_SendsEachDaysPunchesToTheFtpServer_InTheSetLayout()
+        Dim strPin As String = UniqueName("x")
+        Dim dtDay As Date = Today.AddDays(-1)
+        Punch(objDevice.Value.DeviceId, strPin, dtDay.AddHours(8.5), "in")
+        Punch(objDevice.Value.DeviceId, strPin, dtDay.AddHours(17), "out")
+        Using objFtp As Listener = Listener.Ftp()
+            Dim strStored As String = Export("FTP", "127.0.0.1", objFtp.Port, "Custom", objFtp).First(Function(strFile) strFile.StartsWith("STOR /att/ATT" & dtDay.ToString("yyyyMMdd") & ".txt" & vbLf))
+            Assert.Contains(strPin & "," & dtDay.ToString("yyyy-MM-dd") & " 08:30,I" & Environment.NewLine, strStored)
+            Assert.Contains(strPin & "," & dtDay.ToString("yyyy-MM-dd") & " 17:00,O" & Environment.NewLine, strStored)
+        End Using
+        Assert.Equal(Today, CDate(Scalar("SELECT LastRunTime FROM FTPFormatSettings WHERE FTPFormatSettingsId=@Id", 1)).Date)
+    End Sub
+
+    ''' <summary>Without the custom layout only today's punches go, as fixed records, and WebDav takes them with a PUT.</summary>
+    <Fact>
+    Public Sub ScheduledExport_InTheFixedLayout_PutsTodaysPunchesOnTheWebDavServer()
+        Dim strPin As String = UniqueName("").Substring(0, 7)
+        Dim dtAt As Date = Today.AddSeconds(New Random().Next(0, 3600))
+        Punch(999000 + New Random().Next(0, 999), strPin, dtAt, "in")
+        Using objHttp As Listener = Listener.Http()
+            Dim strPut As String = Export("WebDav", "http://127.0.0.1", objHttp.Port, "", objHttp)(0)
+            Assert.StartsWith("PUT /att/MUMBAI_" & Today.ToString("ddMMyyyy") & ".csv" & vbLf, strPut)
+            Assert.Matches("P10" & dtAt.ToString("yyyyMMddHHmmss") & "\d{14}0" & strPin & "0" & strPin, strPut)
+        End Using
     End Sub
 
 #Region "Helpers"
+
+    ''' <summary>
+    ''' Sets the scheduled export due (last run yesterday, daily at midnight) to the server, with a
+    ''' file of the device code, the punch time and the in/out label, comma separated; what the
+    ''' server received once the export ran. The export is switched off again.
+    ''' </summary>
+    Private Shared Function Export(ByVal strType As String, ByVal strHost As String, ByVal intPort As Integer, ByVal strReportType As String, ByVal objServer As Listener) As List(Of String)
+        DatabaseConnection.ExecuteNonQuery("REPLACE INTO FTPFormatSettings (FTPFormatSettingsId, EnableFTPSettings, SettingsType, HostName, Port, Directory, UserName, UserPassword, DailyRunTime, LastRunTime, FTPReportType, " &
+            "FileName, PrefixFileName, FileExtenstion, FieldSeperator, Field_1_Name, Field_2_Name, Field_2_Format, Field_3_Name, Field_3_Format, Out_Dir_txtbox_Value) " &
+            "VALUES (1, '1', @Type, @Host, @Port, 'att', 'user', 'secret', '1900-01-01 00:00', @LastRun, @ReportType, 'yyyyMMdd', 'ATT', 'txt', 'Comma', 'Employee Device Code', 'Punch Date Time', 'yyyy-MM-dd HH:mm', 'Direction', 'I', 'O')",
+            "@Type", strType, "@Host", strHost, "@Port", intPort.ToString(), "@LastRun", Today.AddDays(-2).ToString("yyyy-MM-dd HH:mm"), "@ReportType", strReportType)
+        Try
+            WaitFor(Function() CDate(Scalar("SELECT LastRunTime FROM FTPFormatSettings WHERE FTPFormatSettingsId=@Id", 1)).Date = Today)
+        Finally
+            DatabaseConnection.ExecuteNonQuery("UPDATE FTPFormatSettings SET EnableFTPSettings='0'")
+        End Try
+        Return objServer.WaitFor()
+    End Function
+
+    Private Shared Sub Punch(ByVal intDeviceId As Integer, ByVal strPin As String, ByVal dtAt As Date, ByVal strDirection As String)
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strPin, .LogDateInString = dtAt.ToString("yyyy-MM-dd HH:mm:ss"), .DeviceDirection = strDirection}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
 
     Private Shared Function CountPasses(ByVal strLogFile As String) As Integer
         Return File.ReadAllLines(strLogFile).Count(Function(strLine) strLine.EndsWith(": ParalellDBServiceCallback1"))

@@ -56,9 +56,10 @@ Public Class global_asax
         Application("GlobalPageRequestURL") = HttpContext.Current.Request.Url.ToString()
         ServiceManagement.CurrentPageURL = HttpContext.Current.Request.Url.ToString()
 
-        ' One second: the "eTimeWebService" entry expires that long after start, and its removal
-        ' starts the loop.
-        RegisterCacheEntry(1)
+        ' The "eTimeWebService" entry expires at once, and its removal starts the loop. (Mono's
+        ' cache timer, set in whole milliseconds, can wake a fraction early for a one-second entry
+        ' and then stops for good.)
+        RegisterCacheEntry(0)
 
     End Sub
 
@@ -2375,7 +2376,7 @@ Public Class global_asax
     ''' </summary>
     Protected Sub Application_Error(ByVal sender As Object, ByVal e As EventArgs)
 
-        Dim lastError As Exception = Server.GetLastError()
+        Dim lastError As Exception = Server.GetLastError().GetBaseException()
         Dim pageName As String
         Dim objErrorMessage As Global.ErrorMessage
 

@@ -484,8 +484,18 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The photo of a punch (Nothing when it has none) and, for a mobile punch, where it was made.</summary>
         Public Shared Sub GetDeviceLogPhotoById(ByRef bytPhoto As Byte(), ByVal strTableName As String, ByVal strDeviceLogId As String, ByRef objError As ErrorObj, ByRef strLongitude As String, ByRef strLatitude As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLogs As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeImage, Longitude, Latitude FROM " & LogTableName(strTableName) & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", CInt(strDeviceLogId))
+                If dtLogs.Rows.Count > 0 Then
+                    bytPhoto = If(IsDBNull(dtLogs.Rows(0)("EmployeeImage")), Nothing, CType(dtLogs.Rows(0)("EmployeeImage"), Byte()))
+                    strLongitude = dtLogs.Rows(0)("Longitude").ToString()
+                    strLatitude = dtLogs.Rows(0)("Latitude").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Function GetDeviceLogsNormalTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
@@ -524,8 +534,16 @@ Namespace Manage
 #End Region
 
 #Region "Parallel Database"
+        ''' <summary>Where the punches are copied (ParallelDatabaseDetails, one row); without it nothing is copied.</summary>
         Public Shared Sub GetParallelDatabaseDetailsForWeb(ByRef objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDetails As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM ParallelDatabaseDetails WHERE ParallelDatabaseDetailsId=1")
+                If dtDetails.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDetails.Rows(0), objParallelDatabaseDetails, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetAttendanceLogsParallelDatabaseDetails(ByRef objParallelAttLogExportDetails As ParallelAttLogExportDetails, ByRef objError As ErrorObj)
@@ -552,12 +570,81 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Copies a punch, with its photo when the AttPhoto column is named, into the parallel
+        ''' database's table: into each column the details name (blank: not copied), in the formats
+        ''' they give; Direction takes InValue or OutValue. A punch the table already has (same user
+        ''' and time) only gets its photo. Only a MySQL parallel database ("My Sql") can be reached
+        ''' from here; strErrorMessage tells what went wrong, "" when it is copied.
+        ''' </summary>
         Public Shared Sub UploadAttPhotoToParallelDatabase(ByVal objDeviceLogs As DeviceLogs, ByVal bytPhoto As Byte(), ByVal objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef strErrorMessage As String)
-            Throw New NotImplementedException()
+            Try
+                With objParallelDatabaseDetails
+                    If .DatabaseType <> "My Sql" Then
+                        strErrorMessage = "No " & .DatabaseType & " client is installed; the parallel database can't be reached."
+                        Exit Sub
+                    End If
+                    Dim dtLogDate As Date = CDate(objDeviceLogs.LogDateInString)
+                    Dim dictValues As New Dictionary(Of String, Object)
+                    Dim dictKey As New Dictionary(Of String, Object)
+                    For Each objField As Object() In {
+                            New Object() {.EmployeeCode, objDeviceLogs.EmployeeCode, True}, New Object() {.EmployeeCodeInDevice, objDeviceLogs.DeviceEmpCode, True},
+                            New Object() {.LogDateTime, dtLogDate.ToString(.LogDateTimeFormat), True}, New Object() {.LogDate, dtLogDate.ToString(.LogDateFormat), True},
+                            New Object() {.LogTime, dtLogDate.ToString(.LogTimeFormat), True}, New Object() {.LogDateTime2, dtLogDate.ToString(.LogDateTime2Format), True},
+                            New Object() {.LogDate2, dtLogDate.ToString(.LogDate2Format), True}, New Object() {.LogTime2, dtLogDate.ToString(.LogTime2Format), True},
+                            New Object() {.DownloadDate, If(objDeviceLogs.DownloadDate = "", "", CDate(objDeviceLogs.DownloadDate).ToString(.DownloadDateFormat)), False},
+                            New Object() {.Direction, If(objDeviceLogs.PunchDirectionId = 0, .InValue, .OutValue), False}, New Object() {.WorkCode, objDeviceLogs.WorkCode, False},
+                            New Object() {.SerialNumb, objDeviceLogs.DeviceSerialNumber, False}, New Object() {.DeviceShortName, objDeviceLogs.DeviceSName, False},
+                            New Object() {.DeviceId, objDeviceLogs.DeviceId.ToString(), False}, New Object() {.VerifyMode, objDeviceLogs.VerifyModeName, False},
+                            New Object() {If(.IsReservedField1 <> 0, .ReservedField1, ""), .ReservedField1Value, False}, New Object() {If(.IsReservedField2 <> 0, .ReservedField2, ""), .ReservedField2Value, False},
+                            New Object() {.AttPhoto, bytPhoto, False}}
+                        If CStr(objField(0)).Trim() <> "" Then
+                            dictValues(CStr(objField(0)).Trim()) = objField(1)
+                            If CBool(objField(2)) Then
+                                dictKey(CStr(objField(0)).Trim()) = objField(1)
+                            End If
+                        End If
+                    Next
+                    Dim objBuilder As New MySqlConnector.MySqlConnectionStringBuilder With {.Server = objParallelDatabaseDetails.ServerName, .Database = objParallelDatabaseDetails.DatabaseName, .UserID = objParallelDatabaseDetails.DatabaseUserName,
+                        .Password = If(objParallelDatabaseDetails.DatabasePassword = "", "", Utilities.Encryption64.Decrypt(objParallelDatabaseDetails.DatabasePassword, "ENCRYPTION_KEY"))}
+                    If .Port <> "" Then
+                        objBuilder.Port = CUInt(.Port)
+                    End If
+                    Using objConnection As New MySqlConnector.MySqlConnection(objBuilder.ConnectionString)
+                        objConnection.Open()
+                        Dim arrKeys As String() = dictKey.Keys.ToArray()
+                        Dim dtExisting As DataTable = DatabaseConnection.GetDataTable(objConnection, "SELECT COUNT(*) FROM " & .TableName & If(arrKeys.Length = 0, "", " WHERE " & String.Join(" AND ", arrKeys.Select(Function(strColumn, nIndex) strColumn & "=@k" & nIndex))),
+                            arrKeys.SelectMany(Function(strColumn, nIndex) New Object() {"@k" & nIndex, dictKey(strColumn)}).ToArray())
+                        Dim arrParameters As New List(Of Object)
+                        Dim strSql As String
+                        If arrKeys.Length > 0 AndAlso CInt(dtExisting.Rows(0)(0)) > 0 Then
+                            If .AttPhoto.Trim() = "" OrElse bytPhoto Is Nothing Then
+                                Exit Sub
+                            End If
+                            strSql = "UPDATE " & .TableName & " SET " & .AttPhoto.Trim() & "=@Photo WHERE " & String.Join(" AND ", arrKeys.Select(Function(strColumn, nIndex) strColumn & "=@k" & nIndex))
+                            arrParameters.AddRange({"@Photo", bytPhoto})
+                            arrParameters.AddRange(arrKeys.SelectMany(Function(strColumn, nIndex) New Object() {"@k" & nIndex, dictKey(strColumn)}))
+                        Else
+                            Dim arrColumns As String() = dictValues.Keys.ToArray()
+                            strSql = "INSERT INTO " & .TableName & " (" & String.Join(", ", arrColumns) & ") VALUES (" & String.Join(", ", arrColumns.Select(Function(strColumn, nIndex) "@v" & nIndex)) & ")"
+                            arrParameters.AddRange(arrColumns.SelectMany(Function(strColumn, nIndex) New Object() {"@v" & nIndex, dictValues(strColumn)}))
+                        End If
+                        Using objCommand As New MySqlConnector.MySqlCommand(strSql, objConnection)
+                            For nIndex As Integer = 0 To arrParameters.Count - 1 Step 2
+                                objCommand.Parameters.AddWithValue(CStr(arrParameters(nIndex)), If(arrParameters(nIndex + 1), DBNull.Value))
+                            Next
+                            objCommand.ExecuteNonQuery()
+                        End Using
+                    End Using
+                End With
+            Catch ex As Exception
+                strErrorMessage = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Marks the punch as copied to the parallel database.</summary>
         Public Shared Sub UpdateDeviceLogC6(ByVal strDeviceLogId As String, ByVal strTableName As String)
-            Throw New NotImplementedException()
+            DatabaseConnection.ExecuteNonQuery("UPDATE " & LogTableName(strTableName) & " SET C6='1' WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", CInt(strDeviceLogId))
         End Sub
 #End Region
 
@@ -578,6 +665,14 @@ Namespace Manage
                 dtMonth = dtMonth.AddMonths(1)
             End While
             Return arrTables
+        End Function
+
+        ''' <summary>A month's punch table named by a caller (DeviceLogs_M_YYYY); any other name is refused.</summary>
+        Friend Shared Function LogTableName(ByVal strTableName As String) As String
+            If Not Text.RegularExpressions.Regex.IsMatch(strTableName, "^DeviceLogs_\d{1,2}_\d{4}$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                Throw New ArgumentException("There is no punch table " & strTableName & ".")
+            End If
+            Return strTableName
         End Function
 
         ''' <summary>The punch table of dtLogDate's month, made from the DeviceLogs template if it is not there yet.</summary>

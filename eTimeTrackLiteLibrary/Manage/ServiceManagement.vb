@@ -26,19 +26,32 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetParallelDatabaseDetailsForWeb(ByRef objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef objError As ErrorObj, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            DeviceManagement.GetParallelDatabaseDetailsForWeb(objParallelDatabaseDetails, objError)
         End Sub
 
+        ''' <summary>The scheduled export of the punches to an FTP or WebDav server (FTPFormatSettings, one row once saved).</summary>
         Public Shared Sub GetFTPRecordsFormatGlobalPage(ByRef objError As ErrorObj, ByRef objFormatSettings As FormatSettings, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtSettings As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM FTPFormatSettings WHERE FTPFormatSettingsId=1")
+                If dtSettings.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtSettings.Rows(0), objFormatSettings, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The scheduled export ran now.</summary>
         Public Shared Sub UpdateFTPUploadSettings(ByRef objError As ErrorObj, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE FTPFormatSettings SET LastRunTime=@LastRunTime WHERE FTPFormatSettingsId=1", "@LastRunTime", Now.ToString("yyyy-MM-dd HH:mm"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetSMSDetails(ByRef objError As ErrorObj, ByRef objSMSDetails As SMSDetails, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            SMSManagement.GetSMSDetails(objSMSDetails, objError)
         End Sub
 
         Public Shared Sub GetVerificationMode(ByRef dictVerifyMode As Dictionary(Of String, String), ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
@@ -89,8 +102,12 @@ Namespace Manage
             DeviceManagement.GetSlaveDeviceListByMaster(dvSlaveDevices, intMasterDeviceId.ToString(), objError)
         End Sub
 
+        ''' <summary>The device that stands for the mobile app (short name "Mobile"); strDeviceId stays as it is without one.</summary>
         Public Shared Sub GetMobileDeviceId(ByRef strDeviceId As String, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            Dim objDeviceId As Object = DatabaseConnection.ExecuteScalar("SELECT MIN(DeviceId) FROM Devices WHERE DeviceSName='Mobile' AND RecordStatus=1")
+            If Not IsDBNull(objDeviceId) Then
+                strDeviceId = objDeviceId.ToString()
+            End If
         End Sub
 
         ''' <summary>Queues a command for the device, as DeviceManagement.AddDeviceCommand does (the loop's settings file is the site's own).</summary>
@@ -227,20 +244,63 @@ Namespace Manage
 
         ''' <summary>The direction ("in"/"out") of the employee's last punch before dtPunchDateTime.</summary>
         Public Shared Function GetLastDirection(ByVal dtPunchDateTime As Date, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj, ByVal strSettingsFilePath As String, ByVal strRequestURL As String) As String
-            Throw New NotImplementedException()
+            Try
+                Dim arrSelects As List(Of String) = DeviceManagement.DeviceLogTables(dtPunchDateTime.AddMonths(-1), dtPunchDateTime).Select(Function(strTable) "SELECT LogDate, Direction FROM " & strTable & " WHERE UserId=@UserId AND LogDate<@LogDate").ToList()
+                If arrSelects.Count = 0 Then
+                    Return ""
+                End If
+                Return If(DatabaseConnection.ExecuteScalar(String.Join(" UNION ALL ", arrSelects) & " ORDER BY LogDate DESC LIMIT 1", "@UserId", strEmployeeCodeInDevice, "@LogDate", dtPunchDateTime), "").ToString()
+            Catch ex As Exception
+                objError.Message = ex.Message
+                Return ""
+            End Try
         End Function
 
+        ''' <summary>
+        ''' The punches of the days from strFromDate to strToDate that the condition selects (LogDate,
+        ''' DeviceId...), with their device (SerialNumber, DeviceFName, DeviceSName) and employee code.
+        ''' </summary>
         Public Shared Sub GetEmployeeLogsForCustomExport(ByRef dvDeviceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = String.Join(" UNION ALL ", DeviceManagement.DeviceLogTables(CDate(strFromDate), CDate(strToDate)).Select(Function(strTable)
+                    Return "SELECT l.DeviceLogId, l.DeviceId, l.UserId, l.LogDate, l.Direction, COALESCE(d.SerialNumber, '') AS SerialNumber, COALESCE(d.DeviceFName, '') AS DeviceFName, COALESCE(d.DeviceSName, '') AS DeviceSName, " &
+                        "COALESCE((SELECT MAX(e.EmployeeCode) FROM Employees e WHERE e.EmployeeCodeInDevice=l.UserId AND e.RecordStatus=1), '') AS EmployeeCode FROM " & strTable & " l LEFT JOIN Devices d ON d.DeviceId=l.DeviceId"
+                End Function))
+                If strSql = "" Then
+                    strSql = "SELECT DeviceLogId, DeviceId, UserId, LogDate, Direction, '' AS SerialNumber, '' AS DeviceFName, '' AS DeviceSName, '' AS EmployeeCode FROM DeviceLogs"
+                End If
+                strSql = "SELECT * FROM (" & strSql & ") AS Logs"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' The punches of the range not yet copied to the parallel database (C6 not "1"), with the
+        ''' columns the copy needs and the table each is in (TableName).
+        ''' </summary>
         Public Shared Sub GetDeviceLogListForParallelDB(ByVal strSettingsFilePath As String, ByVal strRequestURL As String, ByRef dsDeviceLogs As DataSet, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = String.Join(" UNION ALL ", DeviceManagement.DeviceLogTables(dtFromDate, dtToDate).Select(Function(strTable)
+                    Return "SELECT l.DeviceLogId, '" & strTable & "' AS TableName, l.DeviceId, COALESCE(d.DeviceSName, '') AS DeviceSName, COALESCE(d.SerialNumber, '') AS SerialNumber, l.DownloadDate, l.UserId, " &
+                        "COALESCE((SELECT MAX(e.EmployeeCode) FROM Employees e WHERE e.EmployeeCodeInDevice=l.UserId AND e.RecordStatus=1), '') AS EmployeeCode, l.LogDate, l.WorkCode, l.Direction, l.C1, l.C4, l.C5, l.FileName " &
+                        "FROM " & strTable & " l LEFT JOIN Devices d ON d.DeviceId=l.DeviceId WHERE l.LogDate BETWEEN @FromDate AND @ToDate AND l.C6<>'1'"
+                End Function))
+                If strSql <> "" Then
+                    dsDeviceLogs.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate", "@FromDate", dtFromDate, "@ToDate", dtToDate))
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Marks the log as sent to the parallel database.</summary>
         Public Shared Sub UpdateDeviceLogC6(ByVal strSettingsFilePath As String, ByVal strRequestURL As String, ByVal strDeviceLogId As String, ByVal strTableName As String)
-            Throw New NotImplementedException()
+            DeviceManagement.UpdateDeviceLogC6(strDeviceLogId, strTableName)
         End Sub
 
         #End Region
@@ -366,12 +426,41 @@ Namespace Manage
 
         #Region " Attendance "
 
+        ''' <summary>Calculates the attendance of the range for each employee the condition selects.</summary>
         Public Shared Sub CalculateAttendanceProcess(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strFilterExpression As String, ByVal strSettingsFilePath As String, ByVal strRequestURL As String)
-            Throw New NotImplementedException()
+            Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeId FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")")
+            Dim cnAttendance As OleDb.OleDbConnection = CalculateAttendenceManagement.OpenCalculateEmployeeAttendanceConnection()
+            Try
+                For Each drEmployee As DataRow In dtEmployees.Rows
+                    Dim dsAttendance As New DataSet
+                    CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(drEmployee("EmployeeId")), dtFromDate, dtToDate, dsAttendance, "", cnAttendance)
+                Next
+            Finally
+                CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(cnAttendance)
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' Texts each employee absent on a day of the range (with a contact number) through the SMS
+        ''' gateway: the gateway URL with the number in place of 1717171717 and the absent text (its
+        ''' &lt;&lt;&lt;EmployeeCode&gt;&gt;&gt;, &lt;&lt;&lt;EmployeeName&gt;&gt;&gt; and
+        ''' &lt;&lt;&lt;LogDate&gt;&gt;&gt; filled in) in place of $$SMSTextMessage$$. The run's last
+        ''' date is then kept, so the next run starts the day after.
+        ''' </summary>
         Public Shared Sub SendAbsenteeSMS(ByRef objError As ErrorObj, ByVal objSMSDetails As SMSDetails, ByVal strSettingsFilePath As String, ByVal strRequestURL As String, ByVal strFromDate As String, ByVal strToDate As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtAbsentees As DataTable = DatabaseConnection.GetDataTable("SELECT e.EmployeeCode, e.EmployeeName, e.ContactNo, a.AttendanceDate FROM AttendanceLogs a JOIN Employees e ON e.EmployeeId=a.EmployeeId " &
+                    "WHERE a.AttendanceDate BETWEEN @FromDate AND @ToDate AND a.Absent>0 AND e.ContactNo<>'' AND e.RecordStatus=1 ORDER BY a.AttendanceDate, e.EmployeeCode", "@FromDate", CDate(strFromDate), "@ToDate", CDate(strToDate))
+                For Each drAbsentee As DataRow In dtAbsentees.Rows
+                    Dim strText As String = objSMSDetails.AbsentTextFormat.Replace("<<<EmployeeCode>>>", drAbsentee("EmployeeCode").ToString()).Replace("<<<EmployeeName>>>", drAbsentee("EmployeeName").ToString()).Replace("<<<LogDate>>>", CDate(drAbsentee("AttendanceDate")).ToString("yyyy-MM-dd"))
+                    Dim strUrl As String = objSMSDetails.SMSURL.Replace("1717171717", drAbsentee("ContactNo").ToString()).Replace("$$SMSTextMessage$$", strText)
+                    Using objResponse As Net.WebResponse = Net.WebRequest.Create(strUrl).GetResponse()
+                    End Using
+                Next
+                DatabaseConnection.ExecuteNonQuery("UPDATE SMSSettings SET LastRunDate=@LastRunDate WHERE SMSSettingsId=1", "@LastRunDate", CDate(strToDate))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -70,7 +70,7 @@ Public Class BackgroundLoopTests
         WaitFor(Function() CommandsFor(strPin).Count >= 2)
         Dim intEmployeeId As Integer = CInt(Scalar("SELECT EmployeeId FROM Employees WHERE EmployeeCodeInDevice=@Id", strPin))
         Assert.Equal("Jo Bloggs 12 2", Scalar("SELECT CONCAT(EmployeeName, ' ', EmployeeDevicePassword, ' ', EmployeeDeviceGroup) FROM Employees WHERE EmployeeId=@Id", intEmployeeId))
-        Assert.Equal("Fingerprint 3 ABCD 9", Scalar("SELECT CONCAT(BioType, ' ', BioId, ' ', Bio, ' ', BioVersion) FROM EmployeeBio WHERE EmployeeId=@Id", intEmployeeId))
+        Assert.Equal("Fingerprint 3 ABCD 9", Scalar("SELECT CONCAT(BioType, ' ', BioId, ' ', Bio, ' ', BioVersion) FROM EmployeesBio WHERE EmployeeId=@Id", intEmployeeId))
         Assert.Equal(1, Count("DeviceUsers", "EmployeeId", intEmployeeId))
         Assert.Equal("815", Scalar("SELECT OPStamp FROM Devices WHERE DeviceId=@Id", objDevice.Value.DeviceId))
         Assert.Contains(CommandsFor(strPin), Function(strCommand) strCommand.StartsWith("Add User:C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=Jo Bloggs" & vbTab & "Pri=0" & vbTab & "Passwd=12"))
@@ -120,7 +120,7 @@ Public Class BackgroundLoopTests
         Dim intEmployeeId As Integer = CInt(Scalar("SELECT EmployeeId FROM Employees WHERE EmployeeCodeInDevice=@Id", strPin))
         Assert.Equal("Ann Face 5551", Scalar("SELECT CONCAT(EmployeeName, ' ', EmployeeRFIDNumber) FROM Employees WHERE EmployeeId=@Id", intEmployeeId))
         Assert.Equal(1, Count("DeviceUsers", "EmployeeId", intEmployeeId))
-        Assert.Equal("UEhPVE8=", Encryption64.Decrypt(Scalar("SELECT Bio FROM EmployeeBio WHERE BioType='Face' AND BioId=121 AND EmployeeId=@Id", intEmployeeId).ToString(), "ENCRYPTION_KEY"))
+        Assert.Equal("UEhPVE8=", Encryption64.Decrypt(Scalar("SELECT Bio FROM EmployeesBio WHERE BioType='Face' AND BioId=121 AND EmployeeId=@Id", intEmployeeId).ToString(), "ENCRYPTION_KEY"))
         Assert.Contains("ADDUSER:" & CommonFunctions.Base64Encode(strPin) & ";" & CommonFunctions.Base64Encode("Ann Face") & ";5551;0;UEhPVE8=;;" & CommonFunctions.Base64Encode("2000-01-01 00:01:01") & ";" & CommonFunctions.Base64Encode("2035-01-01 00:01:01") & ";;",
                         CommandsFor(CommonFunctions.Base64Encode(strPin)))
     End Sub

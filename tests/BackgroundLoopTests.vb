@@ -184,6 +184,27 @@ Public Class BackgroundLoopTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AbsenteeSms_AfterTheAttendanceIsCalculated_TextsEachAbsentDayThroughTheGateway()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("a"), "pass")
+        DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET ContactNo='5550001' WHERE EmployeeId=@Id", "@Id", objEmployee.EmployeeId)
+        Using objGateway As Listener = Listener.Http()
+            Dim objError As New ErrorObj
+            SMSManagement.UpdateSMSDetails(New SMSDetails With {.SMSURL = "http://127.0.0.1:" & objGateway.Port & "/send?to=1717171717&text=$$SMSTextMessage$$", .SMSForAbsentees = True,
+                .AbsentBeginTime = "00:00", .AbsentEndTime = "23:59", .AbsentTextFormat = "<<<EmployeeName>>> absent <<<LogDate>>>", .LastRunDate = Today.AddDays(-8)}, objError)
+            Assert.Equal("", objError.Message)
+            Try
+                WaitFor(Function() objGateway.Received.Count > 0 AndAlso CDate(Scalar("SELECT LastRunDate FROM SMSSettings WHERE SMSSettingsId=@Id", 1)) = Today)
+            Finally
+                DatabaseConnection.ExecuteNonQuery("UPDATE SMSSettings SET SMSForAbsentees=0")
+            End Try
+            Dim arrAbsentDays As String() = DatabaseConnection.GetDataTable("SELECT AttendanceDate FROM AttendanceLogs WHERE EmployeeId=@Id AND Absent>0 ORDER BY AttendanceDate", "@Id", objEmployee.EmployeeId).Rows.Cast(Of DataRow)().Select(Function(drRow) CDate(drRow(0)).ToString("yyyy-MM-dd")).ToArray()
+            Assert.NotEmpty(arrAbsentDays)
+            Assert.Equal(arrAbsentDays.Select(Function(strDay) "GET /send?to=5550001&text=" & Uri.EscapeUriString(objEmployee.EmployeeName & " absent " & strDay) & vbLf).ToArray(),
+                         objGateway.Received.Where(Function(strRequest) strRequest.Contains(Uri.EscapeUriString(objEmployee.EmployeeName))).Distinct().ToArray())
+        End Using
+    End Sub
+
 #Region "Helpers"
 
     ''' <summary>

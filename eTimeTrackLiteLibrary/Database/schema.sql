@@ -901,6 +901,7 @@ CREATE TABLE Reimbursements (
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
+);
 
 -- Where the background loop copies the punches (ParallelDatabaseDetails, one row, set by the
 -- product's own tools): the database, its table and the column each punch field goes into (blank:

@@ -9,10 +9,10 @@ Imports eTimeTrackLiteLibrary.Manage
 Public Class LeaveEntryReportTests
 
     ''' <summary>
-    ''' The canteen: one device for the class (the trial allows five), and the short name of the item
-    ''' its session 12:00 to 14:00 serves.
+    ''' The canteen (its device is the one the tests share, as the trial allows five): the short name
+    ''' of the item its session 12:00 to 14:00 serves.
     ''' </summary>
-    Private Shared ReadOnly objCanteen As New Lazy(Of Tuple(Of Integer, String))(AddressOf MakeCanteen)
+    Private Shared ReadOnly objCanteenItem As New Lazy(Of String)(AddressOf MakeCanteen)
 
     <Fact>
     Public Sub LeaveEntryReport_ListsEachDayOfTheLeavesOfTheApproval()
@@ -91,16 +91,17 @@ Public Class LeaveEntryReportTests
 
     <Fact>
     Public Sub DailyCanteenReport_GivesEachMealItsSessionsItemAndShares()
+        Dim strItem As String = objCanteenItem.Value
         Dim strCode As String = MakeEmployee(UniqueName("ct"), "pass").DeviceCode
-        Punch(strCode, #3/4/2024 12:30:00 PM#, objCanteen.Value.Item1)
-        Punch(strCode, #3/4/2024 12:30:20 PM#, objCanteen.Value.Item1)
+        Punch(strCode, #3/4/2024 12:30:00 PM#, RootPagesDevice().DeviceId)
+        Punch(strCode, #3/4/2024 12:30:20 PM#, RootPagesDevice().DeviceId)
         Dim objClient As SiteClient = OpenReport(15)
 
         objClient.PostBack("", Fields(#3/4/2024#, #3/4/2024#, strCode, "CanteenTextBox1", "60"))
 
         Dim arrRows As List(Of Dictionary(Of String, String)) = ReportRows(objClient.Html, "AttendanceDetails_CanteenRecords")
         Assert.Equal(6, arrRows.Count)
-        Assert.Equal({objCanteen.Value.Item2, "1"}, {arrRows(0)("ItemName"), arrRows(0)("Count")})
+        Assert.Equal({strItem, "1"}, {arrRows(0)("ItemName"), arrRows(0)("Count")})
         Assert.Equal({"Emp Cont", "20", "Empr Cont", "30"}, {arrRows(1)("ItemName"), arrRows(1)("Count"), arrRows(2)("ItemName"), arrRows(2)("Count")})
         ' The second punch, within 60 seconds, is not matched to the session: it keeps its own work code.
         Assert.Equal({"0", "0"}, {arrRows(3)("ItemName"), arrRows(4)("Count")})
@@ -109,13 +110,14 @@ Public Class LeaveEntryReportTests
 
     <Fact>
     Public Sub DailySummaryCanteenReport_ShowsTheSameMealsInTheSummary()
+        Dim strItem As String = objCanteenItem.Value
         Dim strCode As String = MakeEmployee(UniqueName("cs"), "pass").DeviceCode
-        Punch(strCode, #3/5/2024 1:00:00 PM#, objCanteen.Value.Item1)
+        Punch(strCode, #3/5/2024 1:00:00 PM#, RootPagesDevice().DeviceId)
         Dim objClient As SiteClient = OpenReport(16)
 
         objClient.PostBack("", Fields(#3/5/2024#, #3/5/2024#, strCode))
 
-        Assert.Equal(3, ReportRows(objClient.Html, "AttendanceDetails_CanteenRecords").Count)
+        Assert.Equal({strItem, "Emp Cont", "Empr Cont"}, ReportRows(objClient.Html, "AttendanceDetails_CanteenRecords").Select(Function(r) r("ItemName")).ToArray())
         Assert.Contains("<h3>Canteen Daily Summary Report</h3>", objClient.Html)
     End Sub
 
@@ -202,16 +204,14 @@ Public Class LeaveEntryReportTests
         Return drRow(drRow.First(Function(kv) kv.Key.EndsWith("d1") AndAlso kv.Value = strWorkCodeName).Key.Replace("d1", "d2"))
     End Function
 
-    Private Shared Function MakeCanteen() As Tuple(Of Integer, String)
+    Private Shared Function MakeCanteen() As String
         Dim objError As New ErrorObj
-        Dim objDevice As New Device With {.DeviceFName = "Canteen", .DeviceSName = UniqueName("Canteen"), .SerialNumber = UniqueName("SN"), .DeviceType = "Canteen"}
-        DeviceManagement.AddDevice(0, objDevice, objError)
         Dim objItem As New CanteenItem With {.CanteenItemName = "Lunch", .CanteenItemSName = UniqueName("Lunch"), .CanteenItemCode = UniqueName("L"), .EmployeeContribution = "20", .EmployerContribution = "30"}
         CanteenItemManagement.AddCanteenItem(objItem, objError)
         Dim objTiming As New CanteenTiming With {.CanteenTimingName = "Lunch time", .CanteenTimingCode = objItem.CanteenItemSName, .BeginTime = "12:00", .EndTime = "14:00", .DefaultItem = objItem.CanteenItemId}
         CanteenTimingManagement.AddCanteenTiming(objTiming, objError)
         Assert.Equal("", objError.Message)
-        Return Tuple.Create(objDevice.DeviceId, objItem.CanteenItemSName)
+        Return objItem.CanteenItemSName
     End Function
 
 #End Region

@@ -124,7 +124,7 @@ Public Module TestSite
 
     Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
         Function()
-            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP"}
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP", .DeviceType = "Canteen"}
             Dim objError As New ErrorObj
             DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
             Assert.Equal("", objError.Message)
@@ -133,7 +133,7 @@ Public Module TestSite
 
     ''' <summary>
     ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
-    ''' pages that need a device (the trial allows five in all).
+    ''' pages that need a device (the trial allows five in all); the canteen reports' device too.
     ''' </summary>
     Public Function RootPagesDevice() As Device
         Return objRootPagesDevice.Value

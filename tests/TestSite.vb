@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Net
 Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Admin
@@ -102,6 +103,19 @@ Public Module TestSite
     ''' <summary>The ids of the menu items rendered disabled.</summary>
     Public Function DisabledMenuItems(ByVal strHtml As String) As List(Of String)
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
+    End Function
+
+    ''' <summary>The message an obout grid shows after a command (its handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal strHtml As String) As String
+        Return WebUtility.HtmlDecode(Regex.Match(strHtml, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The text of the cells of each data row of the grid with this id (tags removed).</summary>
+    Public Function GridRows(ByVal strHtml As String, ByVal strGridId As String) As List(Of String())
+        Dim strTable As String = Regex.Match(strHtml, "<div[^>]*id=""" & strGridId & """[^>]*>.*?<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value
+        Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Skip(1).Select(
+            Function(objRow) Regex.Matches(objRow.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(
+                Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).ToList()
     End Function
 
 End Module

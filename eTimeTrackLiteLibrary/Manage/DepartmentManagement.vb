@@ -16,19 +16,35 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDepartment(ByVal objDepartment As Department, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Departments SET DepartmentFName=@DepartmentFName, DepartmentSName=@DepartmentSName, Description=@Description WHERE DepartmentId=@DepartmentId",
+                    "@DepartmentFName", objDepartment.DepartmentFullName, "@DepartmentSName", objDepartment.DepartmentShortName, "@Description", objDepartment.Description, "@DepartmentId", objDepartment.DepartmentId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The department leaves the lists and its heads lose it; its employees keep its id.</summary>
         Public Shared Sub DeleteDepartment(ByVal intDepartmentId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Departments SET RecordStatus=0 WHERE DepartmentId=@DepartmentId", "@DepartmentId", intDepartmentId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM DepartmentHeads WHERE DepartmentId=@DepartmentId", "@DepartmentId", intDepartmentId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDepartmentDetailsById(ByRef objDepartment As Department, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every department (DepartmentId, DepartmentFName, DepartmentSName, Description), by short name.</summary>
         Public Shared Sub GetDepartmentList(ByRef dvDepartments As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvDepartments = New DataView(DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentFName, DepartmentSName, Description FROM Departments WHERE RecordStatus=1 ORDER BY DepartmentSName"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Every department as a RecordList item (Id, Name: the full name).</summary>

@@ -44,15 +44,43 @@ Public Class SiteClient
     ''' A button is "clicked" by passing its name with its caption.
     ''' </summary>
     Public Function PostBack(ByVal strEventTarget As String, ByVal ParamArray arrFields As String()) As String
+        Return Post(New FormUrlEncodedContent(PostedFields(strEventTarget, arrFields)))
+    End Function
+
+    ''' <summary>PostBack as a form with a file input sends it (multipart), the file in strFileField.</summary>
+    Public Function PostBackFile(ByVal strFileField As String, ByVal strFileName As String, ByVal arrFile As Byte(), ByVal strEventTarget As String, ByVal ParamArray arrFields As String()) As String
+        Dim objContent As New MultipartFormDataContent
+        For Each kvField As KeyValuePair(Of String, String) In PostedFields(strEventTarget, arrFields)
+            objContent.Add(FormPart(Encoding.UTF8.GetBytes(kvField.Value), kvField.Key, Nothing))
+        Next
+        objContent.Add(FormPart(arrFile, strFileField, strFileName))
+        Return Post(objContent)
+    End Function
+
+    Private Shared Function FormPart(ByVal arrValue As Byte(), ByVal strName As String, ByVal strFileName As String) As ByteArrayContent
+        Dim objPart As New ByteArrayContent(arrValue)
+        objPart.Headers.ContentDisposition = New Headers.ContentDispositionHeaderValue("form-data") With {.Name = """" & strName & """"}
+        If strFileName IsNot Nothing Then
+            objPart.Headers.ContentDisposition.FileName = """" & strFileName & """"
+            objPart.Headers.ContentType = New Headers.MediaTypeHeaderValue("application/octet-stream")
+        End If
+        Return objPart
+    End Function
+
+    Private Function PostedFields(ByVal strEventTarget As String, ByVal arrFields As String()) As Dictionary(Of String, String)
         Dim dictFields As Dictionary(Of String, String) = FormFields()
         dictFields("__EVENTTARGET") = strEventTarget
         dictFields("__EVENTARGUMENT") = ""
         For nIndex As Integer = 0 To arrFields.Length - 1 Step 2
             dictFields(arrFields(nIndex)) = arrFields(nIndex + 1)
         Next
+        Return dictFields
+    End Function
+
+    Private Function Post(ByVal objContent As HttpContent) As String
         Dim strAction As String = WebUtility.HtmlDecode(Regex.Match(Html, "<form[^>]*action=""([^""]*)""", RegexOptions.IgnoreCase).Groups(1).Value)
         Dim objRequest As New HttpRequestMessage(HttpMethod.Post, New Uri(Url, strAction))
-        objRequest.Content = New FormUrlEncodedContent(dictFields)
+        objRequest.Content = objContent
         Return Send(objRequest)
     End Function
 

@@ -431,3 +431,36 @@ CREATE TABLE WorkCodes (
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
+
+-- Parts 010 and 011: an employee's documents (Aadhaar and identity card images), the photo the
+-- devices show (bio photo), the picture enrolled on a device and the registration details.
+ALTER TABLE Employees
+  ADD COLUMN EmployeeAadhaarPhoto LONGBLOB NULL,
+  ADD COLUMN EmployeeIDCardPhoto LONGBLOB NULL,
+  ADD COLUMN EmployeeBioPhoto LONGBLOB NULL,
+  ADD COLUMN EmployeeEnrolledDevicePic LONGBLOB NULL,
+  ADD COLUMN RegAadhaar VARCHAR(50) NOT NULL DEFAULT '',
+  ADD COLUMN RegCategory VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPosition VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegDepartment VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPosting VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegDate VARCHAR(30) NOT NULL DEFAULT '',
+  ADD COLUMN RegLocation VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegOfficerName VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegOdfficerDesignation VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization4 VARCHAR(100) NOT NULL DEFAULT '';

@@ -10,6 +10,11 @@ Namespace Manage
             {"EmployeeCodeInDevice", "DeviceCode"}, {"EmployeePhoto", "EmployeePic"},
             {"DeviceExpiryStartDate", "DeviceExpirySartDate"}, {"LastVisited", "C1"}}
 
+        ' The registration details (columns named as Employee's properties).
+        Private Shared ReadOnly RegistrationColumns As String() = {"RegAadhaar", "RegCategory", "RegPosition", "RegDepartment", "RegPosting", "RegDate", "RegLocation", "RegOfficerName", "RegOdfficerDesignation",
+            "RegPersonalName1", "RegPersonalDesignation1", "RegPersonalDepartment1", "RegPersonalOrganization1", "RegPersonalName2", "RegPersonalDesignation2", "RegPersonalDepartment2", "RegPersonalOrganization2",
+            "RegPersonalName3", "RegPersonalDesignation3", "RegPersonalDepartment3", "RegPersonalOrganization3", "RegPersonalName4", "RegPersonalDesignation4", "RegPersonalDepartment4", "RegPersonalOrganization4"}
+
 #Region "Add / Update / Delete"
         Public Shared Sub AddEmployee(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
             Try
@@ -33,7 +38,12 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateEmployeeRegistrationDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & String.Join(", ", RegistrationColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId",
+                    DatabaseConnection.ObjectParameters(objEmployee, RegistrationColumns.Concat({"EmployeeId"}).ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeLoginDetailsByEmployeeId(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
@@ -70,23 +80,46 @@ Namespace Manage
 
 #Region "Photos"
         Public Shared Sub UpdateEmployeePhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeePhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The Aadhaar card's image, which the page hands in as EmployeePic; Nothing removes it.</summary>
         Public Shared Sub UpdateEmployeeAadhaarPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeeAadhaarPhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The identity card's image, which the page hands in as EmployeePic; Nothing removes it.</summary>
         Public Shared Sub UpdateEmployeeIDCardPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeeIDCardPhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The photo the devices show for the employee (bytBioPhoto stays Nothing when there is none).</summary>
         Public Shared Sub GetEmployeeBioPhotoById(ByVal strEmployeeId As String, ByRef bytBioPhoto As Byte(), ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objPhoto As Object = DatabaseConnection.ExecuteScalar("SELECT EmployeeBioPhoto FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", CInt(strEmployeeId))
+                If objPhoto IsNot Nothing AndAlso Not IsDBNull(objPhoto) Then
+                    bytBioPhoto = CType(objPhoto, Byte())
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>strBioPhoto is the JPEG in Base64.</summary>
         Public Shared Sub UpdateEmployeeBioPhoto(ByVal strEmployeeId As String, ByVal strBioPhoto As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                UpdateEmployeeImage("EmployeeBioPhoto", CInt(strEmployeeId), Convert.FromBase64String(strBioPhoto), objError)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        Private Shared Sub UpdateEmployeeImage(ByVal strColumn As String, ByVal intEmployeeId As Integer, ByVal bytImage As Byte(), ByRef objError As ErrorObj)
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & strColumn & "=@Image WHERE EmployeeId=@EmployeeId", "@Image", bytImage, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
@@ -152,8 +185,16 @@ Namespace Manage
 #End Region
 
 #Region "Employee Details"
+        ''' <summary>Fills objEmployee (by its EmployeeId) with its row, company, department and category; unchanged when there is none.</summary>
         Public Shared Sub GetEmployeeDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
@@ -169,7 +210,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeRegistrationDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT " & String.Join(", ", RegistrationColumns) & " FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDepartmentsList(ByRef objEmployee As Employee, ByRef objError As ErrorObj)

@@ -41,7 +41,7 @@ Public Class Manage_ViewMobileCapturedPhoto
                 Try
                     Dim objErrorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
 
-                    Dim stFileName As String = AppDomain.CurrentDomain.BaseDirectory & "\Photos\MobilePic.jpg"
+                    Dim stFileName As String = AppDomain.CurrentDomain.BaseDirectory & "/Photos/MobilePic.jpg"
 
                     If (System.IO.File.Exists(stFileName)) Then
                         System.IO.File.Delete(stFileName)

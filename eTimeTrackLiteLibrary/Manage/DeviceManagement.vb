@@ -286,8 +286,27 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The photo taken with a punch (strTableName is its month's table), and where a mobile punch
+        ''' was made; bytPhoto stays Nothing when the punch has none.
+        ''' </summary>
         Public Shared Sub GetDeviceLogPhotoById(ByRef bytPhoto As Byte(), ByVal strTableName As String, ByVal strDeviceLogId As String, ByRef objError As ErrorObj, ByRef strLongitude As String, ByRef strLatitude As String)
-            Throw New NotImplementedException()
+            Try
+                If Not Text.RegularExpressions.Regex.IsMatch(strTableName, "^DeviceLogs_\d{1,2}_\d{4}$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                    objError.Message = "Invalid log table"
+                    Exit Sub
+                End If
+                Dim dtPhoto As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeImage, Longitude, Latitude FROM " & strTableName & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", CInt(strDeviceLogId))
+                If dtPhoto.Rows.Count > 0 Then
+                    If Not IsDBNull(dtPhoto.Rows(0)("EmployeeImage")) Then
+                        bytPhoto = CType(dtPhoto.Rows(0)("EmployeeImage"), Byte())
+                    End If
+                    strLongitude = Convert.ToString(dtPhoto.Rows(0)("Longitude"))
+                    strLatitude = Convert.ToString(dtPhoto.Rows(0)("Latitude"))
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Function GetDeviceLogsNormalTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String

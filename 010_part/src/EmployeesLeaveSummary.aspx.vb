@@ -69,10 +69,12 @@ Public Class Manage_EmployeesLeaveSummary
         Dim d As Integer = 0
         Dim j As Integer = 0
 
+        Manage.LeaveTypeManagement.GetLeaveTypeNamesList(objLeaveTypeList, objError)
         Do While (d <> objLeaveTypeList.Count)
             ' Each leave type gets its own column, set to 0 for every employee. Later steps add to
             ' or subtract from these cells as Doubles.
             objEmpList.Table.Columns.Add(CType(objLeaveTypeList.Item(d), Data.Common.RecordList).Name)
+            Dg_LeaveSummary.Columns.Add(New Obout.Grid.Column With {.DataField = CType(objLeaveTypeList.Item(d), Data.Common.RecordList).Name, .HeaderText = .DataField})
             j = 0
             Do While (objEmpList.Count <> j)
                 objEmpList.Item(j).Item(objEmpList.Table.Columns.IndexOf(CType(objLeaveTypeList.Item(d), Data.Common.RecordList).Name)) = 0
@@ -95,9 +97,9 @@ Public Class Manage_EmployeesLeaveSummary
             LoadLeaveCurrentBalance(objEmpList)
         ElseIf rbtn_Leaves.Items(2).Selected = True Then
             LoadLeaveBalanceAtStartYear(objEmpList)
-            Dg_LeaveSummary.DataSource = objEmpList
-            Dg_LeaveSummary.DataBind()
         End If
+        Dg_LeaveSummary.DataSource = objEmpList
+        Dg_LeaveSummary.DataBind()
     End Sub
 
     ''' <summary>
@@ -262,6 +264,7 @@ Public Class Manage_EmployeesLeaveSummary
         PopulateDatagrid()
     End Sub
     Protected Sub btn_Export_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Export.Click
+        PopulateDatagrid()
         ExportToExcelSheet()
     End Sub
 
@@ -283,6 +286,7 @@ Public Class Manage_EmployeesLeaveSummary
         ' Cutting at the last comma drops the trailing separator, so "A,B," becomes "A,B".
         sw = sw.Remove(sw.LastIndexOf(",")) & vbCrLf
         For i = 1 To Dg_LeaveSummary.Columns.Count - 1
+            j = 0
             If Not Dg_LeaveSummary.Rows Is Nothing Then
                 Do While j < Dg_LeaveSummary.Rows.Count
                     sw = sw & CType(Dg_LeaveSummary.Rows(j), System.Web.UI.WebControls.TableRow).Cells(i).Text & sTemp

@@ -464,3 +464,29 @@ ALTER TABLE Employees
   ADD COLUMN RegPersonalDesignation4 VARCHAR(100) NOT NULL DEFAULT '',
   ADD COLUMN RegPersonalDepartment4 VARCHAR(100) NOT NULL DEFAULT '',
   ADD COLUMN RegPersonalOrganization4 VARCHAR(100) NOT NULL DEFAULT '';
+
+-- The leave types, the leaves an employee is allowed in a year where they differ from the type's
+-- yearly limit, and how much of a day a leave entry takes (FullDay, HalfDay, QuarterDay, 3/4Day).
+CREATE TABLE LeaveTypes (
+  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
+  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
+  LeaveTypeSName VARCHAR(20) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
+  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
+  Gender VARCHAR(10) NOT NULL DEFAULT 'All',
+  MarkedAs VARCHAR(20) NOT NULL DEFAULT '',
+  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
+  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0
+);
+
+CREATE TABLE EmployeeLeaves (
+  EmployeeId INT NOT NULL,
+  LeaveTypeId INT NOT NULL,
+  Year INT NOT NULL,
+  AllowedLeaves DOUBLE NOT NULL DEFAULT 0,
+  PRIMARY KEY (EmployeeId, LeaveTypeId, Year)
+);
+
+ALTER TABLE LeaveEntries ADD COLUMN LeaveStatus VARCHAR(20) NOT NULL DEFAULT 'FullDay';

@@ -7,9 +7,20 @@ Namespace Manage
 
         #Region " Leave Summary "
 
-        ''' <summary>The allowed leaves of the employee for the year, one row a leave type; strLeaveTypeId "" for every type.</summary>
+        ''' <summary>
+        ''' The leaves the employee is allowed in the year where they differ from the type's yearly limit (AllowedLeaves,
+        ''' also as ActualLeaves), one row a leave type; strLeaveTypeId "" for every type.
+        ''' </summary>
         Public Shared Sub GetEmployeeLeaveSummary(ByVal intEmployeeId As Integer, ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByRef objError As ErrorObj, ByVal strLeaveTypeId As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT el.EmployeeId, el.LeaveTypeId, lt.LeaveTypeSName, el.Year, el.AllowedLeaves, el.AllowedLeaves AS ActualLeaves FROM EmployeeLeaves el INNER JOIN LeaveTypes lt ON lt.LeaveTypeId=el.LeaveTypeId WHERE el.EmployeeId=@EmployeeId AND el.Year=@Year"
+                If strLeaveTypeId <> "" Then
+                    strSql &= " AND el.LeaveTypeId=" & CInt(strLeaveTypeId)
+                End If
+                dvLeaveSummary = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY lt.LeaveTypeSName", "@EmployeeId", intEmployeeId, "@Year", CInt(strYear)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The leaves the employee has taken in the year, one row a leave type.</summary>
@@ -26,8 +37,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Function
 
+        ''' <summary>Sets the leaves of the type the employee is allowed in the year.</summary>
         Public Shared Sub UpdateActualLeavesByEmployeeIdAndYear(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal strYear As String, ByVal dblActualLeaves As Double, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeLeaves (EmployeeId, LeaveTypeId, Year, AllowedLeaves) VALUES (@EmployeeId, @LeaveTypeId, @Year, @AllowedLeaves) ON DUPLICATE KEY UPDATE AllowedLeaves=@AllowedLeaves",
+                    "@EmployeeId", intEmployeeId, "@LeaveTypeId", intLeaveTypeId, "@Year", CInt(strYear), "@AllowedLeaves", dblActualLeaves)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

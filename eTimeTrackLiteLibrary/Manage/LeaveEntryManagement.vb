@@ -38,9 +38,26 @@ Namespace Manage
 
         #Region " Leave Summary "
 
-        ''' <summary>The leaves taken in the year, one row an employee and leave type.</summary>
+        ''' <summary>
+        ''' The approved leaves of the year (those from a date in it) of the login's employees the condition
+        ''' selects, one row an entry: EmployeeId, LeaveTypeId, LeaveTypeSName, FromDate, ToDate, LeaveStatus.
+        ''' </summary>
         Public Shared Sub GetLeaveSummary(ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT le.LeaveEntryId, le.EmployeeId, le.LeaveTypeId, lt.LeaveTypeSName, le.FromDate, le.ToDate, le.LeaveStatus" &
+                    " FROM LeaveEntries le INNER JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId INNER JOIN Employees e ON e.EmployeeId=le.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
+                    " WHERE le.IsApproved<>0 AND YEAR(le.FromDate)=@Year AND e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS LeaveEntries"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvLeaveSummary = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate", "@Year", CInt(strYear)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

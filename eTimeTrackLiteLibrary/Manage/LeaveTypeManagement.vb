@@ -9,7 +9,12 @@ Namespace Manage
         #Region " Leave Types "
 
         Public Shared Sub AddLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("LeaveTypes", GetType(LeaveType), Nothing).Where(Function(strColumn) strColumn <> "LeaveTypeId").ToArray()
+                objLeaveType.LeaveTypeId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objLeaveType, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
@@ -20,8 +25,13 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every leave type with its rules (the LeaveTypes row), by short name.</summary>
         Public Shared Sub GetLeaveTypeDetails(ByRef dvLeaveTypes As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvLeaveTypes = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes ORDER BY LeaveTypeSName"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetLeaveTypeDetailsById(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
@@ -33,8 +43,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every leave type as a RecordList item (Id, Name: the short name, which names its column in the leave summary).</summary>
         Public Shared Sub GetLeaveTypeNamesList(ByRef alLeaveTypes As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drLeaveType As DataRow In DatabaseConnection.GetDataTable("SELECT LeaveTypeId, LeaveTypeSName FROM LeaveTypes ORDER BY LeaveTypeSName").Rows
+                    alLeaveTypes.Add(New RecordList With {.Id = CInt(drLeaveType("LeaveTypeId")), .Name = drLeaveType("LeaveTypeSName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -118,4 +118,22 @@ Public Module TestSite
                 Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).ToList()
     End Function
 
+    ''' <summary>
+    ''' The one device the tests of the device pages share, as the trial allows five in all: a face
+    ''' device that takes temperatures (FaceTMP), in a location of its own, made through the library.
+    ''' </summary>
+    Public Function TestDevice() As Device
+        Return objTestDevice.Value
+    End Function
+
+    Private ReadOnly objTestDevice As New Lazy(Of Device)(
+        Function()
+            Dim objDevice As New Device With {.DeviceSName = UniqueName("Dev"), .DeviceFName = UniqueName("Test device "), .SerialNumber = UniqueName("SN"),
+                .DeviceLocation = UniqueName("Site "), .FaceDeviceType = "FaceTMP", .DeviceDirection = "inout"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objDevice.DeviceId, objDevice, objError)
+            Assert.Equal("", objError.Message)
+            Return objDevice
+        End Function)
+
 End Module

@@ -490,3 +490,14 @@ CREATE TABLE EmployeeLeaves (
 );
 
 ALTER TABLE LeaveEntries ADD COLUMN LeaveStatus VARCHAR(20) NOT NULL DEFAULT 'FullDay';
+
+-- A punch entered by hand (a manual entry) is kept in its month's table like a device's, marked, with
+-- who approved it (EntryBy), its status and remarks, and when it was made and last changed.
+ALTER TABLE DeviceLogs
+  ADD COLUMN IsManualEntry SMALLINT NOT NULL DEFAULT 0,
+  ADD COLUMN EntryBy VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN EntryStatus VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  ADD COLUMN CreatedDate DATETIME NULL,
+  ADD COLUMN LastModifiedDate DATETIME NULL,
+  ADD COLUMN LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '';

@@ -63,8 +63,27 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Approves (intIsApproved -1) or disapproves the entries with these ids, with the remarks: leave entries
+        ''' ("Leave"), out-door entries ("OD") or punches entered by hand ("ManualLog", in the month tables
+        ''' arrTableNames names in the same order, which also keep who approved and who changed them).
+        ''' </summary>
         Public Shared Sub UpdateMultipleEmployeeEntries(ByVal arrRecordIds As ArrayList, ByVal intIsApproved As Integer, ByVal strRemarks As String, ByVal strEntryType As String, ByVal strApprovedBy As String, ByVal strModifiedBy As String, ByRef arrTableNames As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For nIndex As Integer = 0 To arrRecordIds.Count - 1
+                    Select Case strEntryType
+                        Case "ManualLog"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE " & ManualEntryManagement.LogTableName(CStr(arrTableNames(nIndex))) & " SET IsApproved=@IsApproved, Remarks=@Remarks, EntryBy=@EntryBy, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE DeviceLogId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@EntryBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "Leave"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET IsApproved=@IsApproved, Remarks=@Remarks WHERE LeaveEntryId=@Id", "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "OD"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET IsApproved=@IsApproved, Remarks=@Remarks WHERE SpecialEntryId=@Id", "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@Id", CInt(arrRecordIds(nIndex)))
+                    End Select
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Returns "" when the employee is imported, otherwise the error.</summary>

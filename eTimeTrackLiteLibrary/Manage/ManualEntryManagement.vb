@@ -8,8 +8,17 @@ Namespace Manage
 
         #Region " Manual Entries "
 
+        ''' <summary>A punch entered by hand for each employee (device code) of EmployeeList, in its month's punch table.</summary>
         Public Shared Sub AddManualEntry(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each objCode As Object In objManualEntry.EmployeeList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceManagement.DeviceLogTable(objManualEntry.ManualEntryDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, C1, WorkCode, IsApproved, IsManualEntry, EntryBy, EntryStatus, CreatedDate, LastModifiedDate) VALUES (@Now, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @Direction, @WorkCode, @IsApproved, -1, @EntryBy, @EntryStatus, @Now, @Now)",
+                        "@Now", Now, "@DeviceId", objManualEntry.DeviceId, "@UserId", CStr(objCode), "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction,
+                        "@WorkCode", objManualEntry.WorkCode, "@IsApproved", objManualEntry.IsApproved, "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>A manual entry an employee applies for from the self-service site.</summary>
@@ -17,21 +26,72 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Saves a punch (ManualEntryId: its DeviceLogId in the month table EntryTableName) as edited: the employee
+        ''' (EmpDeviceId, else UserId), date, direction, device, work code, status and approval.
+        ''' </summary>
         Public Shared Sub UpdateManualEntryById(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strTable As String = LogTableName(objManualEntry.EntryTableName)
+                Dim strUserId As String = If(objManualEntry.EmpDeviceId <> "", objManualEntry.EmpDeviceId, objManualEntry.UserId)
+                Dim strNewTable As String = DeviceManagement.DeviceLogTable(objManualEntry.ManualEntryDate)
+                Dim intDeviceLogId As Integer = objManualEntry.ManualEntryId
+                If Not String.Equals(strNewTable, strTable, StringComparison.OrdinalIgnoreCase) Then
+                    ' A punch moved to another month goes to that month's table.
+                    Dim strColumns As String = String.Join(", ", DatabaseConnection.GetDataTable("SELECT * FROM " & strTable & " LIMIT 0").Columns.Cast(Of DataColumn)().Select(Function(dcColumn) dcColumn.ColumnName).Where(Function(strColumn) strColumn <> "DeviceLogId"))
+                    intDeviceLogId = DatabaseConnection.ExecuteInsert("INSERT INTO " & strNewTable & " (" & strColumns & ") SELECT " & strColumns & " FROM " & strTable & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", objManualEntry.ManualEntryId)
+                    DatabaseConnection.ExecuteNonQuery("DELETE FROM " & strTable & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", objManualEntry.ManualEntryId)
+                End If
+                DatabaseConnection.ExecuteNonQuery("UPDATE " & strNewTable & " SET UserId=@UserId, LogDate=@LogDate, Direction=@Direction, AttDirection=@Direction, C1=@Direction, DeviceId=@DeviceId, WorkCode=@WorkCode, EntryBy=@EntryBy, EntryStatus=@EntryStatus, IsApproved=@IsApproved, LastModifiedDate=@Now WHERE DeviceLogId=@DeviceLogId",
+                    "@UserId", strUserId, "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction, "@DeviceId", objManualEntry.DeviceId, "@WorkCode", objManualEntry.WorkCode,
+                    "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved, "@Now", Now, "@DeviceLogId", intDeviceLogId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateManualEntryByIdESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Deletes the punch with this DeviceLogId from its month table.</summary>
         Public Shared Sub DeleteManualEntryById(ByVal intManualEntryId As Integer, ByRef objError As ErrorObj, ByVal strLogTableName As String)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM " & LogTableName(strLogTableName) & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", intManualEntryId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' The punches entered by hand in the month (its table's name in TableName) of the employees of the given
+        ''' companies that the condition selects, with the device's and the employee's names.
+        ''' </summary>
         Public Shared Sub GetManualLogDetailsWithFilterExperession(ByRef dvManualLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal intMonth As Integer, ByVal strYear As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtMonth As New Date(CInt(strYear), intMonth, 1)
+                Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtMonth, dtMonth)
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT * FROM (SELECT dl.DeviceLogId, dl.LogDate, dl.DeviceId, d.DeviceSName, d.DeviceFName, dl.UserId, e.EmployeeId, e.EmployeeCode, e.EmployeeName," &
+                    " dl.Direction, dl.WorkCode, dl.IsApproved, dl.EntryBy, dl.EntryStatus, dl.Remarks, dl.CreatedDate, dl.LastModifiedDate, dl.FileName, dl.Longitude, dl.Latitude, dl.LocationAddress, '" & strTable & "' AS TableName" &
+                    " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId" &
+                    " WHERE dl.IsManualEntry<>0 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS dl"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvManualLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate, EmployeeCode"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
+
+        ''' <summary>A month's punch table name as the pages hand it in (DeviceLogs_M_YYYY); anything else is refused.</summary>
+        Friend Shared Function LogTableName(ByVal strTableName As String) As String
+            If Not Text.RegularExpressions.Regex.IsMatch(strTableName, "^DeviceLogs_\d{1,2}_\d{4}$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                Throw New ArgumentException("Invalid log table")
+            End If
+            Return strTableName
+        End Function
 
         #End Region
 
@@ -49,9 +109,16 @@ Namespace Manage
             End Try
         End Sub
 
-        ''' <summary>The devices manual entries can be made on; strMode is "Add" or "".</summary>
+        ''' <summary>The devices a punch may be entered by hand on (all but the mobile app's), for adding (strMode "Add") or
+        ''' listing ("") manual entries.</summary>
         Public Shared Sub GetManualEntriersDeviceList(ByRef alDevices As ArrayList, ByRef objError As ErrorObj, ByVal strMode As String)
-            Throw New NotImplementedException()
+            Try
+                For Each drDevice As DataRow In DatabaseConnection.GetDataTable("SELECT DeviceId, DeviceFName FROM Devices WHERE RecordStatus=1 AND DeviceSName<>'Mobile' ORDER BY DeviceFName").Rows
+                    alDevices.Add(New RecordList With {.Id = CInt(drDevice("DeviceId")), .Name = drDevice("DeviceFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

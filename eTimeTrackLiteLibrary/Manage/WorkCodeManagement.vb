@@ -51,8 +51,15 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The work codes as RecordList items (Id: the code a punch carries, Name: its name).</summary>
         Public Shared Sub GetWorkCodeNamesList(ByRef alWorkCodes As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drWorkCode As DataRow In DatabaseConnection.GetDataTable("SELECT WorkCode, WorkCodeName FROM WorkCodes ORDER BY CAST(WorkCode AS UNSIGNED), WorkCode").Rows
+                    alWorkCodes.Add(New RecordList With {.Id = CInt(drWorkCode("WorkCode")), .Name = drWorkCode("WorkCodeName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetWorkCodeForCanteenList(ByRef dvWorkCodes As DataView, ByRef objError As ErrorObj)

@@ -501,3 +501,84 @@ ALTER TABLE DeviceLogs
   ADD COLUMN CreatedDate DATETIME NULL,
   ADD COLUMN LastModifiedDate DATETIME NULL,
   ADD COLUMN LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '';
+
+-- The shifts ("Shift", or "ShiftCalendar" for a calendar's); shift 1 is the weekly off the pages set.
+CREATE TABLE Shifts (
+  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftSName VARCHAR(20) NOT NULL DEFAULT '',
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  ShiftBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  ShiftEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break1 SMALLINT NOT NULL DEFAULT 0,
+  Break1BeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break1EndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break2 SMALLINT NOT NULL DEFAULT 0,
+  Break2BeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break2EndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  GraceTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  IsGraceTimeApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPartialDayApplicable SMALLINT NOT NULL DEFAULT 0,
+  PartialDay VARCHAR(20) NOT NULL DEFAULT '',
+  PartialDayBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  PartialDayEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  PunchBeginDuration INT NOT NULL DEFAULT 0,
+  punchEndDuration INT NOT NULL DEFAULT 0,
+  FlexibleShift INT NOT NULL DEFAULT 0,
+  RecordStatus SMALLINT NOT NULL DEFAULT 1
+);
+
+INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName, ShiftType) VALUES (1, 'Weekly Off', 'WO', 'Shift');
+
+-- Shift rosters: a daily (7-day cycle), weekly or monthly pattern of shifts (ShiftId1..31) between two
+-- dates with its weekly offs, and the shift it gives each day of that range.
+CREATE TABLE ShiftRotationMasters (
+  ShiftRotationMasterId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftRotationMasterName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftRotationMasterType VARCHAR(20) NOT NULL DEFAULT '',
+  BeginDay DATETIME NULL,
+  EndDay DATETIME NULL,
+  ShiftId1 INT NOT NULL DEFAULT 0,
+  ShiftId2 INT NOT NULL DEFAULT 0,
+  ShiftId3 INT NOT NULL DEFAULT 0,
+  ShiftId4 INT NOT NULL DEFAULT 0,
+  ShiftId5 INT NOT NULL DEFAULT 0,
+  ShiftId6 INT NOT NULL DEFAULT 0,
+  ShiftId7 INT NOT NULL DEFAULT 0,
+  ShiftId8 INT NOT NULL DEFAULT 0,
+  ShiftId9 INT NOT NULL DEFAULT 0,
+  ShiftId10 INT NOT NULL DEFAULT 0,
+  ShiftId11 INT NOT NULL DEFAULT 0,
+  ShiftId12 INT NOT NULL DEFAULT 0,
+  ShiftId13 INT NOT NULL DEFAULT 0,
+  ShiftId14 INT NOT NULL DEFAULT 0,
+  ShiftId15 INT NOT NULL DEFAULT 0,
+  ShiftId16 INT NOT NULL DEFAULT 0,
+  ShiftId17 INT NOT NULL DEFAULT 0,
+  ShiftId18 INT NOT NULL DEFAULT 0,
+  ShiftId19 INT NOT NULL DEFAULT 0,
+  ShiftId20 INT NOT NULL DEFAULT 0,
+  ShiftId21 INT NOT NULL DEFAULT 0,
+  ShiftId22 INT NOT NULL DEFAULT 0,
+  ShiftId23 INT NOT NULL DEFAULT 0,
+  ShiftId24 INT NOT NULL DEFAULT 0,
+  ShiftId25 INT NOT NULL DEFAULT 0,
+  ShiftId26 INT NOT NULL DEFAULT 0,
+  ShiftId27 INT NOT NULL DEFAULT 0,
+  ShiftId28 INT NOT NULL DEFAULT 0,
+  ShiftId29 INT NOT NULL DEFAULT 0,
+  ShiftId30 INT NOT NULL DEFAULT 0,
+  ShiftId31 INT NOT NULL DEFAULT 0,
+  SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff1 VARCHAR(10) NOT NULL DEFAULT '',
+  WeeklyOff2 VARCHAR(10) NOT NULL DEFAULT '',
+  WhichSaturDay VARCHAR(20) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ShiftRotationMasterShifts (
+  ShiftRotationMasterId INT NOT NULL,
+  ShiftDay DATE NOT NULL,
+  ShiftId INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (ShiftRotationMasterId, ShiftDay)
+);

@@ -6,10 +6,18 @@ Namespace Manage
     ''' <summary>The shifts.</summary>
     Public Class ShiftManagement
 
+        ' Columns of Shifts whose property in Shift has another name.
+        Private Shared ReadOnly dictShiftFields As New Dictionary(Of String, String) From {{"ShiftFName", "ShiftFullName"}, {"ShiftSName", "ShiftShortName"}}
+
         #Region " Shifts "
 
         Public Shared Sub AddShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Shifts", GetType(Shift), dictShiftFields).Where(Function(strColumn) strColumn <> "ShiftId").ToArray()
+                objShift.ShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objShift, arrColumns, dictShiftFields))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
@@ -24,21 +32,43 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Fills objShift (by its ShiftId); its ShiftId becomes 0 when there is no such shift.</summary>
         Public Shared Sub GetShiftDetailsById(ByRef objShift As Shift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtShifts As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Shifts WHERE ShiftId=@ShiftId", "@ShiftId", objShift.ShiftId)
+                If dtShifts.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtShifts.Rows(0), objShift, dictShiftFields)
+                Else
+                    objShift.ShiftId = 0
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The id of the shift with this short name, 0 when there is none.</summary>
         Public Shared Sub GetShiftIdByShiftSName(ByVal strShiftSName As String, ByRef intShiftId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objShiftId As Object = DatabaseConnection.ExecuteScalar("SELECT ShiftId FROM Shifts WHERE ShiftSName=@ShiftSName AND RecordStatus=1 ORDER BY ShiftId LIMIT 1", "@ShiftSName", strShiftSName)
+                intShiftId = If(objShiftId Is Nothing, 0, CInt(objShiftId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region
 
         #Region " Shift Lists "
 
-        ''' <summary>strShiftType is "Shift" or "ShiftCalendar".</summary>
+        ''' <summary>The shifts of the type ("Shift" or "ShiftCalendar") as RecordList items (Id, Name: the short name), the weekly off (id 1) first.</summary>
         Public Shared Sub GetShiftNamesListByShiftType(ByVal strShiftType As String, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType AND RecordStatus=1 ORDER BY ShiftId", "@ShiftType", strShiftType).Rows
+                    alShifts.Add(New RecordList With {.Id = CInt(drShift("ShiftId")), .Name = drShift("ShiftSName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetShiftNamesListByShiftTypewithoutWeeklyOff(ByVal strShiftType As String, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)

@@ -10,39 +10,82 @@ Namespace Manage
 
         ''' <summary>Adds the roster and sets its new ShiftRotationMasterId.</summary>
         Public Shared Sub AddShiftRotation(ByRef objShiftRotationMaster As ShiftRotationMaster, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = RosterColumns()
+                objShiftRotationMaster.ShiftRotationMasterId = DatabaseConnection.ExecuteInsert("INSERT INTO ShiftRotationMasters (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objShiftRotationMaster, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateShiftRotation(ByVal objShiftRotationMaster As ShiftRotationMaster, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = RosterColumns()
+                DatabaseConnection.ExecuteNonQuery("UPDATE ShiftRotationMasters SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE ShiftRotationMasterId=@ShiftRotationMasterId",
+                    DatabaseConnection.ObjectParameters(objShiftRotationMaster, arrColumns.Concat({"ShiftRotationMasterId"}).ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Deletes the roster and the shifts of its days.</summary>
         Public Shared Sub DeleteShiftRotation(ByVal intShiftRotationMasterId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM ShiftRotationMasterShifts WHERE ShiftRotationMasterId=@Id", "@Id", intShiftRotationMasterId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM ShiftRotationMasters WHERE ShiftRotationMasterId=@Id", "@Id", intShiftRotationMasterId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Every roster: id, name, type (Daily, Weekly, Monthly) and the dates it runs between.</summary>
         Public Shared Sub GetShiftRotationDetails(ByRef dvShiftRotations As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvShiftRotations = New DataView(DatabaseConnection.GetDataTable("SELECT ShiftRotationMasterId, ShiftRotationMasterName, ShiftRotationMasterType, BeginDay, EndDay FROM ShiftRotationMasters ORDER BY ShiftRotationMasterName"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetShiftRotationDetailsById(ByRef objShiftRotationMaster As ShiftRotationMaster, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtRosters As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM ShiftRotationMasters WHERE ShiftRotationMasterId=@Id", "@Id", objShiftRotationMaster.ShiftRotationMasterId)
+                If dtRosters.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtRosters.Rows(0), objShiftRotationMaster, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetShiftRosterNamesList(ByRef alShiftRosters As ArrayList, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The columns of a roster that its page saves (all but its id).</summary>
+        Private Shared Function RosterColumns() As String()
+            Return DatabaseConnection.StoredColumns("ShiftRotationMasters", GetType(ShiftRotationMaster), Nothing).Where(Function(strColumn) strColumn <> "ShiftRotationMasterId").ToArray()
+        End Function
+
         #End Region
 
         #Region " Roster Shifts "
 
+        ''' <summary>The shift of one day (yyyy-MM-dd) of the roster; 0 is no shift, 1 the weekly off.</summary>
         Public Shared Sub AddShiftRotationMasterShift(ByVal intShiftRotationMasterId As Integer, ByVal intShiftId As Integer, ByVal strShiftDay As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("REPLACE INTO ShiftRotationMasterShifts (ShiftRotationMasterId, ShiftDay, ShiftId) VALUES (@Id, @ShiftDay, @ShiftId)", "@Id", intShiftRotationMasterId, "@ShiftDay", CDate(strShiftDay), "@ShiftId", intShiftId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteShiftRotationMasterShiftByShiftRotationMasterId(ByVal intShiftRotationMasterId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM ShiftRotationMasterShifts WHERE ShiftRotationMasterId=@Id", "@Id", intShiftRotationMasterId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Gives the employee the shifts of the roster assigned to it.</summary>

@@ -23,7 +23,7 @@ Public Class ManualEntryTests
         Dim objClient As SiteClient = OpenPage()
 
         Dim arrRow As String() = Row(objClient, objEmployee)
-        Assert.Equal({objEmployee.EmployeeName, dtPunch.ToString("yyyy-MM-dd HH:mm"), "in", TestDevice().DeviceSName, "Pending", "Not Approved"},
+        Assert.Equal({objEmployee.EmployeeName, dtPunch.ToString("yyyy-MM-dd HH:mm"), "in", RootPagesDevice().DeviceSName, "Pending", "Not Approved"},
             {arrRow(2), arrRow(3), arrRow(4), arrRow(5), arrRow(7), arrRow(11)})
 
         objClient.PostBack("drp_ApprovedStatus", "drp_ApprovedStatus", "Approved")
@@ -124,7 +124,7 @@ Public Class ManualEntryTests
     ''' <summary>A punch entered by hand this month on the shared device, as the manual entry page adds one.</summary>
     Private Function AddEntry(ByVal objEmployee As Employee, ByVal blnApproved As Boolean) As Date
         Dim dtPunch As Date = Today.AddDays(1 - Today.Day).AddHours(9).AddMinutes(New Random().Next(600))
-        Dim objEntry As New ManualEntry With {.DeviceId = TestDevice().DeviceId, .Direction = "in", .ManualEntryDate = dtPunch, .EntryStatus = "Pending", .IsApproved = If(blnApproved, -1, 0)}
+        Dim objEntry As New ManualEntry With {.DeviceId = RootPagesDevice().DeviceId, .Direction = "in", .ManualEntryDate = dtPunch, .EntryStatus = "Pending", .IsApproved = If(blnApproved, -1, 0)}
         objEntry.EmployeeList.Add(objEmployee.DeviceCode)
         Dim objError As New ErrorObj
         ManualEntryManagement.AddManualEntry(objEntry, objError)
@@ -141,7 +141,7 @@ Public Class ManualEntryTests
             "txt_EmployeeCode", objEmployee.EmployeeCode, "txt_EmployeeName", objEmployee.EmployeeName,
             "drp_Year", dtPunch.Year.ToString(), "drp_Month", If(strMonth, dtPunch.ToString("MM")), "drp_Day", If(strDay, dtPunch.ToString("dd")),
             "drp_Hour", dtPunch.ToString("HH"), "drp_Minuts", dtPunch.ToString("mm"), "drp_Direcion", "out",
-            "drp_DeviceName", TestDevice().DeviceId.ToString(), "txtStatus", strStatus, "txtApprovedBy", "boss"}
+            "drp_DeviceName", RootPagesDevice().DeviceId.ToString(), "txtStatus", strStatus, "txtApprovedBy", "boss"}
         If blnApproved Then
             arrFields.AddRange({"chk_IsApproved", "on"})
         End If

@@ -118,22 +118,37 @@ Public Module TestSite
                 Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).ToList()
     End Function
 
+    Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
     ''' <summary>
-    ''' The one device the tests of the device pages share, as the trial allows five in all: a face
-    ''' device that takes temperatures (FaceTMP), in a location of its own, made through the library.
+    ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
+    ''' pages and the device pages that need a device (the trial allows five in all).
     ''' </summary>
-    Public Function TestDevice() As Device
-        Return objTestDevice.Value
+    Public Function RootPagesDevice() As Device
+        Return objRootPagesDevice.Value
     End Function
 
-    Private ReadOnly objTestDevice As New Lazy(Of Device)(
-        Function()
-            Dim objDevice As New Device With {.DeviceSName = UniqueName("Dev"), .DeviceFName = UniqueName("Test device "), .SerialNumber = UniqueName("SN"),
-                .DeviceLocation = UniqueName("Site "), .FaceDeviceType = "FaceTMP", .DeviceDirection = "inout"}
-            Dim objError As New ErrorObj
-            DeviceManagement.AddDevice(objDevice.DeviceId, objDevice, objError)
-            Assert.Equal("", objError.Message)
-            Return objDevice
-        End Function)
+    ''' <summary>The answer to the captcha's question on the current page ("What is a + b?").</summary>
+    Public Function CaptchaAnswer(ByVal objClient As SiteClient) As String
+        Dim objQuestion As Match = Regex.Match(objClient.Html, "What is (\d+) \+ (\d+)\?")
+        Assert.True(objQuestion.Success, "The page asks no captcha question.")
+        Return CStr(CInt(objQuestion.Groups(1).Value) + CInt(objQuestion.Groups(2).Value))
+    End Function
+
+    ''' <summary>
+    ''' On the administrator site's employee login (EmployeeLogin.aspx), fills in the login and the
+    ''' captcha's answer (by default the right one) and signs in.
+    ''' </summary>
+    Public Function EmployeeSignIn(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String, Optional ByVal strAnswer As String = Nothing) As String
+        Dim strAnswerField As String = Regex.Match(objClient.Html, "<input[^>]*name=""([^""]+)""[^>]*id=""CaptchaControl1_Answer""").Groups(1).Value
+        Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
+    End Function
 
 End Module

@@ -28,7 +28,9 @@ CREATE TABLE Users (
   AccessI SMALLINT NOT NULL DEFAULT 0,
   IsAdmin SMALLINT NOT NULL DEFAULT 0,
   IsWebAPI SMALLINT NOT NULL DEFAULT 0,
-  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1
+  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
+  -- The code of the user's password-reset link.
+  UniqueCode VARCHAR(100) NOT NULL DEFAULT ''
 );
 
 -- The permissions a user may be given (the ids of the permission tree of the user pages).
@@ -97,6 +99,32 @@ CREATE TABLE AdminAuditLogs (
 );
 
 CREATE TABLE ESSAuditLogs LIKE AdminAuditLogs;
+
+-- The SMTP server the mails go through (MailManagement), one row once saved.
+CREATE TABLE MailSettings (
+  MailSettingsId INT PRIMARY KEY,
+  email VARCHAR(255) NOT NULL DEFAULT '',
+  EnableSSL SMALLINT NOT NULL DEFAULT 0,
+  Port INT NOT NULL DEFAULT 0,
+  SMTPHost VARCHAR(255) NOT NULL DEFAULT '',
+  SMTPPassword VARCHAR(500) NOT NULL DEFAULT '',
+  SMTPUserName VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- The SMS gateway and what is sent through it (SMSManagement), one row once saved.
+CREATE TABLE SMSSettings (
+  SMSSettingsId INT PRIMARY KEY,
+  SMSURL VARCHAR(2000) NOT NULL DEFAULT '',
+  SMSEnable SMALLINT NOT NULL DEFAULT 0,
+  SMSTextFormat VARCHAR(1000) NOT NULL DEFAULT '',
+  NewLogDiffTimeinHr INT NOT NULL DEFAULT 0,
+  SMSForSinglePunch SMALLINT NOT NULL DEFAULT 0,
+  SMSForAbsentees SMALLINT NOT NULL DEFAULT 0,
+  AbsentBeginTime VARCHAR(10) NOT NULL DEFAULT '',
+  AbsentEndTime VARCHAR(10) NOT NULL DEFAULT '',
+  AbsentTextFormat VARCHAR(1000) NOT NULL DEFAULT '',
+  LastRunDate DATETIME NULL
+);
 
 CREATE TABLE Employees (
   EmployeeId INT AUTO_INCREMENT PRIMARY KEY,
@@ -219,6 +247,9 @@ CREATE TABLE DeviceLogs (
   LocationAddress VARCHAR(1000) NULL,
   EmployeeImage LONGBLOB NULL,
   IsInGeofence SMALLINT NOT NULL DEFAULT 0,
+  -- A temperature device's (FaceTMP, ExternalTMP) reading and mask check.
+  BodyTemperature DECIMAL(5,2) NOT NULL DEFAULT 0,
+  IsMaskOn SMALLINT NOT NULL DEFAULT 0,
   PRIMARY KEY (DeviceId, UserId, LogDate),
   KEY (UserId, LogDate)
 );
@@ -581,4 +612,24 @@ CREATE TABLE ShiftRotationMasterShifts (
   ShiftDay DATE NOT NULL,
   ShiftId INT NOT NULL DEFAULT 0,
   PRIMARY KEY (ShiftRotationMasterId, ShiftDay)
+);
+
+-- The users each device holds (the device's verification group with them).
+CREATE TABLE DeviceUsers (
+  DeviceId INT NOT NULL,
+  EmployeeId INT NOT NULL,
+  VerifyGroup VARCHAR(20) NOT NULL DEFAULT '',
+  PRIMARY KEY (DeviceId, EmployeeId)
+);
+
+-- The employees' templates as the devices send them: BioType Fingerprint (BioId the finger), Palm,
+-- Face (BioId 121 the face photo).
+CREATE TABLE EmployeesBio (
+  EmployeeBioId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  BioType VARCHAR(20) NOT NULL DEFAULT '',
+  BioId INT NOT NULL DEFAULT 0,
+  Bio LONGTEXT NULL,
+  BioVersion VARCHAR(10) NOT NULL DEFAULT '',
+  UNIQUE KEY (EmployeeId, BioType, BioId)
 );

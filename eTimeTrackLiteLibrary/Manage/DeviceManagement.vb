@@ -51,8 +51,20 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The devices as GetDeviceDetails gives them, with DeviceStatus "Online" when the device pinged in the last five minutes, else "Offline".</summary>
         Public Shared Sub GetDashboardDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT *, IF(LastPing>=@Since, 'Online', 'Offline') AS DeviceStatus FROM Devices WHERE RecordStatus=1"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                If strSortBy.Trim() <> "" Then
+                    strSql &= " ORDER BY " & strSortBy
+                End If
+                dvDevices = New DataView(DatabaseConnection.GetDataTable(strSql, "@Since", Now.AddMinutes(-5)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceDetailsById(ByRef objDevice As Device, ByRef objError As ErrorObj)
@@ -71,12 +83,24 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The locations the devices are given, each once.</summary>
         Public Shared Sub GetLocationlist(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drLocation As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT DeviceLocation FROM Devices WHERE RecordStatus=1 AND DeviceLocation<>'' ORDER BY DeviceLocation").Rows
+                    arrLocations.Add(drLocation("DeviceLocation").ToString())
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The serial numbers of the devices, separated by commas.</summary>
         Public Shared Sub GetAllDeviceSerialNumbers(ByRef strSerialNumbers As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                strSerialNumbers = String.Join(",", DatabaseConnection.GetDataTable("SELECT SerialNumber FROM Devices WHERE RecordStatus=1 ORDER BY DeviceId").Rows.Cast(Of DataRow)().Select(Function(drDevice) drDevice("SerialNumber").ToString()))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetSlaveDeviceListByMaster(ByRef dvSlaveDevices As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
@@ -309,16 +333,33 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The punches of the day on temperature devices (FaceTMP, ExternalTMP) at or below the normal
+        ''' temperature, leaving out the users with an approved reading above it that day, as the Covid-19
+        ''' log list shows them.
+        ''' </summary>
         Public Shared Function GetDeviceLogsNormalTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.BodyTemperature<=@Temperature AND dl.UserId NOT IN (SELECT UserId FROM {0} WHERE BodyTemperature>@Temperature AND IsApproved=-1 AND LogDate>=@From AND LogDate<@To)", strNormalTemperature)
         End Function
 
+        ''' <summary>The punches of the day on temperature devices above the normal temperature.</summary>
         Public Shared Function GetDeviceLogsHighTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.BodyTemperature>@Temperature", strNormalTemperature)
         End Function
 
+        ''' <summary>The punches of the day on temperature devices without a mask.</summary>
         Public Shared Function GetDeviceLogsWithoutMaskCount(ByVal strLogDate As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.IsMaskOn=0", "0")
+        End Function
+
+        Private Shared Function CountTemperatureDeviceLogs(ByVal strLogDate As String, ByVal strCondition As String, ByVal strTemperature As String) As String
+            Dim dtFrom As Date = CDate(strLogDate).Date
+            Dim arrTables As List(Of String) = DeviceLogTables(dtFrom, dtFrom)
+            If arrTables.Count = 0 Then
+                Return "0"
+            End If
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0) & " dl INNER JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE dl.LogDate>=@From AND dl.LogDate<@To AND d.FaceDeviceType IN ('FaceTMP', 'ExternalTMP') AND " & String.Format(strCondition, arrTables(0)),
+                "@From", dtFrom, "@To", dtFrom.AddDays(1), "@Temperature", Double.Parse(strTemperature, Globalization.CultureInfo.InvariantCulture)).ToString()
         End Function
 
         Public Shared Function GetLastDirection(ByVal dtPunchDateTime As Date, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj) As String

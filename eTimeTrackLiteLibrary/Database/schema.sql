@@ -633,3 +633,20 @@ CREATE TABLE EmployeesBio (
   BioVersion VARCHAR(10) NOT NULL DEFAULT '',
   UNIQUE KEY (EmployeeId, BioType, BioId)
 );
+
+-- The attendance states (a punch's C4) and verification modes (its C5) devices send, by code.
+CREATE TABLE AttendanceStates (
+  AttendanceStateId INT PRIMARY KEY,
+  AttendanceStateName VARCHAR(50) NOT NULL
+);
+
+INSERT INTO AttendanceStates (AttendanceStateId, AttendanceStateName) VALUES
+  (0, 'Check In'), (1, 'Check Out'), (2, 'Break Out'), (3, 'Break In'), (4, 'Overtime In'), (5, 'Overtime Out');
+
+CREATE TABLE VerificationModes (
+  VerifyModeId INT PRIMARY KEY,
+  VerifyModeName VARCHAR(50) NOT NULL
+);
+
+INSERT INTO VerificationModes (VerifyModeId, VerifyModeName) VALUES
+  (0, 'Password'), (1, 'Fingerprint'), (2, 'Card'), (3, 'Password'), (4, 'Card'), (9, 'Other'), (15, 'Face'), (25, 'Palm');

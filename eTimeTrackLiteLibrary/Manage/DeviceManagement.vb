@@ -79,8 +79,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The devices as RecordList items (Id, Name: the full name).</summary>
         Public Shared Sub GetDeviceNamesList(ByRef arrDevices As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drDevice As DataRow In DatabaseConnection.GetDataTable("SELECT DeviceId, DeviceFName FROM Devices WHERE RecordStatus=1 ORDER BY DeviceFName").Rows
+                    arrDevices.Add(New RecordList With {.Id = CInt(drDevice("DeviceId")), .Name = drDevice("DeviceFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The locations the devices are given, each once.</summary>
@@ -262,12 +269,21 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The names of the attendance states a punch carries (its C4), by code.</summary>
         Public Shared Sub GetAttendanceStates(ByRef dictAttendanceState As Dictionary(Of String, String))
-            Throw New NotImplementedException()
+            For Each drState As DataRow In DatabaseConnection.GetDataTable("SELECT AttendanceStateId, AttendanceStateName FROM AttendanceStates").Rows
+                dictAttendanceState(drState(0).ToString()) = drState(1).ToString()
+            Next
         End Sub
 
+        ''' <summary>The names of the verification modes a punch carries (its C5), by code; also as a list when arrVerifyModes is given.</summary>
         Public Shared Sub GetVerificationMode(ByRef dictVerifyMode As Dictionary(Of String, String), ByRef arrVerifyModes As ArrayList)
-            Throw New NotImplementedException()
+            For Each drMode As DataRow In DatabaseConnection.GetDataTable("SELECT VerifyModeId, VerifyModeName FROM VerificationModes ORDER BY VerifyModeId").Rows
+                dictVerifyMode(drMode(0).ToString()) = drMode(1).ToString()
+                If arrVerifyModes IsNot Nothing Then
+                    arrVerifyModes.Add(New RecordList With {.Id = CInt(drMode(0)), .Name = drMode(1).ToString()})
+                End If
+            Next
         End Sub
 
         Public Shared Sub GetDeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
@@ -278,16 +294,37 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The punches of the month's table (strDeviceId "0" for every device) that the condition selects (aliases dl, d
+        ''' and e), with the device, the employee, temperature and mask, sorted as the page asks.
+        ''' </summary>
         Public Shared Sub GetCovid19DeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = DeviceLogListSql(CInt(strMonth), strYear, strDeviceId) & " AND " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & OrderBy(strSortBy, strSortOrder)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' A page of the month's punches, latest first (strDeviceId "0" for every device): page intPageIndex (from 1) of
+        ''' intPageSize punches, of which intRecordCount are taken (fewer on the last page).
+        ''' </summary>
         Public Shared Sub GetDeviceLogList1(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal intPageIndex As Integer, ByVal intPageSize As Integer, ByVal intRecordCount As Integer)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = DeviceLogListSql(CInt(strMonth), strYear, strDeviceId) & OrderBy("LogDate", "desc")
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " LIMIT " & Math.Max(intRecordCount, 0) & " OFFSET " & Math.Max(intPageIndex - 1, 0) * intPageSize))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The punches of the month (in its table).</summary>
         Public Shared Function GetDevicesCount(ByVal strMonth As String, ByVal strYear As String) As Long
-            Throw New NotImplementedException()
+            Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+            Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+            Return If(arrTables.Count = 0, 0, CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0))))
         End Function
 
         Public Shared Sub GetDeviceLogListForESS(ByRef dsDeviceLogs As DataSet, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj)
@@ -424,6 +461,31 @@ Namespace Manage
 #End Region
 
 #Region "Monthly log tables"
+        ''' <summary>
+        ''' The query of the punches of a month's table (the DeviceLogs template when the month has none) as dl, with
+        ''' the device (d) and the employee (e) of each; strDeviceId "0" or "" for every device. Ends in a WHERE clause.
+        ''' </summary>
+        Friend Shared Function DeviceLogListSql(ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String) As String
+            Dim dtMonth As New Date(CInt(strYear), intMonth, 1)
+            Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+            Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+            Dim strSql As String = "SELECT dl.DeviceLogId, dl.DownloadDate, dl.DeviceId, d.DeviceFName, d.DeviceSName, d.FaceDeviceType, dl.UserId, e.EmployeeId, e.EmployeeCode, e.EmployeeName," &
+                " dl.LogDate, dl.Direction, dl.AttDirection, dl.WorkCode, dl.C4, dl.C5, dl.BodyTemperature, dl.IsMaskOn, dl.IsApproved, dl.FileName, dl.Latitude, dl.Longitude, dl.LocationAddress, '" & strTable & "' AS TableName" &
+                " FROM " & strTable & " dl LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId LEFT JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 WHERE 1=1"
+            If strDeviceId <> "" AndAlso strDeviceId <> "0" Then
+                strSql &= " AND dl.DeviceId=" & CInt(strDeviceId)
+            End If
+            Return strSql
+        End Function
+
+        ''' <summary>An ORDER BY of a column the page names (letters only) and asc or desc.</summary>
+        Friend Shared Function OrderBy(ByVal strSortBy As String, ByVal strSortOrder As String) As String
+            If Not Text.RegularExpressions.Regex.IsMatch(strSortBy, "^[A-Za-z]+$") Then
+                Return ""
+            End If
+            Return " ORDER BY " & strSortBy & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")
+        End Function
+
         ''' <summary>
         ''' The monthly punch tables (DeviceLogs_M_YYYY) that exist for the months from dtFromDate to
         ''' dtToDate; a month without punches has no table.

@@ -474,12 +474,11 @@ CREATE TABLE WorkCodes (
 );
 
 -- Parts 010 and 011: an employee's documents (Aadhaar and identity card images), the photo the
--- devices show (bio photo), the picture enrolled on a device and the registration details.
+-- devices show (bio photo) and the registration details.
 ALTER TABLE Employees
   ADD COLUMN EmployeeAadhaarPhoto LONGBLOB NULL,
   ADD COLUMN EmployeeIDCardPhoto LONGBLOB NULL,
   ADD COLUMN EmployeeBioPhoto LONGBLOB NULL,
-  ADD COLUMN EmployeeEnrolledDevicePic LONGBLOB NULL,
   ADD COLUMN RegAadhaar VARCHAR(50) NOT NULL DEFAULT '',
   ADD COLUMN RegCategory VARCHAR(100) NOT NULL DEFAULT '',
   ADD COLUMN RegPosition VARCHAR(100) NOT NULL DEFAULT '',

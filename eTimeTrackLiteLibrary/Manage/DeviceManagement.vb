@@ -305,12 +305,29 @@ Namespace Manage
 #End Region
 
 #Region "Device Users and Bio"
+        ''' <summary>The users the master device and its slave devices hold, each once, with their employee's details.</summary>
         Public Shared Sub GetDeviceUsersByMasterId(ByRef dvDeviceUsers As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvDeviceUsers = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM (" & DeviceUsersSql().Replace("SELECT du.DeviceId,", "SELECT DISTINCT") &
+                    " AND (du.DeviceId=@MasterId OR du.DeviceId IN (SELECT SlaveDeviceId FROM SlaveDevices WHERE MasterDeviceId=@MasterId))) AS DeviceUsers ORDER BY EmployeeCode", "@MasterId", CInt(strMasterDeviceId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The users the devices hold that the condition (on DeviceId or the employee's columns) selects, with
+        ''' their employee's details (status as EmployeesStatus, device privilege as C7), by code.</summary>
         Public Shared Sub GetDeviceUsersListByDeviceIdNew(ByRef dsDeviceUsers As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (" & DeviceUsersSql() & ") AS DeviceUsers"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dsDeviceUsers = New DataSet
+                dsDeviceUsers.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode" & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeesByMasterId(ByRef dvEmployees As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
@@ -650,6 +667,16 @@ Namespace Manage
         Public Shared Sub UpdateDeviceLogC6(ByVal strDeviceLogId As String, ByVal strTableName As String)
             Throw New NotImplementedException()
         End Sub
+#End Region
+
+#Region "Device users"
+        ''' <summary>The users the devices hold with their employee's details; an unclosed subquery ending in a WHERE clause.</summary>
+        Private Shared Function DeviceUsersSql() As String
+            Return "SELECT du.DeviceId, e.EmployeeId, e.EmployeeCode, e.EmployeeCodeInDevice, e.EmployeeName, e.CompanyId, c.CompanySName, e.DepartmentId, d.DepartmentSName," &
+                " e.Location, cat.CategorySName, e.Status AS EmployeesStatus, e.EmployementType, e.Privilege AS C7, e.VerificationType" &
+                " FROM DeviceUsers du INNER JOIN Employees e ON e.EmployeeId=du.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
+                " LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.RecordStatus=1"
+        End Function
 #End Region
 
 #Region "Monthly log tables"

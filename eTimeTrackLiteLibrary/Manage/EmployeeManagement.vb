@@ -268,8 +268,18 @@ Namespace Manage
             Return If(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCode), "").ToString()
         End Function
 
+        ''' <summary>The name, device code and device password of the employee with this code in device.</summary>
         Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeName, EmployeeCodeInDevice, EmployeeDevicePassword FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@Code", strEmployeeCodeInDevice)
+                If dtEmployees.Rows.Count > 0 Then
+                    strEmployeeName = dtEmployees.Rows(0)("EmployeeName").ToString()
+                    strEmployeeDeviceCode = dtEmployees.Rows(0)("EmployeeCodeInDevice").ToString()
+                    strPassword = dtEmployees.Rows(0)("EmployeeDevicePassword").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByLoginEmployeeId(ByRef dsEmployeeDetails As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)

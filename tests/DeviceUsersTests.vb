@@ -120,10 +120,15 @@ Public Class DeviceUsersTests
         Return Codes(objClient).IndexOf(objEmployee.EmployeeCode)
     End Function
 
-    ''' <summary>The commands queued for the test device about the employee ("Type|command").</summary>
+    ''' <summary>
+    ''' The commands ("Type|command") queued for the test device about the employee, taken off the queue,
+    ''' so the device endpoints' tests find it as they left it.
+    ''' </summary>
     Private Function Commands(ByVal objEmployee As Employee) As String()
-        Return DatabaseConnection.GetDataTable("SELECT Type, DeviceCommand FROM DeviceCommands WHERE SerialNumber=@SerialNumber AND Title LIKE @Title ORDER BY DeviceCommandId",
-            "@SerialNumber", TestDevice().SerialNumber, "@Title", "% " & objEmployee.DeviceCode).Rows.Cast(Of DataRow)().Select(Function(drCommand) drCommand(0).ToString() & "|" & drCommand(1).ToString()).ToArray()
+        Dim arrParameters As Object() = {"@SerialNumber", TestDevice().SerialNumber, "@Title", "% " & objEmployee.DeviceCode}
+        Dim dtCommands As DataTable = DatabaseConnection.GetDataTable("SELECT Type, DeviceCommand FROM DeviceCommands WHERE SerialNumber=@SerialNumber AND Title LIKE @Title ORDER BY DeviceCommandId", arrParameters)
+        DatabaseConnection.ExecuteNonQuery("DELETE FROM DeviceCommands WHERE SerialNumber=@SerialNumber AND Title LIKE @Title", arrParameters)
+        Return dtCommands.Rows.Cast(Of DataRow)().Select(Function(drCommand) drCommand(0).ToString() & "|" & drCommand(1).ToString()).ToArray()
     End Function
 
 #End Region

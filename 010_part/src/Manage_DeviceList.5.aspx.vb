@@ -299,7 +299,7 @@ Partial Public Class Manage_DeviceList
                 End If
             ElseIf (chkAll.Checked = True) Then
                 objErrorObj.Message = ""
-                RestartDeviceNew(objErrorObj, errMsg, "1", checkedCount)
+                GetAllUsersNew(objErrorObj, errMsg, "1", checkedCount)
                 objErrorObj.Message = errMsg
             End If
             chkSelected.Checked = False
@@ -320,7 +320,7 @@ Partial Public Class Manage_DeviceList
                 End If
             ElseIf (chkAll.Checked = True) Then
                 objErrorObj.Message = ""
-                RestartDeviceNew(objErrorObj, errMsg, "1", checkedCount)
+                DeleteAllUsersNew(objErrorObj, errMsg, "1", checkedCount)
                 objErrorObj.Message = errMsg
             End If
             chkSelected.Checked = False
@@ -341,7 +341,7 @@ Partial Public Class Manage_DeviceList
                 End If
             ElseIf (chkAll.Checked = True) Then
                 objErrorObj.Message = ""
-                RestartDeviceNew(objErrorObj, errMsg, "1", checkedCount)
+                DeleteAllLogsNew(objErrorObj, errMsg, "1", checkedCount)
                 objErrorObj.Message = errMsg
             End If
             chkSelected.Checked = False

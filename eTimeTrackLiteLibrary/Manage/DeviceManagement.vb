@@ -20,12 +20,25 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the device's details (all that Device holds) over the device with its DeviceId.</summary>
         Public Shared Sub UpdateDeviceById(ByVal objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Devices", GetType(Device), Nothing).Where(Function(strColumn) strColumn <> "DeviceId").ToArray()
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE DeviceId=@DeviceId",
+                    DatabaseConnection.ObjectParameters(objDevice, arrColumns.Concat({"DeviceId"}).ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The device leaves the lists (and the trial's count) and any master/slave pairing; its punches stay.</summary>
         Public Shared Sub DeleteDeviceById(ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET RecordStatus=0 WHERE DeviceId=@DeviceId", "@DeviceId", intDeviceId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM SlaveDevices WHERE MasterDeviceId=@DeviceId OR SlaveDeviceId=@DeviceId", "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AddSlaveDevices(ByVal strSlaveDeviceId As String, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
@@ -132,7 +145,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDeviceIpAddressById(ByVal strIpAddress As String, ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET IpAddress=@IpAddress WHERE DeviceId=@DeviceId", "@IpAddress", strIpAddress, "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceLastPingBySerialNumber(ByVal strSerialNumber As String, ByVal strLastPing As String, ByRef objError As ErrorObj)

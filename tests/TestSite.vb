@@ -83,15 +83,17 @@ Public Module TestSite
     End Function
 
     ''' <summary>
-    ''' An attendance log of one day, as the attendance calculation stores it (no page or library
-    ''' member writes one otherwise): 8 hours present; times "HH:mm", or "" for a missing punch (kept
-    ''' as 1900-01-01).
+    ''' An attendance log of one day, as the attendance calculation stores it from the employee's
+    ''' punches at these times "HH:mm" ("" for none); returns its id.
     ''' </summary>
     Public Function MakeAttendanceLog(ByVal intEmployeeId As Integer, ByVal dtDate As Date, ByVal strInTime As String, ByVal strOutTime As String) As Integer
-        Return DatabaseConnection.ExecuteInsert("INSERT INTO AttendanceLogs (AttendanceDate, EmployeeId, InTime, OutTime, Duration, Present, Status, StatusCode) VALUES (@AttendanceDate, @EmployeeId, @InTime, @OutTime, 480, 1, 'Present', 'P')",
-            "@AttendanceDate", dtDate.Date, "@EmployeeId", intEmployeeId,
-            "@InTime", If(strInTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strInTime))),
-            "@OutTime", If(strOutTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strOutTime))))
+        Dim strCodeInDevice As String = DatabaseConnection.ExecuteScalar("SELECT EmployeeCodeInDevice FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", intEmployeeId).ToString()
+        For Each strTime As String In {strInTime, strOutTime}.Where(Function(strPunch) strPunch <> "")
+            Punch(strCodeInDevice, dtDate.Date.Add(TimeSpan.Parse(strTime)))
+        Next
+        Dim dsAttendance As System.Data.DataSet = Nothing
+        Assert.Equal("", CalculateAttendenceManagement.CalculateEmployeeAttendance(intEmployeeId, dtDate, dtDate, dsAttendance, " EmployeeId>0 ", Nothing))
+        Return CInt(dsAttendance.Tables(0).Rows(0)("AttendanceLogId"))
     End Function
 
     ''' <summary>Signs an employee in to the self-service site.</summary>
@@ -116,6 +118,22 @@ Public Module TestSite
         Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Skip(1).Select(
             Function(objRow) Regex.Matches(objRow.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(
                 Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).ToList()
+    End Function
+
+    ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
+    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0, Optional ByVal strWorkCode As String = "0")
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
+            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = strWorkCode}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
+    Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
+        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
+        Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
+            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
     End Function
 
     Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(

@@ -64,21 +64,23 @@ Namespace Manage
         End Sub
 
         ''' <summary>
-        ''' Approves (intIsApproved -1) or disapproves the entries with these ids, with the remarks: leave entries
-        ''' ("Leave"), out-door entries ("OD") or punches entered by hand ("ManualLog", in the month tables
-        ''' arrTableNames names in the same order, which also keep who approved and who changed them).
+        ''' Approves (intIsApproved -1) or disapproves the entries with these ids, with the remarks, who approved
+        ''' them and who changed them: leave entries ("Leave"), out-door entries ("OD") or punches entered by hand
+        ''' ("ManualLog", in the month tables arrTableNames names in the same order; the approver in C2).
         ''' </summary>
         Public Shared Sub UpdateMultipleEmployeeEntries(ByVal arrRecordIds As ArrayList, ByVal intIsApproved As Integer, ByVal strRemarks As String, ByVal strEntryType As String, ByVal strApprovedBy As String, ByVal strModifiedBy As String, ByRef arrTableNames As ArrayList, ByRef objError As ErrorObj)
             Try
                 For nIndex As Integer = 0 To arrRecordIds.Count - 1
                     Select Case strEntryType
                         Case "ManualLog"
-                            DatabaseConnection.ExecuteNonQuery("UPDATE " & ManualEntryManagement.LogTableName(CStr(arrTableNames(nIndex))) & " SET IsApproved=@IsApproved, Remarks=@Remarks, EntryBy=@EntryBy, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE DeviceLogId=@Id",
+                            DatabaseConnection.ExecuteNonQuery("UPDATE " & ManualEntryManagement.LogTableName(CStr(arrTableNames(nIndex))) & " SET IsApproved=@IsApproved, Remarks=@Remarks, C2=@EntryBy, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE DeviceLogId=@Id",
                                 "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@EntryBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
                         Case "Leave"
-                            DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET IsApproved=@IsApproved, Remarks=@Remarks WHERE LeaveEntryId=@Id", "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@Id", CInt(arrRecordIds(nIndex)))
+                            DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET IsApproved=@IsApproved, Remarks=@Remarks, ApprovedBy=@ApprovedBy, LastModifiedBy=@ModifiedBy WHERE LeaveEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@ApprovedBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Id", CInt(arrRecordIds(nIndex)))
                         Case "OD"
-                            DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET IsApproved=@IsApproved, Remarks=@Remarks WHERE SpecialEntryId=@Id", "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@Id", CInt(arrRecordIds(nIndex)))
+                            DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET IsApproved=@IsApproved, Remarks=@Remarks, ApprovedBy=@ApprovedBy, LastModifiedBy=@ModifiedBy WHERE SpecialEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@ApprovedBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Id", CInt(arrRecordIds(nIndex)))
                     End Select
                 Next
             Catch ex As Exception
@@ -366,9 +368,26 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The ids of the employees of the given companies that the condition selects, by code.</summary>
         Public Shared Sub GetEmployeeIdList(ByRef arrEmployeeIds As ArrayList, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable(EmployeeIdsSql(strCompanyIdList, strFilterExpression) & " ORDER BY EmployeeCode " & strSortOrder).Rows
+                    arrEmployeeIds.Add(CInt(drEmployee("EmployeeId")))
+                Next
+            Catch ex As Exception
+            End Try
         End Sub
+
+        ''' <summary>The query of the ids (and codes) of the employees of the given companies that the condition selects.</summary>
+        Friend Shared Function EmployeeIdsSql(ByVal strCompanyIdList As String, ByVal strFilterExpression As String) As String
+            Dim strSql As String = "SELECT EmployeeId, EmployeeCode FROM (SELECT e.*, c.CompanySName, d.DepartmentSName, cat.CategorySName, e.Status AS EmployeesStatus" &
+                " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS Employees"
+            If strFilterExpression.Trim() <> "" Then
+                strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+            End If
+            Return strSql
+        End Function
 
         ''' <summary>The employees of the given companies, each as Id and "EmployeeCode:EmployeeName", by code.</summary>
         Public Shared Sub GetEmployeeCodeList(ByRef arrEmployeeCodes As ArrayList, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)

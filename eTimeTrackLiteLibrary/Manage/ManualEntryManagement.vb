@@ -8,13 +8,17 @@ Namespace Manage
 
         #Region " Manual Entries "
 
-        ''' <summary>A punch entered by hand for each employee (device code) of EmployeeList, in its month's punch table.</summary>
+        ''' <summary>
+        ''' Adds the punch for each device code of EmployeeList to its month's punch table, marked
+        ''' "Manual" in C7, with who entered it (EntryBy) in C2 and EntryStatus in C3.
+        ''' </summary>
         Public Shared Sub AddManualEntry(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
             Try
                 For Each objCode As Object In objManualEntry.EmployeeList
-                    DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceManagement.DeviceLogTable(objManualEntry.ManualEntryDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, C1, WorkCode, IsApproved, IsManualEntry, EntryBy, EntryStatus, CreatedDate, LastModifiedDate) VALUES (@Now, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @Direction, @WorkCode, @IsApproved, -1, @EntryBy, @EntryStatus, @Now, @Now)",
-                        "@Now", Now, "@DeviceId", objManualEntry.DeviceId, "@UserId", CStr(objCode), "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction,
-                        "@WorkCode", objManualEntry.WorkCode, "@IsApproved", objManualEntry.IsApproved, "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus)
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceManagement.DeviceLogTable(objManualEntry.ManualEntryDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, WorkCode, C1, C2, C3, C7, IsApproved)" &
+                        " VALUES (@DownloadDate, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @WorkCode, @Direction, @C2, @C3, 'Manual', @IsApproved)",
+                        "@DownloadDate", Now, "@DeviceId", objManualEntry.DeviceId, "@UserId", objCode.ToString(), "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction,
+                        "@WorkCode", objManualEntry.WorkCode, "@C2", objManualEntry.EntryBy, "@C3", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved)
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message
@@ -28,7 +32,7 @@ Namespace Manage
 
         ''' <summary>
         ''' Saves a punch (ManualEntryId: its DeviceLogId in the month table EntryTableName) as edited: the employee
-        ''' (EmpDeviceId, else UserId), date, direction, device, work code, status and approval.
+        ''' (EmpDeviceId, else UserId), date, direction, device, work code, who approved it (C2), status (C3) and approval.
         ''' </summary>
         Public Shared Sub UpdateManualEntryById(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
             Try
@@ -42,7 +46,7 @@ Namespace Manage
                     intDeviceLogId = DatabaseConnection.ExecuteInsert("INSERT INTO " & strNewTable & " (" & strColumns & ") SELECT " & strColumns & " FROM " & strTable & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", objManualEntry.ManualEntryId)
                     DatabaseConnection.ExecuteNonQuery("DELETE FROM " & strTable & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", objManualEntry.ManualEntryId)
                 End If
-                DatabaseConnection.ExecuteNonQuery("UPDATE " & strNewTable & " SET UserId=@UserId, LogDate=@LogDate, Direction=@Direction, AttDirection=@Direction, C1=@Direction, DeviceId=@DeviceId, WorkCode=@WorkCode, EntryBy=@EntryBy, EntryStatus=@EntryStatus, IsApproved=@IsApproved, LastModifiedDate=@Now WHERE DeviceLogId=@DeviceLogId",
+                DatabaseConnection.ExecuteNonQuery("UPDATE " & strNewTable & " SET UserId=@UserId, LogDate=@LogDate, Direction=@Direction, AttDirection=@Direction, C1=@Direction, DeviceId=@DeviceId, WorkCode=@WorkCode, C2=@EntryBy, C3=@EntryStatus, IsApproved=@IsApproved, LastModifiedDate=@Now WHERE DeviceLogId=@DeviceLogId",
                     "@UserId", strUserId, "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction, "@DeviceId", objManualEntry.DeviceId, "@WorkCode", objManualEntry.WorkCode,
                     "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved, "@Now", Now, "@DeviceLogId", intDeviceLogId)
             Catch ex As Exception
@@ -64,7 +68,7 @@ Namespace Manage
         End Sub
 
         ''' <summary>
-        ''' The punches entered by hand in the month (its table's name in TableName) of the employees of the given
+        ''' The punches entered by hand (C7 "Manual") in the month (its table's name in TableName) of the employees of the given
         ''' companies that the condition selects, with the device's and the employee's names.
         ''' </summary>
         Public Shared Sub GetManualLogDetailsWithFilterExperession(ByRef dvManualLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal intMonth As Integer, ByVal strYear As String)
@@ -73,9 +77,9 @@ Namespace Manage
                 Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtMonth, dtMonth)
                 Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
                 Dim strSql As String = "SELECT * FROM (SELECT dl.DeviceLogId, dl.LogDate, dl.DeviceId, d.DeviceSName, d.DeviceFName, dl.UserId, e.EmployeeId, e.EmployeeCode, e.EmployeeName," &
-                    " dl.Direction, dl.WorkCode, dl.IsApproved, dl.EntryBy, dl.EntryStatus, dl.Remarks, dl.CreatedDate, dl.LastModifiedDate, dl.FileName, dl.Longitude, dl.Latitude, dl.LocationAddress, '" & strTable & "' AS TableName" &
+                    " dl.Direction, dl.WorkCode, dl.IsApproved, dl.C2 AS EntryBy, dl.C3 AS EntryStatus, dl.Remarks, dl.CreatedDate, dl.LastModifiedDate, dl.FileName, dl.Longitude, dl.Latitude, dl.LocationAddress, '" & strTable & "' AS TableName" &
                     " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId" &
-                    " WHERE dl.IsManualEntry<>0 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS dl"
+                    " WHERE dl.C7='Manual' AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS dl"
                 If strFilterExpression.Trim() <> "" Then
                     strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
                 End If

@@ -6,13 +6,18 @@ Namespace Manage
     ''' <summary>The shifts.</summary>
     Public Class ShiftManagement
 
-        ' Columns of Shifts whose property in Shift has another name.
-        Private Shared ReadOnly dictShiftFields As New Dictionary(Of String, String) From {{"ShiftFName", "ShiftFullName"}, {"ShiftSName", "ShiftShortName"}}
-
         #Region " Shifts "
 
+        ' Columns of Shifts whose property in Shift has another name.
+        Private Shared ReadOnly dictShiftFields As New Dictionary(Of String, String) From {
+            {"ShiftFName", "ShiftFullName"}, {"ShiftSName", "ShiftShortName"}, {"BeginTime", "ShiftBeginTime"}, {"EndTime", "ShiftEndTime"}, {"PunchEndDuration", "punchEndDuration"}}
+
+        ''' <summary>Adds the shift (a shift calendar is added as a shift of type ShiftCalendar); its new id is set in objShift.</summary>
         Public Shared Sub AddShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
             Try
+                If objShift.ShiftType = "" Then
+                    objShift.ShiftType = "Shift"
+                End If
                 Dim arrColumns As String() = DatabaseConnection.StoredColumns("Shifts", GetType(Shift), dictShiftFields).Where(Function(strColumn) strColumn <> "ShiftId").ToArray()
                 objShift.ShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objShift, arrColumns, dictShiftFields))
             Catch ex As Exception
@@ -49,7 +54,7 @@ Namespace Manage
         ''' <summary>The id of the shift with this short name, 0 when there is none.</summary>
         Public Shared Sub GetShiftIdByShiftSName(ByVal strShiftSName As String, ByRef intShiftId As Integer, ByRef objError As ErrorObj)
             Try
-                Dim objShiftId As Object = DatabaseConnection.ExecuteScalar("SELECT ShiftId FROM Shifts WHERE ShiftSName=@ShiftSName AND RecordStatus=1 ORDER BY ShiftId LIMIT 1", "@ShiftSName", strShiftSName)
+                Dim objShiftId As Object = DatabaseConnection.ExecuteScalar("SELECT ShiftId FROM Shifts WHERE ShiftSName=@ShiftSName ORDER BY ShiftId LIMIT 1", "@ShiftSName", strShiftSName)
                 intShiftId = If(objShiftId Is Nothing, 0, CInt(objShiftId))
             Catch ex As Exception
                 objError.Message = ex.Message
@@ -63,7 +68,7 @@ Namespace Manage
         ''' <summary>The shifts of the type ("Shift" or "ShiftCalendar") as RecordList items (Id, Name: the short name), the weekly off (id 1) first.</summary>
         Public Shared Sub GetShiftNamesListByShiftType(ByVal strShiftType As String, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
             Try
-                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType AND RecordStatus=1 ORDER BY ShiftId", "@ShiftType", strShiftType).Rows
+                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType ORDER BY ShiftId", "@ShiftType", strShiftType).Rows
                     alShifts.Add(New RecordList With {.Id = CInt(drShift("ShiftId")), .Name = drShift("ShiftSName").ToString()})
                 Next
             Catch ex As Exception

@@ -35,7 +35,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetLeaveTypeDetailsById(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLeaveTypes As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveType.LeaveTypeId)
+                If dtLeaveTypes.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtLeaveTypes.Rows(0), objLeaveType, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets LeaveTypeId of the leave type whose short name objLeaveType carries.</summary>

@@ -59,7 +59,7 @@ Namespace Utilities
             Next
         End Sub
 
-        ''' <summary>Fills a year list from ten years back to next year, the current year selected.</summary>
+        ''' <summary>Fills a year list from ten years back to next year, with this year selected.</summary>
         Public Sub LoadYearsDropDown(ByVal drpYear As DropDownList)
             Dim intYear As Integer
             drpYear.Items.Clear()

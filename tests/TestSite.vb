@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Net
 Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Admin
@@ -106,6 +107,19 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    ''' <summary>The message an obout grid shows after a command (its handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal strHtml As String) As String
+        Return WebUtility.HtmlDecode(Regex.Match(strHtml, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The text of the cells of each data row of the grid with this id (tags removed).</summary>
+    Public Function GridRows(ByVal strHtml As String, ByVal strGridId As String) As List(Of String())
+        Dim strTable As String = Regex.Match(strHtml, "<div[^>]*id=""" & strGridId & """[^>]*>.*?<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value
+        Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Skip(1).Select(
+            Function(objRow) Regex.Matches(objRow.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(
+                Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).ToList()
+    End Function
+
     ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
     Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0, Optional ByVal strWorkCode As String = "0")
         Dim objError As New ErrorObj
@@ -133,7 +147,8 @@ Public Module TestSite
 
     ''' <summary>
     ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
-    ''' pages that need a device (the trial allows five in all); the canteen reports' device too.
+    ''' pages and the device pages that need a device (the trial allows five in all); the canteen
+    ''' reports' device too.
     ''' </summary>
     Public Function RootPagesDevice() As Device
         Return objRootPagesDevice.Value

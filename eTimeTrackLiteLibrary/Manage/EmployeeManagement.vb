@@ -10,6 +10,11 @@ Namespace Manage
             {"EmployeeCodeInDevice", "DeviceCode"}, {"EmployeePhoto", "EmployeePic"},
             {"DeviceExpiryStartDate", "DeviceExpirySartDate"}, {"LastVisited", "C1"}}
 
+        ' The registration details (columns named as Employee's properties).
+        Private Shared ReadOnly RegistrationColumns As String() = {"RegAadhaar", "RegCategory", "RegPosition", "RegDepartment", "RegPosting", "RegDate", "RegLocation", "RegOfficerName", "RegOdfficerDesignation",
+            "RegPersonalName1", "RegPersonalDesignation1", "RegPersonalDepartment1", "RegPersonalOrganization1", "RegPersonalName2", "RegPersonalDesignation2", "RegPersonalDepartment2", "RegPersonalOrganization2",
+            "RegPersonalName3", "RegPersonalDesignation3", "RegPersonalDepartment3", "RegPersonalOrganization3", "RegPersonalName4", "RegPersonalDesignation4", "RegPersonalDepartment4", "RegPersonalOrganization4"}
+
 #Region "Add / Update / Delete"
         Public Shared Sub AddEmployee(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
             Try
@@ -33,7 +38,12 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateEmployeeRegistrationDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & String.Join(", ", RegistrationColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId",
+                    DatabaseConnection.ObjectParameters(objEmployee, RegistrationColumns.Concat({"EmployeeId"}).ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeLoginDetailsByEmployeeId(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
@@ -53,8 +63,29 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Approves (intIsApproved -1) or disapproves the entries with these ids, with the remarks, who approved
+        ''' them and who changed them: leave entries ("Leave"), out-door entries ("OD") or punches entered by hand
+        ''' ("ManualLog", in the month tables arrTableNames names in the same order; the approver in C2).
+        ''' </summary>
         Public Shared Sub UpdateMultipleEmployeeEntries(ByVal arrRecordIds As ArrayList, ByVal intIsApproved As Integer, ByVal strRemarks As String, ByVal strEntryType As String, ByVal strApprovedBy As String, ByVal strModifiedBy As String, ByRef arrTableNames As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For nIndex As Integer = 0 To arrRecordIds.Count - 1
+                    Select Case strEntryType
+                        Case "ManualLog"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE " & ManualEntryManagement.LogTableName(CStr(arrTableNames(nIndex))) & " SET IsApproved=@IsApproved, Remarks=@Remarks, C2=@EntryBy, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE DeviceLogId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@EntryBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "Leave"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET IsApproved=@IsApproved, Remarks=@Remarks, ApprovedBy=@ApprovedBy, LastModifiedBy=@ModifiedBy WHERE LeaveEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@ApprovedBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "OD"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET IsApproved=@IsApproved, Remarks=@Remarks, ApprovedBy=@ApprovedBy, LastModifiedBy=@ModifiedBy WHERE SpecialEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@ApprovedBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Id", CInt(arrRecordIds(nIndex)))
+                    End Select
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Returns "" when the employee is imported, otherwise the error.</summary>
@@ -70,23 +101,46 @@ Namespace Manage
 
 #Region "Photos"
         Public Shared Sub UpdateEmployeePhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeePhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The Aadhaar card's image, which the page hands in as EmployeePic; Nothing removes it.</summary>
         Public Shared Sub UpdateEmployeeAadhaarPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeeAadhaarPhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The identity card's image, which the page hands in as EmployeePic; Nothing removes it.</summary>
         Public Shared Sub UpdateEmployeeIDCardPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeeIDCardPhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The photo the devices show for the employee (bytBioPhoto stays Nothing when there is none).</summary>
         Public Shared Sub GetEmployeeBioPhotoById(ByVal strEmployeeId As String, ByRef bytBioPhoto As Byte(), ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objPhoto As Object = DatabaseConnection.ExecuteScalar("SELECT EmployeeBioPhoto FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", CInt(strEmployeeId))
+                If objPhoto IsNot Nothing AndAlso Not IsDBNull(objPhoto) Then
+                    bytBioPhoto = CType(objPhoto, Byte())
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>strBioPhoto is the JPEG in Base64.</summary>
         Public Shared Sub UpdateEmployeeBioPhoto(ByVal strEmployeeId As String, ByVal strBioPhoto As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                UpdateEmployeeImage("EmployeeBioPhoto", CInt(strEmployeeId), Convert.FromBase64String(strBioPhoto), objError)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        Private Shared Sub UpdateEmployeeImage(ByVal strColumn As String, ByVal intEmployeeId As Integer, ByVal bytImage As Byte(), ByRef objError As ErrorObj)
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & strColumn & "=@Image WHERE EmployeeId=@EmployeeId", "@Image", bytImage, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
@@ -152,8 +206,16 @@ Namespace Manage
 #End Region
 
 #Region "Employee Details"
+        ''' <summary>Fills objEmployee (by its EmployeeId) with its row, company, department and category; unchanged when there is none.</summary>
         Public Shared Sub GetEmployeeDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
@@ -169,7 +231,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeRegistrationDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT " & String.Join(", ", RegistrationColumns) & " FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDepartmentsList(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
@@ -201,8 +270,18 @@ Namespace Manage
             Return If(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCode), "").ToString()
         End Function
 
+        ''' <summary>The name, device code and device password of the employee with this code in device.</summary>
         Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeName, EmployeeCodeInDevice, EmployeeDevicePassword FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@Code", strEmployeeCodeInDevice)
+                If dtEmployees.Rows.Count > 0 Then
+                    strEmployeeName = dtEmployees.Rows(0)("EmployeeName").ToString()
+                    strEmployeeDeviceCode = dtEmployees.Rows(0)("EmployeeCodeInDevice").ToString()
+                    strPassword = dtEmployees.Rows(0)("EmployeeDevicePassword").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByLoginEmployeeId(ByRef dsEmployeeDetails As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
@@ -228,8 +307,26 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The employees of the login's companies (visible ones unless blnAccessInvisible) that the condition
+        ''' selects, with their company, department and category names, by code (strSortOrder " asc"/" desc").
+        ''' </summary>
         Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, cat.CategoryFName, cat.CategorySName" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

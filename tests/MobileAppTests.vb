@@ -17,27 +17,12 @@ Imports eTimeTrackLiteLibrary.Utilities
 ''' </summary>
 Public Class MobileAppTests
 
-    Private Shared ReadOnly ServiceNamespace As XNamespace = "http://tempuri.org/"
-
     ' A geofence of two places; the second one is 500 m round a point in Bengaluru.
     Private Const Locations As String = "28.6139,77.2090,300:12.9716,77.5946,500"
 
     ''' <summary>Calls a method of the service with its arguments (name, value, ...) and returns its answer.</summary>
     Private Shared Function CallService(ByVal strMethod As String, ByVal ParamArray arrArguments As String()) As String
-        Dim xeMethod As New XElement(ServiceNamespace + strMethod)
-        For nIndex As Integer = 0 To arrArguments.Length - 1 Step 2
-            xeMethod.Add(New XElement(ServiceNamespace + arrArguments(nIndex), arrArguments(nIndex + 1)))
-        Next
-        Dim xnSoap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
-        Dim xdRequest As New XDocument(New XElement(xnSoap + "Envelope", New XElement(xnSoap + "Body", xeMethod)))
-        Using objHttp As New HttpClient
-            Dim objContent As New StringContent(xdRequest.ToString(), Encoding.UTF8, "text/xml")
-            objContent.Headers.Add("SOAPAction", """" & ServiceNamespace.NamespaceName & strMethod & """")
-            Dim objResponse As HttpResponseMessage = objHttp.PostAsync(SiteClient.BaseUrl & "/MobileAppService.asmx", objContent).Result
-            Dim strResponse As String = objResponse.Content.ReadAsStringAsync().Result
-            Assert.True(objResponse.IsSuccessStatusCode, strResponse)
-            Return XDocument.Parse(strResponse).Descendants(ServiceNamespace + (strMethod & "Result")).Single().Value
-        End Using
+        Return TestSite.CallService("MobileAppService", strMethod, arrArguments).Element(ServiceNamespace + (strMethod & "Result")).Value
     End Function
 
     ''' <summary>An employee with a mobile login (password "pass"), inside the given geofence (0: none).</summary>

@@ -210,4 +210,28 @@ Public Module TestSite
         Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
     End Function
 
+    Public ReadOnly ServiceNamespace As Xml.Linq.XNamespace = "http://tempuri.org/"
+
+    ''' <summary>
+    ''' Calls a method of a web service at the site's root (strService.asmx) over SOAP 1.1, as its
+    ''' callers do, with its arguments (name, value, ...); returns the answer (MethodResponse), which
+    ''' holds the result (MethodResult) and the ByRef arguments.
+    ''' </summary>
+    Public Function CallService(ByVal strService As String, ByVal strMethod As String, ByVal ParamArray arrArguments As String()) As Xml.Linq.XElement
+        Dim xeMethod As New Xml.Linq.XElement(ServiceNamespace + strMethod)
+        For nIndex As Integer = 0 To arrArguments.Length - 1 Step 2
+            xeMethod.Add(New Xml.Linq.XElement(ServiceNamespace + arrArguments(nIndex), arrArguments(nIndex + 1)))
+        Next
+        Dim xnSoap As Xml.Linq.XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
+        Dim xdRequest As New Xml.Linq.XDocument(New Xml.Linq.XElement(xnSoap + "Envelope", New Xml.Linq.XElement(xnSoap + "Body", xeMethod)))
+        Using objHttp As New Http.HttpClient
+            Dim objContent As New Http.StringContent(xdRequest.ToString(), Text.Encoding.UTF8, "text/xml")
+            objContent.Headers.Add("SOAPAction", """" & ServiceNamespace.NamespaceName & strMethod & """")
+            Dim objResponse As Http.HttpResponseMessage = objHttp.PostAsync(SiteClient.BaseUrl & "/" & strService & ".asmx", objContent).Result
+            Dim strResponse As String = objResponse.Content.ReadAsStringAsync().Result
+            Assert.True(objResponse.IsSuccessStatusCode, strResponse)
+            Return Xml.Linq.XDocument.Parse(strResponse).Descendants(ServiceNamespace + (strMethod & "Response")).Single()
+        End Using
+    End Function
+
 End Module

@@ -1109,3 +1109,12 @@ CREATE TABLE FTPFormatSettings (
   BreakIn_txtbx_value VARCHAR(255) NOT NULL DEFAULT '',
   BreakOut_txtbx_value VARCHAR(255) NOT NULL DEFAULT ''
 );
+
+-- A device's going online or offline ("Online", "Offline"), as the downloader (Source) saw it.
+CREATE TABLE DeviceConnectivityLogs (
+  DeviceConnectivityLogId INT AUTO_INCREMENT PRIMARY KEY,
+  StatusDateTime DATETIME NOT NULL,
+  DeviceId INT NOT NULL DEFAULT 0,
+  DeviceStatus VARCHAR(50) NOT NULL DEFAULT '',
+  Source VARCHAR(100) NOT NULL DEFAULT ''
+);

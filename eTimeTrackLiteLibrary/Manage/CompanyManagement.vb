@@ -43,8 +43,16 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Sets the CompanyId of the company with objCompany's short name; it stays as it is when there is none.</summary>
         Public Shared Sub getCompanyIdbyCompanySName(ByRef objCompany As Company, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objCompanyId As Object = DatabaseConnection.ExecuteScalar("SELECT CompanyId FROM Companies WHERE CompanySName=@CompanySName AND RecordStatus=1 ORDER BY CompanyId LIMIT 1", "@CompanySName", objCompany.CompanySName)
+                If objCompanyId IsNot Nothing Then
+                    objCompany.CompanyId = CInt(objCompanyId)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

@@ -34,8 +34,18 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Loads the department of objDepartment.DepartmentId; it stays as it is when there is none.</summary>
         Public Shared Sub GetDepartmentDetailsById(ByRef objDepartment As Department, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDepartments As DataTable = DatabaseConnection.GetDataTable("SELECT DepartmentFName, DepartmentSName, Description FROM Departments WHERE DepartmentId=@DepartmentId", "@DepartmentId", objDepartment.DepartmentId)
+                If dtDepartments.Rows.Count > 0 Then
+                    objDepartment.DepartmentFullName = dtDepartments.Rows(0)("DepartmentFName").ToString()
+                    objDepartment.DepartmentShortName = dtDepartments.Rows(0)("DepartmentSName").ToString()
+                    objDepartment.Description = dtDepartments.Rows(0)("Description").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Every department (DepartmentId, DepartmentFName, DepartmentSName, Description), by short name.</summary>

@@ -80,12 +80,30 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Loads the device of objDevice.DeviceId; it stays as it is when there is none.</summary>
         Public Shared Sub GetDeviceDetailsById(ByRef objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDevices As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Devices WHERE DeviceId=@DeviceId", "@DeviceId", objDevice.DeviceId)
+                If dtDevices.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDevices.Rows(0), objDevice, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The id of the device of the short name (the name punches and attendance keep); an error when there is none.</summary>
         Public Shared Sub GetDeviceIdByName(ByVal strDeviceName As String, ByRef intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objDeviceId As Object = DatabaseConnection.ExecuteScalar("SELECT DeviceId FROM Devices WHERE DeviceSName=@DeviceSName AND RecordStatus=1 ORDER BY DeviceId LIMIT 1", "@DeviceSName", strDeviceName)
+                If objDeviceId Is Nothing Then
+                    objError.Message = "The device " & strDeviceName & " does not exist."
+                Else
+                    intDeviceId = CInt(objDeviceId)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The device of the serial number (0 when none), whether it is a master ("1"), its face-device type and its stored activation code.</summary>
@@ -181,12 +199,30 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Keeps a device's going online or offline (strDeviceStatus), when, and who saw it (strSource).</summary>
         Public Shared Sub AddDeviceConnectivityStatus(ByVal strStatusDateTime As String, ByVal intDeviceId As Integer, ByVal strDeviceStatus As String, ByVal strSource As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO DeviceConnectivityLogs (StatusDateTime, DeviceId, DeviceStatus, Source) VALUES (@StatusDateTime, @DeviceId, @DeviceStatus, @Source)",
+                    "@StatusDateTime", CDate(strStatusDateTime), "@DeviceId", intDeviceId, "@DeviceStatus", strDeviceStatus, "@Source", strSource)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The connectivity log, with each device's names, that the condition selects; newest first.</summary>
         Public Shared Sub GetDeviceConnectivityLogStatusWithFilterExpression(ByRef dvDeviceStatus As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT l.*, d.DeviceFName, d.DeviceSName, d.SerialNumber FROM DeviceConnectivityLogs l LEFT JOIN Devices d ON d.DeviceId=l.DeviceId) AS DeviceConnectivityLogs"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                Dim dtStatus As DataTable = DatabaseConnection.GetDataTable(strSql & " ORDER BY StatusDateTime DESC, DeviceConnectivityLogId DESC")
+                ' The web service returns the table, which serializes only with a name.
+                dtStatus.TableName = "DeviceConnectivityLogs"
+                dvDeviceStatus = New DataView(dtStatus)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Keeps what went wrong with a device's request, and what it sent.</summary>
@@ -491,8 +527,9 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>A punch imported from a file or sent by the downloader, stored as a device's.</summary>
         Public Shared Sub AddDeviceLogsForWeb(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            AddDeviceLogs(objDeviceLogs, objError)
         End Sub
 
         ''' <summary>The names of the attendance states a punch carries (its C4), by code.</summary>

@@ -88,9 +88,72 @@ Namespace Manage
             End Try
         End Sub
 
-        ''' <summary>Returns "" when the employee is imported, otherwise the error.</summary>
+        ''' <summary>
+        ''' Returns "" when the employee is imported, otherwise the error. Its company, department,
+        ''' category and shift roster come by short name (CompanySName, DepartmentSName, CategorySName,
+        ''' ShiftRosterMasterName) and their ids are set; a company, department or category not there
+        ''' yet is added (a company for the importing user too) unless blnValidateCompanyDepartment
+        ''' asks for existing ones. An employee code already there is refused unless blnUpdateExisting.
+        ''' </summary>
         Public Shared Function ImportEmployee(ByRef objEmployee As Employee, ByVal intUserId As Integer, ByVal blnValidateCompanyDepartment As Boolean, ByVal blnUpdateExisting As Boolean) As String
-            Throw New NotImplementedException()
+            Try
+                Dim objError As New ErrorObj
+                objEmployee.CompanyId = IdOfName("SELECT CompanyId FROM Companies WHERE CompanySName=@Name AND RecordStatus=1", objEmployee.CompanySName)
+                If objEmployee.CompanyId = 0 Then
+                    If blnValidateCompanyDepartment Then
+                        Return "Company " & objEmployee.CompanySName & " does not exist."
+                    End If
+                    Dim objCompany As New Company With {.CompanyFName = objEmployee.CompanySName, .CompanySName = objEmployee.CompanySName, .IsVisible = True}
+                    CompanyManagement.AddCompany(objCompany, intUserId, objError)
+                    objEmployee.CompanyId = objCompany.CompanyId
+                End If
+                objEmployee.DepartmentId = IdOfName("SELECT DepartmentId FROM Departments WHERE DepartmentSName=@Name AND RecordStatus=1", objEmployee.DepartmentSName)
+                If objEmployee.DepartmentId = 0 Then
+                    If blnValidateCompanyDepartment Then
+                        Return "Department " & objEmployee.DepartmentSName & " does not exist."
+                    End If
+                    Dim objDepartment As New Department With {.DepartmentFullName = objEmployee.DepartmentSName, .DepartmentShortName = objEmployee.DepartmentSName}
+                    DepartmentManagement.AddDepartment(objDepartment, objError)
+                    objEmployee.DepartmentId = objDepartment.DepartmentId
+                End If
+                objEmployee.CategoryId = IdOfName("SELECT CategoryId FROM Categories WHERE CategorySName=@Name", objEmployee.CategorySName)
+                If objEmployee.CategoryId = 0 Then
+                    If blnValidateCompanyDepartment Then
+                        Return "Category " & objEmployee.CategorySName & " does not exist."
+                    End If
+                    objEmployee.CategoryId = DatabaseConnection.ExecuteInsert("INSERT INTO Categories (CategoryFName, CategorySName) VALUES (@Name, @Name)", "@Name", objEmployee.CategorySName)
+                End If
+                If objEmployee.ShiftRosterMasterName <> "" Then
+                    objEmployee.ShiftRosterId = IdOfName("SELECT ShiftRotationMasterId FROM ShiftRotationMasters WHERE ShiftRotationMasterName=@Name", objEmployee.ShiftRosterMasterName)
+                    If objEmployee.ShiftRosterId = 0 Then
+                        Return "Shift roster " & objEmployee.ShiftRosterMasterName & " does not exist."
+                    End If
+                End If
+                If objError.Message <> "" Then
+                    Return objError.Message
+                End If
+
+                Dim intExistingId As Integer = IdOfName("SELECT EmployeeId FROM Employees WHERE EmployeeCode=@Name AND RecordStatus=1", objEmployee.EmployeeCode)
+                If intExistingId = 0 Then
+                    AddEmployee(objEmployee, objError)
+                ElseIf blnUpdateExisting Then
+                    ' The imported details replace the employee's; its login and photos stay.
+                    objEmployee.EmployeeId = intExistingId
+                    Dim arrColumns As String() = DatabaseConnection.StoredColumns("Employees", GetType(Employee), dictEmployeeFields).Except({"EmployeeId", "LastVisited", "LoginName", "LoginPassword", "EmployeePhoto", "EmployeeEnrolledDevicePic"}).ToArray()
+                    DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId",
+                        DatabaseConnection.ObjectParameters(objEmployee, arrColumns.Concat({"EmployeeId"}).ToArray(), dictEmployeeFields))
+                Else
+                    Return "Employee code " & objEmployee.EmployeeCode & " already exists."
+                End If
+                Return objError.Message
+            Catch ex As Exception
+                Return ex.Message
+            End Try
+        End Function
+
+        ''' <summary>The id the query (with @Name) finds for the name; 0 when there is none.</summary>
+        Private Shared Function IdOfName(ByVal strSql As String, ByVal strName As String) As Integer
+            Return CInt(If(DatabaseConnection.ExecuteScalar(strSql & " LIMIT 1", "@Name", strName), 0))
         End Function
 
         ''' <summary>Returns "" when the employee's other details are imported, otherwise the error.</summary>
@@ -218,16 +281,25 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Fills objEmployee (by its EmployeeCode) as GetEmployeeDetailsById does; unchanged (EmployeeId 0) when there is none.</summary>
         Public Shared Sub GetEmployeeDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.EmployeeCode=@EmployeeCode AND e.RecordStatus=1 ORDER BY e.EmployeeId LIMIT 1", "@EmployeeCode", objEmployee.EmployeeCode)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeotherDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The employee's details with the other ones (mail address, contacts...), by its EmployeeCode.</summary>
         Public Shared Sub GetEmployeeotherDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetEmployeeDetailsByCode(objEmployee, objError)
         End Sub
 
         Public Shared Sub GetEmployeeRegistrationDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
@@ -257,8 +329,16 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The employee whose code in device is strEmployeeCode; one there is not yet is added (code
+        ''' and code in device alike, the name and privilege given) in the company of the short name
+        ''' strCompanyCode (0 when there is none), whose id comes back in intCompanyId.
+        ''' </summary>
         Public Shared Sub getEmployeeIdbyDeviceCodeForWebAPI(ByVal strEmployeeCode As String, ByVal strCompanyCode As String, ByVal intUserId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByVal intDeviceEmployeeId As Integer, ByVal intPrivilege As Integer, ByVal strEmployeeName As String, ByRef intCompanyId As Integer)
-            Throw New NotImplementedException()
+            Dim objCompany As New Company With {.CompanySName = strCompanyCode}
+            CompanyManagement.getCompanyIdbyCompanySName(objCompany, objError)
+            intCompanyId = objCompany.CompanyId
+            DeviceManagement.EmployeeOfDeviceCode(strEmployeeCode, strEmployeeName, intCompanyId, intEmployeeId, intPrivilege, objError)
         End Sub
 
         Public Shared Function getEmployeeEmailbyEmployeeCode(ByVal strEmployeeCode As String, ByRef objError As ErrorObj) As String
@@ -354,8 +434,17 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The templates (EmployeesBio) the condition selects, by employee, type and index; a missing template reads as "".</summary>
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT EmployeeBioId, EmployeeId, BioType, BioId, COALESCE(Bio, '') AS Bio, BioVersion, COALESCE(FaceBio1, '') AS FaceBio1, COALESCE(FaceBio2, '') AS FaceBio2, BiodataType FROM EmployeesBio) AS EmployeesBio"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvEmployeeBio = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeId, BioType, BioId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

@@ -25,8 +25,13 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Deletes the holidays of the company (0: of all) on the date of objHoliday.</summary>
         Public Shared Sub DeleteHolidayByDateAndCompanyId(ByVal objHoliday As Holiday, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Holidays WHERE HolidayDate=@HolidayDate AND CompanyId=@CompanyId", "@HolidayDate", CDate(objHoliday.HolidayDate).Date, "@CompanyId", objHoliday.CompanyId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetHolidayDetailsWithFilterExperession(ByRef dvHolidays As DataView, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
@@ -35,7 +40,16 @@ Namespace Manage
 
         ''' <summary>Checks a holiday before it is saved; returns "" or what is wrong with it.</summary>
         Public Shared Function ValidateHoliday(ByVal objHoliday As Holiday) As String
-            Throw New NotImplementedException()
+            ' A company (or all, 0) has one holiday a date.
+            Try
+                If CInt(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Holidays WHERE HolidayDate=@HolidayDate AND CompanyId=@CompanyId AND HolidayId<>@HolidayId",
+                        "@HolidayDate", CDate(objHoliday.HolidayDate).Date, "@CompanyId", objHoliday.CompanyId, "@HolidayId", objHoliday.HolidayId)) > 0 Then
+                    Return "A holiday already exists on " & CDate(objHoliday.HolidayDate).ToString("yyyy-MM-dd") & "."
+                End If
+                Return ""
+            Catch ex As Exception
+                Return ex.Message
+            End Try
         End Function
 
         #End Region

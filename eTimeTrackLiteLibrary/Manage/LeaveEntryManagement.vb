@@ -58,7 +58,13 @@ Namespace Manage
 
         ''' <summary>Fills dtLeaveEntry with the entry of the same employee, type and dates, if any; returns "" or an error message.</summary>
         Public Shared Function GetLeaveEntryIfExists(ByVal objLeaveEntry As LeaveEntry, ByRef dtLeaveEntry As DataTable) As String
-            Throw New NotImplementedException()
+            Try
+                dtLeaveEntry = DatabaseConnection.GetDataTable("SELECT * FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND FromDate=@FromDate AND ToDate=@ToDate ORDER BY LeaveEntryId LIMIT 1",
+                    "@EmployeeId", objLeaveEntry.EmployeeId, "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date)
+                Return ""
+            Catch ex As Exception
+                Return ex.Message
+            End Try
         End Function
 
         Public Shared Sub GetLeaveEntryDetailsByEmployee(ByRef dvLeaveEntries As DataView, ByVal intEmployeeId As Integer, ByRef objError As ErrorObj)

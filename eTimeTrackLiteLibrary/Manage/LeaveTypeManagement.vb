@@ -47,7 +47,14 @@ Namespace Manage
 
         ''' <summary>Sets LeaveTypeId of the leave type whose short name objLeaveType carries.</summary>
         Public Shared Sub getLeaveTypeIdbyLeaveTypeSName(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objLeaveTypeId As Object = DatabaseConnection.ExecuteScalar("SELECT LeaveTypeId FROM LeaveTypes WHERE LeaveTypeSName=@LeaveTypeSName ORDER BY LeaveTypeId LIMIT 1", "@LeaveTypeSName", objLeaveType.LeaveTypeSName)
+                If objLeaveTypeId IsNot Nothing Then
+                    objLeaveType.LeaveTypeId = CInt(objLeaveTypeId)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Every leave type as a RecordList item (Id, Name: the short name, which names its column in the leave summary).</summary>

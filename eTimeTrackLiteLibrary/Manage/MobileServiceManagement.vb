@@ -53,12 +53,14 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The employees of the company that the condition selects.</summary>
         Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            EmployeeManagement.GetEmployeeDetailsWithFilterExperession(dvEmployees, strCompanyId, True, strFilterExpression, objError, "")
         End Sub
 
+        ''' <summary>The heads of the departments the condition (CompanyId, DepartmentId) selects, each as Id and "EmployeeCode:EmployeeName".</summary>
         Public Shared Sub GetDepartmentHeadListByDepartmentId(ByRef alDepartmentHeads As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            EmployeeManagement.GetDepartmentHeadListByDepartmentId(alDepartmentHeads, strFilterExpression, objError)
         End Sub
 
         #End Region
@@ -78,7 +80,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetParallelDatabaseDetailsForWeb(ByRef objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            DeviceManagement.GetParallelDatabaseDetailsForWeb(objParallelDatabaseDetails, objError)
         End Sub
 
         ''' <summary>
@@ -100,68 +102,115 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The punches of the days from dtFromDate to dtToDate, with their employee's code, name,
+        ''' company and department, that the condition selects (Tables(0)).
+        ''' </summary>
         Public Shared Sub GetPunchLogs(ByVal strLoginName As String, ByVal strFilterExpression As String, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef dsPunchLogs As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrSelects As New List(Of String)
+                For Each strTable As String In DeviceManagement.DeviceLogTables(dtFromDate, dtToDate).DefaultIfEmpty("DeviceLogs")
+                    arrSelects.Add("SELECT dl.DeviceLogId, dl.DeviceId, dl.UserId, dl.LogDate, dl.Direction, dl.IsApproved, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId FROM " & strTable &
+                        " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 WHERE dl.LogDate>=@FromDate AND dl.LogDate<@ToDate")
+                Next
+                dsPunchLogs = New DataSet
+                dsPunchLogs.Tables.Add(DatabaseConnection.GetDataTable("SELECT * FROM (" & String.Join(" UNION ALL ", arrSelects) & ") AS DeviceLogs WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY LogDate",
+                    "@FromDate", dtFromDate.Date, "@ToDate", dtToDate.Date.AddDays(1)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The daily attendance, with the employee's code, name, company, department and the shift's short name, that the condition selects (Tables(0)).</summary>
         Public Shared Sub GetAttendanceDetails(ByVal strLoginName As String, ByVal strFilterExpression As String, ByRef dsAttendance As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsAttendance = New DataSet
+                dsAttendance.Tables.Add(DatabaseConnection.GetDataTable("SELECT * FROM (SELECT a.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, s.ShiftSName FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId LEFT JOIN Shifts s ON s.ShiftId=a.ShiftId WHERE e.RecordStatus=1) AS AttendanceLogs WHERE " &
+                    DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY AttendanceDate, EmployeeCode"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The shifts (and shift calendars) assigned to employees, with the employee's code, name, company and department, that the condition selects (Tables(0)).</summary>
         Public Shared Sub GetShiftDetails(ByVal strLoginName As String, ByVal strFilterExpression As String, ByRef dsShifts As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsShifts = New DataSet
+                dsShifts.Tables.Add(DatabaseConnection.GetDataTable("SELECT * FROM (SELECT es.*, s.ShiftSName, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId FROM EmployeeShifts es INNER JOIN Employees e ON e.EmployeeId=es.EmployeeId LEFT JOIN Shifts s ON s.ShiftId=es.ShiftId WHERE e.RecordStatus=1) AS EmployeeShifts WHERE " &
+                    DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY FromDate, EmployeeCode"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region
 
         #Region " Leaves "
 
+        ''' <summary>Every leave type with its rules (the LeaveTypes row: YearlyLimit, Gender...).</summary>
         Public Shared Sub GetLeaveTypes(ByRef dvLeaveTypes As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            LeaveTypeManagement.GetLeaveTypeDetails(dvLeaveTypes, objError)
         End Sub
 
+        ''' <summary>The leaves the employee is allowed in the year where they differ from the type's yearly limit (AllowedLeaves).</summary>
         Public Shared Sub GetEmployeeLeaveSummary(ByVal strEmployeeId As String, ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByRef objError As ErrorObj, ByVal strLeaveTypeId As String)
-            Throw New NotImplementedException()
+            EmployeeLeaveManagement.GetEmployeeLeaveSummary(CInt(strEmployeeId), strYear, dvLeaveSummary, objError, strLeaveTypeId)
         End Sub
 
+        ''' <summary>The leaves the employee has taken in the year, one row a leave entry (LeaveTypeId, FromDate, ToDate, LeaveStatus).</summary>
         Public Shared Sub GetLeaveSummary(ByVal strEmployeeId As String, ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            EmployeeLeaveManagement.GetLeaveSummary(CInt(strEmployeeId), strYear, dvLeaveSummary, objError)
         End Sub
 
+        ''' <summary>The leave entries, with the employee's code, name, company, department and the type's short name, that the condition selects (Tables(0)).</summary>
         Public Shared Sub GetLeaveEntries(ByVal strLoginName As String, ByVal strFilterExpression As String, ByRef dsLeaveEntries As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsLeaveEntries = New DataSet
+                dsLeaveEntries.Tables.Add(DatabaseConnection.GetDataTable("SELECT * FROM (SELECT le.*, lt.LeaveTypeSName, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId FROM LeaveEntries le INNER JOIN Employees e ON e.EmployeeId=le.EmployeeId LEFT JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId WHERE e.RecordStatus=1) AS LeaveEntries WHERE " &
+                    DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY FromDate DESC, LeaveEntryId DESC"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Adds the leave as the leave entries do; employees whose balance it would pass come back in alNegativeBalanceEmployees.</summary>
         Public Shared Sub AddLeaveEntry(ByVal objLeaveEntry As LeaveEntry, ByRef alNegativeBalanceEmployees As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            LeaveEntryManagement.AddLeaveEntry(objLeaveEntry, alNegativeBalanceEmployees, objError, False)
         End Sub
 
         Public Shared Sub UpdateLeaveEntryById(ByVal objLeaveEntry As LeaveEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            LeaveEntryManagement.UpdateLeaveEntryById(objLeaveEntry, objError)
         End Sub
 
         Public Shared Sub DeleteLeaveEntryById(ByVal alLeaveEntryIds As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            LeaveEntryManagement.DeleteLeaveEntryById(alLeaveEntryIds, objError)
         End Sub
 
         #End Region
 
         #Region " Out Door Entries "
 
+        ''' <summary>The out-door entries, with the employee's code, name, company and department, that the condition selects (Tables(0)).</summary>
         Public Shared Sub GetODEntries(ByVal strLoginName As String, ByVal strFilterExpression As String, ByRef dsODEntries As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsODEntries = New DataSet
+                dsODEntries.Tables.Add(DatabaseConnection.GetDataTable("SELECT * FROM (SELECT se.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId FROM SpecialEntries se INNER JOIN Employees e ON e.EmployeeId=se.EmployeeId WHERE e.RecordStatus=1) AS SpecialEntries WHERE " &
+                    DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY FromDate DESC, SpecialEntryId DESC"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AddODEntry(ByVal objSpecialEntry As SpecialEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            SpecialEntryManagement.AddSpecialEntry(objSpecialEntry, objError)
         End Sub
 
         Public Shared Sub UpdateODEntryById(ByVal objSpecialEntry As SpecialEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            SpecialEntryManagement.UpdateSpecialEntryById(objSpecialEntry, objError)
         End Sub
 
         Public Shared Sub DeleteODEntryById(ByVal alSpecialEntryIds As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            SpecialEntryManagement.DeleteSpecialEntryById(alSpecialEntryIds, objError)
         End Sub
 
         #End Region

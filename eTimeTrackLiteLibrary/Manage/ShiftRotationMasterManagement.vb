@@ -90,7 +90,14 @@ Namespace Manage
 
         ''' <summary>Gives the employee the shifts of the roster assigned to it.</summary>
         Public Shared Sub AddEmployeeShiftFromRosters(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The roster's shift of each of its days becomes the employee's shift of that date (the
+            ' shift schedule the attendance calculation takes first); no roster (0) gives none.
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeShiftSchedules (EmployeeId, ShiftDate, ShiftId) SELECT @EmployeeId, ShiftDay, ShiftId FROM ShiftRotationMasterShifts WHERE ShiftRotationMasterId=@ShiftRosterId AND ShiftId>0 " &
+                    "ON DUPLICATE KEY UPDATE ShiftId=VALUES(ShiftId)", "@EmployeeId", objEmployee.EmployeeId, "@ShiftRosterId", objEmployee.ShiftRosterId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -1003,7 +1003,7 @@ Public Class WebAPIService
         VerificationType = eTimeTrackLiteLibrary.Manage.EmployeeManagement.getVerificationTypebyEmployeeCode(UserPin)
         ' The expiry date strings are not passed through ProtocolField. They only reach the
         ' command after CDate has reformatted them as yyyy-MM-dd.
-        EmployeeAddCommand.DeviceCommand = "C:UniqueId:DATA USER PIN=" + UserPin + vbTab + "Name=" + UserName + vbTab + "Pri=" + Privilege + vbTab + "Passwd=" + Password + vbTab + "Card=" + CardString + vbTab + "Grp=" + UserGroup + vbTab + "Verify=" + VerificationType + vbLf
+        EmployeeAddCommand.DeviceCommand = "C:UniqueId:DATA USER PIN=" + UserPin + vbTab + "Name=" + UserName + vbTab + "Pri=" + Privilege + vbTab + "Passwd=" + Password + vbTab + "Card=" + CardString + vbTab + "Grp=" + UserGroup + vbTab + "Verify=" + VerificationType
         ' If CDate rejects either expiry date, the exception is swallowed. The command is then
         ' queued with no Expires field at all.
         Try
@@ -1017,6 +1017,7 @@ Public Class WebAPIService
         Catch ex As Exception
 
         End Try
+        EmployeeAddCommand.DeviceCommand += vbLf
 
         EmployeeAddCommand.Type = "Add User"
         DeviceDispatchDate = "1900-01-01"

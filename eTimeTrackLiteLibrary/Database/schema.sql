@@ -7,6 +7,8 @@ CREATE TABLE Companies (
   CompanySName VARCHAR(50) NOT NULL DEFAULT '',
   CompanyAddress VARCHAR(255) NOT NULL DEFAULT '',
   CompanyLogo LONGBLOB NULL,
+  CompanyeMail VARCHAR(100) NOT NULL DEFAULT '',
+  CompanyWebsite VARCHAR(255) NOT NULL DEFAULT '',
   IsVisible SMALLINT NOT NULL DEFAULT -1,
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
@@ -430,4 +432,35 @@ CREATE TABLE WorkCodes (
   WorkCode VARCHAR(20) NOT NULL PRIMARY KEY,
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- Manage_Employees (018): the shift group, and the roster whose days (a shift a day, as the shift
+-- roster page lays them out) become the employee's shifts, one EmployeeShifts row a day.
+CREATE TABLE ShiftGroups (
+  ShiftGroupId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftGroupFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ShiftRotationMasters (
+  ShiftRotationMasterId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftRotationMasterName VARCHAR(100) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ShiftRotationMasterShifts (
+  ShiftRotationMasterId INT NOT NULL,
+  ShiftId INT NOT NULL DEFAULT 0,
+  ShiftDay DATE NOT NULL,
+  PRIMARY KEY (ShiftRotationMasterId, ShiftDay)
+);
+
+CREATE TABLE EmployeeShifts (
+  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ShiftId INT NOT NULL DEFAULT 0,
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  KEY (EmployeeId, FromDate)
 );

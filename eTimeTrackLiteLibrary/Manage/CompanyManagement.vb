@@ -8,8 +8,8 @@ Namespace Manage
         ''' <summary>Adds the company and gives the login that made it access to it.</summary>
         Public Shared Sub AddCompany(ByVal objCompany As Company, ByVal intUserId As Integer, ByRef objError As ErrorObj)
             Try
-                objCompany.CompanyId = DatabaseConnection.ExecuteInsert("INSERT INTO Companies (CompanyFName, CompanySName, CompanyAddress, IsVisible) VALUES (@CompanyFName, @CompanySName, @CompanyAddress, @IsVisible)",
-                    "@CompanyFName", objCompany.CompanyFName, "@CompanySName", objCompany.CompanySName, "@CompanyAddress", objCompany.Address, "@IsVisible", objCompany.IsVisible)
+                objCompany.CompanyId = DatabaseConnection.ExecuteInsert("INSERT INTO Companies (CompanyFName, CompanySName, CompanyAddress, IsVisible, CompanyeMail, CompanyWebsite) VALUES (@CompanyFName, @CompanySName, @CompanyAddress, @IsVisible, @CompanyeMail, @CompanyWebsite)",
+                    "@CompanyFName", objCompany.CompanyFName, "@CompanySName", objCompany.CompanySName, "@CompanyAddress", objCompany.Address, "@IsVisible", objCompany.IsVisible, "@CompanyeMail", objCompany.CompanyeMail, "@CompanyWebsite", objCompany.CompanyWebsite)
                 DatabaseConnection.ExecuteNonQuery("INSERT INTO UserCompanies (UserId, CompanyId) VALUES (@UserId, @CompanyId)", "@UserId", intUserId, "@CompanyId", objCompany.CompanyId)
             Catch ex As Exception
                 objError.Message = ex.Message
@@ -17,11 +17,23 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateCompany(ByVal objCompany As Company, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Companies SET CompanyFName=@CompanyFName, CompanySName=@CompanySName, CompanyAddress=@CompanyAddress, IsVisible=@IsVisible, CompanyeMail=@CompanyeMail, CompanyWebsite=@CompanyWebsite WHERE CompanyId=@CompanyId",
+                    "@CompanyFName", objCompany.CompanyFName, "@CompanySName", objCompany.CompanySName, "@CompanyAddress", objCompany.Address, "@IsVisible", objCompany.IsVisible,
+                    "@CompanyeMail", objCompany.CompanyeMail, "@CompanyWebsite", objCompany.CompanyWebsite, "@CompanyId", objCompany.CompanyId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Removes the company and the logins' access to it.</summary>
         Public Shared Sub DeleteCompany(ByVal intCompanyId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM UserCompanies WHERE CompanyId=@CompanyId", "@CompanyId", intCompanyId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Companies WHERE CompanyId=@CompanyId", "@CompanyId", intCompanyId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>True when the company is visible; False when it is invisible or there is none.</summary>
@@ -35,8 +47,17 @@ Namespace Manage
             End Try
         End Function
 
+        ''' <summary>The companies of the id list, by full name; CompanyIsVisible tells the invisible ones.</summary>
         Public Shared Sub GetCompanyDetails(ByRef dvCompanies As DataView, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT CompanyId, CompanyFName, CompanySName, CompanyAddress, CompanyeMail, CompanyWebsite, IsVisible AS CompanyIsVisible FROM Companies WHERE CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND IsVisible<>0"
+                End If
+                dvCompanies = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY CompanyFName"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetCompanyDetailsById(ByRef objCompany As Company, ByRef objError As ErrorObj)

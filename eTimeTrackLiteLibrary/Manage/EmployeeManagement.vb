@@ -20,16 +20,40 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the employee's master details (not the personal details, the login or the photos).</summary>
         Public Shared Sub UpdateEmployeeById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeColumns(objEmployee, arrMasterColumns, objError)
         End Sub
 
+        ''' <summary>The employee leaves the lists (RecordStatus 0); the login that deleted it is kept.</summary>
         Public Shared Sub DeleteEmployeeById(ByVal intEmployeeId As Integer, ByVal strLoginUser As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET RecordStatus=0, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId", "@LastModifiedBy", strLoginUser, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Saves the employee's personal details.</summary>
         Public Shared Sub UpdateEmployeeotherDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeColumns(objEmployee, arrOtherColumns, objError)
+        End Sub
+
+        ' The columns the employee master's form saves, and those of its personal details form.
+        Private Shared ReadOnly arrMasterColumns As String() = {"EmployeeName", "EmployeeCode", "EmployeeCodeInDevice", "CompanyId", "DepartmentId", "CategoryId", "ShiftGroupId", "Status",
+            "VerificationType", "GeofenceId", "DeviceExpiryRule", "DeviceExpiryStartDate", "DeviceExpiryEndDate", "DOJ", "DOC", "DOR", "Designation", "EmployementType", "Location", "Gender",
+            "Grade", "Team", "HolidayGroup", "ShiftRosterId", "BloodGroup", "SubDepartment", "Division", "AadhaarNumber", "EmployeeRFIDNumber", "LastModifiedBy"}
+        Private Shared ReadOnly arrOtherColumns As String() = {"FatherName", "MotherName", "Nomenee1", "Nomenee2", "PermanentAddress", "PlaceOfBirth", "ResidentialAddress", "DOB", "BloodGroup",
+            "ContactNo", "Email", "Remarks", "MaritalStatus", "Nationality", "PassportNumber", "OverallExperience", "Qualifications", "ReferenceDetail", "EmergencyContact", "LastModifiedBy"}
+
+        Private Shared Sub UpdateEmployeeColumns(ByVal objEmployee As Employee, ByVal arrColumns As String(), ByRef objError As ErrorObj)
+            Try
+                Dim arrParameters As New List(Of Object)(DatabaseConnection.ObjectParameters(objEmployee, arrColumns, dictEmployeeFields))
+                arrParameters.AddRange({"@EmployeeId", objEmployee.EmployeeId})
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId", arrParameters.ToArray())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeRegistrationDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
@@ -38,7 +62,7 @@ Namespace Manage
 
         Public Shared Sub UpdateEmployeeLoginDetailsByEmployeeId(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
             Try
-                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginName=@LoginName, LoginPassword=@LoginPassword WHERE EmployeeId=@EmployeeId", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword, "@EmployeeId", objEmployee.EmployeeId)
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginName=@LoginName, LoginPassword=@LoginPassword, IsRecieveNotification=@IsRecieveNotification WHERE EmployeeId=@EmployeeId", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword, "@IsRecieveNotification", objEmployee.IsRecieveNotification, "@EmployeeId", objEmployee.EmployeeId)
                 ' The departments whose entries the login may see and approve.
                 DatabaseConnection.ExecuteNonQuery("DELETE FROM DepartmentHeads WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
                 For Each objDepartmentId As Object In objEmployee.EmployeeDepartmentList
@@ -49,8 +73,20 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Sets one detail (a column of Employees, or EmploymentType) to the same value for each employee.</summary>
         Public Shared Sub UpdateMultipleEmployee(ByVal arrEmployeeIds As ArrayList, ByVal strDetailField As String, ByVal strActionValue As String, ByVal strUserName As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Dim strColumn As String = If(strDetailField = "EmploymentType", "EmployementType", strDetailField)
+            If Not {"Status", "HolidayGroup", "CompanyId", "DepartmentId", "CategoryId", "ShiftGroupId", "GeofenceId", "Designation", "EmployementType", "Location", "Grade", "Team", "SubDepartment", "Division"}.Contains(strColumn) Then
+                objError.Message = strDetailField & " can't be updated for several employees."
+                Exit Sub
+            End If
+            Try
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & strColumn & "=@Value, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId", "@Value", strActionValue, "@LastModifiedBy", strUserName, "@EmployeeId", CInt(objEmployeeId))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateMultipleEmployeeEntries(ByVal arrRecordIds As ArrayList, ByVal intIsApproved As Integer, ByVal strRemarks As String, ByVal strEntryType As String, ByVal strApprovedBy As String, ByVal strModifiedBy As String, ByRef arrTableNames As ArrayList, ByRef objError As ErrorObj)
@@ -152,8 +188,17 @@ Namespace Manage
 #End Region
 
 #Region "Employee Details"
+        ''' <summary>Loads the employee of objEmployee's EmployeeId, with its company, department and category names.</summary>
         Public Shared Sub GetEmployeeDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
+                    " LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
@@ -172,8 +217,16 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The ids of the departments the employee heads, into EmployeeDepartmentList.</summary>
         Public Shared Sub GetEmployeeDepartmentsList(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objEmployee.EmployeeDepartmentList = New ArrayList
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId FROM DepartmentHeads WHERE EmployeeId=@EmployeeId ORDER BY DepartmentId", "@EmployeeId", objEmployee.EmployeeId).Rows
+                    objEmployee.EmployeeDepartmentList.Add(CInt(drDepartment("DepartmentId")))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets the EmployeeId of the employee with objEmployee's EmployeeCode; it stays as it is when there is none.</summary>
@@ -196,8 +249,9 @@ Namespace Manage
             Throw New NotImplementedException()
         End Function
 
+        ''' <summary>The verification type (the devices' code, e.g. "1" finger) of the employee with this code in the devices; "" when none.</summary>
         Public Shared Function getVerificationTypebyEmployeeCode(ByVal strEmployeeCode As String) As String
-            Throw New NotImplementedException()
+            Return Convert.ToString(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@EmployeeCodeInDevice AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@EmployeeCodeInDevice", strEmployeeCode))
         End Function
 
         Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)
@@ -227,8 +281,28 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The employees of the given companies that the condition selects, by code, with their
+        ''' company, department, category, shift group and geofence names; the condition may name
+        ''' the status EmployeesStatus.
+        ''' </summary>
         Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, e.Status AS EmployeesStatus, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, cat.CategoryFName, cat.CategorySName, sg.ShiftGroupFName, g.GeofenceName" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                    " LEFT JOIN ShiftGroups sg ON sg.ShiftGroupId=e.ShiftGroupId LEFT JOIN Geofences g ON g.GeofenceId=e.GeofenceId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsWithFilterExperession_Payroll(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
@@ -330,7 +404,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDivisionFromEmployee(ByRef arrDivisions As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrDivisions, "Division", objError)
         End Sub
 
         Public Shared Sub GetEmployeementTypeFromEmployee(ByRef arrEmployementTypes As ArrayList, ByRef objError As ErrorObj)
@@ -338,7 +412,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetGradeFromEmployee(ByRef arrGrades As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrGrades, "Grade", objError)
         End Sub
 
         Public Shared Sub GetLocationFromEmployee(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
@@ -346,11 +420,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetSubDepartmentFromEmployee(ByRef arrSubDepartments As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrSubDepartments, "SubDepartment", objError)
         End Sub
 
         Public Shared Sub GetTeamFromEmployee(ByRef arrTeams As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrTeams, "Team", objError)
         End Sub
 
         Public Shared Sub GetBankNameList(ByRef arrBankNames As ArrayList, ByRef objError As ErrorObj)

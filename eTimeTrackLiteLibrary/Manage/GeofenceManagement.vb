@@ -41,8 +41,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every geofence as a RecordList item (Id, Name), added after what the list holds.</summary>
         Public Shared Sub GetGeofenceNamesList(ByRef alGeofences As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drGeofence As DataRow In DatabaseConnection.GetDataTable("SELECT GeofenceId, GeofenceName FROM Geofences ORDER BY GeofenceName").Rows
+                    alGeofences.Add(New RecordList With {.Id = CInt(drGeofence("GeofenceId")), .Name = drGeofence("GeofenceName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

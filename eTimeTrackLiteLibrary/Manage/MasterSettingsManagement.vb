@@ -74,8 +74,23 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the attendance settings of the master settings page (not the licence or the memos).</summary>
         Public Shared Sub UpdateMasterDetails(ByVal objMasterSettings As MasterSettings, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                With objMasterSettings
+                    DatabaseConnection.ExecuteNonQuery("UPDATE MasterSettings SET IsAlphaNumericEmployeeCode=@IsAlphaNumericEmployeeCode, IsEmpCodeAndEmpCodeInDeviceIsSame=@IsEmpCodeAndEmpCodeInDeviceIsSame," &
+                        " IsFixedShift=@IsFixedShift, ShiftBeginTime=@ShiftBeginTime, ShiftEndTime=@ShiftEndTime, AttendanceYearStartDate=@AttendanceYearStartDate, AttendanceYearStartMonth=@AttendanceYearStartMonth," &
+                        " PunchBeginDuration=@PunchBeginDuration, MinDiffBetweenTwoPunch=@MinDiffBetweenTwoPunch, IsAutoShift=@IsAutoShift, ExtraHourShiftExpires=@ExtraHourShiftExpires, IsAutoBackUp=@IsAutoBackUp," &
+                        " BackUpdays=@BackUpdays, AutoBackuppath=@AutoBackuppath, IsServiceOrWebApplication=@IsServiceOrWebApplication, IsAllowOTUpdateToDepartmentHead=@IsAllowOTUpdateToDepartmentHead WHERE MasterSettingsId=1",
+                        "@IsAlphaNumericEmployeeCode", .IsAlphaNumericEmployeeCode, "@IsEmpCodeAndEmpCodeInDeviceIsSame", .IsEmpCodeAndEmpCodeInDeviceIsSame, "@IsFixedShift", .IsFixedShift,
+                        "@ShiftBeginTime", .shiftBeginTime, "@ShiftEndTime", .shiftEndTime, "@AttendanceYearStartDate", .AttendanceYearStartDate, "@AttendanceYearStartMonth", .AttendanceYearStartMonth,
+                        "@PunchBeginDuration", .PunchBeginDuration, "@MinDiffBetweenTwoPunch", .MinDiffBetweenTwoPunch, "@IsAutoShift", .IsAutoShift, "@ExtraHourShiftExpires", .ExtraHourShiftExpires,
+                        "@IsAutoBackUp", .IsAutoBackUp, "@BackUpdays", .BackUpdays, "@AutoBackuppath", .AutoBackuppath, "@IsServiceOrWebApplication", .IsServiceOrWebApplication,
+                        "@IsAllowOTUpdateToDepartmentHead", .IsAllowOTUpdateToDepartmentHead)
+                End With
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateMemoDetails(ByVal objMasterSettings As MasterSettings, ByRef objError As ErrorObj)

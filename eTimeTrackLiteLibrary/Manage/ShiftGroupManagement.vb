@@ -28,8 +28,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every shift group as a RecordList item (Id, Name: the full name), added after what the list holds.</summary>
         Public Shared Sub GetShiftGroupNamesList(ByRef alShiftGroups As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drShiftGroup As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftGroupId, ShiftGroupFName FROM ShiftGroups ORDER BY ShiftGroupFName").Rows
+                    alShiftGroups.Add(New RecordList With {.Id = CInt(drShiftGroup("ShiftGroupId")), .Name = drShiftGroup("ShiftGroupFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -29,8 +29,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every roster as a RecordList item (Id, Name), added after what the list holds.</summary>
         Public Shared Sub GetShiftRosterNamesList(ByRef alShiftRosters As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drRoster As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftRotationMasterId, ShiftRotationMasterName FROM ShiftRotationMasters ORDER BY ShiftRotationMasterName").Rows
+                    alShiftRosters.Add(New RecordList With {.Id = CInt(drRoster("ShiftRotationMasterId")), .Name = drRoster("ShiftRotationMasterName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region
@@ -46,8 +53,21 @@ Namespace Manage
         End Sub
 
         ''' <summary>Gives the employee the shifts of the roster assigned to it.</summary>
+        ''' <remarks>
+        ''' The roster's days (ShiftRotationMasterShifts, a shift a day) become the employee's shift of
+        ''' each day, in place of what the employee had on those days; an employee without a roster
+        ''' (ShiftRosterId 0) keeps its shifts.
+        ''' </remarks>
         Public Shared Sub AddEmployeeShiftFromRosters(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drDay As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftDay FROM ShiftRotationMasterShifts WHERE ShiftRotationMasterId=@ShiftRotationMasterId AND ShiftId<>0 ORDER BY ShiftDay", "@ShiftRotationMasterId", objEmployee.ShiftRosterId).Rows
+                    DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeeShifts WHERE EmployeeId=@EmployeeId AND FromDate=@ShiftDay AND ToDate=@ShiftDay", "@EmployeeId", objEmployee.EmployeeId, "@ShiftDay", drDay("ShiftDay"))
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeShifts (EmployeeId, ShiftId, FromDate, ToDate, ShiftType, LastModifiedBy) VALUES (@EmployeeId, @ShiftId, @ShiftDay, @ShiftDay, 'Shift', @LastModifiedBy)",
+                        "@EmployeeId", objEmployee.EmployeeId, "@ShiftId", drDay("ShiftId"), "@ShiftDay", drDay("ShiftDay"), "@LastModifiedBy", objEmployee.LastModifiedBy)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

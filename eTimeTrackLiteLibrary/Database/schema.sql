@@ -490,3 +490,17 @@ CREATE TABLE EmployeeShifts (
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   KEY (EmployeeId, FromDate)
 );
+
+-- The verification modes a punch's C5 holds (the device's code), with the names the log lists show.
+CREATE TABLE VerifyModes (
+  VerifyModeId INT PRIMARY KEY,
+  VerifyModeName VARCHAR(100) NOT NULL
+);
+
+INSERT INTO VerifyModes (VerifyModeId, VerifyModeName) VALUES
+  (1, 'Finger'), (2, 'User ID'), (3, 'Password'), (4, 'Card'), (5, 'Finger or Password'), (6, 'Finger or Card'),
+  (7, 'Card or Password'), (8, 'User ID and Finger'), (9, 'Finger and Password'), (10, 'Card and Finger'),
+  (11, 'Card and Password'), (12, 'Finger and Card and Password'), (13, 'User ID and Finger and Password'),
+  (14, 'User ID and Finger or Card and Finger'), (15, 'Face'), (16, 'Face and Finger'), (17, 'Face and Password'),
+  (18, 'Face and Card'), (19, 'Face and Finger and Card'), (20, 'Face and Finger and Password'), (25, 'Palm'),
+  (26, 'Palm and Card'), (27, 'Palm and Face'), (28, 'Palm and Finger'), (29, 'Palm and Finger and Face'), (200, 'Other');

@@ -238,16 +238,49 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The names of the attendance states a punch's C4 holds (the device's punch state code).</summary>
         Public Shared Sub GetAttendanceStates(ByRef dictAttendanceState As Dictionary(Of String, String))
-            Throw New NotImplementedException()
+            For Each strState As String() In {({"0", "Check In"}), ({"1", "Check Out"}), ({"2", "Break Out"}), ({"3", "Break In"}), ({"4", "Overtime In"}), ({"5", "Overtime Out"})}
+                dictAttendanceState(strState(0)) = strState(1)
+            Next
         End Sub
 
+        ''' <summary>
+        ''' The names of the verification modes a punch's C5 holds (the VerifyModes table), by code;
+        ''' arrVerifyModes, when given, gets them as RecordList items (Id: the code).
+        ''' </summary>
         Public Shared Sub GetVerificationMode(ByRef dictVerifyMode As Dictionary(Of String, String), ByRef arrVerifyModes As ArrayList)
-            Throw New NotImplementedException()
+            For Each drMode As DataRow In DatabaseConnection.GetDataTable("SELECT VerifyModeId, VerifyModeName FROM VerifyModes ORDER BY VerifyModeId").Rows
+                dictVerifyMode(drMode("VerifyModeId").ToString()) = drMode("VerifyModeName").ToString()
+                If arrVerifyModes IsNot Nothing Then
+                    arrVerifyModes.Add(New RecordList With {.Id = CInt(drMode("VerifyModeId")), .Name = drMode("VerifyModeName").ToString()})
+                End If
+            Next
         End Sub
 
+        ''' <remarks>
+        ''' The punches of the month's table (dl) on one device ("0": all) that the condition selects,
+        ''' with their device (d) and employee (Employees), and the table's name (TableName).
+        ''' </remarks>
         Public Shared Sub GetDeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtMonth As New Date(CInt(strYear), intMonth, 1)
+                ' A month without punches has no table; the empty template then gives the columns.
+                Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT dl.*, '" & "DeviceLogs_" & intMonth & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, d.SerialNumber, Employees.EmployeeName, Employees.EmployeeCode" &
+                    " FROM " & strTable & " dl INNER JOIN Devices d ON d.DeviceId=dl.DeviceId LEFT JOIN Employees ON Employees.EmployeeCodeInDevice=dl.UserId AND Employees.RecordStatus=1" &
+                    " WHERE (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                If CInt(strDeviceId) <> 0 Then
+                    strSql &= " AND dl.DeviceId=" & CInt(strDeviceId)
+                End If
+                If Text.RegularExpressions.Regex.IsMatch(strSortBy, "^\w+$") Then
+                    strSql &= " ORDER BY " & strSortBy & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetBlacklistedLogList(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)

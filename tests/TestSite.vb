@@ -104,4 +104,18 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    Private ReadOnly objEmployeesDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Door"), .DeviceFName = UniqueName("Staff door "), .SerialNumber = UniqueName("SN")}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    ''' <summary>A device (not a face device) made once for the tests of the employee pages' device jobs and the device logs (the trial allows five in all).</summary>
+    Public Function EmployeesDevice() As Device
+        Return objEmployeesDevice.Value
+    End Function
+
 End Module

@@ -200,11 +200,16 @@ Public Class Manage_DeviceLogList
         Dim strCondition As String = ""
         Dim dtToDate As DateTime
         Dim objErr As eTimeTrackLiteLibrary.Data.Common.ErrorObj
-        ' An impossible date such as day 31 in month 02 makes CDate throw here; btnGo checks the
-        ' same values and reports "Invalid Dates" before redirecting.
-        Dim dtFromDate As Date = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlFromDate.SelectedValue.ToString)
+        ' An impossible date such as day 31 in month 02 loads nothing; btnGo checks the same values
+        ' and reports "Invalid Dates" before redirecting.
+        Dim dtFromDate As Date
+        Try
+            dtFromDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlFromDate.SelectedValue.ToString)
 
-        dtToDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlToDate.SelectedValue.ToString)
+            dtToDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlToDate.SelectedValue.ToString)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         ' From starts at 00:00 and To ends at 23:59:59, so both days are included: FromDay 05 to
         ' ToDay 07 covers three full days.

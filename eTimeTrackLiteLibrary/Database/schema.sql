@@ -504,3 +504,27 @@ INSERT INTO VerifyModes (VerifyModeId, VerifyModeName) VALUES
   (14, 'User ID and Finger or Card and Finger'), (15, 'Face'), (16, 'Face and Finger'), (17, 'Face and Password'),
   (18, 'Face and Card'), (19, 'Face and Finger and Card'), (20, 'Face and Finger and Password'), (25, 'Palm'),
   (26, 'Palm and Card'), (27, 'Palm and Face'), (28, 'Palm and Finger'), (29, 'Palm and Finger and Face'), (200, 'Other');
+
+-- The templates of the employees that devices enrolled (Fingerprint, Palm or Face; a face may come
+-- in two halves, FaceBio1 and FaceBio2, and BioId 122 is an AI device's face), sent back to devices.
+CREATE TABLE EmployeeBio (
+  EmployeeBioId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  BioType VARCHAR(20) NOT NULL DEFAULT '',
+  BioId INT NOT NULL DEFAULT 0,
+  Bio LONGTEXT NULL,
+  BioVersion VARCHAR(20) NOT NULL DEFAULT '',
+  FaceBio1 LONGTEXT NULL,
+  FaceBio2 LONGTEXT NULL,
+  KEY (EmployeeId)
+);
+
+-- The photo the devices show for an employee.
+ALTER TABLE Employees ADD COLUMN IF NOT EXISTS EmployeeBioPhoto LONGBLOB NULL;
+
+-- The slave devices of a master device, which get the commands queued for their master.
+CREATE TABLE SlaveDevices (
+  MasterDeviceId INT NOT NULL,
+  SlaveDeviceId INT NOT NULL,
+  PRIMARY KEY (MasterDeviceId, SlaveDeviceId)
+);

@@ -79,8 +79,13 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The devices that are slaves of the master device (SlaveDevices), which get the commands queued for it.</summary>
         Public Shared Sub GetSlaveDeviceListByMaster(ByRef dvSlaveDevices As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvSlaveDevices = New DataView(DatabaseConnection.GetDataTable("SELECT d.* FROM SlaveDevices s INNER JOIN Devices d ON d.DeviceId=s.SlaveDeviceId WHERE s.MasterDeviceId=@MasterDeviceId AND d.RecordStatus=1 ORDER BY d.DeviceId", "@MasterDeviceId", CInt(strMasterDeviceId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceIpAddressById(ByVal strIpAddress As String, ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
@@ -190,7 +195,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            EmployeeManagement.GetEmployeeBioWithFilterExperession(dvEmployeeBio, strFilterExpression, objError)
         End Sub
 
         Public Shared Sub GetEmployeeBioPicByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeCode As String, ByRef objError As ErrorObj, ByRef bytBioPic As Byte())

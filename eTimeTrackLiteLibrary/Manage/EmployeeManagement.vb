@@ -309,12 +309,43 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The employees of the given companies that the condition selects, by code, with what the
+        ''' devices get: their templates counted by kind (FPCount, PalmCount, FaceCount, AIFaceCount:
+        ''' the face template of an AI device, BioId 122), the bio photo (BIOPhoto1 in Base64,
+        ''' BIOPhotoPic), the device password and privilege (DevicePassword, C7). With
+        ''' blnWithBioDetails only the employees with a template (of strBioType, or "All") are listed.
+        ''' </summary>
         Public Shared Sub GetEmployeeBioDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal blnWithBioDetails As Boolean, ByVal strBioType As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, e.EmployeeDevicePassword AS DevicePassword, e.Privilege AS C7," &
+                    " TO_BASE64(e.EmployeeBioPhoto) AS BIOPhoto1, e.EmployeeBioPhoto AS BIOPhotoPic," &
+                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Fingerprint') AS FPCount," &
+                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Palm') AS PalmCount," &
+                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId<>122) AS FaceCount," &
+                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId=122) AS AIFaceCount" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees WHERE (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                If blnWithBioDetails Then
+                    strSql &= " AND EXISTS (SELECT * FROM EmployeeBio b WHERE b.EmployeeId=Employees.EmployeeId AND (@BioType='All' OR b.BioType=@BioType))"
+                End If
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC"), "@BioType", strBioType))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The templates (EmployeeBio: BioType Fingerprint, Palm or Face, BioId, Bio, BioVersion, FaceBio1/2) the condition selects.</summary>
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvEmployeeBio = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM EmployeeBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeId, BioType, BioId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports eTimeTrackLiteLibrary.Admin
 
-Partial Class Manage_AssignGreetingToEmployees
+Partial Public Class Manage_AssignGreetingToEmployees
     Inherits System.Web.UI.Page
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

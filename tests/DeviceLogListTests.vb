@@ -18,7 +18,7 @@ Public Class DeviceLogListTests
 
         Dim objClient As SiteClient = OpenPage()
 
-        Assert.Equal({objEmployee.EmployeeName, Today.AddHours(1).ToString("dd MMM yyyy HH:mm:ss"), EmployeesDevice().DeviceSName, EmployeesDevice().SerialNumber, "Check Out", "Face"},
+        Assert.Equal({objEmployee.EmployeeName, Today.AddHours(1).ToString("dd MMM yyyy HH:mm:ss"), TestDevice().DeviceSName, TestDevice().SerialNumber, "Check Out", "Face"},
             GridRow(objClient, objEmployee.DeviceCode).Skip(2).Take(6).ToArray())
     End Sub
 
@@ -29,7 +29,7 @@ Public Class DeviceLogListTests
         Dim objEmployee As Employee = MakeEmployee(UniqueName("go"), "pass")
         Punch(objEmployee.DeviceCode, dtDay.AddHours(9), 0, 1)
         Dim objClient As SiteClient = OpenPage()
-        Dim strDevice As String = EmployeesDevice().DeviceId.ToString()
+        Dim strDevice As String = TestDevice().DeviceId.ToString()
 
         objClient.PostBack("", "drp_Devices", strDevice, "ddlFromDate", "10", "ddlToDate", "10", "ddlMonth", "06", "ddlYear", dtDay.Year.ToString(), "txtPageSize", "20", "btnGo", "Go")
 
@@ -50,8 +50,8 @@ Public Class DeviceLogListTests
         Assert.Equal("application/excel", objClient.ContentType)
         Dim arrLines As String() = Encoding.UTF8.GetString(objClient.Content).Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
         Assert.Equal("Download Date" & vbTab & "UserId" & vbTab & "User Name" & vbTab & "Log Date" & vbTab & "Device Name" & vbTab & "Serial Number" & vbTab & "Att State" & vbTab & "Verify Mode" & vbTab & "GPS", arrLines(0))
-        Dim strRow As String = vbTab & objEmployee.DeviceCode & vbTab & objEmployee.EmployeeName & vbTab & Today.AddHours(2).ToString("dd MMM yyyy HH:mm:ss") & vbTab & EmployeesDevice().DeviceSName & vbTab &
-            EmployeesDevice().SerialNumber & vbTab & "Check In" & vbTab & "Card" & vbTab & "0,0"
+        Dim strRow As String = vbTab & objEmployee.DeviceCode & vbTab & objEmployee.EmployeeName & vbTab & Today.AddHours(2).ToString("dd MMM yyyy HH:mm:ss") & vbTab & TestDevice().DeviceSName & vbTab &
+            TestDevice().SerialNumber & vbTab & "Check In" & vbTab & "Card" & vbTab & "0,0"
         Assert.Contains(arrLines, Function(strLine) strLine.EndsWith(strRow))
     End Sub
 
@@ -75,7 +75,7 @@ Public Class DeviceLogListTests
     ''' <summary>A punch on the tests' device as the background loop adds a device's (state code in C4, verify mode in C5).</summary>
     Private Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, ByVal intState As Integer, ByVal intVerifyMode As Integer)
         Dim objError As New ErrorObj
-        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = EmployeesDevice().DeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = TestDevice().DeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
             .DeviceDirection = "in", .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = "0", .PunchDirectionId = intState, .VerifyMode = intVerifyMode}, objError)
         Assert.Equal("", objError.Message)
     End Sub

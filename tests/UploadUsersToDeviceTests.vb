@@ -61,7 +61,7 @@ Public Class UploadUsersToDeviceTests
 
     ''' <summary>A template of the employee as a device enrolled it (no page of these tests stores one).</summary>
     Private Sub AddTemplate(ByVal objEmployee As Employee, ByVal strBioType As String, ByVal intBioId As Integer)
-        DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@EmployeeId, @BioType, @BioId, @Bio, '10.0')",
+        DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@EmployeeId, @BioType, @BioId, @Bio, '10.0')",
             "@EmployeeId", objEmployee.EmployeeId, "@BioType", strBioType, "@BioId", intBioId, "@Bio", strBioType & intBioId & "TEMPLATE")
     End Sub
 

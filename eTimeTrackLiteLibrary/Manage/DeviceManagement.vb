@@ -51,8 +51,20 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The devices as GetDeviceDetails gives them, with DeviceStatus "Online" when the device pinged in the last five minutes, else "Offline".</summary>
         Public Shared Sub GetDashboardDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT *, IF(LastPing>=@Since, 'Online', 'Offline') AS DeviceStatus FROM Devices WHERE RecordStatus=1"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                If strSortBy.Trim() <> "" Then
+                    strSql &= " ORDER BY " & strSortBy
+                End If
+                dvDevices = New DataView(DatabaseConnection.GetDataTable(strSql, "@Since", Now.AddMinutes(-5)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceDetailsById(ByRef objDevice As Device, ByRef objError As ErrorObj)
@@ -63,26 +75,50 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The device of the serial number (0 when none), whether it is a master ("1"), its face-device type and its stored activation code.</summary>
         Public Shared Sub GetDeviceIdBySerialNumber(ByVal strSerialNumber As String, ByRef intDeviceId As Integer, ByRef strMasterId As String, ByRef strFaceDeviceType As String, ByRef objError As ErrorObj, ByRef strDeviceActivationCode As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDevices As DataTable = DatabaseConnection.GetDataTable("SELECT DeviceId, MasterId, FaceDeviceType, DeviceActivationCode FROM Devices WHERE SerialNumber=@SerialNumber AND RecordStatus=1", "@SerialNumber", strSerialNumber)
+                intDeviceId = 0
+                If dtDevices.Rows.Count > 0 Then
+                    intDeviceId = CInt(dtDevices.Rows(0)("DeviceId"))
+                    strMasterId = dtDevices.Rows(0)("MasterId").ToString()
+                    strFaceDeviceType = dtDevices.Rows(0)("FaceDeviceType").ToString()
+                    strDeviceActivationCode = dtDevices.Rows(0)("DeviceActivationCode").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceNamesList(ByRef arrDevices As ArrayList, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The locations the devices are given, each once.</summary>
         Public Shared Sub GetLocationlist(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drLocation As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT DeviceLocation FROM Devices WHERE RecordStatus=1 AND DeviceLocation<>'' ORDER BY DeviceLocation").Rows
+                    arrLocations.Add(drLocation("DeviceLocation").ToString())
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The serial numbers of the devices, separated by commas.</summary>
         Public Shared Sub GetAllDeviceSerialNumbers(ByRef strSerialNumbers As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                strSerialNumbers = String.Join(",", DatabaseConnection.GetDataTable("SELECT SerialNumber FROM Devices WHERE RecordStatus=1 ORDER BY DeviceId").Rows.Cast(Of DataRow)().Select(Function(drDevice) drDevice("SerialNumber").ToString()))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
-        ''' <summary>The devices that are slaves of the master device (SlaveDevices), which get the commands queued for it.</summary>
+        ''' <summary>The slave devices of a master device (SlaveDevices), with their serial numbers.</summary>
         Public Shared Sub GetSlaveDeviceListByMaster(ByRef dvSlaveDevices As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
             Try
-                dvSlaveDevices = New DataView(DatabaseConnection.GetDataTable("SELECT d.* FROM SlaveDevices s INNER JOIN Devices d ON d.DeviceId=s.SlaveDeviceId WHERE s.MasterDeviceId=@MasterDeviceId AND d.RecordStatus=1 ORDER BY d.DeviceId", "@MasterDeviceId", CInt(strMasterDeviceId)))
+                dvSlaveDevices = New DataView(DatabaseConnection.GetDataTable("SELECT d.* FROM SlaveDevices s JOIN Devices d ON d.DeviceId=s.SlaveDeviceId WHERE s.MasterDeviceId=@MasterDeviceId AND d.RecordStatus=1 ORDER BY d.DeviceId", "@MasterDeviceId", CInt(strMasterDeviceId)))
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -101,15 +137,24 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDeviceOpStampBySerialNumber(ByVal strSerialNumber As String, ByVal strOpStamp As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateDeviceBySerialNumber(strSerialNumber, "OPStamp", strOpStamp, objError)
         End Sub
 
         Public Shared Sub UpdateDeviceTransactionStampBySerialNumber(ByVal strSerialNumber As String, ByVal strTransactionStamp As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateDeviceBySerialNumber(strSerialNumber, "TransactionStamp", strTransactionStamp, objError)
         End Sub
 
         Public Shared Sub UpdateDeviceAttPhotoStampBySerialNumber(ByVal strSerialNumber As String, ByVal strAttPhotoStamp As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateDeviceBySerialNumber(strSerialNumber, "PhotoStamp", strAttPhotoStamp, objError)
+        End Sub
+
+        ''' <summary>Sets one column (a stamp or the activation status) of the device of the serial number.</summary>
+        Friend Shared Sub UpdateDeviceBySerialNumber(ByVal strSerialNumber As String, ByVal strColumn As String, ByVal strValue As String, ByRef objError As ErrorObj)
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET " & strColumn & "=@Value WHERE SerialNumber=@SerialNumber", "@Value", strValue, "@SerialNumber", strSerialNumber)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AddDeviceConnectivityStatus(ByVal strStatusDateTime As String, ByVal intDeviceId As Integer, ByVal strDeviceStatus As String, ByVal strSource As String, ByRef objError As ErrorObj)
@@ -120,8 +165,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Keeps what went wrong with a device's request, and what it sent.</summary>
         Public Shared Sub AddDeviceErrorMessage(ByVal strSerialNumber As String, ByVal strErrorMessage As String, ByVal strContent As String, ByVal strErrorDateTime As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO DeviceErrorMessages (SerialNumber, ErrorMessage, Content, ErrorDateTime) VALUES (@SerialNumber, @ErrorMessage, @Content, @ErrorDateTime)",
+                    "@SerialNumber", If(strSerialNumber, ""), "@ErrorMessage", strErrorMessage, "@Content", strContent, "@ErrorDateTime", CDate(strErrorDateTime))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceOperationLogs(ByRef dvDeviceOperationLogs As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
@@ -130,42 +181,119 @@ Namespace Manage
 #End Region
 
 #Region "Device Activation"
+        ''' <summary>What the activation service is asked about: the device's serial number and the installation's licence.</summary>
         Public Shared Sub CreateMetaDatatableForDeviceActivationService(ByRef dtSource As DataTable, ByVal strSerialNumber As String, ByVal objMasterSettings As MasterSettings)
-            Throw New NotImplementedException()
+            For Each strColumn As String In {"SerialNumber", "LicenseKey", "ActivationCode", "ProductVersion"}
+                dtSource.Columns.Add(strColumn, GetType(String))
+            Next
+            dtSource.Rows.Add(strSerialNumber, objMasterSettings.LiecenecKey, objMasterSettings.ActivationCode, objMasterSettings.Version)
         End Sub
 
         Public Shared Sub UpdateDeviceActivationCodeByDeviceId(ByVal intDeviceId As Integer, ByVal strDeviceActivationCode As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET DeviceActivationCode=@DeviceActivationCode WHERE DeviceId=@DeviceId", "@DeviceActivationCode", strDeviceActivationCode, "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>"Valid", or "W-Error" for a device that failed the activation check.</summary>
         Public Shared Sub UpdateDeviceValidActivationStatus(ByVal intDeviceId As Integer, ByVal strActivationStatus As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET ValidActivationStatus=@ValidActivationStatus WHERE DeviceId=@DeviceId", "@ValidActivationStatus", strActivationStatus, "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
 #Region "Device Commands"
+        ''' <summary>
+        ''' Queues a command ("Pending") for the device of the serial number; the device fetches it
+        ''' (getrequest.aspx, DeviceCommandGet.aspx) and reports its result (devicecmd.aspx,
+        ''' DeviceCommandPost.aspx). The new command's id comes back in intDeviceCommandId.
+        ''' </summary>
         Public Shared Sub AddDeviceCommand(ByVal strSerialNumber As String, ByVal objDeviceCommand As DeviceCommand, ByVal strCreationDate As String, ByVal strExpiryDate As String, ByRef objError As ErrorObj, ByRef intDeviceCommandId As Integer, ByVal strFaceDeviceType As String)
-            Throw New NotImplementedException()
+            Try
+                intDeviceCommandId = DatabaseConnection.ExecuteInsert("INSERT INTO DeviceCommands (DeviceId, SerialNumber, Title, Type, DeviceCommand, DeviceFaceBio, DeviceFaceBioId, FaceDeviceType, CreationDate, ExecutionDate) " &
+                    "VALUES ((SELECT COALESCE(MAX(DeviceId), 0) FROM Devices WHERE SerialNumber=@SerialNumber AND RecordStatus=1), @SerialNumber, @Title, @Type, @DeviceCommand, @DeviceFaceBio, @DeviceFaceBioId, @FaceDeviceType, @CreationDate, @ExecutionDate)",
+                    "@SerialNumber", strSerialNumber, "@Title", objDeviceCommand.Title, "@Type", objDeviceCommand.Type, "@DeviceCommand", objDeviceCommand.DeviceCommand,
+                    "@DeviceFaceBio", objDeviceCommand.DeviceFaceBio, "@DeviceFaceBioId", objDeviceCommand.DeviceFaceBioId, "@FaceDeviceType", strFaceDeviceType,
+                    "@CreationDate", CDate(strCreationDate), "@ExecutionDate", CDate(strExpiryDate))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteDeviceCommandById(ByVal intDeviceCommandId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM DeviceCommands WHERE DeviceCommandId=@DeviceCommandId", "@DeviceCommandId", intDeviceCommandId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The command of objDeviceCommand.DeviceCommandId.</summary>
         Public Shared Sub GetDeviceCommandById(ByRef objDeviceCommand As DeviceCommand, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtCommands As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM DeviceCommands WHERE DeviceCommandId=@DeviceCommandId", "@DeviceCommandId", objDeviceCommand.DeviceCommandId)
+                If dtCommands.Rows.Count = 0 Then
+                    objError.Message = "The device command does not exist."
+                    Exit Sub
+                End If
+                LoadDeviceCommand(dtCommands.Rows(0), objDeviceCommand)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The queued commands, with their device's names, that match the filter (DeviceId, CreationDate, Status...).</summary>
         Public Shared Sub GetDeviceCommands(ByRef dvDeviceCommands As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT c.DeviceCommandId, c.DeviceId, c.SerialNumber, c.Title, c.Type, c.DeviceCommand, c.Status, c.CreationDate, c.ExecutionDate, d.DeviceFName, d.DeviceSName FROM DeviceCommands c LEFT JOIN Devices d ON d.DeviceId=c.DeviceId) DeviceCommands"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDeviceCommands = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY DeviceCommandId DESC"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The device's pending commands, oldest first, at most intMaxCommands of them.</summary>
         Public Shared Sub GetDeviceCommandsBySerialNumber(ByVal strSerialNumber As String, ByRef arrDeviceCommands As ArrayList, ByRef objError As ErrorObj, ByVal intMaxCommands As Integer)
-            Throw New NotImplementedException()
+            Try
+                For Each drCommand As DataRow In DatabaseConnection.GetDataTable("SELECT * FROM DeviceCommands WHERE SerialNumber=@SerialNumber AND Status='Pending' ORDER BY DeviceCommandId LIMIT @MaxCommands",
+                        "@SerialNumber", strSerialNumber, "@MaxCommands", intMaxCommands).Rows
+                    Dim objDeviceCommand As New DeviceCommand
+                    LoadDeviceCommand(drCommand, objDeviceCommand)
+                    arrDeviceCommands.Add(objDeviceCommand)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The command's result ("Success", "Failure", "Time Expired"...) and when it came.</summary>
         Public Shared Sub UpdateDeviceCommandStatus(ByVal intDeviceCommandId As Integer, ByVal strStatus As String, ByVal strExecutionDate As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE DeviceCommands SET Status=@Status, ExecutionDate=@ExecutionDate WHERE DeviceCommandId=@DeviceCommandId",
+                    "@Status", strStatus, "@ExecutionDate", CDate(strExecutionDate), "@DeviceCommandId", intDeviceCommandId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' A command row into a DeviceCommand. A face or photo kept apart from the command line
+        ''' (DeviceFaceBio) comes back in DeviceCommandFace with the line's closing LF, for the
+        ''' endpoints to append.
+        ''' </summary>
+        Private Shared Sub LoadDeviceCommand(ByVal drCommand As DataRow, ByVal objDeviceCommand As DeviceCommand)
+            DatabaseConnection.LoadObject(drCommand, objDeviceCommand, Nothing)
+            If objDeviceCommand.DeviceFaceBio <> "" Then
+                objDeviceCommand.DeviceCommandFace = objDeviceCommand.DeviceFaceBio & vbLf
+            End If
         End Sub
 #End Region
 
@@ -182,28 +310,111 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The employee whose code in device is the device's user code; a user the device knows and
+        ''' no employee has becomes a new employee (code and code in device alike, in the company given).
+        ''' </summary>
         Public Shared Sub getEmployeeIdbyDeviceCodeForWeb(ByVal strEmployeeCodeInDevice As String, ByVal intUserId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByVal intDeviceEmployeeId As Integer, ByVal strDeviceId As String, ByVal strMasterId As String, ByVal strEmployeeName As String, ByVal intCompanyId As Integer)
-            Throw New NotImplementedException()
+            Dim intPrivilege As Integer = intDeviceEmployeeId
+            EmployeeOfDeviceCode(strEmployeeCodeInDevice, strEmployeeName, intCompanyId, intEmployeeId, intPrivilege, objError)
+        End Sub
+
+        ''' <summary>
+        ''' The employee of the code in device, added (with the device's privilege) when there is
+        ''' none; intPrivilege comes back as the employee has it.
+        ''' </summary>
+        Friend Shared Sub EmployeeOfDeviceCode(ByVal strEmployeeCodeInDevice As String, ByVal strEmployeeName As String, ByVal intCompanyId As Integer, ByRef intEmployeeId As Integer, ByRef intPrivilege As Integer, ByRef objError As ErrorObj)
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeId, Privilege FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCodeInDevice)
+                If dtEmployees.Rows.Count > 0 Then
+                    intEmployeeId = CInt(dtEmployees.Rows(0)("EmployeeId"))
+                    If IsNumeric(dtEmployees.Rows(0)("Privilege")) Then
+                        intPrivilege = CInt(dtEmployees.Rows(0)("Privilege"))
+                    End If
+                    Exit Sub
+                End If
+                Dim objEmployee As New Employee With {.EmployeeCode = strEmployeeCodeInDevice, .DeviceCode = strEmployeeCodeInDevice, .EmployeeName = strEmployeeName,
+                    .CompanyId = intCompanyId, .Privilege = intPrivilege.ToString(), .Status = "Working"}
+                EmployeeManagement.AddEmployee(objEmployee, objError)
+                intEmployeeId = objEmployee.EmployeeId
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub InsertIntoDeviceUsers(ByVal intDeviceId As Integer, ByVal intEmployeeId As Integer, ByVal strVerifyGroup As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT INTO DeviceUsers (DeviceId, EmployeeId, VerifyGroup) VALUES (@DeviceId, @EmployeeId, @VerifyGroup) ON DUPLICATE KEY UPDATE VerifyGroup=@VerifyGroup",
+                    "@DeviceId", intDeviceId, "@EmployeeId", intEmployeeId, "@VerifyGroup", strVerifyGroup)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' After a face device carried out an ADDUSER command, the command's user (its first field,
+        ''' the Base64 of the code in device) is one of the device's users.
+        ''' </summary>
         Public Shared Sub InsertIntoDeviceUsersMUAIDevice(ByVal intDeviceCommandId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objDeviceCommand As New DeviceCommand With {.DeviceCommandId = intDeviceCommandId}
+                GetDeviceCommandById(objDeviceCommand, objError)
+                If objError.Message <> "" OrElse objDeviceCommand.Type <> "ADDUSER" Then
+                    Exit Sub
+                End If
+                Dim strCodeInDevice As String = Text.Encoding.UTF8.GetString(Convert.FromBase64String(objDeviceCommand.DeviceCommand.Split(";"c)(0)))
+                DatabaseConnection.ExecuteNonQuery("INSERT IGNORE INTO DeviceUsers (DeviceId, EmployeeId) SELECT c.DeviceId, e.EmployeeId FROM DeviceCommands c JOIN Employees e ON e.EmployeeCodeInDevice=@EmployeeCodeInDevice AND e.RecordStatus=1 WHERE c.DeviceCommandId=@DeviceCommandId",
+                    "@EmployeeCodeInDevice", strCodeInDevice, "@DeviceCommandId", intDeviceCommandId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
             EmployeeManagement.GetEmployeeBioWithFilterExperession(dvEmployeeBio, strFilterExpression, objError)
         End Sub
 
+        ''' <summary>The picture a device enrolled for the employee of the code in device, and the employee's code.</summary>
         Public Shared Sub GetEmployeeBioPicByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeCode As String, ByRef objError As ErrorObj, ByRef bytBioPic As Byte())
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeCode, EmployeeEnrolledDevicePic FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCodeInDevice)
+                If dtEmployees.Rows.Count > 0 Then
+                    strEmployeeCode = dtEmployees.Rows(0)("EmployeeCode").ToString()
+                    If Not IsDBNull(dtEmployees.Rows(0)("EmployeeEnrolledDevicePic")) Then
+                        bytBioPic = CType(dtEmployees.Rows(0)("EmployeeEnrolledDevicePic"), Byte())
+                    End If
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' A face device's user: its name (for an employee who has none yet), card and face photo
+        ''' (strTemplate, encrypted; kept as the face template of index strBioIndex).
+        ''' </summary>
         Public Shared Sub SaveEmployeeBioForWebMUAIDevice(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strCardNumber As String, ByVal strTemplate As String, ByVal strBioIndex As String, ByVal strBioVersion As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET EmployeeName=IF(EmployeeName='', @Name, EmployeeName), EmployeeRFIDNumber=@Card WHERE EmployeeId=@EmployeeId",
+                    "@Name", strEmployeeName, "@Card", strCardNumber, "@EmployeeId", intEmployeeId)
+                If strTemplate <> "" Then
+                    SaveEmployeeBio(intEmployeeId, "Face", CInt(strBioIndex), strTemplate, strBioVersion, "")
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Keeps a template of the employee (EmployeesBio: BioType "Fingerprint", "Palm" or "Face", its
+        ''' index BioId), replacing the one of the same type and index. A face is also kept in FaceBio1
+        ''' (FaceBio1 and FaceBio2 together hold the face where the database splits it).
+        ''' </summary>
+        Friend Shared Sub SaveEmployeeBio(ByVal intEmployeeId As Integer, ByVal strBioType As String, ByVal intBioId As Integer, ByVal strBio As String, ByVal strBioVersion As String, ByVal strBiodataType As String)
+            DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion, FaceBio1, BiodataType) VALUES (@EmployeeId, @BioType, @BioId, @Bio, @BioVersion, @FaceBio1, @BiodataType) " &
+                "ON DUPLICATE KEY UPDATE Bio=@Bio, BioVersion=@BioVersion, FaceBio1=@FaceBio1, FaceBio2='', BiodataType=@BiodataType",
+                "@EmployeeId", intEmployeeId, "@BioType", strBioType, "@BioId", intBioId, "@Bio", strBio, "@BioVersion", strBioVersion,
+                "@FaceBio1", If(strBioType = "Face", strBio, ""), "@BiodataType", strBiodataType)
         End Sub
 
         Public Shared Sub SaveEmployeeBioSensorFromWeb(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strPassword As String, ByVal intPrivilege As Integer, ByVal arrTemplates As ArrayList, ByVal strCardNumber As String, ByVal strBioVersion As String, ByRef objError As ErrorObj, ByVal intBioIndex As Integer)
@@ -250,15 +461,12 @@ Namespace Manage
             Next
         End Sub
 
-        ''' <summary>
-        ''' The names of the verification modes a punch's C5 holds (the VerifyModes table), by code;
-        ''' arrVerifyModes, when given, gets them as RecordList items (Id: the code).
-        ''' </summary>
+        ''' <summary>The verification modes (VerificationModes) by code, and as a list (Id, Name) when one is given.</summary>
         Public Shared Sub GetVerificationMode(ByRef dictVerifyMode As Dictionary(Of String, String), ByRef arrVerifyModes As ArrayList)
-            For Each drMode As DataRow In DatabaseConnection.GetDataTable("SELECT VerifyModeId, VerifyModeName FROM VerifyModes ORDER BY VerifyModeId").Rows
-                dictVerifyMode(drMode("VerifyModeId").ToString()) = drMode("VerifyModeName").ToString()
+            For Each drMode As DataRow In DatabaseConnection.GetDataTable("SELECT VerifyMode, VerifyModeName FROM VerificationModes ORDER BY VerifyMode").Rows
+                dictVerifyMode(drMode("VerifyMode").ToString()) = drMode("VerifyModeName").ToString()
                 If arrVerifyModes IsNot Nothing Then
-                    arrVerifyModes.Add(New RecordList With {.Id = CInt(drMode("VerifyModeId")), .Name = drMode("VerifyModeName").ToString()})
+                    arrVerifyModes.Add(New RecordList With {.Id = CInt(drMode("VerifyMode")), .Name = drMode("VerifyModeName").ToString()})
                 End If
             Next
         End Sub
@@ -328,16 +536,33 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The punches of the day on temperature devices (FaceTMP, ExternalTMP) at or below the normal
+        ''' temperature, leaving out the users with an approved reading above it that day, as the Covid-19
+        ''' log list shows them.
+        ''' </summary>
         Public Shared Function GetDeviceLogsNormalTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.BodyTemperature<=@Temperature AND dl.UserId NOT IN (SELECT UserId FROM {0} WHERE BodyTemperature>@Temperature AND IsApproved=-1 AND LogDate>=@From AND LogDate<@To)", strNormalTemperature)
         End Function
 
+        ''' <summary>The punches of the day on temperature devices above the normal temperature.</summary>
         Public Shared Function GetDeviceLogsHighTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.BodyTemperature>@Temperature", strNormalTemperature)
         End Function
 
+        ''' <summary>The punches of the day on temperature devices without a mask.</summary>
         Public Shared Function GetDeviceLogsWithoutMaskCount(ByVal strLogDate As String) As String
-            Throw New NotImplementedException()
+            Return CountTemperatureDeviceLogs(strLogDate, "dl.IsMaskOn=0", "0")
+        End Function
+
+        Private Shared Function CountTemperatureDeviceLogs(ByVal strLogDate As String, ByVal strCondition As String, ByVal strTemperature As String) As String
+            Dim dtFrom As Date = CDate(strLogDate).Date
+            Dim arrTables As List(Of String) = DeviceLogTables(dtFrom, dtFrom)
+            If arrTables.Count = 0 Then
+                Return "0"
+            End If
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0) & " dl INNER JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE dl.LogDate>=@From AND dl.LogDate<@To AND d.FaceDeviceType IN ('FaceTMP', 'ExternalTMP') AND " & String.Format(strCondition, arrTables(0)),
+                "@From", dtFrom, "@To", dtFrom.AddDays(1), "@Temperature", Double.Parse(strTemperature, Globalization.CultureInfo.InvariantCulture)).ToString()
         End Function
 
         Public Shared Function GetLastDirection(ByVal dtPunchDateTime As Date, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj) As String

@@ -249,9 +249,9 @@ Namespace Manage
             Throw New NotImplementedException()
         End Function
 
-        ''' <summary>The verification type (the devices' code, e.g. "1" finger) of the employee with this code in the devices; "" when none.</summary>
+        ''' <summary>How the employee of the code in device verifies on the devices (a verification mode code), "" when unknown.</summary>
         Public Shared Function getVerificationTypebyEmployeeCode(ByVal strEmployeeCode As String) As String
-            Return Convert.ToString(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@EmployeeCodeInDevice AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@EmployeeCodeInDevice", strEmployeeCode))
+            Return If(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCode), "").ToString()
         End Function
 
         Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)
@@ -320,10 +320,10 @@ Namespace Manage
             Try
                 Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, e.EmployeeDevicePassword AS DevicePassword, e.Privilege AS C7," &
                     " TO_BASE64(e.EmployeeBioPhoto) AS BIOPhoto1, e.EmployeeBioPhoto AS BIOPhotoPic," &
-                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Fingerprint') AS FPCount," &
-                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Palm') AS PalmCount," &
-                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId<>122) AS FaceCount," &
-                    " (SELECT COUNT(*) FROM EmployeeBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId=122) AS AIFaceCount" &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Fingerprint') AS FPCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Palm') AS PalmCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId<>122) AS FaceCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId=122) AS AIFaceCount" &
                     " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
                     " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
@@ -331,7 +331,7 @@ Namespace Manage
                 End If
                 strSql &= ") AS Employees WHERE (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
                 If blnWithBioDetails Then
-                    strSql &= " AND EXISTS (SELECT * FROM EmployeeBio b WHERE b.EmployeeId=Employees.EmployeeId AND (@BioType='All' OR b.BioType=@BioType))"
+                    strSql &= " AND EXISTS (SELECT * FROM EmployeesBio b WHERE b.EmployeeId=Employees.EmployeeId AND (@BioType='All' OR b.BioType=@BioType))"
                 End If
                 dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC"), "@BioType", strBioType))
             Catch ex As Exception
@@ -339,10 +339,10 @@ Namespace Manage
             End Try
         End Sub
 
-        ''' <summary>The templates (EmployeeBio: BioType Fingerprint, Palm or Face, BioId, Bio, BioVersion, FaceBio1/2) the condition selects.</summary>
+        ''' <summary>The templates (EmployeesBio: BioType Fingerprint, Palm or Face, BioId, Bio, BioVersion, FaceBio1/2) the condition selects.</summary>
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
             Try
-                dvEmployeeBio = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM EmployeeBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeId, BioType, BioId"))
+                dvEmployeeBio = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM EmployeesBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeId, BioType, BioId"))
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -503,8 +503,9 @@ Namespace Manage
             Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
+        ''' <summary>The employees of the companies who still work (Status "Working").</summary>
         Public Shared Function GetActiveEmployeeCount(ByVal strCompanyIdList As String) As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND Status='Working' AND CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
         ''' <summary>The employees of the given companies whose attendance today counts them present.</summary>
@@ -517,8 +518,9 @@ Namespace Manage
             Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1 AND LastPing>=@Since", "@Since", Now.AddMinutes(-5)).ToString()
         End Function
 
+        ''' <summary>The devices that have not pinged in the last five minutes (or never).</summary>
         Public Shared Function GetInActiveDevicesCount() As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1 AND (LastPing IS NULL OR LastPing<@Since)", "@Since", Now.AddMinutes(-5)).ToString()
         End Function
 
         Public Shared Sub GetEmployeesCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

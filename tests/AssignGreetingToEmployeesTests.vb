@@ -17,10 +17,25 @@ Public Class AssignGreetingToEmployeesTests
         Assert.Equal({objEmployee.EmployeeCode, objEmployee.EmployeeName, objEmployee.DeviceCode}, GridRow(objClient, objEmployee.EmployeeCode).Take(3).ToArray())
     End Sub
 
-    Private Function OpenPage(ByVal strSerialNumber As String) As SiteClient
+    ''' <summary>Assign queues the address's greeting on its device for each checked employee, its tabs and line breaks blanked.</summary>
+    <Fact>
+    Public Sub Assign_QueuesTheGreetingForTheCheckedEmployees()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("greet"), "pass")
+        Dim strSerial As String = UniqueName("SN")
+        Dim objClient As SiteClient = OpenPage(strSerial, "Happy" & vbTab & "birthday")
+        Dim intRow As Integer = GridRows(objClient).FindIndex(Function(arrCells) arrCells.Length > 0 AndAlso arrCells(0) = objEmployee.EmployeeCode)
+
+        objClient.PostBack("", "Dg_Employees$sel", intRow.ToString(), "btn_Assign", "Assign Greeting")
+
+        Assert.Contains("alert('Employee Greeting Added Successfully.')", objClient.Html)
+        Assert.Equal({"Add User " & objEmployee.DeviceCode & " Greeting: C:UniqueId:SMS MSG=Happy birthday" & vbTab & "TAG=254" & vbTab & "UID=" & objEmployee.DeviceCode & vbTab & "MIN=30" & vbTab & "StartTime=2026-01-05 09:00" & vbLf},
+            QueuedCommands(strSerial))
+    End Sub
+
+    Private Function OpenPage(ByVal strSerialNumber As String, Optional ByVal strContent As String = "Happy birthday") As SiteClient
         Dim objClient As New SiteClient
         AdminMain(objClient)
-        objClient.Get("/Manage/AssignGreetingToEmployees.aspx?Content=" & WebUtility.UrlEncode("Happy birthday") & "&ValidMinutes=30&StartTime=" & WebUtility.UrlEncode("2026-01-05 09:00") & "&SerialNumber=" & strSerialNumber)
+        objClient.Get("/Manage/AssignGreetingToEmployees.aspx?Content=" & WebUtility.UrlEncode(strContent) & "&ValidMinutes=30&StartTime=" & WebUtility.UrlEncode("2026-01-05 09:00") & "&SerialNumber=" & strSerialNumber)
         Assert.EndsWith("/Manage/AssignGreetingToEmployees.aspx", objClient.Url.AbsolutePath)
         Return objClient
     End Function

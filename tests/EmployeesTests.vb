@@ -87,6 +87,25 @@ Public Class EmployeesTests
         Assert.Equal({"Ravi", "Indian", "1990-08-09", objEmployee.EmployeeName}, {objSaved.FatherName, objSaved.Nationality, objSaved.DOB.ToString("yyyy-MM-dd"), objSaved.EmployeeName})
     End Sub
 
+    ''' <summary>Add To Devices queues the employee and its templates for each device (not a face device); Delete From Devices queues its removal.</summary>
+    <Fact>
+    Public Sub AddToDevices_AndDeleteFromDevices_QueueTheEmployeesCommands()
+        Dim strSerial As String = TestDevice().SerialNumber
+        Dim objEmployee As Employee = NewEmployee()
+        Dim strPin As String = objEmployee.DeviceCode
+        DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@Id, 'Fingerprint', 6, 'FPDATA', '10.0')", "@Id", objEmployee.EmployeeId)
+        Dim objClient As SiteClient = OpenPage()
+
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "AddToDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
+        Assert.Equal("Employee added to all devices.Check status in DeviceCommands", GridMessage(objClient))
+        Assert.Equal({"Add User " & strPin & ": C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=" & objEmployee.EmployeeName & vbTab & "Pri=" & vbTab & "Passwd=" & vbTab & "Card=" & vbTab & "Grp=" & vbTab & "Verify=" & vbTab & "Expires=0" & vbLf,
+            "Add User " & strPin & " Fingerprint 6: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=6" & vbTab & "Valid=1" & vbTab & "Size=6" & vbTab & "TMP=FPDATA" & vbLf}, Commands(strSerial, strPin))
+
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "DeleteFromDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
+        Assert.Equal("Employee deleted from all devices.Check status in DeviceCommands", GridMessage(objClient))
+        Assert.Equal("Delete User " & strPin & ": C:UniqueId:DATA DEL_USER PIN=" & strPin & vbLf, Commands(strSerial, strPin).Last())
+    End Sub
+
     <Fact>
     Public Sub Delete_RemovesTheEmployeeOfTheRow_AndAuditsIt()
         Dim objEmployee As Employee = NewEmployee()
@@ -293,6 +312,11 @@ Public Class EmployeesTests
         Dim intRow As Integer = GridRows(objClient).FindIndex(Function(arrCells) arrCells.Length > 0 AndAlso arrCells(0) = strCode)
         Assert.True(intRow >= 0)
         Return intRow
+    End Function
+
+    ''' <summary>The commands queued for the device about the employee of the pin.</summary>
+    Private Function Commands(ByVal strSerial As String, ByVal strPin As String) As List(Of String)
+        Return QueuedCommands(strSerial).Where(Function(strCommand) strCommand.Contains("PIN=" & strPin & vbTab) OrElse strCommand.EndsWith("PIN=" & strPin & vbLf)).ToList()
     End Function
 
     Private Function GridMessage(ByVal objClient As SiteClient) As String

@@ -154,4 +154,13 @@ Public Module TestSite
         Return objTestDevice.Value
     End Function
 
+    ''' <summary>The commands queued for the device of the serial number, oldest first, as "title: command".</summary>
+    Public Function QueuedCommands(ByVal strSerialNumber As String) As List(Of String)
+        Dim dvCommands As New System.Data.DataView
+        Dim objError As New ErrorObj
+        DeviceManagement.GetDeviceCommands(dvCommands, "SerialNumber='" & strSerialNumber & "'", objError)
+        Assert.Equal("", objError.Message)
+        Return dvCommands.Cast(Of System.Data.DataRowView)().OrderBy(Function(drv) CInt(drv("DeviceCommandId"))).Select(Function(drv) drv("Title").ToString() & ": " & drv("DeviceCommand").ToString()).ToList()
+    End Function
+
 End Module

@@ -48,6 +48,30 @@ Public Class UploadUsersToDeviceTests
         Assert.Contains(String.Join(vbTab, {objEmployee.DeviceCode, objEmployee.EmployeeCode, objEmployee.EmployeeName, "", "", "", "", "", "No", "0", "1", "0", "0"}), arrLines)
     End Sub
 
+    ''' <summary>
+    ''' Upload queues each checked employee, with its card and the templates chosen, for the
+    ''' address's devices, and for a master device's slaves too.
+    ''' </summary>
+    <Fact>
+    Public Sub Upload_QueuesTheCheckedEmployeesForTheDevicesAndTheMastersSlaves()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("up"), "pass")
+        AddTemplate(objEmployee, "Fingerprint", 3)
+        AddTemplate(objEmployee, "Palm", 0)
+        Dim strPin As String = objEmployee.DeviceCode
+        Dim intMasterId As Integer = 900000 + New Random().Next(99999)
+        DatabaseConnection.ExecuteNonQuery("INSERT INTO SlaveDevices (MasterDeviceId, SlaveDeviceId) VALUES (@MasterId, @SlaveId)", "@MasterId", intMasterId, "@SlaveId", TestDevice().DeviceId)
+        Dim strSerial As String = UniqueName("SN")
+        Dim objClient As SiteClient = OpenPage(strSerial, "1", intMasterId.ToString())
+
+        objClient.PostBack("", "Dg_Employees$sel", RowIndex(objClient, strPin).ToString(), "chk_FingerPrints", "on", "drp_ToGroup", "2", "btn_Upload", "Upload")
+
+        Assert.Contains("alert('Command Added Successfully.')", objClient.Html)
+        Dim arrExpected As String() = {"Add User " & strPin & ": C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=" & objEmployee.EmployeeName & vbTab & "Pri=" & vbTab & "Passwd=" & vbTab & "Card=" & vbTab & "Grp=2" & vbTab & "Verify=" & vbTab & "Expires=0" & vbLf,
+            "Add User " & strPin & " Fingerprint 3: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Valid=1" & vbTab & "Size=20" & vbTab & "TMP=Fingerprint3TEMPLATE" & vbLf}
+        Assert.Equal(arrExpected, QueuedCommands(strSerial))
+        Assert.Equal(arrExpected, QueuedCommands(TestDevice().SerialNumber).Where(Function(strCommand) strCommand.Contains("PIN=" & strPin & vbTab)).ToArray())
+    End Sub
+
 #Region "Helpers"
 
     ''' <summary>The page as the device list opens it for the chosen devices (comma lists, each entry followed by a comma).</summary>

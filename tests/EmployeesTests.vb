@@ -27,16 +27,17 @@ Public Class EmployeesTests
     <Fact>
     Public Sub List_ShowsTheEmployees_AndTheCompanyFilterKeepsThoseOfTheCompany()
         Dim objOwn As Employee = NewEmployee()
-        Dim objOther As Employee = NewEmployee(MakeCompany(UniqueName("Other")))
+        Dim intOtherCompanyId As Integer = MakeCompany(UniqueName("Other"))
+        Dim objOther As Employee = NewEmployee(intOtherCompanyId)
         Dim objClient As SiteClient = OpenPage()
-        Assert.NotNull(GridRow(objClient, objOwn.EmployeeCode))
-        Assert.NotNull(GridRow(objClient, objOther.EmployeeCode))
-
-        objClient.PostBack("", "drp_FilterCompany", objPlace.Value(0).ToString(), "btnUpdate", "Show")
-
-        Assert.Equal(PagePath & "?Company=" & objPlace.Value(0) & "&Designation=All&Status=All&Type=All", objClient.Url.PathAndQuery)
         Assert.Equal(objOwn.EmployeeName, GridRow(objClient, objOwn.EmployeeCode)(1))
         Assert.Null(GridRow(objClient, objOther.EmployeeCode))
+
+        objClient.PostBack("", "drp_FilterCompany", intOtherCompanyId.ToString(), "btnUpdate", "Show")
+
+        Assert.Equal(PagePath & "?Company=" & intOtherCompanyId & "&Designation=All&Status=All&Type=All", objClient.Url.PathAndQuery)
+        Assert.Equal(objOther.EmployeeName, GridRow(objClient, objOther.EmployeeCode)(1))
+        Assert.Null(GridRow(objClient, objOwn.EmployeeCode))
     End Sub
 
     ''' <summary>A new employee is saved with the form's details and audited; with the employee code and the device code the same (master settings), the code goes to the devices as it is.</summary>
@@ -104,6 +105,7 @@ Public Class EmployeesTests
         objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "DeleteFromDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
         Assert.Equal("Employee deleted from all devices.Check status in DeviceCommands", GridMessage(objClient))
         Assert.Equal("Delete User " & strPin & ": C:UniqueId:DATA DEL_USER PIN=" & strPin & vbLf, Commands(strSerial, strPin).Last())
+        DeleteQueuedCommands(strPin)
     End Sub
 
     <Fact>
@@ -179,7 +181,7 @@ Public Class EmployeesTests
         Assert.Contains("alert(' Select employee to delete.')", objClient.Html)
 
         ' The window closes after a deletion; the page opens again with it.
-        objClient.Get(PagePath)
+        objClient.Get(objClient.Url.PathAndQuery)
         objClient.PostBack("", Grid & "$sel", RowIndex(objClient, objEmployee.EmployeeCode).ToString(), "btn_DeleteEmployees", "Delete")
         Assert.Contains("alert('1 Employees Deleted Successfully')", objClient.Html)
         Assert.Null(GridRow(objClient, objEmployee.EmployeeCode))
@@ -231,11 +233,11 @@ Public Class EmployeesTests
 
 #Region "Helpers"
 
+    ''' <summary>The page with its company filter on the tests' company, as its Show button opens it.</summary>
     Private Function OpenPage() As SiteClient
-        Dim intCompanyId As Integer = objPlace.Value(0)
         Dim objClient As New SiteClient
         AdminMain(objClient)
-        objClient.Get(PagePath)
+        objClient.Get(PagePath & "?Company=" & objPlace.Value(0) & "&Designation=All&Status=All&Type=All")
         Assert.EndsWith(PagePath, objClient.Url.AbsolutePath)
         Return objClient
     End Function

@@ -163,4 +163,15 @@ Public Module TestSite
         Return dvCommands.Cast(Of System.Data.DataRowView)().OrderBy(Function(drv) CInt(drv("DeviceCommandId"))).Select(Function(drv) drv("Title").ToString() & ": " & drv("DeviceCommand").ToString()).ToList()
     End Function
 
+    ''' <summary>Removes the commands queued about the user of the pin from every device, so that the tests of the shared devices find only their own.</summary>
+    Public Sub DeleteQueuedCommands(ByVal strPin As String)
+        Dim dvCommands As New System.Data.DataView
+        Dim objError As New ErrorObj
+        DeviceManagement.GetDeviceCommands(dvCommands, "DeviceCommand LIKE '%PIN=" & strPin & "%'", objError)
+        For Each drvCommand As System.Data.DataRowView In dvCommands
+            DeviceManagement.DeleteDeviceCommandById(CInt(drvCommand("DeviceCommandId")), objError)
+        Next
+        Assert.Equal("", objError.Message)
+    End Sub
+
 End Module

@@ -70,6 +70,7 @@ Public Class UploadUsersToDeviceTests
             "Add User " & strPin & " Fingerprint 3: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Valid=1" & vbTab & "Size=20" & vbTab & "TMP=Fingerprint3TEMPLATE" & vbLf}
         Assert.Equal(arrExpected, QueuedCommands(strSerial))
         Assert.Equal(arrExpected, QueuedCommands(TestDevice().SerialNumber).Where(Function(strCommand) strCommand.Contains("PIN=" & strPin & vbTab)).ToArray())
+        DeleteQueuedCommands(strPin)
     End Sub
 
 #Region "Helpers"

@@ -22,7 +22,7 @@
         <asp:HiddenField ID="hidSourceID" runat="server" />
 
         <%-- The employee's fields the forms need ride in the grid's records, most of them hidden. --%>
-        <obout:Grid ID="Dg_Employee" runat="server" PageSize="50" OnRebind="RebindGrid" OnInsertCommand="InsertRecord" OnDeleteCommand="DeleteRecord">
+        <obout:Grid ID="Dg_Employee" runat="server" PageSize="20" OnRebind="RebindGrid" OnInsertCommand="InsertRecord" OnDeleteCommand="DeleteRecord">
             <Columns>
                 <obout:Column DataField="EmployeeId" Visible="false" />
                 <obout:Column DataField="EmployeeCode" HeaderText="Employee Code" />

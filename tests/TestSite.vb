@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Net
 Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Admin
@@ -82,15 +83,17 @@ Public Module TestSite
     End Function
 
     ''' <summary>
-    ''' An attendance log of one day, as the attendance calculation stores it (no page or library
-    ''' member writes one otherwise): 8 hours present; times "HH:mm", or "" for a missing punch (kept
-    ''' as 1900-01-01).
+    ''' An attendance log of one day, as the attendance calculation stores it from the employee's
+    ''' punches at these times "HH:mm" ("" for none); returns its id.
     ''' </summary>
     Public Function MakeAttendanceLog(ByVal intEmployeeId As Integer, ByVal dtDate As Date, ByVal strInTime As String, ByVal strOutTime As String) As Integer
-        Return DatabaseConnection.ExecuteInsert("INSERT INTO AttendanceLogs (AttendanceDate, EmployeeId, InTime, OutTime, Duration, Present, Status, StatusCode) VALUES (@AttendanceDate, @EmployeeId, @InTime, @OutTime, 480, 1, 'Present', 'P')",
-            "@AttendanceDate", dtDate.Date, "@EmployeeId", intEmployeeId,
-            "@InTime", If(strInTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strInTime))),
-            "@OutTime", If(strOutTime = "", New Date(1900, 1, 1), dtDate.Date.Add(TimeSpan.Parse(strOutTime))))
+        Dim strCodeInDevice As String = DatabaseConnection.ExecuteScalar("SELECT EmployeeCodeInDevice FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", intEmployeeId).ToString()
+        For Each strTime As String In {strInTime, strOutTime}.Where(Function(strPunch) strPunch <> "")
+            Punch(strCodeInDevice, dtDate.Date.Add(TimeSpan.Parse(strTime)))
+        Next
+        Dim dsAttendance As System.Data.DataSet = Nothing
+        Assert.Equal("", CalculateAttendenceManagement.CalculateEmployeeAttendance(intEmployeeId, dtDate, dtDate, dsAttendance, " EmployeeId>0 ", Nothing))
+        Return CInt(dsAttendance.Tables(0).Rows(0)("AttendanceLogId"))
     End Function
 
     ''' <summary>Signs an employee in to the self-service site.</summary>
@@ -104,9 +107,38 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    ''' <summary>The message an obout grid shows after a command (its handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal strHtml As String) As String
+        Return WebUtility.HtmlDecode(Regex.Match(strHtml, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The text of the cells of each data row of the grid with this id (tags removed).</summary>
+    Public Function GridRows(ByVal strHtml As String, ByVal strGridId As String) As List(Of String())
+        Dim strTable As String = Regex.Match(strHtml, "<div[^>]*id=""" & strGridId & """[^>]*>.*?<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value
+        Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Skip(1).Select(
+            Function(objRow) Regex.Matches(objRow.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(
+                Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).ToList()
+    End Function
+
+    ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
+    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0, Optional ByVal strWorkCode As String = "0")
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
+            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = strWorkCode}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
+    Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
+        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
+        Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
+            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
+    End Function
+
     Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
         Function()
-            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP"}
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP", .DeviceType = "Canteen"}
             Dim objError As New ErrorObj
             DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
             Assert.Equal("", objError.Message)
@@ -115,7 +147,8 @@ Public Module TestSite
 
     ''' <summary>
     ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
-    ''' pages that need a device (the trial allows five in all).
+    ''' pages and the device pages that need a device (the trial allows five in all); the canteen
+    ''' reports' device too.
     ''' </summary>
     Public Function RootPagesDevice() As Device
         Return objRootPagesDevice.Value
@@ -152,6 +185,29 @@ Public Module TestSite
 
     Public Function TestDevice() As Device
         Return objTestDevice.Value
+    End Function
+
+    ''' <summary>The message the grid shows after a command (the handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal objClient As SiteClient) As String
+        Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The first row (its HTML) of the obout grids on the page that holds the text; Nothing when none does.</summary>
+    Public Function RowWith(ByVal objClient As SiteClient, ByVal strText As String) As String
+        Dim strGrids As String = String.Concat(Regex.Matches(objClient.Html, "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value))
+        Return Regex.Matches(strGrids, "<tr[^>]*>(?:(?!</tr>).)*</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value).FirstOrDefault(Function(strRow) strRow.Contains(strText))
+    End Function
+
+    ''' <summary>The text of a row's td cells, the grid's selection and "no records" cells left out.</summary>
+    Public Function Cells(ByVal strRow As String) As String()
+        Return Regex.Matches(strRow, "<td([^>]*)>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) Not m.Groups(1).Value.Contains("colspan") AndAlso Not m.Groups(2).Value.Contains("$sel""")).Select(Function(m) Net.WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim()).ToArray()
+    End Function
+
+    ''' <summary>The option a list shows: the one selected, else the first.</summary>
+    Public Function SelectedOption(ByVal objClient As SiteClient, ByVal strId As String) As String
+        Dim strSelect As String = Regex.Match(objClient.Html, "<select[^>]*id=""" & strId & """.*?</select>", RegexOptions.Singleline).Value
+        Dim objSelected As Match = Regex.Match(strSelect, "<option selected=""selected"" value=""([^""]*)""")
+        Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
     End Function
 
     ''' <summary>The commands queued for the device of the serial number, oldest first, as "title: command".</summary>

@@ -205,7 +205,7 @@ CREATE TABLE Devices (
   DeviceSName VARCHAR(50) NOT NULL DEFAULT '',
   SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
   DeviceLocation VARCHAR(100) NOT NULL DEFAULT '',
-  LastPing DATETIME NULL,
+  LastPing DATETIME NOT NULL DEFAULT '1900-01-01 00:00:00',
   DeviceDirection VARCHAR(10) NOT NULL DEFAULT '',
   DeviceType VARCHAR(50) NOT NULL DEFAULT '',
   FaceDeviceType VARCHAR(50) NOT NULL DEFAULT '',
@@ -283,8 +283,15 @@ CREATE TABLE AttendanceLogs (
   PreserveOverTime SMALLINT NOT NULL DEFAULT 0,
   IsOnLeave SMALLINT NOT NULL DEFAULT 0,
   LeaveType VARCHAR(50) NOT NULL DEFAULT '',
+  LeaveTypeId INT NOT NULL DEFAULT 0,
+  -- The part of the day on leave (1, 0.75, 0.5, 0.25).
+  LeaveDuration DOUBLE NOT NULL DEFAULT 0,
   IsonSpecialOff SMALLINT NOT NULL DEFAULT 0,
+  SpecialOffType VARCHAR(20) NOT NULL DEFAULT '',
   SpecialOffDuration INT NOT NULL DEFAULT 0,
+  -- The shift's minutes less its breaks; -1 in MissedOutPunch when the day's last punch is an in.
+  ShiftDuration INT NOT NULL DEFAULT 0,
+  MissedOutPunch SMALLINT NOT NULL DEFAULT 0,
   Present DOUBLE NOT NULL DEFAULT 0,
   Absent DOUBLE NOT NULL DEFAULT 0,
   WeeklyOff DOUBLE NOT NULL DEFAULT 0,
@@ -303,8 +310,12 @@ CREATE TABLE LeaveEntries (
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
   LeaveDuration DOUBLE NOT NULL DEFAULT 0,
+  -- FullDay, 3/4Day, HalfDay or QuarterDay.
+  LeaveStatus VARCHAR(20) NOT NULL DEFAULT 'FullDay',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   CreatedDate DATETIME NULL
 );
 
@@ -314,8 +325,17 @@ CREATE TABLE SpecialEntries (
   EmployeeId INT NOT NULL,
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
+  -- "OD"; times "HH:mm" ("" for the whole day), Duration in minutes.
+  SpecialType VARCHAR(20) NOT NULL DEFAULT 'OD',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  BeginTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  Duration INT NOT NULL DEFAULT 0,
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   CreatedDate DATETIME NULL
 );
 
@@ -338,11 +358,53 @@ CREATE TABLE Geofences (
   Locations VARCHAR(1000) NOT NULL DEFAULT ''
 );
 
+-- A category holds the attendance rules of its employees (minutes; flags -1/0): grace times, half
+-- and absent days by work minutes (P...: on a shift's partial day), half days for late coming or
+-- early going, the overtime formula with its minimum and maximum, which punches count, and the
+-- weekly offs (WeeklyOff1 and WeeklyOff2 are days of the week, Sunday 0; WhichSaturday the weeks of
+-- the month of the second, "2,4," or "Every", "Alt(2,4)", "1st"...). Category 1 is the default one.
 CREATE TABLE Categories (
   CategoryId INT AUTO_INCREMENT PRIMARY KEY,
   CategoryFName VARCHAR(100) NOT NULL DEFAULT '',
-  CategorySName VARCHAR(50) NOT NULL DEFAULT ''
+  CategorySName VARCHAR(50) NOT NULL DEFAULT '',
+  OvertimeFormula VARCHAR(50) NOT NULL DEFAULT 'OT Not Applicable',
+  MinOT INT NOT NULL DEFAULT 0,
+  MaxOT INT NOT NULL DEFAULT 0,
+  GraceTime INT NOT NULL DEFAULT 0,
+  EarlyGoingGraceTime INT NOT NULL DEFAULT 0,
+  ConsiderFirstLastPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderEarlyPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderLatePunch SMALLINT NOT NULL DEFAULT 0,
+  DeductBreakHours SMALLINT NOT NULL DEFAULT 0,
+  ForMissedPunch SMALLINT NOT NULL DEFAULT 0,
+  CalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  HalfDayMins INT NOT NULL DEFAULT 0,
+  CalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  AbsentDayMins INT NOT NULL DEFAULT 0,
+  PCalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  PHalfDayMins INT NOT NULL DEFAULT 0,
+  PCalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  PAbsentDayMins INT NOT NULL DEFAULT 0,
+  ChkMarkHalfDayLate SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayLateMins INT NOT NULL DEFAULT 0,
+  ChkMarkEarlyGoing SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayEarlyGoingMins INT NOT NULL DEFAULT 0,
+  MarkWOandHAsAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsPreDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsBothDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkAsAbsentForLate SMALLINT NOT NULL DEFAULT 0,
+  ContiousLateDay INT NOT NULL DEFAULT 0,
+  AbsentDayType VARCHAR(20) NOT NULL DEFAULT '',
+  TransferHPintoCompOff SMALLINT NOT NULL DEFAULT 0,
+  TransferWOPintoCompOff SMALLINT NOT NULL DEFAULT 0,
+  SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff1 INT NOT NULL DEFAULT 0,
+  SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff2 INT NOT NULL DEFAULT 6,
+  WhichSaturday VARCHAR(20) NOT NULL DEFAULT ''
 );
+
+INSERT INTO Categories (CategoryId, CategoryFName, CategorySName, SundayWeeklyOff) VALUES (1, 'Default', 'Default', -1);
 
 -- The loans and salary advances given to employees, and their monthly
 -- repayments (a loan belongs to an employee, so one for no employee is refused).
@@ -475,35 +537,106 @@ CREATE TABLE WorkCodes (
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
 
--- Manage_Employees (018): the shift group, and the roster whose days (a shift a day, as the shift
--- roster page lays them out) become the employee's shifts, one EmployeeShifts row a day.
-CREATE TABLE ShiftGroups (
-  ShiftGroupId INT AUTO_INCREMENT PRIMARY KEY,
-  ShiftGroupFName VARCHAR(100) NOT NULL DEFAULT '',
-  ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
+-- Parts 010 and 011: an employee's documents (Aadhaar and identity card images), the photo the
+-- devices show (bio photo) and the registration details.
+ALTER TABLE Employees
+  ADD COLUMN EmployeeAadhaarPhoto LONGBLOB NULL,
+  ADD COLUMN EmployeeIDCardPhoto LONGBLOB NULL,
+  ADD COLUMN EmployeeBioPhoto LONGBLOB NULL,
+  ADD COLUMN RegAadhaar VARCHAR(50) NOT NULL DEFAULT '',
+  ADD COLUMN RegCategory VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPosition VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegDepartment VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPosting VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegDate VARCHAR(30) NOT NULL DEFAULT '',
+  ADD COLUMN RegLocation VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegOfficerName VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegOdfficerDesignation VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization4 VARCHAR(100) NOT NULL DEFAULT '';
+
+-- The leaves an employee is allowed in a year where they differ from the leave type's yearly limit.
+CREATE TABLE EmployeeLeaves (
+  EmployeeId INT NOT NULL,
+  LeaveTypeId INT NOT NULL,
+  Year INT NOT NULL,
+  AllowedLeaves DOUBLE NOT NULL DEFAULT 0,
+  PRIMARY KEY (EmployeeId, LeaveTypeId, Year)
 );
 
+-- A punch entered by hand (marked "Manual" in C7, who approved it in C2, its status in C3) also keeps
+-- the remarks of its approval and when it was made and last changed, and by whom.
+ALTER TABLE DeviceLogs
+  ADD COLUMN Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  ADD COLUMN CreatedDate DATETIME NULL,
+  ADD COLUMN LastModifiedDate DATETIME NULL,
+  ADD COLUMN LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '';
+
+-- Shift rosters: a daily (7-day cycle), weekly or monthly pattern of shifts (ShiftId1..31) between two
+-- dates with its weekly offs, and the shift it gives each day of that range.
 CREATE TABLE ShiftRotationMasters (
   ShiftRotationMasterId INT AUTO_INCREMENT PRIMARY KEY,
-  ShiftRotationMasterName VARCHAR(100) NOT NULL DEFAULT ''
+  ShiftRotationMasterName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftRotationMasterType VARCHAR(20) NOT NULL DEFAULT '',
+  BeginDay DATETIME NULL,
+  EndDay DATETIME NULL,
+  ShiftId1 INT NOT NULL DEFAULT 0,
+  ShiftId2 INT NOT NULL DEFAULT 0,
+  ShiftId3 INT NOT NULL DEFAULT 0,
+  ShiftId4 INT NOT NULL DEFAULT 0,
+  ShiftId5 INT NOT NULL DEFAULT 0,
+  ShiftId6 INT NOT NULL DEFAULT 0,
+  ShiftId7 INT NOT NULL DEFAULT 0,
+  ShiftId8 INT NOT NULL DEFAULT 0,
+  ShiftId9 INT NOT NULL DEFAULT 0,
+  ShiftId10 INT NOT NULL DEFAULT 0,
+  ShiftId11 INT NOT NULL DEFAULT 0,
+  ShiftId12 INT NOT NULL DEFAULT 0,
+  ShiftId13 INT NOT NULL DEFAULT 0,
+  ShiftId14 INT NOT NULL DEFAULT 0,
+  ShiftId15 INT NOT NULL DEFAULT 0,
+  ShiftId16 INT NOT NULL DEFAULT 0,
+  ShiftId17 INT NOT NULL DEFAULT 0,
+  ShiftId18 INT NOT NULL DEFAULT 0,
+  ShiftId19 INT NOT NULL DEFAULT 0,
+  ShiftId20 INT NOT NULL DEFAULT 0,
+  ShiftId21 INT NOT NULL DEFAULT 0,
+  ShiftId22 INT NOT NULL DEFAULT 0,
+  ShiftId23 INT NOT NULL DEFAULT 0,
+  ShiftId24 INT NOT NULL DEFAULT 0,
+  ShiftId25 INT NOT NULL DEFAULT 0,
+  ShiftId26 INT NOT NULL DEFAULT 0,
+  ShiftId27 INT NOT NULL DEFAULT 0,
+  ShiftId28 INT NOT NULL DEFAULT 0,
+  ShiftId29 INT NOT NULL DEFAULT 0,
+  ShiftId30 INT NOT NULL DEFAULT 0,
+  ShiftId31 INT NOT NULL DEFAULT 0,
+  SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff1 VARCHAR(10) NOT NULL DEFAULT '',
+  WeeklyOff2 VARCHAR(10) NOT NULL DEFAULT '',
+  WhichSaturDay VARCHAR(20) NOT NULL DEFAULT ''
 );
 
 CREATE TABLE ShiftRotationMasterShifts (
   ShiftRotationMasterId INT NOT NULL,
-  ShiftId INT NOT NULL DEFAULT 0,
   ShiftDay DATE NOT NULL,
-  PRIMARY KEY (ShiftRotationMasterId, ShiftDay)
-);
-
-CREATE TABLE EmployeeShifts (
-  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
-  EmployeeId INT NOT NULL,
   ShiftId INT NOT NULL DEFAULT 0,
-  FromDate DATETIME NOT NULL,
-  ToDate DATETIME NOT NULL,
-  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
-  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
-  KEY (EmployeeId, FromDate)
+  PRIMARY KEY (ShiftRotationMasterId, ShiftDay)
 );
 
 -- The commands queued for the devices: a device fetches its pending ones (getrequest.aspx,
@@ -534,6 +667,139 @@ CREATE TABLE DeviceErrorMessages (
   ErrorDateTime DATETIME NOT NULL
 );
 
+-- The attendance calculation (CalculateAttendenceManagement) and what it reads.
+-- Shifts and shift calendars share one table and one id space (ShiftType 'Shift' or 'ShiftCalendar');
+-- times are "HH:mm", durations minutes, PartialDay a day of the week (Sunday 0). Shift 1 is the
+-- weekly off the rosters give to off days; 2 the General shift a day without one works.
+CREATE TABLE Shifts (
+  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  Break1 SMALLINT NOT NULL DEFAULT 0,
+  Break1BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2 SMALLINT NOT NULL DEFAULT 0,
+  Break2BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1Duration INT AS (IF(Break1<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break1EndTime, Break1BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  Break2Duration INT AS (IF(Break2<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break2EndTime, Break2BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  -- How many minutes before the shift begins its day's punches start.
+  PunchBeginDuration INT NOT NULL DEFAULT 0,
+  PunchEndDuration INT NOT NULL DEFAULT 0,
+  IsGraceTimeApplicable SMALLINT NOT NULL DEFAULT 0,
+  GraceTime VARCHAR(10) NOT NULL DEFAULT '',
+  IsPartialDayApplicable SMALLINT NOT NULL DEFAULT 0,
+  PartialDay VARCHAR(10) NOT NULL DEFAULT '',
+  PartialDayBeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  PartialDayEndTime VARCHAR(5) NOT NULL DEFAULT '',
+  FlexibleShift INT NOT NULL DEFAULT 0
+);
+
+INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName, BeginTime, EndTime) VALUES
+  (1, 'Weekly Off', 'WO', '00:00', '00:00'),
+  (2, 'General', 'GS', '09:00', '18:00');
+
+-- The shift of each date of a shift calendar.
+CREATE TABLE ShiftCalendarShifts (
+  ShiftCalendarId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftCalendarId, ShiftDate)
+);
+
+-- The shift or shift calendar an employee, or a department of a company, works between two dates,
+-- and an employee's shift of one date (the shift schedule), which comes first.
+CREATE TABLE EmployeeShifts (
+  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  KEY (EmployeeId)
+);
+
+CREATE TABLE CompanyDepartmentShifts (
+  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  CompanyId INT NOT NULL,
+  DepartmentId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL
+);
+
+CREATE TABLE EmployeeShiftSchedules (
+  EmployeeId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (EmployeeId, ShiftDate)
+);
+
+-- A holiday of one company (CompanyId 0: of all) for the holiday groups listed ("1,3"; "" for every
+-- employee; an employee in group -1 has only the holidays of every group).
+CREATE TABLE Holidays (
+  HolidayId INT AUTO_INCREMENT PRIMARY KEY,
+  HolidayName VARCHAR(100) NOT NULL DEFAULT '',
+  HolidayDate DATETIME NOT NULL,
+  CompanyId INT NOT NULL DEFAULT 0,
+  HolidayGroups VARCHAR(255) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- A leave type; a leave taken on a weekly off or holiday counts only where ConsiderWeeklyOff or
+-- ConsiderHoliday says so; MarkedAs "Absent" for leave without pay.
+CREATE TABLE LeaveTypes (
+  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
+  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
+  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
+  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
+  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
+  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
+  MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
+  Gender VARCHAR(10) NOT NULL DEFAULT ''
+);
+
+-- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
+CREATE TABLE CustomOTSettings (
+  CustomOTSettingsId INT PRIMARY KEY,
+  WorkDurationTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  HolidayOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  WeeklyOffOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  HolidayOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  WeekOffOTMultiplyBy DOUBLE NOT NULL DEFAULT 1
+);
+
+-- The canteen: its items (CanteenItemCode is the work code a canteen device sends with a punch) with
+-- what the employee and the employer pay, and its sessions, each with the item it serves by default.
+CREATE TABLE CanteenItems (
+  CanteenItemId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenItemName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenItemSName VARCHAR(50) NOT NULL DEFAULT '',
+  CanteenItemCode VARCHAR(20) NOT NULL DEFAULT '',
+  EmployeeContribution DOUBLE NOT NULL DEFAULT 0,
+  EmployerContribution DOUBLE NOT NULL DEFAULT 0
+);
+
+CREATE TABLE CanteenTimings (
+  CanteenTimingId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenTimingName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenTimingCode VARCHAR(50) NOT NULL DEFAULT '',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  DefaultItem INT NOT NULL DEFAULT 0
+);
+
+-- The users each device holds (the device's verification group with them).
 -- The employees enrolled on each device.
 CREATE TABLE DeviceUsers (
   DeviceId INT NOT NULL,
@@ -597,6 +863,15 @@ CREATE TABLE EmployeesBio (
   UNIQUE KEY (EmployeeId, BioType, BioId)
 );
 
+-- The attendance states a punch carries (its C4), by code.
+CREATE TABLE AttendanceStates (
+  AttendanceStateId INT PRIMARY KEY,
+  AttendanceStateName VARCHAR(50) NOT NULL
+);
+
+INSERT INTO AttendanceStates (AttendanceStateId, AttendanceStateName) VALUES
+  (0, 'Check In'), (1, 'Check Out'), (2, 'Break Out'), (3, 'Break In'), (4, 'Overtime In'), (5, 'Overtime Out');
+
 -- The devices' verification modes by code (the codes the employee pages and imports use).
 CREATE TABLE VerificationModes (
   VerifyMode INT PRIMARY KEY,
@@ -611,5 +886,235 @@ INSERT INTO VerificationModes (VerifyMode, VerifyModeName) VALUES
   (20, 'Face and Finger and Password'), (25, 'Palm'), (26, 'Palm and Card'), (27, 'Palm and Face'),
   (28, 'Palm and Finger'), (29, 'Palm and Finger and Face'), (200, 'Other');
 
--- The photo the devices show for an employee.
-ALTER TABLE Employees ADD COLUMN IF NOT EXISTS EmployeeBioPhoto LONGBLOB NULL;
+-- Payroll (014): each employee's salary structures (the monthly amounts from an effective date,
+-- with their extra earning and deduction lines), the payroll formulas (HRA, DA, PF... as
+-- expressions of B, H, D and C), the employee's pay and bank details, the monthly payslips (copied
+-- from the structure, the attendance, the loan repayments and the reimbursements, with their own
+-- lines) and the reimbursements.
+CREATE TABLE SalaryStructures (
+  SalaryStructureId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  EffectiveDate DATETIME NOT NULL,
+  Basic DOUBLE NOT NULL DEFAULT 0,
+  HRA DOUBLE NOT NULL DEFAULT 0,
+  DA DOUBLE NOT NULL DEFAULT 0,
+  Conveyance DOUBLE NOT NULL DEFAULT 0,
+  TDS DOUBLE NOT NULL DEFAULT 0,
+  TDSApplicable SMALLINT NOT NULL DEFAULT 0,
+  PF DOUBLE NOT NULL DEFAULT 0,
+  PFEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  PFApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPFFloating SMALLINT NOT NULL DEFAULT 0,
+  ESIC DOUBLE NOT NULL DEFAULT 0,
+  ESICEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  ESICApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsESICFloating SMALLINT NOT NULL DEFAULT 0,
+  PT DOUBLE NOT NULL DEFAULT 0,
+  PTApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPTFloating SMALLINT NOT NULL DEFAULT 0,
+  OTPerHour DOUBLE NOT NULL DEFAULT 0,
+  OTApplicable SMALLINT NOT NULL DEFAULT 0,
+  -- The loss of pay a day (SalaryStructure.LOPPerHour); a fixed one is for a month of 31 days.
+  LOP DOUBLE NOT NULL DEFAULT 0,
+  LOPApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsLOPFixed SMALLINT NOT NULL DEFAULT 0,
+  KEY (EmployeeId)
+);
+
+CREATE TABLE SalaryStructureEarnings (
+  SalaryStructureEarningId INT AUTO_INCREMENT PRIMARY KEY,
+  SalaryStructureId INT NOT NULL,
+  EarningType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (SalaryStructureId)
+);
+
+CREATE TABLE SalaryStructureDeductions (
+  SalaryStructureDeductionId INT AUTO_INCREMENT PRIMARY KEY,
+  SalaryStructureId INT NOT NULL,
+  DeductionType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (SalaryStructureId)
+);
+
+CREATE TABLE PayrollFormulas (
+  FormulaName VARCHAR(50) NOT NULL PRIMARY KEY,
+  FormulaValue VARCHAR(500) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE EmployeePayDetails (
+  EmployeePayDetailId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL UNIQUE,
+  BankName VARCHAR(100) NOT NULL DEFAULT '',
+  BankAccountNumber VARCHAR(50) NOT NULL DEFAULT '',
+  ISCECode VARCHAR(50) NOT NULL DEFAULT '',
+  PANCardNumber VARCHAR(50) NOT NULL DEFAULT '',
+  PaymentType VARCHAR(20) NOT NULL DEFAULT '',
+  PFNumber VARCHAR(50) NOT NULL DEFAULT '',
+  PFScheme VARCHAR(50) NOT NULL DEFAULT '',
+  ESICNumber VARCHAR(50) NOT NULL DEFAULT ''
+);
+
+-- PaySlipDate is the first of the payslip's month; OTHours hours:minutes.
+CREATE TABLE PaySlips (
+  PaySlipRecordId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  PaySlipDate DATETIME NOT NULL,
+  Basic DOUBLE NOT NULL DEFAULT 0,
+  HRA DOUBLE NOT NULL DEFAULT 0,
+  DA DOUBLE NOT NULL DEFAULT 0,
+  Conveyance DOUBLE NOT NULL DEFAULT 0,
+  TDS DOUBLE NOT NULL DEFAULT 0,
+  PF DOUBLE NOT NULL DEFAULT 0,
+  PFEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  ESIC DOUBLE NOT NULL DEFAULT 0,
+  ESICEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  PT DOUBLE NOT NULL DEFAULT 0,
+  OTHours VARCHAR(10) NOT NULL DEFAULT '',
+  OTPerHour DOUBLE NOT NULL DEFAULT 0,
+  TotalOT DOUBLE NOT NULL DEFAULT 0,
+  AbsentDays DOUBLE NOT NULL DEFAULT 0,
+  LWOPDays DOUBLE NOT NULL DEFAULT 0,
+  LOPPerDay DOUBLE NOT NULL DEFAULT 0,
+  TotalLOP DOUBLE NOT NULL DEFAULT 0,
+  IsFreezed SMALLINT NOT NULL DEFAULT 0,
+  KEY (EmployeeId, PaySlipDate)
+);
+
+CREATE TABLE PaySlipEarnings (
+  PaySlipEarningId INT AUTO_INCREMENT PRIMARY KEY,
+  PaySlipRecordId INT NOT NULL,
+  EarningType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (PaySlipRecordId)
+);
+
+CREATE TABLE PaySlipDeductions (
+  PaySlipDeductionId INT AUTO_INCREMENT PRIMARY KEY,
+  PaySlipRecordId INT NOT NULL,
+  DeductionType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (PaySlipRecordId)
+);
+
+CREATE TABLE Reimbursements (
+  ReimbursementId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ReimbursementDate DATETIME NOT NULL,
+  ReimbursementAmount DOUBLE NOT NULL DEFAULT 0,
+  ReimbursementReason VARCHAR(100) NOT NULL DEFAULT '',
+  IsApproved SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
+);
+
+-- Where the background loop copies the punches (ParallelDatabaseDetails, one row, set by the
+-- product's own tools): the database, its table and the column each punch field goes into (blank:
+-- not copied), with the formats of the dates; the password is kept encrypted.
+CREATE TABLE ParallelDatabaseDetails (
+  ParallelDatabaseDetailsId INT PRIMARY KEY,
+  IsParallelDatabaseDowload INT NOT NULL DEFAULT 0,
+  IsReservedField1 INT NOT NULL DEFAULT 0,
+  IsReservedField2 INT NOT NULL DEFAULT 0,
+  AttPhoto VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseName VARCHAR(255) NOT NULL DEFAULT '',
+  DatabasePassword VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseType VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseUserName VARCHAR(255) NOT NULL DEFAULT '',
+  DeviceId VARCHAR(255) NOT NULL DEFAULT '',
+  DeviceShortName VARCHAR(255) NOT NULL DEFAULT '',
+  Direction VARCHAR(255) NOT NULL DEFAULT '',
+  DownloadDate VARCHAR(255) NOT NULL DEFAULT '',
+  DownloadDateFormat VARCHAR(255) NOT NULL DEFAULT '',
+  EmployeeCode VARCHAR(255) NOT NULL DEFAULT '',
+  EmployeeCodeInDevice VARCHAR(255) NOT NULL DEFAULT '',
+  InValue VARCHAR(255) NOT NULL DEFAULT '',
+  LogDate VARCHAR(255) NOT NULL DEFAULT '',
+  LogDate2 VARCHAR(255) NOT NULL DEFAULT '',
+  LogDate2Format VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateFormat VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTime VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTime2 VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTime2Format VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTimeFormat VARCHAR(255) NOT NULL DEFAULT '',
+  LogTime VARCHAR(255) NOT NULL DEFAULT '',
+  LogTime2 VARCHAR(255) NOT NULL DEFAULT '',
+  LogTime2Format VARCHAR(255) NOT NULL DEFAULT '',
+  LogTimeFormat VARCHAR(255) NOT NULL DEFAULT '',
+  OutValue VARCHAR(255) NOT NULL DEFAULT '',
+  Port VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField1 VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField1Value VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField2 VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField2Value VARCHAR(255) NOT NULL DEFAULT '',
+  SerialNumb VARCHAR(255) NOT NULL DEFAULT '',
+  ServerName VARCHAR(255) NOT NULL DEFAULT '',
+  Service VARCHAR(255) NOT NULL DEFAULT '',
+  TableName VARCHAR(255) NOT NULL DEFAULT '',
+  VerifyMode VARCHAR(255) NOT NULL DEFAULT '',
+  WorkCode VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- The scheduled export of the punches to an FTP or WebDav server (FTPCustomFormat), one row once
+-- saved: the server, the daily run time and last run, and the file's layout (its fields and their
+-- formats, the in and out labels).
+CREATE TABLE FTPFormatSettings (
+  FTPFormatSettingsId INT PRIMARY KEY,
+  EnableFTPSettings VARCHAR(255) NOT NULL DEFAULT '',
+  SettingsType VARCHAR(255) NOT NULL DEFAULT '',
+  HostName VARCHAR(255) NOT NULL DEFAULT '',
+  UserName VARCHAR(255) NOT NULL DEFAULT '',
+  UserPassword VARCHAR(255) NOT NULL DEFAULT '',
+  Port VARCHAR(255) NOT NULL DEFAULT '',
+  Directory VARCHAR(255) NOT NULL DEFAULT '',
+  EnableProxy VARCHAR(255) NOT NULL DEFAULT '',
+  ProxyAddress VARCHAR(255) NOT NULL DEFAULT '',
+  ProxyUserName VARCHAR(255) NOT NULL DEFAULT '',
+  ProxyPassword VARCHAR(255) NOT NULL DEFAULT '',
+  DailyRunTime VARCHAR(255) NOT NULL DEFAULT '',
+  LastRunTime VARCHAR(255) NOT NULL DEFAULT '',
+  FTPReportType VARCHAR(255) NOT NULL DEFAULT '',
+  FileName VARCHAR(255) NOT NULL DEFAULT '',
+  PrefixFileName VARCHAR(255) NOT NULL DEFAULT '',
+  FileExtenstion VARCHAR(255) NOT NULL DEFAULT '',
+  FieldSeperator VARCHAR(255) NOT NULL DEFAULT '',
+  Field_1_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_1_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_2_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_2_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_3_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_3_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_4_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_4_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_5_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_5_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_6_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_6_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_7_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_7_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_8_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_8_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_9_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_9_Format VARCHAR(255) NOT NULL DEFAULT '',
+  In_Dir_txtbox_Value VARCHAR(255) NOT NULL DEFAULT '',
+  Out_Dir_txtbox_Value VARCHAR(255) NOT NULL DEFAULT '',
+  Out_Dir_lbl_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Out_Dir_txtBox_name VARCHAR(255) NOT NULL DEFAULT '',
+  BreakIn_txtbx_value VARCHAR(255) NOT NULL DEFAULT '',
+  BreakOut_txtbx_value VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- Manage_Employees (018): the shift groups an employee may be given.
+CREATE TABLE ShiftGroups (
+  ShiftGroupId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftGroupFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
+);

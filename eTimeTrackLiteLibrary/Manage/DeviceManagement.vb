@@ -20,12 +20,25 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the device's details (all that Device holds) over the device with its DeviceId.</summary>
         Public Shared Sub UpdateDeviceById(ByVal objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Devices", GetType(Device), Nothing).Where(Function(strColumn) strColumn <> "DeviceId").ToArray()
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE DeviceId=@DeviceId",
+                    DatabaseConnection.ObjectParameters(objDevice, arrColumns.Concat({"DeviceId"}).ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The device leaves the lists (and the trial's count) and any master/slave pairing; its punches stay.</summary>
         Public Shared Sub DeleteDeviceById(ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET RecordStatus=0 WHERE DeviceId=@DeviceId", "@DeviceId", intDeviceId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM SlaveDevices WHERE MasterDeviceId=@DeviceId OR SlaveDeviceId=@DeviceId", "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AddSlaveDevices(ByVal strSlaveDeviceId As String, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
@@ -91,8 +104,15 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The devices as RecordList items (Id, Name: the full name).</summary>
         Public Shared Sub GetDeviceNamesList(ByRef arrDevices As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drDevice As DataRow In DatabaseConnection.GetDataTable("SELECT DeviceId, DeviceFName FROM Devices WHERE RecordStatus=1 ORDER BY DeviceFName").Rows
+                    arrDevices.Add(New RecordList With {.Id = CInt(drDevice("DeviceId")), .Name = drDevice("DeviceFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The locations the devices are given, each once.</summary>
@@ -125,7 +145,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDeviceIpAddressById(ByVal strIpAddress As String, ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET IpAddress=@IpAddress WHERE DeviceId=@DeviceId", "@IpAddress", strIpAddress, "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceLastPingBySerialNumber(ByVal strSerialNumber As String, ByVal strLastPing As String, ByRef objError As ErrorObj)
@@ -298,12 +322,29 @@ Namespace Manage
 #End Region
 
 #Region "Device Users and Bio"
+        ''' <summary>The users the master device and its slave devices hold, each once, with their employee's details.</summary>
         Public Shared Sub GetDeviceUsersByMasterId(ByRef dvDeviceUsers As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvDeviceUsers = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM (" & DeviceUsersSql().Replace("SELECT du.DeviceId,", "SELECT DISTINCT") &
+                    " AND (du.DeviceId=@MasterId OR du.DeviceId IN (SELECT SlaveDeviceId FROM SlaveDevices WHERE MasterDeviceId=@MasterId))) AS DeviceUsers ORDER BY EmployeeCode", "@MasterId", CInt(strMasterDeviceId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The users the devices hold that the condition (on DeviceId or the employee's columns) selects, with
+        ''' their employee's details (status as EmployeesStatus, device privilege as C7), by code.</summary>
         Public Shared Sub GetDeviceUsersListByDeviceIdNew(ByRef dsDeviceUsers As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (" & DeviceUsersSql() & ") AS DeviceUsers"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dsDeviceUsers = New DataSet
+                dsDeviceUsers.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode" & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeesByMasterId(ByRef dvEmployees As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
@@ -454,10 +495,10 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
-        ''' <summary>The names of the attendance states a punch's C4 holds (the device's punch state code).</summary>
+        ''' <summary>The names of the attendance states a punch carries (its C4), by code.</summary>
         Public Shared Sub GetAttendanceStates(ByRef dictAttendanceState As Dictionary(Of String, String))
-            For Each strState As String() In {({"0", "Check In"}), ({"1", "Check Out"}), ({"2", "Break Out"}), ({"3", "Break In"}), ({"4", "Overtime In"}), ({"5", "Overtime Out"})}
-                dictAttendanceState(strState(0)) = strState(1)
+            For Each drState As DataRow In DatabaseConnection.GetDataTable("SELECT AttendanceStateId, AttendanceStateName FROM AttendanceStates").Rows
+                dictAttendanceState(drState(0).ToString()) = drState(1).ToString()
             Next
         End Sub
 
@@ -500,16 +541,37 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The punches of the month's table (strDeviceId "0" for every device) that the condition selects (aliases dl, d
+        ''' and e), with the device, the employee, temperature and mask, sorted as the page asks.
+        ''' </summary>
         Public Shared Sub GetCovid19DeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = DeviceLogListSql(CInt(strMonth), strYear, strDeviceId) & " AND " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & OrderBy(strSortBy, strSortOrder)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' A page of the month's punches, latest first (strDeviceId "0" for every device): page intPageIndex (from 1) of
+        ''' intPageSize punches, of which intRecordCount are taken (fewer on the last page).
+        ''' </summary>
         Public Shared Sub GetDeviceLogList1(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal intPageIndex As Integer, ByVal intPageSize As Integer, ByVal intRecordCount As Integer)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = DeviceLogListSql(CInt(strMonth), strYear, strDeviceId) & OrderBy("LogDate", "desc")
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " LIMIT " & Math.Max(intRecordCount, 0) & " OFFSET " & Math.Max(intPageIndex - 1, 0) * intPageSize))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The punches of the month (in its table).</summary>
         Public Shared Function GetDevicesCount(ByVal strMonth As String, ByVal strYear As String) As Long
-            Throw New NotImplementedException()
+            Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+            Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+            Return If(arrTables.Count = 0, 0, CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0))))
         End Function
 
         Public Shared Sub GetDeviceLogListForESS(ByRef dsDeviceLogs As DataSet, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj)
@@ -532,8 +594,18 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The photo of a punch (Nothing when it has none) and, for a mobile punch, where it was made.</summary>
         Public Shared Sub GetDeviceLogPhotoById(ByRef bytPhoto As Byte(), ByVal strTableName As String, ByVal strDeviceLogId As String, ByRef objError As ErrorObj, ByRef strLongitude As String, ByRef strLatitude As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLogs As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeImage, Longitude, Latitude FROM " & LogTableName(strTableName) & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", CInt(strDeviceLogId))
+                If dtLogs.Rows.Count > 0 Then
+                    bytPhoto = If(IsDBNull(dtLogs.Rows(0)("EmployeeImage")), Nothing, CType(dtLogs.Rows(0)("EmployeeImage"), Byte()))
+                    strLongitude = dtLogs.Rows(0)("Longitude").ToString()
+                    strLatitude = dtLogs.Rows(0)("Latitude").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -589,8 +661,16 @@ Namespace Manage
 #End Region
 
 #Region "Parallel Database"
+        ''' <summary>Where the punches are copied (ParallelDatabaseDetails, one row); without it nothing is copied.</summary>
         Public Shared Sub GetParallelDatabaseDetailsForWeb(ByRef objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDetails As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM ParallelDatabaseDetails WHERE ParallelDatabaseDetailsId=1")
+                If dtDetails.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDetails.Rows(0), objParallelDatabaseDetails, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetAttendanceLogsParallelDatabaseDetails(ByRef objParallelAttLogExportDetails As ParallelAttLogExportDetails, ByRef objError As ErrorObj)
@@ -617,16 +697,120 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Copies a punch, with its photo when the AttPhoto column is named, into the parallel
+        ''' database's table: into each column the details name (blank: not copied), in the formats
+        ''' they give; Direction takes InValue or OutValue. A punch the table already has (same user
+        ''' and time) only gets its photo. Only a MySQL parallel database ("My Sql") can be reached
+        ''' from here; strErrorMessage tells what went wrong, "" when it is copied.
+        ''' </summary>
         Public Shared Sub UploadAttPhotoToParallelDatabase(ByVal objDeviceLogs As DeviceLogs, ByVal bytPhoto As Byte(), ByVal objParallelDatabaseDetails As ParallelDatabaseDetails, ByRef strErrorMessage As String)
-            Throw New NotImplementedException()
+            Try
+                With objParallelDatabaseDetails
+                    If .DatabaseType <> "My Sql" Then
+                        strErrorMessage = "No " & .DatabaseType & " client is installed; the parallel database can't be reached."
+                        Exit Sub
+                    End If
+                    Dim dtLogDate As Date = CDate(objDeviceLogs.LogDateInString)
+                    Dim dictValues As New Dictionary(Of String, Object)
+                    Dim dictKey As New Dictionary(Of String, Object)
+                    For Each objField As Object() In {
+                            New Object() {.EmployeeCode, objDeviceLogs.EmployeeCode, True}, New Object() {.EmployeeCodeInDevice, objDeviceLogs.DeviceEmpCode, True},
+                            New Object() {.LogDateTime, dtLogDate.ToString(.LogDateTimeFormat), True}, New Object() {.LogDate, dtLogDate.ToString(.LogDateFormat), True},
+                            New Object() {.LogTime, dtLogDate.ToString(.LogTimeFormat), True}, New Object() {.LogDateTime2, dtLogDate.ToString(.LogDateTime2Format), True},
+                            New Object() {.LogDate2, dtLogDate.ToString(.LogDate2Format), True}, New Object() {.LogTime2, dtLogDate.ToString(.LogTime2Format), True},
+                            New Object() {.DownloadDate, If(objDeviceLogs.DownloadDate = "", "", CDate(objDeviceLogs.DownloadDate).ToString(.DownloadDateFormat)), False},
+                            New Object() {.Direction, If(objDeviceLogs.PunchDirectionId = 0, .InValue, .OutValue), False}, New Object() {.WorkCode, objDeviceLogs.WorkCode, False},
+                            New Object() {.SerialNumb, objDeviceLogs.DeviceSerialNumber, False}, New Object() {.DeviceShortName, objDeviceLogs.DeviceSName, False},
+                            New Object() {.DeviceId, objDeviceLogs.DeviceId.ToString(), False}, New Object() {.VerifyMode, objDeviceLogs.VerifyModeName, False},
+                            New Object() {If(.IsReservedField1 <> 0, .ReservedField1, ""), .ReservedField1Value, False}, New Object() {If(.IsReservedField2 <> 0, .ReservedField2, ""), .ReservedField2Value, False},
+                            New Object() {.AttPhoto, bytPhoto, False}}
+                        If CStr(objField(0)).Trim() <> "" Then
+                            dictValues(CStr(objField(0)).Trim()) = objField(1)
+                            If CBool(objField(2)) Then
+                                dictKey(CStr(objField(0)).Trim()) = objField(1)
+                            End If
+                        End If
+                    Next
+                    Dim objBuilder As New MySqlConnector.MySqlConnectionStringBuilder With {.Server = objParallelDatabaseDetails.ServerName, .Database = objParallelDatabaseDetails.DatabaseName, .UserID = objParallelDatabaseDetails.DatabaseUserName,
+                        .Password = If(objParallelDatabaseDetails.DatabasePassword = "", "", Utilities.Encryption64.Decrypt(objParallelDatabaseDetails.DatabasePassword, "ENCRYPTION_KEY"))}
+                    If .Port <> "" Then
+                        objBuilder.Port = CUInt(.Port)
+                    End If
+                    Using objConnection As New MySqlConnector.MySqlConnection(objBuilder.ConnectionString)
+                        objConnection.Open()
+                        Dim arrKeys As String() = dictKey.Keys.ToArray()
+                        Dim dtExisting As DataTable = DatabaseConnection.GetDataTable(objConnection, "SELECT COUNT(*) FROM " & .TableName & If(arrKeys.Length = 0, "", " WHERE " & String.Join(" AND ", arrKeys.Select(Function(strColumn, nIndex) strColumn & "=@k" & nIndex))),
+                            arrKeys.SelectMany(Function(strColumn, nIndex) New Object() {"@k" & nIndex, dictKey(strColumn)}).ToArray())
+                        Dim arrParameters As New List(Of Object)
+                        Dim strSql As String
+                        If arrKeys.Length > 0 AndAlso CInt(dtExisting.Rows(0)(0)) > 0 Then
+                            If .AttPhoto.Trim() = "" OrElse bytPhoto Is Nothing Then
+                                Exit Sub
+                            End If
+                            strSql = "UPDATE " & .TableName & " SET " & .AttPhoto.Trim() & "=@Photo WHERE " & String.Join(" AND ", arrKeys.Select(Function(strColumn, nIndex) strColumn & "=@k" & nIndex))
+                            arrParameters.AddRange({"@Photo", bytPhoto})
+                            arrParameters.AddRange(arrKeys.SelectMany(Function(strColumn, nIndex) New Object() {"@k" & nIndex, dictKey(strColumn)}))
+                        Else
+                            Dim arrColumns As String() = dictValues.Keys.ToArray()
+                            strSql = "INSERT INTO " & .TableName & " (" & String.Join(", ", arrColumns) & ") VALUES (" & String.Join(", ", arrColumns.Select(Function(strColumn, nIndex) "@v" & nIndex)) & ")"
+                            arrParameters.AddRange(arrColumns.SelectMany(Function(strColumn, nIndex) New Object() {"@v" & nIndex, dictValues(strColumn)}))
+                        End If
+                        Using objCommand As New MySqlConnector.MySqlCommand(strSql, objConnection)
+                            For nIndex As Integer = 0 To arrParameters.Count - 1 Step 2
+                                objCommand.Parameters.AddWithValue(CStr(arrParameters(nIndex)), If(arrParameters(nIndex + 1), DBNull.Value))
+                            Next
+                            objCommand.ExecuteNonQuery()
+                        End Using
+                    End Using
+                End With
+            Catch ex As Exception
+                strErrorMessage = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Marks the punch as copied to the parallel database.</summary>
         Public Shared Sub UpdateDeviceLogC6(ByVal strDeviceLogId As String, ByVal strTableName As String)
-            Throw New NotImplementedException()
+            DatabaseConnection.ExecuteNonQuery("UPDATE " & LogTableName(strTableName) & " SET C6='1' WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", CInt(strDeviceLogId))
         End Sub
 #End Region
 
+#Region "Device users"
+        ''' <summary>The users the devices hold with their employee's details; an unclosed subquery ending in a WHERE clause.</summary>
+        Private Shared Function DeviceUsersSql() As String
+            Return "SELECT du.DeviceId, e.EmployeeId, e.EmployeeCode, e.EmployeeCodeInDevice, e.EmployeeName, e.CompanyId, c.CompanySName, e.DepartmentId, d.DepartmentSName," &
+                " e.Location, cat.CategorySName, e.Status AS EmployeesStatus, e.EmployementType, e.Privilege AS C7, e.VerificationType" &
+                " FROM DeviceUsers du INNER JOIN Employees e ON e.EmployeeId=du.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
+                " LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.RecordStatus=1"
+        End Function
+#End Region
+
 #Region "Monthly log tables"
+        ''' <summary>
+        ''' The query of the punches of a month's table (the DeviceLogs template when the month has none) as dl, with
+        ''' the device (d) and the employee (e) of each; strDeviceId "0" or "" for every device. Ends in a WHERE clause.
+        ''' </summary>
+        Friend Shared Function DeviceLogListSql(ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String) As String
+            Dim dtMonth As New Date(CInt(strYear), intMonth, 1)
+            Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+            Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+            Dim strSql As String = "SELECT dl.DeviceLogId, dl.DownloadDate, dl.DeviceId, d.DeviceFName, d.DeviceSName, d.FaceDeviceType, dl.UserId, e.EmployeeId, e.EmployeeCode, e.EmployeeName," &
+                " dl.LogDate, dl.Direction, dl.AttDirection, dl.WorkCode, dl.C4, dl.C5, dl.BodyTemperature, dl.IsMaskOn, dl.IsApproved, dl.FileName, dl.Latitude, dl.Longitude, dl.LocationAddress, '" & strTable & "' AS TableName" &
+                " FROM " & strTable & " dl LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId LEFT JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 WHERE 1=1"
+            If strDeviceId <> "" AndAlso strDeviceId <> "0" Then
+                strSql &= " AND dl.DeviceId=" & CInt(strDeviceId)
+            End If
+            Return strSql
+        End Function
+
+        ''' <summary>An ORDER BY of a column the page names (letters only) and asc or desc.</summary>
+        Friend Shared Function OrderBy(ByVal strSortBy As String, ByVal strSortOrder As String) As String
+            If Not Text.RegularExpressions.Regex.IsMatch(strSortBy, "^[A-Za-z]+$") Then
+                Return ""
+            End If
+            Return " ORDER BY " & strSortBy & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")
+        End Function
+
         ''' <summary>
         ''' The monthly punch tables (DeviceLogs_M_YYYY) that exist for the months from dtFromDate to
         ''' dtToDate; a month without punches has no table.
@@ -643,6 +827,14 @@ Namespace Manage
                 dtMonth = dtMonth.AddMonths(1)
             End While
             Return arrTables
+        End Function
+
+        ''' <summary>A month's punch table named by a caller (DeviceLogs_M_YYYY); any other name is refused.</summary>
+        Friend Shared Function LogTableName(ByVal strTableName As String) As String
+            If Not Text.RegularExpressions.Regex.IsMatch(strTableName, "^DeviceLogs_\d{1,2}_\d{4}$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                Throw New ArgumentException("There is no punch table " & strTableName & ".")
+            End If
+            Return strTableName
         End Function
 
         ''' <summary>The punch table of dtLogDate's month, made from the DeviceLogs template if it is not there yet.</summary>

@@ -9,8 +9,43 @@ Namespace Manage
         #Region " Leave Entries "
 
         ''' <summary>Adds the leave for each employee of objLeaveEntry.EmployeeList; the ids of employees whose balance would go negative come back in alNegativeBalanceEmployees.</summary>
+        ''' <remarks>A leave of a type that allows no negative balance is not added for an employee whose
+        ''' leaves of the type in the year would pass its yearly limit.</remarks>
         Public Shared Sub AddLeaveEntry(ByVal objLeaveEntry As LeaveEntry, ByRef alNegativeBalanceEmployees As ArrayList, ByRef objError As ErrorObj, ByVal blnFromWebAPI As Boolean)
-            Throw New NotImplementedException()
+            Try
+                Dim arrEmployeeIds As ArrayList = If(objLeaveEntry.EmployeeList.Count > 0, objLeaveEntry.EmployeeList, New ArrayList From {objLeaveEntry.EmployeeId})
+                Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
+                Dim dblDays As Double
+                Select Case strLeaveStatus
+                    Case "3/4Day"
+                        dblDays = 0.75
+                    Case "HalfDay"
+                        dblDays = 0.5
+                    Case "QuarterDay"
+                        dblDays = 0.25
+                    Case Else
+                        dblDays = (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
+                End Select
+                Dim dtLeaveType As DataTable = DatabaseConnection.GetDataTable("SELECT YearlyLimit, IsAllowNegativeBalance FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveEntry.LeaveTypeId)
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    If dtLeaveType.Rows.Count > 0 AndAlso CInt(dtLeaveType.Rows(0)("IsAllowNegativeBalance")) = 0 AndAlso CDbl(dtLeaveType.Rows(0)("YearlyLimit")) > 0 Then
+                        Dim dblTaken As Double = CDbl(DatabaseConnection.ExecuteScalar("SELECT COALESCE(SUM(LeaveDuration), 0) FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND YEAR(FromDate)=@Year",
+                            "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@Year", objLeaveEntry.FromDate.Year))
+                        If dblTaken + dblDays > CDbl(dtLeaveType.Rows(0)("YearlyLimit")) Then
+                            If alNegativeBalanceEmployees IsNot Nothing Then
+                                alNegativeBalanceEmployees.Add(CInt(objEmployeeId))
+                            End If
+                            Continue For
+                        End If
+                    End If
+                    objLeaveEntry.LeaveEntryId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveEntries (EmployeeId, LeaveTypeId, FromDate, ToDate, LeaveDuration, LeaveStatus, Remarks, IsApproved, ApprovedBy, LastModifiedBy, CreatedDate)" &
+                        " VALUES (@EmployeeId, @LeaveTypeId, @FromDate, @ToDate, @LeaveDuration, @LeaveStatus, @Remarks, @IsApproved, @ApprovedBy, @LastModifiedBy, @CreatedDate)",
+                        "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", dblDays,
+                        "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy, "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@CreatedDate", Now)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLeaveEntryById(ByVal objLeaveEntry As LeaveEntry, ByRef objError As ErrorObj)
@@ -38,9 +73,26 @@ Namespace Manage
 
         #Region " Leave Summary "
 
-        ''' <summary>The leaves taken in the year, one row an employee and leave type.</summary>
+        ''' <summary>
+        ''' The approved leaves of the year (those from a date in it) of the login's employees the condition
+        ''' selects, one row an entry: EmployeeId, LeaveTypeId, LeaveTypeSName, FromDate, ToDate, LeaveStatus.
+        ''' </summary>
         Public Shared Sub GetLeaveSummary(ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT le.LeaveEntryId, le.EmployeeId, le.LeaveTypeId, lt.LeaveTypeSName, le.FromDate, le.ToDate, le.LeaveStatus" &
+                    " FROM LeaveEntries le INNER JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId INNER JOIN Employees e ON e.EmployeeId=le.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
+                    " WHERE le.IsApproved<>0 AND YEAR(le.FromDate)=@Year AND e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS LeaveEntries"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvLeaveSummary = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate", "@Year", CInt(strYear)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

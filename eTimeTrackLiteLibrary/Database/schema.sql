@@ -7,6 +7,8 @@ CREATE TABLE Companies (
   CompanySName VARCHAR(50) NOT NULL DEFAULT '',
   CompanyAddress VARCHAR(255) NOT NULL DEFAULT '',
   CompanyLogo LONGBLOB NULL,
+  CompanyeMail VARCHAR(100) NOT NULL DEFAULT '',
+  CompanyWebsite VARCHAR(255) NOT NULL DEFAULT '',
   IsVisible SMALLINT NOT NULL DEFAULT -1,
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
@@ -1108,6 +1110,13 @@ CREATE TABLE FTPFormatSettings (
   Out_Dir_txtBox_name VARCHAR(255) NOT NULL DEFAULT '',
   BreakIn_txtbx_value VARCHAR(255) NOT NULL DEFAULT '',
   BreakOut_txtbx_value VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- Manage_Employees (018): the shift groups an employee may be given.
+CREATE TABLE ShiftGroups (
+  ShiftGroupId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftGroupFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
 );
 
 -- A device's going online or offline ("Online", "Offline"), as the downloader (Source) saw it.

@@ -5,6 +5,7 @@ Imports System.IO
 Imports System.Net.Http
 Imports System.Text
 Imports System.Xml.Linq
+Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
@@ -146,5 +147,177 @@ Public Class MobileAppTests
 
         Assert.Equal("Invalid UserName/Password", CallService("CheckAuthorisedUser", "UserName", strLogin, "UserPassword", "pass"))
     End Sub
+
+#Region "The app's lists, leave and out-door entries"
+
+    ''' <summary>The records of a list the service gives as JSON.</summary>
+    Private Shared Function Records(ByVal strMethod As String, ByVal ParamArray arrArguments As String()) As List(Of Dictionary(Of String, Object))
+        Return New Web.Script.Serialization.JavaScriptSerializer().Deserialize(Of List(Of Dictionary(Of String, Object)))(CallService(strMethod, arrArguments))
+    End Function
+
+    ''' <summary>The values of a field of the records.</summary>
+    Private Shared Function Values(ByVal arrRecords As List(Of Dictionary(Of String, Object)), ByVal strField As String) As List(Of String)
+        Return arrRecords.Select(Function(dictRecord) CStr(dictRecord(strField))).ToList()
+    End Function
+
+    ''' <summary>
+    ''' An employee of the company and department (self-service password "pass", e-mail
+    ''' &lt;login&gt;@example.com), heading the departments given; a head receives the notifications.
+    ''' </summary>
+    Private Shared Function MakeStaff(ByVal intCompanyId As Integer, ByVal intDepartmentId As Integer, ByVal ParamArray arrHeadOfDepartmentIds As Integer()) As Employee
+        Dim objEmployee As Employee = MakeEmployee(UniqueName(If(arrHeadOfDepartmentIds.Length > 0, "head", "emp")), "pass", arrHeadOfDepartmentIds)
+        objEmployee.CompanyId = intCompanyId
+        objEmployee.DepartmentId = intDepartmentId
+        objEmployee.Email = objEmployee.LoginName & "@example.com"
+        DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, Email=@Email, IsRecieveNotification=-1 WHERE EmployeeId=@EmployeeId",
+            "@CompanyId", intCompanyId, "@DepartmentId", intDepartmentId, "@Email", objEmployee.Email, "@EmployeeId", objEmployee.EmployeeId)
+        Return objEmployee
+    End Function
+
+    ''' <summary>A department's head and one of its employees.</summary>
+    Private Shared Function MakeTeam() As Employee()
+        Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
+        Return {MakeStaff(0, intDepartmentId, intDepartmentId), MakeStaff(0, intDepartmentId)}
+    End Function
+
+    <Fact>
+    Public Sub GetEmployeeDetailForQRCode_GivesTheEmployeeCodeAndTheTime()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Assert.Matches("^" & objEmployee.EmployeeCode & "\|\|\|\d{4}-\d\d-\d\d \d\d:\d\d:\d\d$", CallService("GetEmployeeDetailForQRCode", "LoginName", objEmployee.LoginName))
+        Assert.Equal("", CallService("GetEmployeeDetailForQRCode", "LoginName", UniqueName("nobody")))
+    End Sub
+
+    <Fact>
+    Public Sub GetAttendanceLogs_ListsTheEmployeesDays()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        MakeAttendanceLog(objEmployee.EmployeeId, #2024-04-03#, "09:00", "18:00")
+
+        Dim dictDay As Dictionary(Of String, Object) = Records("GetAttendanceLogs", "LoginName", objEmployee.LoginName, "FromDate", "2024-04-01", "ToDate", "2024-04-30", "AccessType", "self", "EmployeeCode", "").Single()
+        Assert.Equal({"2024-04-03", objEmployee.EmployeeCode, "09:00", "18:00", "GS"}, {"AttendanceDate", "EmployeeCode", "InTime", "OutTime", "Shift"}.Select(Function(strField) CStr(dictDay(strField))))
+    End Sub
+
+    ''' <summary>
+    ''' With team access a department head sees the entries of the department's other employees (of
+    ''' the code asked for); an employee who heads no department sees none.
+    ''' </summary>
+    <Fact>
+    Public Sub Lists_WithTeamAccess_ShowTheHeadsDepartment()
+        Dim arrTeam As Employee() = MakeTeam()
+        MakeAttendanceLog(arrTeam(1).EmployeeId, #2024-04-04#, "09:00", "")
+        MakeAttendanceLog(arrTeam(0).EmployeeId, #2024-04-04#, "09:30", "")
+        For Each strMethod As String In {"GetAttendanceLogs", "GetPunchLogs"}
+            Dim arrArguments As New List(Of String) From {"FromDate", "2024-04-04", "ToDate", "2024-04-04", "AccessType", "team", "EmployeeCode", arrTeam(1).EmployeeCode}
+            If strMethod = "GetPunchLogs" Then
+                arrArguments.AddRange({"Status", "All"})
+            End If
+            Assert.Equal({arrTeam(1).EmployeeCode}, Values(Records(strMethod, arrArguments.Concat({"LoginName", arrTeam(0).LoginName}).ToArray()), "EmployeeCode"))
+            Assert.Empty(Records(strMethod, arrArguments.Concat({"LoginName", arrTeam(1).LoginName}).ToArray()))
+        Next
+    End Sub
+
+    ''' <summary>The punches come newest first; the device's punches are approved.</summary>
+    <Fact>
+    Public Sub GetPunchLogs_ListsThePunchesByApproval()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        TestSite.Punch(objEmployee.DeviceCode, #2031-04-09 08:55:00#)
+        TestSite.Punch(objEmployee.DeviceCode, #2031-04-09 17:10:00#)
+        Dim arrArguments As String() = {"LoginName", objEmployee.LoginName, "FromDate", "2031-04-09", "ToDate", "2031-04-09", "AccessType", "self", "EmployeeCode", ""}
+
+        Dim arrPunches As List(Of Dictionary(Of String, Object)) = Records("GetPunchLogs", arrArguments.Concat({"Status", "Approved"}).ToArray())
+        Assert.Equal({"2031-04-09 17:10:00", "2031-04-09 08:55:00"}, Values(arrPunches, "LogDateTime"))
+        Assert.Equal({"Approved", "Approved"}, Values(arrPunches, "Status"))
+        Assert.Empty(Records("GetPunchLogs", arrArguments.Concat({"Status", "NotApproved"}).ToArray()))
+    End Sub
+
+    <Fact>
+    Public Sub GetShifts_ListsTheShiftsOverlappingTheDates()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim objError As New ErrorObj
+        EmployeeShiftManagement.AddEmployeeShift(New EmployeeShift With {.EmployeeId = objEmployee.EmployeeId, .ShiftId = 2, .FromDate = #2031-04-01#, .ToDate = #2031-04-15#}, objError)
+        Assert.Equal("", objError.Message)
+
+        Dim dictShift As Dictionary(Of String, Object) = Records("GetShifts", "LoginName", objEmployee.LoginName, "FromDate", "2031-04-10", "ToDate", "2031-04-20", "AccessType", "self", "EmployeeCode", "").Single()
+        Assert.Equal({"GS", "Shift", "2031-04-01", "2031-04-15"}, {"ShiftCode", "ShiftType", "FromDate", "ToDate"}.Select(Function(strField) CStr(dictShift(strField))))
+        Assert.Empty(Records("GetShifts", "LoginName", objEmployee.LoginName, "FromDate", "2031-04-16", "ToDate", "2031-04-20", "AccessType", "self", "EmployeeCode", ""))
+    End Sub
+
+    Private Shared Function MakeLeaveType() As LeaveType
+        Dim objLeaveType As New LeaveType With {.LeaveTypeSName = UniqueName("L"), .LeaveTypeFName = "Casual Leave", .YearlyLimit = 12, .Gender = "All"}
+        Dim objError As New ErrorObj
+        LeaveTypeManagement.AddLeaveType(objLeaveType, objError)
+        Assert.Equal("", objError.Message)
+        Return objLeaveType
+    End Function
+
+    <Fact>
+    Public Sub GetEmployeeLeaveEntries_ListsTheLeavesByApproval()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim objLeaveType As LeaveType = MakeLeaveType()
+        Dim objLeave As New LeaveEntry With {.EmployeeId = objEmployee.EmployeeId, .LeaveTypeId = objLeaveType.LeaveTypeId, .FromDate = #2031-04-14#, .ToDate = #2031-04-15#, .IsApproved = "-1"}
+        Dim objError As New ErrorObj
+        LeaveEntryManagement.AddLeaveEntry(objLeave, New ArrayList, objError, False)
+        Dim arrArguments As String() = {"LoginName", objEmployee.LoginName, "FromDate", "2031-04-01", "ToDate", "2031-04-30", "AccessType", "self", "EmployeeCode", ""}
+
+        Dim dictLeave As Dictionary(Of String, Object) = Records("GetEmployeeLeaveEntries", arrArguments.Concat({"LeaveStatus", "Approved"}).ToArray()).Single()
+        Assert.Equal({objLeave.LeaveEntryId.ToString(), objLeaveType.LeaveTypeSName, "2031-04-14", "2031-04-15", "FullDay", "-1"},
+            {"LeaveEntryId", "LeaveTypeCode", "FromDate", "ToDate", "LeaveStatus", "IsApproved"}.Select(Function(strField) CStr(dictLeave(strField))))
+        Assert.Empty(Records("GetEmployeeLeaveEntries", arrArguments.Concat({"LeaveStatus", "NotApproved"}).ToArray()))
+    End Sub
+
+    <Fact>
+    Public Sub GetLeaveTypes_ListsTheLeaveTypes()
+        Dim objLeaveType As LeaveType = MakeLeaveType()
+        Assert.Contains(objLeaveType.LeaveTypeSName, Values(Records("GetLeaveTypes", "LoginName", MakeMobileEmployee(0).LoginName), "LeaveTypeCode"))
+        Assert.Empty(Records("GetLeaveTypes", "LoginName", UniqueName("nobody")))
+    End Sub
+
+    ''' <summary>A department head may act for the department's other employees, an employee for itself.</summary>
+    <Fact>
+    Public Sub GetEmployeesDetails_ListsTheHeadsDepartment_OrTheEmployeeItself()
+        Dim arrTeam As Employee() = MakeTeam()
+        Assert.Equal({arrTeam(1).EmployeeCode}, Values(Records("GetEmployeesDetails", "LoginName", arrTeam(0).LoginName), "EmployeeCode"))
+        Assert.Equal({arrTeam(1).EmployeeCode}, Values(Records("GetEmployeesDetails", "LoginName", arrTeam(1).LoginName), "EmployeeCode"))
+    End Sub
+
+    Private Shared Function ODEntries(ByVal objEmployee As Employee, ByVal strStatus As String) As List(Of Dictionary(Of String, Object))
+        Return Records("GetEmployeeODEntries", "LoginName", objEmployee.LoginName, "FromDate", "2031-04-01", "ToDate", "2031-04-30", "AccessType", "self", "ODStatus", strStatus, "EmployeeCode", "")
+    End Function
+
+    <Fact>
+    Public Sub GetEmployeeODEntries_ListsTheOutDoorEntriesByApproval()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim objEntry As New SpecialEntry With {.EmployeeId = objEmployee.EmployeeId, .FromDate = #2031-04-16#, .ToDate = #2031-04-16#, .BeginTime = "10:00", .EndTime = "13:00", .Duration = 180, .IsApproved = -1}
+        Dim objError As New ErrorObj
+        SpecialEntryManagement.AddSpecialEntry(objEntry, objError)
+
+        Dim dictEntry As Dictionary(Of String, Object) = ODEntries(objEmployee, "Approved").Single()
+        Assert.Equal({objEntry.SpecialEntryId.ToString(), "OD", "2031-04-16", "10:00", "13:00", "180", "-1"},
+            {"SpecialEntryId", "SpecialType", "FromDate", "BeginTime", "EndTime", "Duration", "IsApproved"}.Select(Function(strField) CStr(dictEntry(strField))))
+        Assert.Empty(ODEntries(objEmployee, "NotApproved"))
+    End Sub
+
+    Private Shared Sub SendMailTo(ByVal objListener As Listener)
+        Dim objError As New ErrorObj
+        MailManagement.UpdateMailDetails(New MailDetails With {.email = "ess@example.com", .SMTPHost = "127.0.0.1", .Port = objListener.Port}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>The out-door entry waits for approval; the heads named get the application by mail.</summary>
+    <Fact>
+    Public Sub ApplyEmployeeOD_StoresTheEntry_AndMailsTheHeads()
+        Dim arrTeam As Employee() = MakeTeam()
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Assert.Equal("OD Request Submitted Successfully. ", CallService("ApplyEmployeeOD", "LoginName", arrTeam(1).LoginName, "EmployeeId", arrTeam(1).EmployeeId.ToString(), "FromDate", "2031-04-17", "ToDate", "2031-04-18",
+                "BeginTime", "10:00", "EndTime", "12:30", "Duration", "150", "Remarks", "Client visit", "DepartmentHeads", arrTeam(0).EmployeeCode & ":" & arrTeam(0).EmployeeName))
+
+            Dim strMail As String = objSmtp.WaitFor().Single()
+            Assert.StartsWith("To: " & arrTeam(0).Email & vbLf & "Subject: OD Applied By Employee '" & arrTeam(1).EmployeeCode & ":" & arrTeam(1).EmployeeName & "' from 17-Apr-2031 To 18-Apr-2031" & vbLf, strMail)
+            Assert.Contains("Client visit", strMail)
+        End Using
+        Assert.Equal({"2031-04-17 2031-04-18 10:00 12:30 150"}, ODEntries(arrTeam(1), "NotApproved").Select(Function(d) String.Join(" ", d("FromDate"), d("ToDate"), d("BeginTime"), d("EndTime"), d("Duration"))))
+    End Sub
+
+#End Region
 
 End Class

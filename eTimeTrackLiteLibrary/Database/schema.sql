@@ -298,6 +298,10 @@ CREATE TABLE AttendanceLogs (
   StatusCode VARCHAR(20) NOT NULL DEFAULT '',
   PunchRecords VARCHAR(1000) NOT NULL DEFAULT '',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  -- The day's status in each of its periods, which the periodwise report shows.
+  P1Status VARCHAR(20) NOT NULL DEFAULT '',
+  P2Status VARCHAR(20) NOT NULL DEFAULT '',
+  P3Status VARCHAR(20) NOT NULL DEFAULT '',
   KEY (EmployeeId, AttendanceDate)
 );
 

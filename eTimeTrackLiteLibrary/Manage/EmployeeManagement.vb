@@ -378,6 +378,10 @@ Namespace Manage
                 For Each drEmployee As DataRow In dtEmployees.Rows
                     Dim objEmployee As New Employee
                     DatabaseConnection.LoadObject(drEmployee, objEmployee, dictEmployeeFields)
+                    If IsDBNull(drEmployee("DOR")) Then
+                        ' Not resigned: the reports count the days up to the resignation date.
+                        objEmployee.DOR = New Date(9999, 12, 31)
+                    End If
                     arrEmployees.Add(objEmployee)
                 Next
             Catch ex As Exception
@@ -438,8 +442,26 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The employees of the login's companies that the condition selects, counted by company and
+        ''' designation (CompanyId, Designation, Count), by company and designation.
+        ''' </summary>
         Public Shared Sub GetEmployeesDesignationGroupwise(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef dtDesignationCounts As DataTable, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT CompanyId, Designation, COUNT(*) AS Count FROM (SELECT e.*, c.CompanySName, d.DepartmentSName, cat.CategorySName" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dtDesignationCounts = DatabaseConnection.GetDataTable(strSql & " GROUP BY CompanyId, Designation ORDER BY CompanyId, Designation")
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The punches of one device on one day (strLogDate yyyy-MM-dd), in the order they were made.</summary>
@@ -462,7 +484,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDivisionFromEmployee(ByRef arrDivisions As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrDivisions, "Division", objError)
         End Sub
 
         Public Shared Sub GetEmployeementTypeFromEmployee(ByRef arrEmployementTypes As ArrayList, ByRef objError As ErrorObj)
@@ -478,7 +500,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetSubDepartmentFromEmployee(ByRef arrSubDepartments As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrSubDepartments, "SubDepartment", objError)
         End Sub
 
         Public Shared Sub GetTeamFromEmployee(ByRef arrTeams As ArrayList, ByRef objError As ErrorObj)

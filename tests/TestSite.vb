@@ -130,10 +130,10 @@ Public Module TestSite
 
     ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
     Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
-        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
+        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>", RegexOptions.Singleline)
         Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
-        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
-            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
+        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(
+            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
     End Function
 
     Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(

@@ -25,16 +25,40 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the employee's master details (not the personal details, the login or the photos).</summary>
         Public Shared Sub UpdateEmployeeById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeColumns(objEmployee, arrMasterColumns, objError)
         End Sub
 
+        ''' <summary>The employee leaves the lists (RecordStatus 0); the login that deleted it is kept.</summary>
         Public Shared Sub DeleteEmployeeById(ByVal intEmployeeId As Integer, ByVal strLoginUser As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET RecordStatus=0, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId", "@LastModifiedBy", strLoginUser, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Saves the employee's personal details.</summary>
         Public Shared Sub UpdateEmployeeotherDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeColumns(objEmployee, arrOtherColumns, objError)
+        End Sub
+
+        ' The columns the employee master's form saves, and those of its personal details form.
+        Private Shared ReadOnly arrMasterColumns As String() = {"EmployeeName", "EmployeeCode", "EmployeeCodeInDevice", "CompanyId", "DepartmentId", "CategoryId", "ShiftGroupId", "Status",
+            "VerificationType", "GeofenceId", "DeviceExpiryRule", "DeviceExpiryStartDate", "DeviceExpiryEndDate", "DOJ", "DOC", "DOR", "Designation", "EmployementType", "Location", "Gender",
+            "Grade", "Team", "HolidayGroup", "ShiftRosterId", "BloodGroup", "SubDepartment", "Division", "AadhaarNumber", "EmployeeRFIDNumber", "LastModifiedBy"}
+        Private Shared ReadOnly arrOtherColumns As String() = {"FatherName", "MotherName", "Nomenee1", "Nomenee2", "PermanentAddress", "PlaceOfBirth", "ResidentialAddress", "DOB", "BloodGroup",
+            "ContactNo", "Email", "Remarks", "MaritalStatus", "Nationality", "PassportNumber", "OverallExperience", "Qualifications", "ReferenceDetail", "EmergencyContact", "LastModifiedBy"}
+
+        Private Shared Sub UpdateEmployeeColumns(ByVal objEmployee As Employee, ByVal arrColumns As String(), ByRef objError As ErrorObj)
+            Try
+                Dim arrParameters As New List(Of Object)(DatabaseConnection.ObjectParameters(objEmployee, arrColumns, dictEmployeeFields))
+                arrParameters.AddRange({"@EmployeeId", objEmployee.EmployeeId})
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId", arrParameters.ToArray())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeRegistrationDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
@@ -48,7 +72,7 @@ Namespace Manage
 
         Public Shared Sub UpdateEmployeeLoginDetailsByEmployeeId(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
             Try
-                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginName=@LoginName, LoginPassword=@LoginPassword WHERE EmployeeId=@EmployeeId", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword, "@EmployeeId", objEmployee.EmployeeId)
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginName=@LoginName, LoginPassword=@LoginPassword, IsRecieveNotification=@IsRecieveNotification WHERE EmployeeId=@EmployeeId", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword, "@IsRecieveNotification", objEmployee.IsRecieveNotification, "@EmployeeId", objEmployee.EmployeeId)
                 ' The departments whose entries the login may see and approve.
                 DatabaseConnection.ExecuteNonQuery("DELETE FROM DepartmentHeads WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
                 For Each objDepartmentId As Object In objEmployee.EmployeeDepartmentList
@@ -59,8 +83,20 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Sets one detail (a column of Employees, or EmploymentType) to the same value for each employee.</summary>
         Public Shared Sub UpdateMultipleEmployee(ByVal arrEmployeeIds As ArrayList, ByVal strDetailField As String, ByVal strActionValue As String, ByVal strUserName As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Dim strColumn As String = If(strDetailField = "EmploymentType", "EmployementType", strDetailField)
+            If Not {"Status", "HolidayGroup", "CompanyId", "DepartmentId", "CategoryId", "ShiftGroupId", "GeofenceId", "Designation", "EmployementType", "Location", "Grade", "Team", "SubDepartment", "Division"}.Contains(strColumn) Then
+                objError.Message = strDetailField & " can't be updated for several employees."
+                Exit Sub
+            End If
+            Try
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & strColumn & "=@Value, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId", "@Value", strActionValue, "@LastModifiedBy", strUserName, "@EmployeeId", CInt(objEmployeeId))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -241,8 +277,16 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The ids of the departments the employee heads, into EmployeeDepartmentList.</summary>
         Public Shared Sub GetEmployeeDepartmentsList(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objEmployee.EmployeeDepartmentList = New ArrayList
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId FROM DepartmentHeads WHERE EmployeeId=@EmployeeId ORDER BY DepartmentId", "@EmployeeId", objEmployee.EmployeeId).Rows
+                    objEmployee.EmployeeDepartmentList.Add(CInt(drDepartment("DepartmentId")))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets the EmployeeId of the employee with objEmployee's EmployeeCode; it stays as it is when there is none.</summary>
@@ -308,13 +352,15 @@ Namespace Manage
         End Sub
 
         ''' <summary>
-        ''' The employees of the login's companies (visible ones unless blnAccessInvisible) that the condition
-        ''' selects, with their company, department and category names, by code (strSortOrder " asc"/" desc").
+        ''' The employees of the given companies that the condition selects, by code, with their
+        ''' company, department, category, shift group and geofence names; the condition may name
+        ''' the status EmployeesStatus.
         ''' </summary>
         Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
             Try
-                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, cat.CategoryFName, cat.CategorySName" &
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, e.Status AS EmployeesStatus, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, cat.CategoryFName, cat.CategorySName, sg.ShiftGroupFName, g.GeofenceName" &
                     " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                    " LEFT JOIN ShiftGroups sg ON sg.ShiftGroupId=e.ShiftGroupId LEFT JOIN Geofences g ON g.GeofenceId=e.GeofenceId" &
                     " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
                     strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
@@ -350,12 +396,43 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The employees of the given companies that the condition selects, by code, with what the
+        ''' devices get: their templates counted by kind (FPCount, PalmCount, FaceCount, AIFaceCount:
+        ''' the face template of an AI device, BioId 122), the bio photo (BIOPhoto1 in Base64,
+        ''' BIOPhotoPic), the device password and privilege (DevicePassword, C7). With
+        ''' blnWithBioDetails only the employees with a template (of strBioType, or "All") are listed.
+        ''' </summary>
         Public Shared Sub GetEmployeeBioDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal blnWithBioDetails As Boolean, ByVal strBioType As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, e.EmployeeDevicePassword AS DevicePassword, e.Privilege AS C7," &
+                    " TO_BASE64(e.EmployeeBioPhoto) AS BIOPhoto1, e.EmployeeBioPhoto AS BIOPhotoPic," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Fingerprint') AS FPCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Palm') AS PalmCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId<>122) AS FaceCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId=122) AS AIFaceCount" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees WHERE (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                If blnWithBioDetails Then
+                    strSql &= " AND EXISTS (SELECT * FROM EmployeesBio b WHERE b.EmployeeId=Employees.EmployeeId AND (@BioType='All' OR b.BioType=@BioType))"
+                End If
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC"), "@BioType", strBioType))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The templates (EmployeesBio: BioType Fingerprint, Palm or Face, BioId, Bio, BioVersion, FaceBio1/2) the condition selects.</summary>
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvEmployeeBio = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM EmployeesBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeId, BioType, BioId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -492,7 +569,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetGradeFromEmployee(ByRef arrGrades As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrGrades, "Grade", objError)
         End Sub
 
         Public Shared Sub GetLocationFromEmployee(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
@@ -504,7 +581,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetTeamFromEmployee(ByRef arrTeams As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrTeams, "Team", objError)
         End Sub
 
         ''' <summary>The banks the employees' pay details name, each once, in order.</summary>

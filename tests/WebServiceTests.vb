@@ -35,6 +35,16 @@ Public Class WebServiceTests
         Assert.Equal("1", UserLogin("admin", "admin"))
     End Sub
 
+    ''' <summary>The service takes HTTP POST too (the form fields as arguments), as Mono serves it.</summary>
+    <Fact>
+    Public Sub UserLogin_OverHttpPost_AnswersAsOverSoap()
+        Using objHttp As New Net.Http.HttpClient
+            Dim objForm As New Net.Http.FormUrlEncodedContent(New Dictionary(Of String, String) From {{"LoginName", "admin"}, {"Password", "admin"}})
+            Dim strResponse As String = objHttp.PostAsync(SiteClient.BaseUrl & "/WebService.asmx/UserLogin", objForm).Result.Content.ReadAsStringAsync().Result
+            Assert.Equal("1", XDocument.Parse(strResponse).Root.Value)
+        End Using
+    End Sub
+
     ''' <summary>0 for a wrong password or a user with no company, 2 for one without the OnlineDownloader permission (83).</summary>
     <Fact>
     Public Sub UserLogin_RefusesWrongPasswords_UsersWithoutCompanies_AndWithoutThePermission()

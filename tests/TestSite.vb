@@ -104,4 +104,47 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    ''' <summary>The administrator in Main, then on the page, opened as the menu opens it.</summary>
+    Public Function AdminPage(ByVal strPath As String) As SiteClient
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get(strPath)
+        Return objClient
+    End Function
+
+    ''' <summary>The message the page's grid shows after a command (the handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal objClient As SiteClient) As String
+        Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The text of the cells of each data row of the page's (first) grid, tags removed.</summary>
+    Public Function GridRows(ByVal objClient As SiteClient) As List(Of String())
+        Dim strTable As String = Regex.Match(objClient.Html, "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value
+        Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(objRow) Regex.Matches(objRow.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) Net.WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).Where(Function(arrCells) arrCells.Length > 1).ToList()
+    End Function
+
+    ''' <summary>A company made through the library, before the administrator signs in to see it.</summary>
+    Public Function MakeCompany(Optional ByVal blnVisible As Boolean = True) As Integer
+        Dim objCompany As New Company With {.CompanyFName = UniqueName("Company "), .CompanySName = UniqueName("C"), .IsVisible = blnVisible}
+        Dim objError As New ErrorObj
+        CompanyManagement.AddCompany(objCompany, 1, objError)
+        Assert.Equal("", objError.Message)
+        Return objCompany.CompanyId
+    End Function
+
+    ''' <summary>A shift (09:00 to 18:00) made through the library.</summary>
+    Public Function MakeShift() As Shift
+        Dim objShift As New Shift With {.ShiftFullName = UniqueName("Shift "), .ShiftShortName = UniqueName("S"), .ShiftType = "Shift", .ShiftBeginTime = "09:00", .ShiftEndTime = "18:00"}
+        Dim objError As New ErrorObj
+        ShiftManagement.AddShift(objShift, objError)
+        Assert.Equal("", objError.Message)
+        Return objShift
+    End Function
+
+    ''' <summary>The days of a shift calendar page's day table ("yyyy-M-d") that show a shift, with its short name.</summary>
+    Public Function DayShifts(ByVal objClient As SiteClient) As Dictionary(Of String, String)
+        Return Regex.Matches(objClient.Html, "<td[^>]*MonthCell_OnMouseDown\(this,(?:'|&#39;)([^'&]+)(?:'|&#39;)\)[^>]*>([^<]*)</td>", RegexOptions.IgnoreCase).Cast(Of Match)().
+            Where(Function(m) m.Groups(2).Value.Trim() <> "").ToDictionary(Function(m) m.Groups(1).Value, Function(m) Net.WebUtility.HtmlDecode(m.Groups(2).Value.Trim()))
+    End Function
+
 End Module

@@ -17,15 +17,6 @@ Public Class UsersTests
 
 #Region "Helpers"
 
-    ''' <summary>A company made through the library, before the administrator signs in to see it.</summary>
-    Private Shared Function MakeCompany(ByVal blnVisible As Boolean) As Integer
-        Dim objCompany As New Company With {.CompanyFName = UniqueName("Company "), .CompanySName = UniqueName("C"), .IsVisible = blnVisible}
-        Dim objError As New ErrorObj
-        CompanyManagement.AddCompany(objCompany, 1, objError)
-        Assert.Equal("", objError.Message)
-        Return objCompany.CompanyId
-    End Function
-
     ''' <summary>Signs the administrator in and opens System Users from Main, as its menu does.</summary>
     Private Shared Sub OpenUsers(ByVal objClient As SiteClient)
         AdminMain(objClient)

@@ -431,3 +431,100 @@ CREATE TABLE WorkCodes (
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
+
+-- Shifts and shift calendars are rows of one table, told apart by ShiftType ('Shift' or
+-- 'ShiftCalendar'), since employee and department shifts name either by ShiftId. A shift
+-- calendar's shift of each date is in ShiftCalendarShifts. Shift 1 is the weekly off.
+CREATE TABLE Shifts (
+  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  ShiftBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  ShiftEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break1 SMALLINT NOT NULL DEFAULT 0,
+  Break1BeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break1EndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break2 SMALLINT NOT NULL DEFAULT 0,
+  Break2BeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break2EndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  FlexibleShift INT NOT NULL DEFAULT 0,
+  GraceTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  IsGraceTimeApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPartialDayApplicable SMALLINT NOT NULL DEFAULT 0,
+  PartialDay VARCHAR(20) NOT NULL DEFAULT '',
+  PartialDayBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  PartialDayEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  PunchBeginDuration INT NOT NULL DEFAULT 0,
+  PunchEndDuration INT NOT NULL DEFAULT 0
+);
+INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName, ShiftType) VALUES (1, 'Weekly Off', 'WO', 'Shift');
+
+CREATE TABLE ShiftCalendarShifts (
+  ShiftCalendarId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftCalendarId, ShiftDate)
+);
+
+-- The shift or shift calendar an employee works from FromDate to ToDate; a day has one.
+CREATE TABLE EmployeeShifts (
+  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  KEY (EmployeeId, FromDate)
+);
+
+-- The shift schedule: an employee's shift of one date, set day by day; it overrides the others.
+CREATE TABLE EmployeeShiftSchedule (
+  EmployeeId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (EmployeeId, ShiftDate)
+);
+
+-- The shift or shift calendar a department of a company works from FromDate to ToDate.
+CREATE TABLE CompanyDepartmentShifts (
+  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  CompanyId INT NOT NULL DEFAULT 0,
+  DepartmentId INT NOT NULL,
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift'
+);
+
+-- Company 0 holds the holidays of every company; HolidayGroups lists the holiday groups a holiday
+-- is for ("2,5"), none meaning all.
+CREATE TABLE Holidays (
+  HolidayId INT AUTO_INCREMENT PRIMARY KEY,
+  HolidayName VARCHAR(100) NOT NULL DEFAULT '',
+  HolidayDate DATETIME NOT NULL,
+  CompanyId INT NOT NULL DEFAULT 0,
+  HolidayGroups VARCHAR(255) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- MarkedAs is how the attendance counts a day of the leave: 'Present' or 'Absent'. CL, SL and PL
+-- (ids 1 to 3) are kept: the leave types page may not rename or delete them.
+CREATE TABLE LeaveTypes (
+  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
+  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
+  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
+  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
+  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
+  Gender VARCHAR(10) NOT NULL DEFAULT 'All',
+  MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
+  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
+  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
+  Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit) VALUES
+  (1, 'Casual Leave', 'CL', 12),
+  (2, 'Sick Leave', 'SL', 12),
+  (3, 'Privilege Leave', 'PL', 15);

@@ -8,24 +8,53 @@ Namespace Manage
 
         #Region " Leave Types "
 
+        ' The columns of LeaveTypes, named as the LeaveType properties.
+        Private Shared ReadOnly arrLeaveTypeColumns As String() = {"LeaveTypeFName", "LeaveTypeSName", "YearlyLimit", "CarryforwardLimit", "Gender", "MarkedAs", "ConsiderWeeklyOff", "ConsiderHoliday", "IsAllowNegativeBalance", "Description"}
+
         Public Shared Sub AddLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objLeaveType.LeaveTypeId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (" & String.Join(", ", arrLeaveTypeColumns) & ") VALUES (@" & String.Join(", @", arrLeaveTypeColumns) & ")",
+                    DatabaseConnection.ObjectParameters(objLeaveType, arrLeaveTypeColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrParameters As New List(Of Object)(DatabaseConnection.ObjectParameters(objLeaveType, arrLeaveTypeColumns, Nothing))
+                arrParameters.AddRange({"@LeaveTypeId", objLeaveType.LeaveTypeId})
+                DatabaseConnection.ExecuteNonQuery("UPDATE LeaveTypes SET " & String.Join(", ", arrLeaveTypeColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE LeaveTypeId=@LeaveTypeId", arrParameters.ToArray())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteLeaveType(ByVal intLeaveTypeId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", intLeaveTypeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetLeaveTypeDetails(ByRef dvLeaveTypes As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvLeaveTypes = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes ORDER BY LeaveTypeId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetLeaveTypeDetailsById(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLeaveTypes As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveType.LeaveTypeId)
+                If dtLeaveTypes.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtLeaveTypes.Rows(0), objLeaveType, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets LeaveTypeId of the leave type whose short name objLeaveType carries.</summary>
@@ -33,8 +62,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every leave type as a RecordList item (Id, Name: the full name).</summary>
         Public Shared Sub GetLeaveTypeNamesList(ByRef alLeaveTypes As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drLeaveType As DataRow In DatabaseConnection.GetDataTable("SELECT LeaveTypeId, LeaveTypeFName FROM LeaveTypes ORDER BY LeaveTypeId").Rows
+                    alLeaveTypes.Add(New RecordList With {.Id = CInt(drLeaveType("LeaveTypeId")), .Name = drLeaveType("LeaveTypeFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

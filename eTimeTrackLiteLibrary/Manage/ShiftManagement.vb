@@ -8,8 +8,16 @@ Namespace Manage
 
         #Region " Shifts "
 
+        ' Columns of Shifts whose property in Shift has another name.
+        Private Shared ReadOnly dictShiftFields As New Dictionary(Of String, String) From {{"ShiftFName", "ShiftFullName"}, {"ShiftSName", "ShiftShortName"}, {"PunchEndDuration", "punchEndDuration"}}
+
         Public Shared Sub AddShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Shifts", GetType(Shift), dictShiftFields).Where(Function(strColumn) strColumn <> "ShiftId").ToArray()
+                objShift.ShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objShift, arrColumns, dictShiftFields))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
@@ -25,7 +33,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetShiftDetailsById(ByRef objShift As Shift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtShifts As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Shifts WHERE ShiftId=@ShiftId", "@ShiftId", objShift.ShiftId)
+                If dtShifts.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtShifts.Rows(0), objShift, dictShiftFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetShiftIdByShiftSName(ByVal strShiftSName As String, ByRef intShiftId As Integer, ByRef objError As ErrorObj)
@@ -38,15 +53,32 @@ Namespace Manage
 
         ''' <summary>strShiftType is "Shift" or "ShiftCalendar".</summary>
         Public Shared Sub GetShiftNamesListByShiftType(ByVal strShiftType As String, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetShiftNamesList(strShiftType, 0, alShifts, objError)
         End Sub
 
+        ''' <summary>The shifts of the type but the weekly off (shift 1), which the calendars set apart.</summary>
         Public Shared Sub GetShiftNamesListByShiftTypewithoutWeeklyOff(ByVal strShiftType As String, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetShiftNamesList(strShiftType, 1, alShifts, objError)
         End Sub
 
+        ''' <summary>The shifts of the type (ShiftId, ShiftSName) as the first table of dsShifts.</summary>
         Public Shared Sub GetShiftNamesListByShiftTypeToDataview(ByVal strShiftType As String, ByRef dsShifts As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsShifts.Tables.Add(DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType ORDER BY ShiftSName", "@ShiftType", strShiftType))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        ''' <summary>The shifts of the type as RecordList items (Id, Name: the short name), but the one intLeftOutShiftId names.</summary>
+        Private Shared Sub GetShiftNamesList(ByVal strShiftType As String, ByVal intLeftOutShiftId As Integer, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
+            Try
+                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType AND ShiftId<>@ShiftId ORDER BY ShiftSName", "@ShiftType", strShiftType, "@ShiftId", intLeftOutShiftId).Rows
+                    alShifts.Add(New RecordList With {.Id = CInt(drShift("ShiftId")), .Name = drShift("ShiftSName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -59,13 +59,14 @@ Namespace Utilities
             Next
         End Sub
 
-        ''' <summary>Fills a year list from ten years back to next year.</summary>
+        ''' <summary>Fills a year list from ten years back to next year, with this year selected.</summary>
         Public Sub LoadYearsDropDown(ByVal drpYear As DropDownList)
             Dim intYear As Integer
             drpYear.Items.Clear()
             For intYear = Now.Year - 10 To Now.Year + 1
                 drpYear.Items.Add(New ListItem(CStr(intYear), CStr(intYear)))
             Next
+            drpYear.SelectedValue = CStr(Now.Year)
         End Sub
 
         ''' <summary>Fills a month list: the month's name as text, its number (1 to 12) as value.</summary>

@@ -79,7 +79,7 @@ Public Class SiteClient
     ''' <summary>The values the current page's form would post (checked boxes and selected options only).</summary>
     Public Function FormFields() As Dictionary(Of String, String)
         Dim dictFields As New Dictionary(Of String, String)
-        For Each objInput As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
+        For Each objInput As Match In Regex.Matches(Html, InputTag, RegexOptions.IgnoreCase)
             Dim strName As String = Attribute(objInput.Value, "name")
             Dim strType As String = Attribute(objInput.Value, "type").ToLower()
             If strName = "" OrElse strType = "submit" OrElse strType = "button" OrElse strType = "image" Then Continue For
@@ -105,7 +105,7 @@ Public Class SiteClient
 
     ''' <summary>The value of the input with this id (or name) on the current page.</summary>
     Public Function InputValue(ByVal strId As String) As String
-        For Each objInput As Match In Regex.Matches(Html, "<input\b[^>]*>", RegexOptions.IgnoreCase)
+        For Each objInput As Match In Regex.Matches(Html, InputTag, RegexOptions.IgnoreCase)
             If Attribute(objInput.Value, "id") = strId OrElse Attribute(objInput.Value, "name") = strId Then
                 Return Attribute(objInput.Value, "value")
             End If
@@ -118,6 +118,9 @@ Public Class SiteClient
         Dim objMatch As Match = Regex.Match(Html, "<(\w+)[^>]*\bid=""" & Regex.Escape(strId) & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
         Return If(objMatch.Success, WebUtility.HtmlDecode(Regex.Replace(objMatch.Groups(2).Value, "<[^>]+>", "")).Trim(), Nothing)
     End Function
+
+    ''' <summary>An input tag; its quoted attribute values may hold "&gt;", as a browser reads them.</summary>
+    Private Const InputTag As String = "<input\b(?:[^>""']|""[^""]*""|'[^']*')*>"
 
     Private Shared Function Attribute(ByVal strTag As String, ByVal strName As String) As String
         Dim objMatch As Match = Regex.Match(strTag, "\b" & strName & "\s*=\s*(""([^""]*)""|'([^']*)')", RegexOptions.IgnoreCase)

@@ -250,8 +250,32 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The blacklisted punches of the month's table (punches of faces the device did not know,
+        ''' kept as user "0" with their photo) of the device (all for "0") that the condition selects
+        ''' (it names the punch table dl), with the table's name and the device's names.
+        ''' </summary>
         Public Shared Sub GetBlacklistedLogList(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+                Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+                ' A month without punches has no table; the empty template then gives the columns.
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT dl.DeviceLogId, '" & strTable & "' AS TableName, dl.FileName, dl.DownloadDate, dl.LogDate, dl.DeviceId, dl.UserId, d.DeviceFName, d.DeviceSName, d.SerialNumber" &
+                    " FROM " & strTable & " dl LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE dl.UserId='0'"
+                If CInt(strDeviceId) <> 0 Then
+                    strSql &= " AND dl.DeviceId=" & CInt(strDeviceId)
+                End If
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                If strSortBy.Trim() <> "" Then
+                    strSql &= " ORDER BY " & strSortBy & If(strSortOrder.Trim().ToUpper() = "DESC", " DESC", " ASC")
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetCovid19DeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)

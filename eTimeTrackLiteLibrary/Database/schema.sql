@@ -286,8 +286,12 @@ CREATE TABLE LeaveEntries (
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
   LeaveDuration DOUBLE NOT NULL DEFAULT 0,
+  -- FullDay, 3/4Day, HalfDay or QuarterDay.
+  LeaveStatus VARCHAR(20) NOT NULL DEFAULT 'FullDay',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   CreatedDate DATETIME NULL
 );
 
@@ -297,8 +301,17 @@ CREATE TABLE SpecialEntries (
   EmployeeId INT NOT NULL,
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
+  -- "OD"; times "HH:mm" ("" for the whole day), Duration in minutes.
+  SpecialType VARCHAR(20) NOT NULL DEFAULT 'OD',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  BeginTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  Duration INT NOT NULL DEFAULT 0,
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   CreatedDate DATETIME NULL
 );
 

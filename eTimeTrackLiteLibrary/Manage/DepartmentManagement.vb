@@ -28,7 +28,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDepartmentList(ByRef dvDepartments As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvDepartments = New DataView(DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentFName, DepartmentSName, Description FROM Departments WHERE RecordStatus=1 ORDER BY DepartmentFName"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Every department as a RecordList item (Id, Name: the full name).</summary>
@@ -57,11 +61,22 @@ Namespace Manage
         End Sub
 
         Public Shared Sub DeleteDepartmentHeads(ByVal strDepartmentId As String, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM DepartmentHeads WHERE DepartmentId=@DepartmentId AND EmployeeId=@EmployeeId", "@DepartmentId", CInt(strDepartmentId), "@EmployeeId", CInt(strEmployeeId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The heads of the department, with their code, name, designation and contacts, by code.</summary>
         Public Shared Sub GetDepartmentHeadsWeb(ByVal strDepartmentId As String, ByRef dvDepartmentHeads As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvDepartmentHeads = New DataView(DatabaseConnection.GetDataTable("SELECT dh.DepartmentId, dh.EmployeeId, d.DepartmentSName, e.EmployeeCode, e.EmployeeName, e.Designation, e.Email, e.ContactNo, e.LoginName" &
+                    " FROM DepartmentHeads dh INNER JOIN Employees e ON e.EmployeeId=dh.EmployeeId INNER JOIN Departments d ON d.DepartmentId=dh.DepartmentId WHERE dh.DepartmentId=@DepartmentId AND e.RecordStatus=1 ORDER BY e.EmployeeCode",
+                    "@DepartmentId", CInt(strDepartmentId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

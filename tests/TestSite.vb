@@ -147,4 +147,37 @@ Public Module TestSite
             Where(Function(m) m.Groups(2).Value.Trim() <> "").ToDictionary(Function(m) m.Groups(1).Value, Function(m) Net.WebUtility.HtmlDecode(m.Groups(2).Value.Trim()))
     End Function
 
+    Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    ''' <summary>
+    ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
+    ''' pages that need a device (the trial allows five in all).
+    ''' </summary>
+    Public Function RootPagesDevice() As Device
+        Return objRootPagesDevice.Value
+    End Function
+
+    ''' <summary>The answer to the captcha's question on the current page ("What is a + b?").</summary>
+    Public Function CaptchaAnswer(ByVal objClient As SiteClient) As String
+        Dim objQuestion As Match = Regex.Match(objClient.Html, "What is (\d+) \+ (\d+)\?")
+        Assert.True(objQuestion.Success, "The page asks no captcha question.")
+        Return CStr(CInt(objQuestion.Groups(1).Value) + CInt(objQuestion.Groups(2).Value))
+    End Function
+
+    ''' <summary>
+    ''' On the administrator site's employee login (EmployeeLogin.aspx), fills in the login and the
+    ''' captcha's answer (by default the right one) and signs in.
+    ''' </summary>
+    Public Function EmployeeSignIn(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String, Optional ByVal strAnswer As String = Nothing) As String
+        Dim strAnswerField As String = Regex.Match(objClient.Html, "<input[^>]*name=""([^""]+)""[^>]*id=""CaptchaControl1_Answer""").Groups(1).Value
+        Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
+    End Function
+
 End Module

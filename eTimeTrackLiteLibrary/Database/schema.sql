@@ -28,7 +28,9 @@ CREATE TABLE Users (
   AccessI SMALLINT NOT NULL DEFAULT 0,
   IsAdmin SMALLINT NOT NULL DEFAULT 0,
   IsWebAPI SMALLINT NOT NULL DEFAULT 0,
-  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1
+  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
+  -- The code of the user's password-reset link.
+  UniqueCode VARCHAR(100) NOT NULL DEFAULT ''
 );
 
 -- The permissions a user may be given (the ids of the permission tree of the user pages).
@@ -245,6 +247,9 @@ CREATE TABLE DeviceLogs (
   LocationAddress VARCHAR(1000) NULL,
   EmployeeImage LONGBLOB NULL,
   IsInGeofence SMALLINT NOT NULL DEFAULT 0,
+  -- A temperature device's (FaceTMP, ExternalTMP) reading and mask check.
+  BodyTemperature DECIMAL(5,2) NOT NULL DEFAULT 0,
+  IsMaskOn SMALLINT NOT NULL DEFAULT 0,
   PRIMARY KEY (DeviceId, UserId, LogDate),
   KEY (UserId, LogDate)
 );
@@ -567,3 +572,23 @@ INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit
   (1, 'Casual Leave', 'CL', 12),
   (2, 'Sick Leave', 'SL', 12),
   (3, 'Privilege Leave', 'PL', 15);
+
+-- The users each device holds (the device's verification group with them).
+CREATE TABLE DeviceUsers (
+  DeviceId INT NOT NULL,
+  EmployeeId INT NOT NULL,
+  VerifyGroup VARCHAR(20) NOT NULL DEFAULT '',
+  PRIMARY KEY (DeviceId, EmployeeId)
+);
+
+-- The employees' templates as the devices send them: BioType Fingerprint (BioId the finger), Palm,
+-- Face (BioId 121 the face photo).
+CREATE TABLE EmployeesBio (
+  EmployeeBioId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  BioType VARCHAR(20) NOT NULL DEFAULT '',
+  BioId INT NOT NULL DEFAULT 0,
+  Bio LONGTEXT NULL,
+  BioVersion VARCHAR(10) NOT NULL DEFAULT '',
+  UNIQUE KEY (EmployeeId, BioType, BioId)
+);

@@ -213,8 +213,13 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The templates (EmployeesBio) the condition selects, by employee, type and index.</summary>
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvEmployeeBio = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM EmployeesBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeId, BioType, BioId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeBioPicByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeCode As String, ByRef objError As ErrorObj, ByRef bytBioPic As Byte())
@@ -225,12 +230,24 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Keeps the fingerprint templates a browser's reader captured as the employee's finger intBioIndex.</summary>
         Public Shared Sub SaveEmployeeBioSensorFromWeb(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strPassword As String, ByVal intPrivilege As Integer, ByVal arrTemplates As ArrayList, ByVal strCardNumber As String, ByVal strBioVersion As String, ByRef objError As ErrorObj, ByVal intBioIndex As Integer)
-            Throw New NotImplementedException()
+            Try
+                For Each objTemplate As Object In arrTemplates
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@EmployeeId, 'Fingerprint', @BioId, @Bio, @BioVersion) ON DUPLICATE KEY UPDATE Bio=@Bio, BioVersion=@BioVersion",
+                        "@EmployeeId", intEmployeeId, "@BioId", intBioIndex, "@Bio", CStr(objTemplate), "@BioVersion", strBioVersion)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteEmployeeFingerBioFromWeb(ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeesBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

@@ -28,12 +28,24 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Makes the device a slave of the master, which becomes (or stays) a master device (MasterId 1).</summary>
         Public Shared Sub AddSlaveDevices(ByVal strSlaveDeviceId As String, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT IGNORE INTO SlaveDevices (MasterDeviceId, SlaveDeviceId) VALUES (@MasterDeviceId, @SlaveDeviceId)", "@MasterDeviceId", CInt(strMasterDeviceId), "@SlaveDeviceId", CInt(strSlaveDeviceId))
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET MasterId=1 WHERE DeviceId=@DeviceId", "@DeviceId", CInt(strMasterDeviceId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Deletes the master device; its slaves are devices of their own again.</summary>
         Public Shared Sub DeleteMasterDevice(ByVal strDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM SlaveDevices WHERE MasterDeviceId=@DeviceId", "@DeviceId", CInt(strDeviceId))
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Devices WHERE DeviceId=@DeviceId AND MasterId=1", "@DeviceId", CInt(strDeviceId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
@@ -197,8 +209,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The employees enrolled on the master device, with what a device keeps of them (C7 their privilege).</summary>
         Public Shared Sub GetEmployeesByMasterId(ByRef dvEmployees As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable("SELECT e.EmployeeId, e.EmployeeName, e.EmployeeCode, e.EmployeeCodeInDevice, e.Privilege AS C7, e.EmployeeRFIDNumber, e.EmployeeDevicePassword, e.EmployeeDeviceGroup" &
+                    " FROM DeviceUsers du INNER JOIN Employees e ON e.EmployeeId=du.EmployeeId WHERE du.DeviceId=@DeviceId AND e.RecordStatus=1 ORDER BY e.EmployeeCode", "@DeviceId", CInt(strMasterDeviceId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub getEmployeeIdbyDeviceCodeForWeb(ByVal strEmployeeCodeInDevice As String, ByVal intUserId As Integer, ByRef intEmployeeId As Integer, ByRef objError As ErrorObj, ByVal intDeviceEmployeeId As Integer, ByVal strDeviceId As String, ByVal strMasterId As String, ByVal strEmployeeName As String, ByVal intCompanyId As Integer)

@@ -281,8 +281,15 @@ CREATE TABLE AttendanceLogs (
   PreserveOverTime SMALLINT NOT NULL DEFAULT 0,
   IsOnLeave SMALLINT NOT NULL DEFAULT 0,
   LeaveType VARCHAR(50) NOT NULL DEFAULT '',
+  LeaveTypeId INT NOT NULL DEFAULT 0,
+  -- The part of the day on leave (1, 0.75, 0.5, 0.25).
+  LeaveDuration DOUBLE NOT NULL DEFAULT 0,
   IsonSpecialOff SMALLINT NOT NULL DEFAULT 0,
+  SpecialOffType VARCHAR(20) NOT NULL DEFAULT '',
   SpecialOffDuration INT NOT NULL DEFAULT 0,
+  -- The shift's minutes less its breaks; -1 in MissedOutPunch when the day's last punch is an in.
+  ShiftDuration INT NOT NULL DEFAULT 0,
+  MissedOutPunch SMALLINT NOT NULL DEFAULT 0,
   Present DOUBLE NOT NULL DEFAULT 0,
   Absent DOUBLE NOT NULL DEFAULT 0,
   WeeklyOff DOUBLE NOT NULL DEFAULT 0,
@@ -349,11 +356,53 @@ CREATE TABLE Geofences (
   Locations VARCHAR(1000) NOT NULL DEFAULT ''
 );
 
+-- A category holds the attendance rules of its employees (minutes; flags -1/0): grace times, half
+-- and absent days by work minutes (P...: on a shift's partial day), half days for late coming or
+-- early going, the overtime formula with its minimum and maximum, which punches count, and the
+-- weekly offs (WeeklyOff1 and WeeklyOff2 are days of the week, Sunday 0; WhichSaturday the weeks of
+-- the month of the second, "2,4," or "Every", "Alt(2,4)", "1st"...). Category 1 is the default one.
 CREATE TABLE Categories (
   CategoryId INT AUTO_INCREMENT PRIMARY KEY,
   CategoryFName VARCHAR(100) NOT NULL DEFAULT '',
-  CategorySName VARCHAR(50) NOT NULL DEFAULT ''
+  CategorySName VARCHAR(50) NOT NULL DEFAULT '',
+  OvertimeFormula VARCHAR(50) NOT NULL DEFAULT 'OT Not Applicable',
+  MinOT INT NOT NULL DEFAULT 0,
+  MaxOT INT NOT NULL DEFAULT 0,
+  GraceTime INT NOT NULL DEFAULT 0,
+  EarlyGoingGraceTime INT NOT NULL DEFAULT 0,
+  ConsiderFirstLastPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderEarlyPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderLatePunch SMALLINT NOT NULL DEFAULT 0,
+  DeductBreakHours SMALLINT NOT NULL DEFAULT 0,
+  ForMissedPunch SMALLINT NOT NULL DEFAULT 0,
+  CalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  HalfDayMins INT NOT NULL DEFAULT 0,
+  CalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  AbsentDayMins INT NOT NULL DEFAULT 0,
+  PCalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  PHalfDayMins INT NOT NULL DEFAULT 0,
+  PCalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  PAbsentDayMins INT NOT NULL DEFAULT 0,
+  ChkMarkHalfDayLate SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayLateMins INT NOT NULL DEFAULT 0,
+  ChkMarkEarlyGoing SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayEarlyGoingMins INT NOT NULL DEFAULT 0,
+  MarkWOandHAsAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsPreDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsBothDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkAsAbsentForLate SMALLINT NOT NULL DEFAULT 0,
+  ContiousLateDay INT NOT NULL DEFAULT 0,
+  AbsentDayType VARCHAR(20) NOT NULL DEFAULT '',
+  TransferHPintoCompOff SMALLINT NOT NULL DEFAULT 0,
+  TransferWOPintoCompOff SMALLINT NOT NULL DEFAULT 0,
+  SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff1 INT NOT NULL DEFAULT 0,
+  SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff2 INT NOT NULL DEFAULT 6,
+  WhichSaturday VARCHAR(20) NOT NULL DEFAULT ''
 );
+
+INSERT INTO Categories (CategoryId, CategoryFName, CategorySName, SundayWeeklyOff) VALUES (1, 'Default', 'Default', -1);
 
 -- The loans and salary advances given to employees, and their monthly
 -- repayments (a loan belongs to an employee, so one for no employee is refused).
@@ -486,103 +535,6 @@ CREATE TABLE WorkCodes (
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
 
--- Shifts and shift calendars are rows of one table, told apart by ShiftType ('Shift' or
--- 'ShiftCalendar'), since employee and department shifts name either by ShiftId. A shift
--- calendar's shift of each date is in ShiftCalendarShifts. Shift 1 is the weekly off.
-CREATE TABLE Shifts (
-  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
-  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
-  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
-  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
-  ShiftBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  ShiftEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  Break1 SMALLINT NOT NULL DEFAULT 0,
-  Break1BeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  Break1EndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  Break2 SMALLINT NOT NULL DEFAULT 0,
-  Break2BeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  Break2EndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  FlexibleShift INT NOT NULL DEFAULT 0,
-  GraceTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  IsGraceTimeApplicable SMALLINT NOT NULL DEFAULT 0,
-  IsPartialDayApplicable SMALLINT NOT NULL DEFAULT 0,
-  PartialDay VARCHAR(20) NOT NULL DEFAULT '',
-  PartialDayBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  PartialDayEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  PunchBeginDuration INT NOT NULL DEFAULT 0,
-  PunchEndDuration INT NOT NULL DEFAULT 0
-);
-INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName, ShiftType) VALUES (1, 'Weekly Off', 'WO', 'Shift');
-
-CREATE TABLE ShiftCalendarShifts (
-  ShiftCalendarId INT NOT NULL,
-  ShiftDate DATETIME NOT NULL,
-  ShiftId INT NOT NULL,
-  PRIMARY KEY (ShiftCalendarId, ShiftDate)
-);
-
--- The shift or shift calendar an employee works from FromDate to ToDate; a day has one.
-CREATE TABLE EmployeeShifts (
-  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
-  EmployeeId INT NOT NULL,
-  FromDate DATETIME NOT NULL,
-  ToDate DATETIME NOT NULL,
-  ShiftId INT NOT NULL,
-  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
-  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
-  KEY (EmployeeId, FromDate)
-);
-
--- The shift schedule: an employee's shift of one date, set day by day; it overrides the others.
-CREATE TABLE EmployeeShiftSchedule (
-  EmployeeId INT NOT NULL,
-  ShiftDate DATETIME NOT NULL,
-  ShiftId INT NOT NULL,
-  PRIMARY KEY (EmployeeId, ShiftDate)
-);
-
--- The shift or shift calendar a department of a company works from FromDate to ToDate.
-CREATE TABLE CompanyDepartmentShifts (
-  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
-  CompanyId INT NOT NULL DEFAULT 0,
-  DepartmentId INT NOT NULL,
-  FromDate DATETIME NOT NULL,
-  ToDate DATETIME NOT NULL,
-  ShiftId INT NOT NULL,
-  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift'
-);
-
--- Company 0 holds the holidays of every company; HolidayGroups lists the holiday groups a holiday
--- is for ("2,5"), none meaning all.
-CREATE TABLE Holidays (
-  HolidayId INT AUTO_INCREMENT PRIMARY KEY,
-  HolidayName VARCHAR(100) NOT NULL DEFAULT '',
-  HolidayDate DATETIME NOT NULL,
-  CompanyId INT NOT NULL DEFAULT 0,
-  HolidayGroups VARCHAR(255) NOT NULL DEFAULT '',
-  Description VARCHAR(255) NOT NULL DEFAULT ''
-);
-
--- MarkedAs is how the attendance counts a day of the leave: 'Present' or 'Absent'. CL, SL and PL
--- (ids 1 to 3) are kept: the leave types page may not rename or delete them.
-CREATE TABLE LeaveTypes (
-  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
-  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
-  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
-  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
-  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
-  Gender VARCHAR(10) NOT NULL DEFAULT 'All',
-  MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
-  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
-  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
-  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
-  Description VARCHAR(255) NOT NULL DEFAULT ''
-);
-INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit) VALUES
-  (1, 'Casual Leave', 'CL', 12),
-  (2, 'Sick Leave', 'SL', 12),
-  (3, 'Privilege Leave', 'PL', 15);
-
 -- The commands queued for the devices: a device fetches its pending ones (getrequest.aspx,
 -- DeviceCommandGet.aspx) and reports each one's result in Status (devicecmd.aspx,
 -- DeviceCommandPost.aspx). A face or photo sent apart from the command line is in DeviceFaceBio.
@@ -609,6 +561,143 @@ CREATE TABLE DeviceErrorMessages (
   ErrorMessage TEXT NULL,
   Content LONGTEXT NULL,
   ErrorDateTime DATETIME NOT NULL
+);
+
+-- The attendance calculation (CalculateAttendenceManagement) and what it reads.
+-- Shifts and shift calendars share one table and one id space (ShiftType 'Shift' or 'ShiftCalendar');
+-- times are "HH:mm", durations minutes, PartialDay a day of the week (Sunday 0). Shift 1 is the
+-- weekly off the rosters give to off days; 2 the General shift a day without one works.
+CREATE TABLE Shifts (
+  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  Break1 SMALLINT NOT NULL DEFAULT 0,
+  Break1BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2 SMALLINT NOT NULL DEFAULT 0,
+  Break2BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1Duration INT AS (IF(Break1<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break1EndTime, Break1BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  Break2Duration INT AS (IF(Break2<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break2EndTime, Break2BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  -- How many minutes before the shift begins its day's punches start.
+  PunchBeginDuration INT NOT NULL DEFAULT 0,
+  PunchEndDuration INT NOT NULL DEFAULT 0,
+  IsGraceTimeApplicable SMALLINT NOT NULL DEFAULT 0,
+  GraceTime VARCHAR(10) NOT NULL DEFAULT '',
+  IsPartialDayApplicable SMALLINT NOT NULL DEFAULT 0,
+  PartialDay VARCHAR(10) NOT NULL DEFAULT '',
+  PartialDayBeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  PartialDayEndTime VARCHAR(5) NOT NULL DEFAULT '',
+  FlexibleShift INT NOT NULL DEFAULT 0
+);
+
+INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName, BeginTime, EndTime) VALUES
+  (1, 'Weekly Off', 'WO', '00:00', '00:00'),
+  (2, 'General', 'GS', '09:00', '18:00');
+
+-- The shift of each date of a shift calendar.
+CREATE TABLE ShiftCalendarShifts (
+  ShiftCalendarId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftCalendarId, ShiftDate)
+);
+
+-- The shift or shift calendar an employee, or a department of a company, works between two dates,
+-- and an employee's shift of one date (the shift schedule), which comes first.
+CREATE TABLE EmployeeShifts (
+  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  KEY (EmployeeId)
+);
+
+CREATE TABLE CompanyDepartmentShifts (
+  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  CompanyId INT NOT NULL,
+  DepartmentId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL
+);
+
+CREATE TABLE EmployeeShiftSchedules (
+  EmployeeId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (EmployeeId, ShiftDate)
+);
+
+-- A holiday of one company (CompanyId 0: of all) for the holiday groups listed ("1,3"; "" for every
+-- employee; an employee in group -1 has only the holidays of every group).
+CREATE TABLE Holidays (
+  HolidayId INT AUTO_INCREMENT PRIMARY KEY,
+  HolidayName VARCHAR(100) NOT NULL DEFAULT '',
+  HolidayDate DATETIME NOT NULL,
+  CompanyId INT NOT NULL DEFAULT 0,
+  HolidayGroups VARCHAR(255) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- A leave type; a leave taken on a weekly off or holiday counts only where ConsiderWeeklyOff or
+-- ConsiderHoliday says so; MarkedAs "Absent" for leave without pay.
+CREATE TABLE LeaveTypes (
+  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
+  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
+  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
+  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
+  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
+  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
+  MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
+  Gender VARCHAR(10) NOT NULL DEFAULT ''
+);
+-- CL, SL and PL (ids 1 to 3) are kept: the leave types page may not rename or delete them.
+INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit) VALUES
+  (1, 'Casual Leave', 'CL', 12),
+  (2, 'Sick Leave', 'SL', 12),
+  (3, 'Privilege Leave', 'PL', 15);
+
+-- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
+CREATE TABLE CustomOTSettings (
+  CustomOTSettingsId INT PRIMARY KEY,
+  WorkDurationTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  HolidayOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  WeeklyOffOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  HolidayOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  WeekOffOTMultiplyBy DOUBLE NOT NULL DEFAULT 1
+);
+
+-- The canteen: its items (CanteenItemCode is the work code a canteen device sends with a punch) with
+-- what the employee and the employer pay, and its sessions, each with the item it serves by default.
+CREATE TABLE CanteenItems (
+  CanteenItemId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenItemName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenItemSName VARCHAR(50) NOT NULL DEFAULT '',
+  CanteenItemCode VARCHAR(20) NOT NULL DEFAULT '',
+  EmployeeContribution DOUBLE NOT NULL DEFAULT 0,
+  EmployerContribution DOUBLE NOT NULL DEFAULT 0
+);
+
+CREATE TABLE CanteenTimings (
+  CanteenTimingId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenTimingName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenTimingCode VARCHAR(50) NOT NULL DEFAULT '',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  DefaultItem INT NOT NULL DEFAULT 0
 );
 
 -- The employees enrolled on each device.

@@ -11,18 +11,15 @@ Namespace Manage
         ' An employee works one shift a day: a period given a shift is first taken out of the periods
         ' the employee had, so that the lists and the attendance find one period for a day.
 
-        ''' <summary>Gives each employee of EmployeeList (or EmployeeId when the list is empty) the shift from FromDate to ToDate.</summary>
+        ''' <summary>Gives the shift (or shift calendar, by ShiftType) from FromDate to ToDate to each employee of EmployeeList, or to EmployeeId when the list is empty.</summary>
         Public Shared Sub AddEmployeeShift(ByVal objEmployeeShift As EmployeeShift, ByRef objError As ErrorObj)
             Try
-                Dim arrEmployeeIds As New ArrayList(objEmployeeShift.EmployeeList)
-                If arrEmployeeIds.Count = 0 Then
-                    arrEmployeeIds.Add(objEmployeeShift.EmployeeId)
-                End If
+                Dim arrEmployeeIds As ArrayList = If(objEmployeeShift.EmployeeList.Count > 0, objEmployeeShift.EmployeeList, New ArrayList From {objEmployeeShift.EmployeeId})
                 For Each objEmployeeId As Object In arrEmployeeIds
                     RemovePeriod(CInt(objEmployeeId), objEmployeeShift.FromDate, objEmployeeShift.ToDate, 0)
-                    DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeShifts (EmployeeId, FromDate, ToDate, ShiftId, ShiftType, LastModifiedBy) VALUES (@EmployeeId, @FromDate, @ToDate, @ShiftId, @ShiftType, @LastModifiedBy)",
-                        "@EmployeeId", CInt(objEmployeeId), "@FromDate", objEmployeeShift.FromDate.Date, "@ToDate", objEmployeeShift.ToDate.Date,
-                        "@ShiftId", objEmployeeShift.ShiftId, "@ShiftType", objEmployeeShift.ShiftType, "@LastModifiedBy", objEmployeeShift.LastModifiedBy)
+                    objEmployeeShift.EmployeeShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO EmployeeShifts (EmployeeId, ShiftId, ShiftType, FromDate, ToDate, LastModifiedBy) VALUES (@EmployeeId, @ShiftId, @ShiftType, @FromDate, @ToDate, @LastModifiedBy)",
+                        "@EmployeeId", CInt(objEmployeeId), "@ShiftId", objEmployeeShift.ShiftId, "@ShiftType", If(objEmployeeShift.ShiftType = "", "Shift", objEmployeeShift.ShiftType),
+                        "@FromDate", objEmployeeShift.FromDate.Date, "@ToDate", objEmployeeShift.ToDate.Date, "@LastModifiedBy", objEmployeeShift.LastModifiedBy)
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message
@@ -136,7 +133,7 @@ Namespace Manage
                         drEmployee(CStr(intDay)) = "-"
                     Next
                 Next
-                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ss.EmployeeId, ss.ShiftDate, s.ShiftSName FROM EmployeeShiftSchedule ss INNER JOIN Shifts s ON s.ShiftId=ss.ShiftId WHERE ss.ShiftDate>=@FromDate AND ss.ShiftDate<@ToDate",
+                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ss.EmployeeId, ss.ShiftDate, s.ShiftSName FROM EmployeeShiftSchedules ss INNER JOIN Shifts s ON s.ShiftId=ss.ShiftId WHERE ss.ShiftDate>=@FromDate AND ss.ShiftDate<@ToDate",
                         "@FromDate", dtFirstDay, "@ToDate", dtFirstDay.AddMonths(1)).Rows
                     For Each drEmployee As DataRow In dtSchedule.Select("EmployeeId=" & CInt(drShift("EmployeeId")))
                         drEmployee(CStr(CDate(drShift("ShiftDate")).Day)) = drShift("ShiftSName").ToString()
@@ -152,9 +149,9 @@ Namespace Manage
         Public Shared Sub UpdateEmployeeShiftScheduleShifts(ByVal intEmployeeId As Integer, ByVal alSchedules As ArrayList)
             For Each strSchedule As String In alSchedules
                 Dim arrSchedule As String() = strSchedule.Split("'"c)
-                DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeeShiftSchedule WHERE EmployeeId=@EmployeeId AND ShiftDate=@ShiftDate", "@EmployeeId", intEmployeeId, "@ShiftDate", CDate(arrSchedule(1)))
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeeShiftSchedules WHERE EmployeeId=@EmployeeId AND ShiftDate=@ShiftDate", "@EmployeeId", intEmployeeId, "@ShiftDate", CDate(arrSchedule(1)))
                 If CInt(arrSchedule(0)) <> 0 Then
-                    DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeShiftSchedule (EmployeeId, ShiftDate, ShiftId) VALUES (@EmployeeId, @ShiftDate, @ShiftId)", "@EmployeeId", intEmployeeId, "@ShiftDate", CDate(arrSchedule(1)), "@ShiftId", CInt(arrSchedule(0)))
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeShiftSchedules (EmployeeId, ShiftDate, ShiftId) VALUES (@EmployeeId, @ShiftDate, @ShiftId)", "@EmployeeId", intEmployeeId, "@ShiftDate", CDate(arrSchedule(1)), "@ShiftId", CInt(arrSchedule(0)))
                 End If
             Next
         End Sub

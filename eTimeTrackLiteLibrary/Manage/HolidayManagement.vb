@@ -10,7 +10,8 @@ Namespace Manage
 
         Public Shared Sub AddHoliday(ByVal objHoliday As Holiday, ByRef objError As ErrorObj)
             Try
-                objHoliday.HolidayId = DatabaseConnection.ExecuteInsert("INSERT INTO Holidays (HolidayName, HolidayDate, CompanyId, HolidayGroups, Description) VALUES (@HolidayName, @HolidayDate, @CompanyId, @HolidayGroups, @Description)", HolidayParameters(objHoliday))
+                objHoliday.HolidayId = DatabaseConnection.ExecuteInsert("INSERT INTO Holidays (HolidayName, HolidayDate, CompanyId, HolidayGroups, Description) VALUES (@HolidayName, @HolidayDate, @CompanyId, @HolidayGroups, @Description)",
+                    "@HolidayName", objHoliday.HolidayName, "@HolidayDate", CDate(objHoliday.HolidayDate).Date, "@CompanyId", objHoliday.CompanyId, "@HolidayGroups", objHoliday.HolidayGroups, "@Description", objHoliday.Description)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try

@@ -9,39 +9,39 @@ Namespace Manage
         #Region " Leave Entries "
 
         ''' <summary>Adds the leave for each employee of objLeaveEntry.EmployeeList; the ids of employees whose balance would go negative come back in alNegativeBalanceEmployees.</summary>
+        ''' <remarks>A leave of a type that allows no negative balance is not added for an employee whose
+        ''' leaves of the type in the year would pass its yearly limit.</remarks>
         Public Shared Sub AddLeaveEntry(ByVal objLeaveEntry As LeaveEntry, ByRef alNegativeBalanceEmployees As ArrayList, ByRef objError As ErrorObj, ByVal blnFromWebAPI As Boolean)
-            ' A leave takes its days (FromDate to ToDate), or the part of its one day its status names.
-            ' Where the leave type allows no negative balance, an employee for whom the leaves of the
-            ' type in the year would pass its yearly limit gets none, and is named in the list.
             Try
-                Dim arrEmployeeIds As New ArrayList(objLeaveEntry.EmployeeList)
-                If arrEmployeeIds.Count = 0 Then
-                    arrEmployeeIds.Add(objLeaveEntry.EmployeeId)
-                End If
+                Dim arrEmployeeIds As ArrayList = If(objLeaveEntry.EmployeeList.Count > 0, objLeaveEntry.EmployeeList, New ArrayList From {objLeaveEntry.EmployeeId})
                 Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
-                Dim dblDuration As Double = (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
+                Dim dblDays As Double
                 Select Case strLeaveStatus
-                    Case "3/4Day" : dblDuration = 0.75
-                    Case "HalfDay" : dblDuration = 0.5
-                    Case "QuarterDay" : dblDuration = 0.25
+                    Case "3/4Day"
+                        dblDays = 0.75
+                    Case "HalfDay"
+                        dblDays = 0.5
+                    Case "QuarterDay"
+                        dblDays = 0.25
+                    Case Else
+                        dblDays = (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
                 End Select
-                Dim objLeaveType As New LeaveType With {.LeaveTypeId = objLeaveEntry.LeaveTypeId}
-                LeaveTypeManagement.GetLeaveTypeDetailsById(objLeaveType, objError)
-                Dim dtYear As New Date(objLeaveEntry.FromDate.Year, 1, 1)
+                Dim dtLeaveType As DataTable = DatabaseConnection.GetDataTable("SELECT YearlyLimit, IsAllowNegativeBalance FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveEntry.LeaveTypeId)
                 For Each objEmployeeId As Object In arrEmployeeIds
-                    If Not objLeaveType.IsAllowNegativeBalance Then
-                        Dim dblTaken As Double = CDbl(DatabaseConnection.ExecuteScalar("SELECT COALESCE(SUM(LeaveDuration), 0) FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND FromDate>=@FromDate AND FromDate<@ToDate",
-                            "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", dtYear, "@ToDate", dtYear.AddYears(1)))
-                        If dblTaken + dblDuration > objLeaveType.YearlyLimit Then
-                            alNegativeBalanceEmployees.Add(CInt(objEmployeeId))
+                    If dtLeaveType.Rows.Count > 0 AndAlso CInt(dtLeaveType.Rows(0)("IsAllowNegativeBalance")) = 0 AndAlso CDbl(dtLeaveType.Rows(0)("YearlyLimit")) > 0 Then
+                        Dim dblTaken As Double = CDbl(DatabaseConnection.ExecuteScalar("SELECT COALESCE(SUM(LeaveDuration), 0) FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND YEAR(FromDate)=@Year",
+                            "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@Year", objLeaveEntry.FromDate.Year))
+                        If dblTaken + dblDays > CDbl(dtLeaveType.Rows(0)("YearlyLimit")) Then
+                            If alNegativeBalanceEmployees IsNot Nothing Then
+                                alNegativeBalanceEmployees.Add(CInt(objEmployeeId))
+                            End If
                             Continue For
                         End If
                     End If
-                    DatabaseConnection.ExecuteNonQuery("INSERT INTO LeaveEntries (EmployeeId, LeaveTypeId, FromDate, ToDate, LeaveDuration, LeaveStatus, Remarks, IsApproved, ApprovedBy, LastModifiedBy, CreatedDate)" &
+                    objLeaveEntry.LeaveEntryId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveEntries (EmployeeId, LeaveTypeId, FromDate, ToDate, LeaveDuration, LeaveStatus, Remarks, IsApproved, ApprovedBy, LastModifiedBy, CreatedDate)" &
                         " VALUES (@EmployeeId, @LeaveTypeId, @FromDate, @ToDate, @LeaveDuration, @LeaveStatus, @Remarks, @IsApproved, @ApprovedBy, @LastModifiedBy, @CreatedDate)",
-                        "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date,
-                        "@LeaveDuration", dblDuration, "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)),
-                        "@ApprovedBy", objLeaveEntry.ApprovedBy, "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@CreatedDate", Now)
+                        "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", dblDays,
+                        "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy, "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@CreatedDate", Now)
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message

@@ -13,8 +13,8 @@ Namespace Manage
 
         Public Shared Sub AddLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
             Try
-                objLeaveType.LeaveTypeId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (" & String.Join(", ", arrLeaveTypeColumns) & ") VALUES (@" & String.Join(", @", arrLeaveTypeColumns) & ")",
-                    DatabaseConnection.ObjectParameters(objLeaveType, arrLeaveTypeColumns, Nothing))
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("LeaveTypes", GetType(LeaveType), Nothing).Where(Function(strColumn) strColumn <> "LeaveTypeId").ToArray()
+                objLeaveType.LeaveTypeId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objLeaveType, arrColumns, Nothing))
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try

@@ -7,12 +7,11 @@ Imports eTimeTrackLiteLibrary.Manage
 ''' Master and slave devices (005): the master devices (Manage/MasterSlaveDeviceList.aspx: list,
 ''' delete), a master's slaves chosen on Manage/AddSlaveDevices.aspx (the master's users are queued to
 ''' them), and the upload of employees to several devices (Manage/UploadUsersToMultipleDevice.aspx).
-''' The class keeps one device (the slave); a master a test makes is deleted through the list's page.
+''' The slave is the tests' shared device; a master a test makes is deleted through the list's page.
 ''' </summary>
 Public Class MasterSlaveDeviceTests
 
     Private Const ListPage As String = "/Manage/MasterSlaveDeviceList.aspx"
-    Private Shared ReadOnly objSlave As New Lazy(Of Device)(Function() MakeDevice("Slave"))
 
 #Region "Master devices"
 
@@ -23,7 +22,7 @@ Public Class MasterSlaveDeviceTests
             Dim objClient As SiteClient = AdminPage(ListPage)
             Dim arrRow As String() = MasterRow(objClient, objMaster)
             Assert.Equal({objMaster.DeviceSName, objMaster.SerialNumber}, arrRow.Take(2))
-            Assert.Null(MasterRow(objClient, objSlave.Value))
+            Assert.Null(MasterRow(objClient, TestDevice()))
         Finally
             DeleteMaster(objMaster)
         End Try
@@ -60,7 +59,7 @@ Public Class MasterSlaveDeviceTests
     <Fact>
     Public Sub Slaves_ListTheDevicesOfTheMastersFamily()
         Dim objClient As SiteClient = AdminPage(ListPage)
-        Dim strSerialNumber As String = objSlave.Value.SerialNumber
+        Dim strSerialNumber As String = TestDevice().SerialNumber
 
         objClient.Get("/Manage/AddSlaveDevices.aspx?DeviceSName=Gate&DeviceId=0&FaceDeviceType=")
         Assert.Equal("Gate", objClient.Text("lbl_DeviceName"))
@@ -96,7 +95,7 @@ Public Class MasterSlaveDeviceTests
     Private Shared Function MakeMaster() As Device
         Dim objMaster As Device = MakeDevice("Master")
         Dim objError As New ErrorObj
-        DeviceManagement.AddSlaveDevices(objSlave.Value.DeviceId.ToString(), objMaster.DeviceId.ToString(), objError)
+        DeviceManagement.AddSlaveDevices(TestDevice().DeviceId.ToString(), objMaster.DeviceId.ToString(), objError)
         Assert.Equal("", objError.Message)
         Return objMaster
     End Function

@@ -776,3 +776,228 @@ INSERT INTO VerificationModes (VerifyMode, VerifyModeName) VALUES
   (16, 'Face and Finger'), (17, 'Face and Password'), (18, 'Face and Card'), (19, 'Face and Finger and Card'),
   (20, 'Face and Finger and Password'), (25, 'Palm'), (26, 'Palm and Card'), (27, 'Palm and Face'),
   (28, 'Palm and Finger'), (29, 'Palm and Finger and Face'), (200, 'Other');
+
+-- Payroll (014): each employee's salary structures (the monthly amounts from an effective date,
+-- with their extra earning and deduction lines), the payroll formulas (HRA, DA, PF... as
+-- expressions of B, H, D and C), the employee's pay and bank details, the monthly payslips (copied
+-- from the structure, the attendance, the loan repayments and the reimbursements, with their own
+-- lines) and the reimbursements.
+CREATE TABLE SalaryStructures (
+  SalaryStructureId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  EffectiveDate DATETIME NOT NULL,
+  Basic DOUBLE NOT NULL DEFAULT 0,
+  HRA DOUBLE NOT NULL DEFAULT 0,
+  DA DOUBLE NOT NULL DEFAULT 0,
+  Conveyance DOUBLE NOT NULL DEFAULT 0,
+  TDS DOUBLE NOT NULL DEFAULT 0,
+  TDSApplicable SMALLINT NOT NULL DEFAULT 0,
+  PF DOUBLE NOT NULL DEFAULT 0,
+  PFEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  PFApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPFFloating SMALLINT NOT NULL DEFAULT 0,
+  ESIC DOUBLE NOT NULL DEFAULT 0,
+  ESICEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  ESICApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsESICFloating SMALLINT NOT NULL DEFAULT 0,
+  PT DOUBLE NOT NULL DEFAULT 0,
+  PTApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsPTFloating SMALLINT NOT NULL DEFAULT 0,
+  OTPerHour DOUBLE NOT NULL DEFAULT 0,
+  OTApplicable SMALLINT NOT NULL DEFAULT 0,
+  -- The loss of pay a day (SalaryStructure.LOPPerHour); a fixed one is for a month of 31 days.
+  LOP DOUBLE NOT NULL DEFAULT 0,
+  LOPApplicable SMALLINT NOT NULL DEFAULT 0,
+  IsLOPFixed SMALLINT NOT NULL DEFAULT 0,
+  KEY (EmployeeId)
+);
+
+CREATE TABLE SalaryStructureEarnings (
+  SalaryStructureEarningId INT AUTO_INCREMENT PRIMARY KEY,
+  SalaryStructureId INT NOT NULL,
+  EarningType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (SalaryStructureId)
+);
+
+CREATE TABLE SalaryStructureDeductions (
+  SalaryStructureDeductionId INT AUTO_INCREMENT PRIMARY KEY,
+  SalaryStructureId INT NOT NULL,
+  DeductionType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (SalaryStructureId)
+);
+
+CREATE TABLE PayrollFormulas (
+  FormulaName VARCHAR(50) NOT NULL PRIMARY KEY,
+  FormulaValue VARCHAR(500) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE EmployeePayDetails (
+  EmployeePayDetailId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL UNIQUE,
+  BankName VARCHAR(100) NOT NULL DEFAULT '',
+  BankAccountNumber VARCHAR(50) NOT NULL DEFAULT '',
+  ISCECode VARCHAR(50) NOT NULL DEFAULT '',
+  PANCardNumber VARCHAR(50) NOT NULL DEFAULT '',
+  PaymentType VARCHAR(20) NOT NULL DEFAULT '',
+  PFNumber VARCHAR(50) NOT NULL DEFAULT '',
+  PFScheme VARCHAR(50) NOT NULL DEFAULT '',
+  ESICNumber VARCHAR(50) NOT NULL DEFAULT ''
+);
+
+-- PaySlipDate is the first of the payslip's month; OTHours hours:minutes.
+CREATE TABLE PaySlips (
+  PaySlipRecordId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  PaySlipDate DATETIME NOT NULL,
+  Basic DOUBLE NOT NULL DEFAULT 0,
+  HRA DOUBLE NOT NULL DEFAULT 0,
+  DA DOUBLE NOT NULL DEFAULT 0,
+  Conveyance DOUBLE NOT NULL DEFAULT 0,
+  TDS DOUBLE NOT NULL DEFAULT 0,
+  PF DOUBLE NOT NULL DEFAULT 0,
+  PFEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  ESIC DOUBLE NOT NULL DEFAULT 0,
+  ESICEmployerContribution DOUBLE NOT NULL DEFAULT 0,
+  PT DOUBLE NOT NULL DEFAULT 0,
+  OTHours VARCHAR(10) NOT NULL DEFAULT '',
+  OTPerHour DOUBLE NOT NULL DEFAULT 0,
+  TotalOT DOUBLE NOT NULL DEFAULT 0,
+  AbsentDays DOUBLE NOT NULL DEFAULT 0,
+  LWOPDays DOUBLE NOT NULL DEFAULT 0,
+  LOPPerDay DOUBLE NOT NULL DEFAULT 0,
+  TotalLOP DOUBLE NOT NULL DEFAULT 0,
+  IsFreezed SMALLINT NOT NULL DEFAULT 0,
+  KEY (EmployeeId, PaySlipDate)
+);
+
+CREATE TABLE PaySlipEarnings (
+  PaySlipEarningId INT AUTO_INCREMENT PRIMARY KEY,
+  PaySlipRecordId INT NOT NULL,
+  EarningType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (PaySlipRecordId)
+);
+
+CREATE TABLE PaySlipDeductions (
+  PaySlipDeductionId INT AUTO_INCREMENT PRIMARY KEY,
+  PaySlipRecordId INT NOT NULL,
+  DeductionType VARCHAR(100) NOT NULL DEFAULT '',
+  Amount DOUBLE NOT NULL DEFAULT 0,
+  IsTaxable SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  KEY (PaySlipRecordId)
+);
+
+CREATE TABLE Reimbursements (
+  ReimbursementId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ReimbursementDate DATETIME NOT NULL,
+  ReimbursementAmount DOUBLE NOT NULL DEFAULT 0,
+  ReimbursementReason VARCHAR(100) NOT NULL DEFAULT '',
+  IsApproved SMALLINT NOT NULL DEFAULT 0,
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
+
+-- Where the background loop copies the punches (ParallelDatabaseDetails, one row, set by the
+-- product's own tools): the database, its table and the column each punch field goes into (blank:
+-- not copied), with the formats of the dates; the password is kept encrypted.
+CREATE TABLE ParallelDatabaseDetails (
+  ParallelDatabaseDetailsId INT PRIMARY KEY,
+  IsParallelDatabaseDowload INT NOT NULL DEFAULT 0,
+  IsReservedField1 INT NOT NULL DEFAULT 0,
+  IsReservedField2 INT NOT NULL DEFAULT 0,
+  AttPhoto VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseName VARCHAR(255) NOT NULL DEFAULT '',
+  DatabasePassword VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseType VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseUserName VARCHAR(255) NOT NULL DEFAULT '',
+  DeviceId VARCHAR(255) NOT NULL DEFAULT '',
+  DeviceShortName VARCHAR(255) NOT NULL DEFAULT '',
+  Direction VARCHAR(255) NOT NULL DEFAULT '',
+  DownloadDate VARCHAR(255) NOT NULL DEFAULT '',
+  DownloadDateFormat VARCHAR(255) NOT NULL DEFAULT '',
+  EmployeeCode VARCHAR(255) NOT NULL DEFAULT '',
+  EmployeeCodeInDevice VARCHAR(255) NOT NULL DEFAULT '',
+  InValue VARCHAR(255) NOT NULL DEFAULT '',
+  LogDate VARCHAR(255) NOT NULL DEFAULT '',
+  LogDate2 VARCHAR(255) NOT NULL DEFAULT '',
+  LogDate2Format VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateFormat VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTime VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTime2 VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTime2Format VARCHAR(255) NOT NULL DEFAULT '',
+  LogDateTimeFormat VARCHAR(255) NOT NULL DEFAULT '',
+  LogTime VARCHAR(255) NOT NULL DEFAULT '',
+  LogTime2 VARCHAR(255) NOT NULL DEFAULT '',
+  LogTime2Format VARCHAR(255) NOT NULL DEFAULT '',
+  LogTimeFormat VARCHAR(255) NOT NULL DEFAULT '',
+  OutValue VARCHAR(255) NOT NULL DEFAULT '',
+  Port VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField1 VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField1Value VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField2 VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField2Value VARCHAR(255) NOT NULL DEFAULT '',
+  SerialNumb VARCHAR(255) NOT NULL DEFAULT '',
+  ServerName VARCHAR(255) NOT NULL DEFAULT '',
+  Service VARCHAR(255) NOT NULL DEFAULT '',
+  TableName VARCHAR(255) NOT NULL DEFAULT '',
+  VerifyMode VARCHAR(255) NOT NULL DEFAULT '',
+  WorkCode VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- The scheduled export of the punches to an FTP or WebDav server (FTPCustomFormat), one row once
+-- saved: the server, the daily run time and last run, and the file's layout (its fields and their
+-- formats, the in and out labels).
+CREATE TABLE FTPFormatSettings (
+  FTPFormatSettingsId INT PRIMARY KEY,
+  EnableFTPSettings VARCHAR(255) NOT NULL DEFAULT '',
+  SettingsType VARCHAR(255) NOT NULL DEFAULT '',
+  HostName VARCHAR(255) NOT NULL DEFAULT '',
+  UserName VARCHAR(255) NOT NULL DEFAULT '',
+  UserPassword VARCHAR(255) NOT NULL DEFAULT '',
+  Port VARCHAR(255) NOT NULL DEFAULT '',
+  Directory VARCHAR(255) NOT NULL DEFAULT '',
+  EnableProxy VARCHAR(255) NOT NULL DEFAULT '',
+  ProxyAddress VARCHAR(255) NOT NULL DEFAULT '',
+  ProxyUserName VARCHAR(255) NOT NULL DEFAULT '',
+  ProxyPassword VARCHAR(255) NOT NULL DEFAULT '',
+  DailyRunTime VARCHAR(255) NOT NULL DEFAULT '',
+  LastRunTime VARCHAR(255) NOT NULL DEFAULT '',
+  FTPReportType VARCHAR(255) NOT NULL DEFAULT '',
+  FileName VARCHAR(255) NOT NULL DEFAULT '',
+  PrefixFileName VARCHAR(255) NOT NULL DEFAULT '',
+  FileExtenstion VARCHAR(255) NOT NULL DEFAULT '',
+  FieldSeperator VARCHAR(255) NOT NULL DEFAULT '',
+  Field_1_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_1_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_2_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_2_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_3_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_3_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_4_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_4_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_5_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_5_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_6_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_6_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_7_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_7_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_8_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_8_Format VARCHAR(255) NOT NULL DEFAULT '',
+  Field_9_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Field_9_Format VARCHAR(255) NOT NULL DEFAULT '',
+  In_Dir_txtbox_Value VARCHAR(255) NOT NULL DEFAULT '',
+  Out_Dir_txtbox_Value VARCHAR(255) NOT NULL DEFAULT '',
+  Out_Dir_lbl_Name VARCHAR(255) NOT NULL DEFAULT '',
+  Out_Dir_txtBox_name VARCHAR(255) NOT NULL DEFAULT '',
+  BreakIn_txtbx_value VARCHAR(255) NOT NULL DEFAULT '',
+  BreakOut_txtbx_value VARCHAR(255) NOT NULL DEFAULT ''
+);

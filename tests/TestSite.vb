@@ -114,11 +114,6 @@ Public Module TestSite
         Return objClient
     End Function
 
-    ''' <summary>The message the page's grid shows after a command (the handler's e.Record("Error")).</summary>
-    Public Function GridMessage(ByVal objClient As SiteClient) As String
-        Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
-    End Function
-
     ''' <summary>The text of the cells of each data row of the page's (first) grid, tags removed.</summary>
     Public Function GridRows(ByVal objClient As SiteClient) As List(Of String())
         Dim strTable As String = Regex.Match(objClient.Html, "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value

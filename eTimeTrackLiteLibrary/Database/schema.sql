@@ -203,7 +203,7 @@ CREATE TABLE Devices (
   DeviceSName VARCHAR(50) NOT NULL DEFAULT '',
   SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
   DeviceLocation VARCHAR(100) NOT NULL DEFAULT '',
-  LastPing DATETIME NULL,
+  LastPing DATETIME NOT NULL DEFAULT '1900-01-01 00:00:00',
   DeviceDirection VARCHAR(10) NOT NULL DEFAULT '',
   DeviceType VARCHAR(50) NOT NULL DEFAULT '',
   FaceDeviceType VARCHAR(50) NOT NULL DEFAULT '',
@@ -535,6 +535,108 @@ CREATE TABLE WorkCodes (
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
 
+-- Parts 010 and 011: an employee's documents (Aadhaar and identity card images), the photo the
+-- devices show (bio photo) and the registration details.
+ALTER TABLE Employees
+  ADD COLUMN EmployeeAadhaarPhoto LONGBLOB NULL,
+  ADD COLUMN EmployeeIDCardPhoto LONGBLOB NULL,
+  ADD COLUMN EmployeeBioPhoto LONGBLOB NULL,
+  ADD COLUMN RegAadhaar VARCHAR(50) NOT NULL DEFAULT '',
+  ADD COLUMN RegCategory VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPosition VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegDepartment VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPosting VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegDate VARCHAR(30) NOT NULL DEFAULT '',
+  ADD COLUMN RegLocation VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegOfficerName VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegOdfficerDesignation VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization1 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization2 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization3 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalName4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDesignation4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalDepartment4 VARCHAR(100) NOT NULL DEFAULT '',
+  ADD COLUMN RegPersonalOrganization4 VARCHAR(100) NOT NULL DEFAULT '';
+
+-- The leaves an employee is allowed in a year where they differ from the leave type's yearly limit.
+CREATE TABLE EmployeeLeaves (
+  EmployeeId INT NOT NULL,
+  LeaveTypeId INT NOT NULL,
+  Year INT NOT NULL,
+  AllowedLeaves DOUBLE NOT NULL DEFAULT 0,
+  PRIMARY KEY (EmployeeId, LeaveTypeId, Year)
+);
+
+-- A punch entered by hand (marked "Manual" in C7, who approved it in C2, its status in C3) also keeps
+-- the remarks of its approval and when it was made and last changed, and by whom.
+ALTER TABLE DeviceLogs
+  ADD COLUMN Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  ADD COLUMN CreatedDate DATETIME NULL,
+  ADD COLUMN LastModifiedDate DATETIME NULL,
+  ADD COLUMN LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '';
+
+-- Shift rosters: a daily (7-day cycle), weekly or monthly pattern of shifts (ShiftId1..31) between two
+-- dates with its weekly offs, and the shift it gives each day of that range.
+CREATE TABLE ShiftRotationMasters (
+  ShiftRotationMasterId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftRotationMasterName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftRotationMasterType VARCHAR(20) NOT NULL DEFAULT '',
+  BeginDay DATETIME NULL,
+  EndDay DATETIME NULL,
+  ShiftId1 INT NOT NULL DEFAULT 0,
+  ShiftId2 INT NOT NULL DEFAULT 0,
+  ShiftId3 INT NOT NULL DEFAULT 0,
+  ShiftId4 INT NOT NULL DEFAULT 0,
+  ShiftId5 INT NOT NULL DEFAULT 0,
+  ShiftId6 INT NOT NULL DEFAULT 0,
+  ShiftId7 INT NOT NULL DEFAULT 0,
+  ShiftId8 INT NOT NULL DEFAULT 0,
+  ShiftId9 INT NOT NULL DEFAULT 0,
+  ShiftId10 INT NOT NULL DEFAULT 0,
+  ShiftId11 INT NOT NULL DEFAULT 0,
+  ShiftId12 INT NOT NULL DEFAULT 0,
+  ShiftId13 INT NOT NULL DEFAULT 0,
+  ShiftId14 INT NOT NULL DEFAULT 0,
+  ShiftId15 INT NOT NULL DEFAULT 0,
+  ShiftId16 INT NOT NULL DEFAULT 0,
+  ShiftId17 INT NOT NULL DEFAULT 0,
+  ShiftId18 INT NOT NULL DEFAULT 0,
+  ShiftId19 INT NOT NULL DEFAULT 0,
+  ShiftId20 INT NOT NULL DEFAULT 0,
+  ShiftId21 INT NOT NULL DEFAULT 0,
+  ShiftId22 INT NOT NULL DEFAULT 0,
+  ShiftId23 INT NOT NULL DEFAULT 0,
+  ShiftId24 INT NOT NULL DEFAULT 0,
+  ShiftId25 INT NOT NULL DEFAULT 0,
+  ShiftId26 INT NOT NULL DEFAULT 0,
+  ShiftId27 INT NOT NULL DEFAULT 0,
+  ShiftId28 INT NOT NULL DEFAULT 0,
+  ShiftId29 INT NOT NULL DEFAULT 0,
+  ShiftId30 INT NOT NULL DEFAULT 0,
+  ShiftId31 INT NOT NULL DEFAULT 0,
+  SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff1 VARCHAR(10) NOT NULL DEFAULT '',
+  WeeklyOff2 VARCHAR(10) NOT NULL DEFAULT '',
+  WhichSaturDay VARCHAR(20) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ShiftRotationMasterShifts (
+  ShiftRotationMasterId INT NOT NULL,
+  ShiftDay DATE NOT NULL,
+  ShiftId INT NOT NULL DEFAULT 0,
+  PRIMARY KEY (ShiftRotationMasterId, ShiftDay)
+);
+
 -- The commands queued for the devices: a device fetches its pending ones (getrequest.aspx,
 -- DeviceCommandGet.aspx) and reports each one's result in Status (devicecmd.aspx,
 -- DeviceCommandPost.aspx). A face or photo sent apart from the command line is in DeviceFaceBio.
@@ -763,6 +865,15 @@ CREATE TABLE EmployeesBio (
   UNIQUE KEY (EmployeeId, BioType, BioId)
 );
 
+-- The attendance states a punch carries (its C4), by code.
+CREATE TABLE AttendanceStates (
+  AttendanceStateId INT PRIMARY KEY,
+  AttendanceStateName VARCHAR(50) NOT NULL
+);
+
+INSERT INTO AttendanceStates (AttendanceStateId, AttendanceStateName) VALUES
+  (0, 'Check In'), (1, 'Check Out'), (2, 'Break Out'), (3, 'Break In'), (4, 'Overtime In'), (5, 'Overtime Out');
+
 -- The devices' verification modes by code (the codes the employee pages and imports use).
 CREATE TABLE VerificationModes (
   VerifyMode INT PRIMARY KEY,
@@ -905,6 +1016,7 @@ CREATE TABLE Reimbursements (
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   FOREIGN KEY (EmployeeId) REFERENCES Employees (EmployeeId)
+);
 
 -- Where the background loop copies the punches (ParallelDatabaseDetails, one row, set by the
 -- product's own tools): the database, its table and the column each punch field goes into (blank:

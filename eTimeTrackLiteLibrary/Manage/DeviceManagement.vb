@@ -20,12 +20,25 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the device's details (all that Device holds) over the device with its DeviceId.</summary>
         Public Shared Sub UpdateDeviceById(ByVal objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Devices", GetType(Device), Nothing).Where(Function(strColumn) strColumn <> "DeviceId").ToArray()
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE DeviceId=@DeviceId",
+                    DatabaseConnection.ObjectParameters(objDevice, arrColumns.Concat({"DeviceId"}).ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The device leaves the lists (and the trial's count) and any master/slave pairing; its punches stay.</summary>
         Public Shared Sub DeleteDeviceById(ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET RecordStatus=0 WHERE DeviceId=@DeviceId", "@DeviceId", intDeviceId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM SlaveDevices WHERE MasterDeviceId=@DeviceId OR SlaveDeviceId=@DeviceId", "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Makes the device a slave of the master, which becomes (or stays) a master device (MasterId 1).</summary>
@@ -103,8 +116,15 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The devices as RecordList items (Id, Name: the full name).</summary>
         Public Shared Sub GetDeviceNamesList(ByRef arrDevices As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drDevice As DataRow In DatabaseConnection.GetDataTable("SELECT DeviceId, DeviceFName FROM Devices WHERE RecordStatus=1 ORDER BY DeviceFName").Rows
+                    arrDevices.Add(New RecordList With {.Id = CInt(drDevice("DeviceId")), .Name = drDevice("DeviceFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The locations the devices are given, each once.</summary>
@@ -137,7 +157,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateDeviceIpAddressById(ByVal strIpAddress As String, ByVal intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET IpAddress=@IpAddress WHERE DeviceId=@DeviceId", "@IpAddress", strIpAddress, "@DeviceId", intDeviceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateDeviceLastPingBySerialNumber(ByVal strSerialNumber As String, ByVal strLastPing As String, ByRef objError As ErrorObj)
@@ -310,12 +334,29 @@ Namespace Manage
 #End Region
 
 #Region "Device Users and Bio"
+        ''' <summary>The users the master device and its slave devices hold, each once, with their employee's details.</summary>
         Public Shared Sub GetDeviceUsersByMasterId(ByRef dvDeviceUsers As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvDeviceUsers = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM (" & DeviceUsersSql().Replace("SELECT du.DeviceId,", "SELECT DISTINCT") &
+                    " AND (du.DeviceId=@MasterId OR du.DeviceId IN (SELECT SlaveDeviceId FROM SlaveDevices WHERE MasterDeviceId=@MasterId))) AS DeviceUsers ORDER BY EmployeeCode", "@MasterId", CInt(strMasterDeviceId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The users the devices hold that the condition (on DeviceId or the employee's columns) selects, with
+        ''' their employee's details (status as EmployeesStatus, device privilege as C7), by code.</summary>
         Public Shared Sub GetDeviceUsersListByDeviceIdNew(ByRef dsDeviceUsers As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (" & DeviceUsersSql() & ") AS DeviceUsers"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dsDeviceUsers = New DataSet
+                dsDeviceUsers.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode" & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The employees enrolled on the master device, with what a device keeps of them (C7 their privilege).</summary>
@@ -489,8 +530,11 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The names of the attendance states a punch carries (its C4), by code.</summary>
         Public Shared Sub GetAttendanceStates(ByRef dictAttendanceState As Dictionary(Of String, String))
-            Throw New NotImplementedException()
+            For Each drState As DataRow In DatabaseConnection.GetDataTable("SELECT AttendanceStateId, AttendanceStateName FROM AttendanceStates").Rows
+                dictAttendanceState(drState(0).ToString()) = drState(1).ToString()
+            Next
         End Sub
 
         ''' <summary>The verification modes (VerificationModes) by code, and as a list (Id, Name) when one is given.</summary>
@@ -535,16 +579,37 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The punches of the month's table (strDeviceId "0" for every device) that the condition selects (aliases dl, d
+        ''' and e), with the device, the employee, temperature and mask, sorted as the page asks.
+        ''' </summary>
         Public Shared Sub GetCovid19DeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = DeviceLogListSql(CInt(strMonth), strYear, strDeviceId) & " AND " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & OrderBy(strSortBy, strSortOrder)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' A page of the month's punches, latest first (strDeviceId "0" for every device): page intPageIndex (from 1) of
+        ''' intPageSize punches, of which intRecordCount are taken (fewer on the last page).
+        ''' </summary>
         Public Shared Sub GetDeviceLogList1(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal intPageIndex As Integer, ByVal intPageSize As Integer, ByVal intRecordCount As Integer)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = DeviceLogListSql(CInt(strMonth), strYear, strDeviceId) & OrderBy("LogDate", "desc")
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " LIMIT " & Math.Max(intRecordCount, 0) & " OFFSET " & Math.Max(intPageIndex - 1, 0) * intPageSize))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The punches of the month (in its table).</summary>
         Public Shared Function GetDevicesCount(ByVal strMonth As String, ByVal strYear As String) As Long
-            Throw New NotImplementedException()
+            Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+            Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+            Return If(arrTables.Count = 0, 0, CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0))))
         End Function
 
         Public Shared Sub GetDeviceLogListForESS(ByRef dsDeviceLogs As DataSet, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj)
@@ -748,7 +813,42 @@ Namespace Manage
         End Sub
 #End Region
 
+#Region "Device users"
+        ''' <summary>The users the devices hold with their employee's details; an unclosed subquery ending in a WHERE clause.</summary>
+        Private Shared Function DeviceUsersSql() As String
+            Return "SELECT du.DeviceId, e.EmployeeId, e.EmployeeCode, e.EmployeeCodeInDevice, e.EmployeeName, e.CompanyId, c.CompanySName, e.DepartmentId, d.DepartmentSName," &
+                " e.Location, cat.CategorySName, e.Status AS EmployeesStatus, e.EmployementType, e.Privilege AS C7, e.VerificationType" &
+                " FROM DeviceUsers du INNER JOIN Employees e ON e.EmployeeId=du.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
+                " LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.RecordStatus=1"
+        End Function
+#End Region
+
 #Region "Monthly log tables"
+        ''' <summary>
+        ''' The query of the punches of a month's table (the DeviceLogs template when the month has none) as dl, with
+        ''' the device (d) and the employee (e) of each; strDeviceId "0" or "" for every device. Ends in a WHERE clause.
+        ''' </summary>
+        Friend Shared Function DeviceLogListSql(ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String) As String
+            Dim dtMonth As New Date(CInt(strYear), intMonth, 1)
+            Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+            Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+            Dim strSql As String = "SELECT dl.DeviceLogId, dl.DownloadDate, dl.DeviceId, d.DeviceFName, d.DeviceSName, d.FaceDeviceType, dl.UserId, e.EmployeeId, e.EmployeeCode, e.EmployeeName," &
+                " dl.LogDate, dl.Direction, dl.AttDirection, dl.WorkCode, dl.C4, dl.C5, dl.BodyTemperature, dl.IsMaskOn, dl.IsApproved, dl.FileName, dl.Latitude, dl.Longitude, dl.LocationAddress, '" & strTable & "' AS TableName" &
+                " FROM " & strTable & " dl LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId LEFT JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 WHERE 1=1"
+            If strDeviceId <> "" AndAlso strDeviceId <> "0" Then
+                strSql &= " AND dl.DeviceId=" & CInt(strDeviceId)
+            End If
+            Return strSql
+        End Function
+
+        ''' <summary>An ORDER BY of a column the page names (letters only) and asc or desc.</summary>
+        Friend Shared Function OrderBy(ByVal strSortBy As String, ByVal strSortOrder As String) As String
+            If Not Text.RegularExpressions.Regex.IsMatch(strSortBy, "^[A-Za-z]+$") Then
+                Return ""
+            End If
+            Return " ORDER BY " & strSortBy & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")
+        End Function
+
         ''' <summary>
         ''' The monthly punch tables (DeviceLogs_M_YYYY) that exist for the months from dtFromDate to
         ''' dtToDate; a month without punches has no table.

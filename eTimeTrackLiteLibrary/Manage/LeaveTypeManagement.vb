@@ -38,9 +38,10 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Every leave type with its rules (the LeaveTypes row), by short name.</summary>
         Public Shared Sub GetLeaveTypeDetails(ByRef dvLeaveTypes As DataView, ByRef objError As ErrorObj)
             Try
-                dvLeaveTypes = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes ORDER BY LeaveTypeId"))
+                dvLeaveTypes = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes ORDER BY LeaveTypeSName"))
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -62,11 +63,11 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
-        ''' <summary>Every leave type as a RecordList item (Id, Name: the full name).</summary>
+        ''' <summary>Every leave type as a RecordList item (Id, Name: the short name, which names its column in the leave summary).</summary>
         Public Shared Sub GetLeaveTypeNamesList(ByRef alLeaveTypes As ArrayList, ByRef objError As ErrorObj)
             Try
-                For Each drLeaveType As DataRow In DatabaseConnection.GetDataTable("SELECT LeaveTypeId, LeaveTypeFName FROM LeaveTypes ORDER BY LeaveTypeId").Rows
-                    alLeaveTypes.Add(New RecordList With {.Id = CInt(drLeaveType("LeaveTypeId")), .Name = drLeaveType("LeaveTypeFName").ToString()})
+                For Each drLeaveType As DataRow In DatabaseConnection.GetDataTable("SELECT LeaveTypeId, LeaveTypeSName FROM LeaveTypes ORDER BY LeaveTypeSName").Rows
+                    alLeaveTypes.Add(New RecordList With {.Id = CInt(drLeaveType("LeaveTypeId")), .Name = drLeaveType("LeaveTypeSName").ToString()})
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message

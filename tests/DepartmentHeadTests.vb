@@ -39,7 +39,56 @@ Public Class DepartmentHeadTests
 
 #End Region
 
+#Region "Assigning heads"
+
+    <Fact>
+    Public Sub Assign_ListsTheEmployeesToChooseFrom()
+        Dim strDepartment As String = UniqueName("Dept")
+        Dim intDepartmentId As Integer = MakeDepartment(strDepartment)
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("ae"), "p")
+
+        Dim objClient As SiteClient = OpenAssign(strDepartment, intDepartmentId)
+
+        Assert.Equal(strDepartment, objClient.Text("lbl_DepartmentName"))
+        Assert.True(EmployeeRow(objClient, objEmployee) >= 0)
+    End Sub
+
+    <Fact>
+    Public Sub Assign_MakesTheChosenEmployeesHeadsOfTheDepartment()
+        Dim strDepartment As String = UniqueName("Dept")
+        Dim intDepartmentId As Integer = MakeDepartment(strDepartment)
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("ae"), "p")
+        Dim objClient As SiteClient = OpenAssign(strDepartment, intDepartmentId)
+
+        objClient.PostBack("", "Dg_Employees$sel", EmployeeRow(objClient, objEmployee).ToString(), "btn_AssignHead", "Assign as Department Heads")
+
+        Assert.Equal("Department head assigned successfully.", objClient.Text("lbl_Message"))
+        objClient = OpenHeads(strDepartment, intDepartmentId)
+        Assert.Equal({objEmployee.EmployeeCode}, GridRows(objClient).Select(Function(arrCells) arrCells(1)))
+    End Sub
+
+    <Fact>
+    Public Sub Assign_NeedsOneEmployeeChosen()
+        Dim objClient As SiteClient = OpenAssign("Sales", MakeDepartment(UniqueName("Dept")))
+        objClient.PostBack("", "btn_AssignHead", "Assign as Department Heads")
+        Assert.Equal("Please Select Atleast One Employee.", objClient.Text("lbl_Message"))
+    End Sub
+
+#End Region
+
 #Region "Helpers"
+
+    ''' <summary>The employees to choose from, as the heads' page's Add New link opens them.</summary>
+    Private Shared Function OpenAssign(ByVal strDepartment As String, ByVal intDepartmentId As Integer) As SiteClient
+        Dim objClient As SiteClient = OpenHeads(strDepartment, intDepartmentId)
+        Assert.Contains("AddHeads()", objClient.Html)
+        objClient.Get("/Manage/AssignDepartmentHeads.aspx?DeptName=" & Uri.EscapeDataString(strDepartment) & "&DeptId=" & intDepartmentId)
+        Return objClient
+    End Function
+
+    Private Shared Function EmployeeRow(ByVal objClient As SiteClient, ByVal objEmployee As Employee) As Integer
+        Return GridRows(objClient).FindIndex(Function(arrCells) arrCells(2) = objEmployee.EmployeeCode)
+    End Function
 
     Private Shared Function OpenHeads(ByVal strDepartment As String, ByVal intDepartmentId As Integer) As SiteClient
         Return AdminPage("/Manage/AddEditDepartmentHeads.aspx?Name=" & Uri.EscapeDataString(strDepartment) & "&Code=" & intDepartmentId)

@@ -162,7 +162,68 @@ Public Class EmployeeShiftTests
 
 #End Region
 
+#Region "Employee shift calendar"
+
+    <Fact>
+    Public Sub Calendar_ShowsTheEmployeesShiftOfEachDayOfTheMonth()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("cal"), "p")
+        Dim objShift As Shift = MakeShift()
+        Dim dtFirst As New Date(Today.Year, Today.Month, 1)
+        AssignShift(objEmployee, objShift, dtFirst.AddDays(1), dtFirst.AddDays(2))
+
+        Dim objClient As SiteClient = OpenCalendar(objEmployee)
+
+        Assert.Equal(objEmployee.EmployeeName, objClient.Text("lbl_shiftCalendarName"))
+        Assert.Equal(New Dictionary(Of String, String) From {{dtFirst.ToString("yyyy-M-") & "2", objShift.ShiftShortName}, {dtFirst.ToString("yyyy-M-") & "3", objShift.ShiftShortName}}, DayShifts(objClient))
+    End Sub
+
+    ''' <summary>The chosen days go in as periods of consecutive days.</summary>
+    <Fact>
+    Public Sub Calendar_AssignsTheShiftToTheChosenDays()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("cas"), "p")
+        Dim objShift As Shift = MakeShift()
+        Dim objClient As SiteClient = OpenCalendar(objEmployee)
+        Dim strMonth As String = Today.ToString("yyyy-M-")
+
+        UpdateCalendar(objClient, objShift.ShiftId, strMonth & "3", strMonth & "4", strMonth & "6")
+
+        Assert.Contains("alert('Employee shift Added successfully.')", objClient.Html)
+        Assert.Equal({strMonth & "3", strMonth & "4", strMonth & "6"}, DayShifts(objClient).Keys)
+        Assert.Equal(2, PeriodCount(objEmployee))
+    End Sub
+
+    <Fact>
+    Public Sub Calendar_RemovesTheShiftOfTheChosenDays()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("crm"), "p")
+        Dim objShift As Shift = MakeShift()
+        Dim dtFirst As New Date(Today.Year, Today.Month, 1)
+        AssignShift(objEmployee, objShift, dtFirst.AddDays(9), dtFirst.AddDays(11))
+        Dim objClient As SiteClient = OpenCalendar(objEmployee)
+
+        UpdateCalendar(objClient, 0, dtFirst.ToString("yyyy-M-") & "11")
+
+        Assert.Contains("alert('Shift Calendar shift deleted successfully.')", objClient.Html)
+        Assert.Equal({dtFirst.ToString("yyyy-M-") & "10", dtFirst.ToString("yyyy-M-") & "12"}, DayShifts(objClient).Keys)
+    End Sub
+
+#End Region
+
 #Region "Helpers"
+
+    Private Shared Function PeriodCount(ByVal objEmployee As Employee) As Integer
+        Return CInt(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM EmployeeShifts WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId))
+    End Function
+
+    ''' <summary>The employee's shift calendar, as the employees list opens it.</summary>
+    Private Shared Function OpenCalendar(ByVal objEmployee As Employee) As SiteClient
+        Return AdminPage("/Manage/ShiftCalendarShedular.aspx?EmployeeName=" & Uri.EscapeDataString(objEmployee.EmployeeName) & "&EmployeeId=" & objEmployee.EmployeeId & "&CompanyId=0&DepartmentId=0")
+    End Function
+
+    ''' <summary>Chooses the days and the shift (0 none), as the page's script posts them.</summary>
+    Private Shared Sub UpdateCalendar(ByVal objClient As SiteClient, ByVal intShiftId As Integer, ByVal ParamArray arrDates As String())
+        objClient.PostBack("", "Hdn_ShiftIds", String.Concat(arrDates.Select(Function(s) intShiftId & ",")), "Hdn_ShiftDates", String.Concat(arrDates.Select(Function(s) s & ",")),
+            "Hdn_ShiftIdWithDate", String.Concat(arrDates.Select(Function(s) intShiftId & "_" & s & ",")), "btn_Update", "Update")
+    End Sub
 
     Private Shared Sub AssignShift(ByVal objEmployee As Employee, ByVal objShift As Shift, ByVal dtFrom As Date, ByVal dtTo As Date)
         Dim objError As New ErrorObj

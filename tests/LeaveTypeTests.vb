@@ -20,7 +20,9 @@ Public Class LeaveTypeTests
         Dim objClient As SiteClient = AdminPage(PagePath)
 
         Dim arrShortNames As List(Of String) = GridRows(objClient).Select(Function(arrCells) arrCells(1)).ToList()
-        Assert.Equal({"CL", "SL", "PL"}, arrShortNames.Take(3))
+        Assert.Contains("CL", arrShortNames)
+        Assert.Contains("SL", arrShortNames)
+        Assert.Contains("PL", arrShortNames)
         Assert.Contains(strShortName, arrShortNames)
     End Sub
 

@@ -1,4 +1,4 @@
-Partial Class Manage_AssignEmployeeShift
+Partial Public Class Manage_AssignEmployeeShift
 
     '''<summary>
     '''MyHeader control.

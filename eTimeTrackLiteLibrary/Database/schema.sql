@@ -7,6 +7,8 @@ CREATE TABLE Companies (
   CompanySName VARCHAR(50) NOT NULL DEFAULT '',
   CompanyAddress VARCHAR(255) NOT NULL DEFAULT '',
   CompanyLogo LONGBLOB NULL,
+  CompanyeMail VARCHAR(100) NOT NULL DEFAULT '',
+  CompanyWebsite VARCHAR(255) NOT NULL DEFAULT '',
   IsVisible SMALLINT NOT NULL DEFAULT -1,
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
@@ -298,6 +300,10 @@ CREATE TABLE AttendanceLogs (
   StatusCode VARCHAR(20) NOT NULL DEFAULT '',
   PunchRecords VARCHAR(1000) NOT NULL DEFAULT '',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  -- The day's status in each of its periods, which the periodwise report shows.
+  P1Status VARCHAR(20) NOT NULL DEFAULT '',
+  P2Status VARCHAR(20) NOT NULL DEFAULT '',
+  P3Status VARCHAR(20) NOT NULL DEFAULT '',
   KEY (EmployeeId, AttendanceDate)
 );
 
@@ -1112,4 +1118,11 @@ CREATE TABLE FTPFormatSettings (
   Out_Dir_txtBox_name VARCHAR(255) NOT NULL DEFAULT '',
   BreakIn_txtbx_value VARCHAR(255) NOT NULL DEFAULT '',
   BreakOut_txtbx_value VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- Manage_Employees (018): the shift groups an employee may be given.
+CREATE TABLE ShiftGroups (
+  ShiftGroupId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftGroupFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
 );

@@ -1,9 +1,13 @@
+Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
+Imports eTimeTrackLiteLibrary.Manage
+Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>
 ''' A department's heads (005): their list with the removal of one (Manage/AddEditDepartmentHeads.aspx,
-''' as the departments page opens it with the department's name and id), and the employees made heads
-''' (Manage/AssignDepartmentHeads.aspx).
+''' as the departments page opens it with the department's name and id), the employees made heads
+''' (Manage/AssignDepartmentHeads.aspx), and an employee's login with the departments given to it
+''' (Manage/LoginAndDepartmentAccessDetails.aspx).
 ''' </summary>
 Public Class DepartmentHeadTests
 
@@ -76,7 +80,58 @@ Public Class DepartmentHeadTests
 
 #End Region
 
+#Region "Login and department access"
+
+    <Fact>
+    Public Sub Access_ShowsTheEmployeesLogin_AndTicksTheDepartmentsGiven()
+        Dim intDepartmentId As Integer = MakeDepartment(UniqueName("Dept"))
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("la"), "old-pass", intDepartmentId)
+
+        Dim objClient As SiteClient = OpenAccess(objEmployee)
+
+        Assert.Equal("Employee Name:-" & objEmployee.EmployeeName & ":" & objEmployee.EmployeeCode, objClient.Text("lbl_EmployeeDetails"))
+        Assert.Equal(objEmployee.LoginName, objClient.InputValue("txt_LoginName"))
+        Assert.Equal(objEmployee.LoginPassword, objClient.InputValue("hdn_EmployeePasword"))
+        Assert.Contains("document.forms[0]['chk_grid_" & intDepartmentId & "'].click();", objClient.Html)
+    End Sub
+
+    ''' <summary>An empty password keeps the one on record.</summary>
+    <Fact>
+    Public Sub Access_SavesTheLoginAndTheDepartmentsChosen()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("la"), "old-pass", MakeDepartment(UniqueName("Dept")))
+        Dim strDepartment As String = UniqueName("Dept")
+        Dim intDepartmentId As Integer = MakeDepartment(strDepartment)
+        Dim objClient As SiteClient = OpenAccess(objEmployee)
+        Dim nRow As Integer = GridRows(objClient).FindIndex(Function(arrCells) arrCells(2) = strDepartment)
+
+        objClient.PostBack("", "txt_LoginName", objEmployee.LoginName & "x", "txt_Password", "new-pass", "Dg_Department$sel", nRow.ToString(), "btn_Update", "Update")
+        Assert.Equal("Employee Login And Department Access Details Updated Successfully.", objClient.Text("lbl_Error"))
+        Assert.Equal({objEmployee.LoginName & "x", EncryptPassword.getEncryptedPassword("new-pass"), intDepartmentId.ToString()}, Login(objEmployee))
+
+        objClient = OpenAccess(objEmployee)
+        objClient.PostBack("", "txt_LoginName", objEmployee.LoginName, "txt_Password", "", "Dg_Department$sel", nRow.ToString(), "btn_Update", "Update")
+        Assert.Equal({objEmployee.LoginName, EncryptPassword.getEncryptedPassword("new-pass"), intDepartmentId.ToString()}, Login(objEmployee))
+    End Sub
+
+#End Region
+
 #Region "Helpers"
+
+    ''' <summary>The employee's login and department access, as the employees list opens it.</summary>
+    Private Shared Function OpenAccess(ByVal objEmployee As Employee) As SiteClient
+        Return AdminPage("/Manage/LoginAndDepartmentAccessDetails.aspx?EmployeeId=" & objEmployee.EmployeeId & "&EmployeeName=" & Uri.EscapeDataString(objEmployee.EmployeeName) &
+            "&EmployeeCode=" & Uri.EscapeDataString(objEmployee.EmployeeCode))
+    End Function
+
+    ''' <summary>The employee's login name, password and departments (ids joined by commas) on record.</summary>
+    Private Shared Function Login(ByVal objEmployee As Employee) As String()
+        Dim objRecord As New Employee With {.EmployeeId = objEmployee.EmployeeId}
+        Dim objError As New ErrorObj
+        EmployeeManagement.GetEmployeeDetailsById(objRecord, objError)
+        EmployeeManagement.GetEmployeeDepartmentsList(objRecord, objError)
+        Assert.Equal("", objError.Message)
+        Return {objRecord.LoginName, objRecord.LoginPassword, String.Join(",", objRecord.EmployeeDepartmentList.ToArray())}
+    End Function
 
     ''' <summary>The employees to choose from, as the heads' page's Add New link opens them.</summary>
     Private Shared Function OpenAssign(ByVal strDepartment As String, ByVal intDepartmentId As Integer) As SiteClient

@@ -172,13 +172,12 @@ Partial Class Utilities_ExportEmployeesDetails
                         dt.Columns("DeviceExpiryStartDate").ColumnName = "ExpiryStartDate"
                         dt.Columns("DeviceExpiryEndDate").ColumnName = "ExpiryEndDate"
                         dt.AcceptChanges()
+                        For Each row As Object In dt.Rows
+                            ' The stored verification value is replaced by its display name before the
+                            ' export.
+                            row("VerificationType") = eTimeTrackLiteLibrary.Utilities.ExportImport.GetVeriFicationTypeName(row("VerificationType").ToString())
+                        Next
                     End If
-
-                    For Each row As Object In dt.Rows
-                        ' The stored verification value is replaced by its display name before the
-                        ' export.
-                        row("VerificationType") = eTimeTrackLiteLibrary.Utilities.ExportImport.GetVeriFicationTypeName(row("VerificationType").ToString())
-                    Next
 
                     dt.AcceptChanges()
 
@@ -194,8 +193,8 @@ Partial Class Utilities_ExportEmployeesDetails
                     Dim wb As XLWorkbook = New XLWorkbook()
                     Dim ws As IXLWorksheet = wb.Worksheets.Add(dt)
                     ws.Name = FileName
-                    ws.Table("Table1").ShowAutoFilter = False
-                    ws.Table("Table1").Theme = XLTableTheme.TableStyleDark1
+                    ws.Table(0).ShowAutoFilter = False
+                    ws.Table(0).Theme = XLTableTheme.TableStyleDark1
                     ' Clears any page output already buffered so the file bytes are not mixed with
                     ' HTML.
                     Response.Clear()

@@ -126,7 +126,7 @@ Partial Class Utilities_ImportEmployeeShiftSchedule
             rowCnt = lcnt.Length - 1
             Try
 
-                Dim Architecture As String = System.Environment.GetEnvironmentVariable("PROCESSOR_ARCHITECTURE")
+                Dim Architecture As String = System.Environment.GetEnvironmentVariable("PROCESSOR_ARCHITECTURE") & ""
                 Dim Provider As String
                 If Architecture.IndexOf("64") > 0 Then
                     Provider = "Microsoft.ACE.OLEDB.12.0"

@@ -184,7 +184,7 @@ Partial Class Utilities_ImportEmployeesOtherDetails
         Dim dt1 As DataTable
 
         Try
-            Dim pvc As String = GetEnvironmentVariable("PROCESSOR_ARCHITECTURE")
+            Dim pvc As String = GetEnvironmentVariable("PROCESSOR_ARCHITECTURE") & ""
             Dim OleDB As String
 
             ' The check needs a match past position 0. "AMD64" gives 3 and "IA64" gives 2, which

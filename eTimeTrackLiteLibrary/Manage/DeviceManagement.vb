@@ -491,8 +491,13 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Adds the punch as AddDeviceLogs does; one the device already has (same user and time) is left as it is.</summary>
         Public Shared Sub AddDeviceLogsForWeb(ByVal objDeviceLogs As DeviceLogs, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Dim objLogError As New ErrorObj
+            AddDeviceLogs(objDeviceLogs, objLogError)
+            If Not objLogError.Message.StartsWith("Duplicate entry") Then
+                objError.Message = objLogError.Message
+            End If
         End Sub
 
         ''' <summary>The names of the attendance states a punch carries (its C4), by code.</summary>
@@ -677,8 +682,20 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The punches of the days dtFromDate to dtToDate (a table added to dsDeviceLogs, by time), copied
+        ''' already or not, with their device, employee code and month table (TableName).
+        ''' </summary>
         Public Shared Sub GetDeviceLogListForParallelDB(ByRef dsDeviceLogs As DataSet, ByVal strFromDate As String, ByVal strToDate As String, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrSelects As List(Of String) = DeviceLogTables(dtFromDate, dtToDate).Select(Function(strTable) "SELECT l.DeviceLogId, '" & strTable & "' AS TableName, l.DeviceId, IFNULL(d.DeviceSName, '') AS DeviceSName, IFNULL(d.SerialNumber, '') AS SerialNumber, l.DownloadDate, l.UserId," &
+                    " IFNULL((SELECT MAX(e.EmployeeCode) FROM Employees e WHERE e.EmployeeCodeInDevice=l.UserId AND e.RecordStatus=1), '') AS EmployeeCode, l.LogDate, l.WorkCode, l.Direction, l.C1, l.C4, l.C5, l.FileName" &
+                    " FROM " & strTable & " l LEFT JOIN Devices d ON d.DeviceId=l.DeviceId WHERE l.LogDate>=@FromDate AND l.LogDate<@ToDate").ToList()
+                ' With no month table in the range, the empty template gives the columns.
+                dsDeviceLogs.Tables.Add(DatabaseConnection.GetDataTable(If(arrSelects.Count = 0, "SELECT * FROM DeviceLogs", String.Join(" UNION ALL ", arrSelects) & " ORDER BY LogDate"), "@FromDate", dtFromDate.Date, "@ToDate", dtToDate.Date.AddDays(1)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub AddDeviceLogsToParallelDatabase(ByVal strInsertQuery As String, ByVal strSelectQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)

@@ -34,7 +34,14 @@ Namespace Manage
 
         ''' <summary>The leaves the employee is allowed of the type in the year, or -1 when none is set.</summary>
         Public Shared Function GetEmployeeLeaveLimitByLeaveTypeID(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal strYear As String, ByRef objError As ErrorObj) As Double
-            Throw New NotImplementedException()
+            Try
+                Dim objAllowed As Object = DatabaseConnection.ExecuteScalar("SELECT AllowedLeaves FROM EmployeeLeaves WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND Year=@Year",
+                    "@EmployeeId", intEmployeeId, "@LeaveTypeId", intLeaveTypeId, "@Year", CInt(strYear))
+                Return If(objAllowed Is Nothing, -1, CDbl(objAllowed))
+            Catch ex As Exception
+                objError.Message = ex.Message
+                Return -1
+            End Try
         End Function
 
         ''' <summary>Sets the leaves of the type the employee is allowed in the year.</summary>

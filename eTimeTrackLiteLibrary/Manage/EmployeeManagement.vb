@@ -124,14 +124,87 @@ Namespace Manage
             End Try
         End Sub
 
-        ''' <summary>Returns "" when the employee is imported, otherwise the error.</summary>
+        ''' <summary>
+        ''' Adds an imported employee with the company, department, category and shift roster its short
+        ''' names (CompanySName, DepartmentSName, CategorySName, ShiftRosterMasterName) give; a company,
+        ''' department or category not there yet is made (the company for the login intUserId), or with
+        ''' blnValidateCompanyDepartment refused. An employee code already there is refused, or with
+        ''' blnUpdateExisting that employee is saved. Returns "" when the employee is imported, otherwise the error.
+        ''' </summary>
         Public Shared Function ImportEmployee(ByRef objEmployee As Employee, ByVal intUserId As Integer, ByVal blnValidateCompanyDepartment As Boolean, ByVal blnUpdateExisting As Boolean) As String
-            Throw New NotImplementedException()
+            Dim objError As New ErrorObj
+            Try
+                objEmployee.LastModifiedBy = If(DatabaseConnection.ExecuteScalar("SELECT LoginName FROM Users WHERE UserId=@UserId", "@UserId", intUserId), "").ToString()
+                For Each arrPart As String() In {New String() {"Company", "Companies", objEmployee.CompanySName, " AND RecordStatus=1"},
+                        New String() {"Department", "Departments", objEmployee.DepartmentSName, " AND RecordStatus=1"}, New String() {"Category", "Categories", objEmployee.CategorySName, ""}}
+                    Dim objId As Object = DatabaseConnection.ExecuteScalar("SELECT " & arrPart(0) & "Id FROM " & arrPart(1) & " WHERE " & arrPart(0) & "SName=@Name" & arrPart(3) & " ORDER BY " & arrPart(0) & "Id LIMIT 1", "@Name", arrPart(2))
+                    If objId Is Nothing AndAlso arrPart(2) <> "" Then
+                        If blnValidateCompanyDepartment Then
+                            Return arrPart(0) & " " & arrPart(2) & " does not exist."
+                        End If
+                        Select Case arrPart(0)
+                            Case "Company"
+                                Dim objCompany As New Company With {.CompanyFName = arrPart(2), .CompanySName = arrPart(2), .IsVisible = True}
+                                CompanyManagement.AddCompany(objCompany, intUserId, objError)
+                                objId = objCompany.CompanyId
+                            Case "Department"
+                                Dim objDepartment As New Department With {.DepartmentFullName = arrPart(2), .DepartmentShortName = arrPart(2)}
+                                DepartmentManagement.AddDepartment(objDepartment, objError)
+                                objId = objDepartment.DepartmentId
+                            Case Else
+                                Dim objCategory As New Category With {.CategoryFName = arrPart(2), .CategorySName = arrPart(2)}
+                                CategoryManagement.AddCategory(objCategory, objError)
+                                objId = objCategory.CategoryId
+                        End Select
+                        If objError.Message <> "" Then
+                            Return objError.Message
+                        End If
+                    End If
+                    Dim intId As Integer = If(objId Is Nothing, 0, CInt(objId))
+                    Select Case arrPart(0)
+                        Case "Company"
+                            objEmployee.CompanyId = intId
+                        Case "Department"
+                            objEmployee.DepartmentId = intId
+                        Case Else
+                            objEmployee.CategoryId = intId
+                    End Select
+                Next
+                If objEmployee.ShiftRosterMasterName <> "" Then
+                    Dim objRosterId As Object = DatabaseConnection.ExecuteScalar("SELECT ShiftRotationMasterId FROM ShiftRotationMasters WHERE ShiftRotationMasterName=@Name LIMIT 1", "@Name", objEmployee.ShiftRosterMasterName)
+                    If objRosterId Is Nothing Then
+                        Return "Shift roster " & objEmployee.ShiftRosterMasterName & " does not exist."
+                    End If
+                    objEmployee.ShiftRosterId = CInt(objRosterId)
+                End If
+                getEmployeeIdbyEmployeeCode(objEmployee, objError)
+                If objEmployee.EmployeeId = 0 Then
+                    AddEmployee(objEmployee, objError)
+                ElseIf blnUpdateExisting Then
+                    UpdateEmployeeById(objEmployee, objError)
+                Else
+                    Return "Employee Code " & objEmployee.EmployeeCode & " already exists."
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+            Return objError.Message
         End Function
 
-        ''' <summary>Returns "" when the employee's other details are imported, otherwise the error.</summary>
+        ''' <summary>
+        ''' Saves the imported personal details (and login name) of the employee of the code. Returns ""
+        ''' when the employee's other details are imported, otherwise the error.
+        ''' </summary>
         Public Shared Function ImportEmployeeOther(ByRef objEmployee As Employee, ByVal intUserId As Integer) As String
-            Throw New NotImplementedException()
+            Dim objError As New ErrorObj
+            getEmployeeIdbyEmployeeCode(objEmployee, objError)
+            If objError.Message = "" AndAlso objEmployee.EmployeeId = 0 Then
+                Return "Employee Code " & objEmployee.EmployeeCode & " does not exist."
+            End If
+            objEmployee.LastModifiedBy = If(DatabaseConnection.ExecuteScalar("SELECT LoginName FROM Users WHERE UserId=@UserId", "@UserId", intUserId), "").ToString()
+            UpdateEmployeeColumns(objEmployee, {"FatherName", "MotherName", "ContactNo", "Email", "DOB", "PlaceOfBirth", "Nomenee1", "Nomenee2", "ResidentialAddress", "PermanentAddress",
+                "BloodGroup", "Remarks", "LoginName", "LastModifiedBy"}, objError)
+            Return objError.Message
         End Function
 #End Region
 
@@ -507,12 +580,28 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The employees of the given companies, by code, for the employee export (a table added to
+        ''' dsEmployees): their row with the company, department and category short names, the status
+        ''' (EmployeesStatus) and the shift roster's name (ShiftRoaster).
+        ''' </summary>
         Public Shared Sub GetEmployeeDetailsForExport(ByRef dsEmployees As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT e.*, c.CompanySName, d.DepartmentSName, cat.CategorySName, e.Status AS EmployeesStatus, IFNULL(sr.ShiftRotationMasterName, '') AS ShiftRoaster" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                    " LEFT JOIN ShiftRotationMasters sr ON sr.ShiftRotationMasterId=e.ShiftRosterId WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                dsEmployees.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY e.EmployeeCode"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The same employees for the export of their other (personal) details.</summary>
         Public Shared Sub GetEmployeeDetailsForExportOther(ByRef dsEmployees As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetEmployeeDetailsForExport(dsEmployees, strCompanyIdList, blnAccessInvisible, objError)
         End Sub
 
         Public Shared Sub GetEmployeesDesignationGroupwise(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef dtDesignationCounts As DataTable, ByRef objError As ErrorObj)

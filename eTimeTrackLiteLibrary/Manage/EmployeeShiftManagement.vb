@@ -48,8 +48,16 @@ Namespace Manage
         End Sub
 
         ''' <summary>alSchedules holds "ShiftId'yyyy-MM-dd" entries, one a day.</summary>
+        ''' <remarks>Each day's shift replaces the one the schedule had; shift 0 leaves the day without one.</remarks>
         Public Shared Sub UpdateEmployeeShiftScheduleShifts(ByVal intEmployeeId As Integer, ByVal alSchedules As ArrayList)
-            Throw New NotImplementedException()
+            For Each objSchedule As Object In alSchedules
+                Dim arrParts As String() = objSchedule.ToString().Split("'"c)
+                Dim dtShiftDate As Date = Date.ParseExact(arrParts(1), "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeeShiftSchedules WHERE EmployeeId=@EmployeeId AND ShiftDate=@ShiftDate", "@EmployeeId", intEmployeeId, "@ShiftDate", dtShiftDate)
+                If CInt(arrParts(0)) <> 0 Then
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeShiftSchedules (EmployeeId, ShiftDate, ShiftId) VALUES (@EmployeeId, @ShiftDate, @ShiftId)", "@EmployeeId", intEmployeeId, "@ShiftDate", dtShiftDate, "@ShiftId", CInt(arrParts(0)))
+                End If
+            Next
         End Sub
 
         #End Region

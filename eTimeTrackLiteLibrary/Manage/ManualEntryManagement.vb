@@ -129,8 +129,15 @@ Namespace Manage
 
         #Region " Device Logs "
 
+        ''' <summary>The punches of the days strFromDate to strToDate (yyyy-MM-dd): UserId, LogDate, Direction, by time.</summary>
         Public Shared Sub GetDeviceLogEntryDetailsByFromAndTodate(ByRef dvDeviceLogs As DataView, ByVal strFromDate As String, ByVal strToDate As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrSelects As List(Of String) = DeviceManagement.DeviceLogTables(CDate(strFromDate), CDate(strToDate)).Select(Function(strTable) "SELECT UserId, LogDate, Direction FROM " & strTable & " WHERE LogDate>=@FromDate AND LogDate<@ToDate").ToList()
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(If(arrSelects.Count = 0, "SELECT UserId, LogDate, Direction FROM DeviceLogs", String.Join(" UNION ALL ", arrSelects) & " ORDER BY LogDate"),
+                    "@FromDate", CDate(strFromDate), "@ToDate", CDate(strToDate).AddDays(1)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeLogDetailsWithFilterExperession(ByRef dvDeviceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strMonth As String, ByVal strYear As String)

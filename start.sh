@@ -74,9 +74,12 @@ DBTypeCode=
 EOF
 done
 
-# The two applications, behind nginx.
+# The two applications, behind nginx. Mono's OleDbConnection (the Excel imports' OLE DB) throws
+# even from its finalizer: with Mono's configuration plus legacyUnhandledExceptionPolicy such an
+# exception off the request threads is logged instead of ending the server.
+sed 's|</configuration>|<legacyUnhandledExceptionPolicy enabled="true" /></configuration>|' /etc/mono/config >"$RUN/mono-config"
 if [ ! -f "$RUN/fastcgi.pid" ] || ! kill -0 "$(cat "$RUN/fastcgi.pid")" 2>/dev/null; then
-  (cd "$RUN" && MONO_IOMAP=all exec fastcgi-mono-server4 /applications=/:"$WEB"/,/ESS:"$ESS"/ \
+  (cd "$RUN" && MONO_CONFIG="$RUN/mono-config" MONO_IOMAP=all exec fastcgi-mono-server4 /applications=/:"$WEB"/,/ESS:"$ESS"/ \
       /socket=tcp:127.0.0.1:"$FCGIPORT" /loglevels=Error >"$RUN/fastcgi.log" 2>&1) &
   echo $! >"$RUN/fastcgi.pid"
 fi

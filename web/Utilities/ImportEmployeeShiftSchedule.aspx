@@ -14,7 +14,7 @@
                 <tr><td>Month / Year</td><td><asp:Label ID="lblMonth" runat="server" /> / <asp:Label ID="lblYear" runat="server" /></td></tr>
                 <tr><td>Excel file (.xls)</td><td><asp:FileUpload ID="fleup_Employee" runat="server" /></td></tr>
                 <tr><td colspan="2"><asp:Button ID="btn_OK" runat="server" Text="Import" /></td></tr>
-                <tr><td colspan="2" class="error"><asp:Literal ID="ltlMessage" runat="server" /></td></tr>
+                <tr><td colspan="2" class="error" id="tdMessage"><asp:Literal ID="ltlMessage" runat="server" /></td></tr>
                 <tr id="trError" runat="server"><td colspan="2"><a href="#" onclick="Flyout1.Open(); return false;">Display Error</a></td></tr>
             </table>
         </obout:Window>

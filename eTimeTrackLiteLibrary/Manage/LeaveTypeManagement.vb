@@ -8,6 +8,9 @@ Namespace Manage
 
         #Region " Leave Types "
 
+        ' The columns of LeaveTypes, named as the LeaveType properties.
+        Private Shared ReadOnly arrLeaveTypeColumns As String() = {"LeaveTypeFName", "LeaveTypeSName", "YearlyLimit", "CarryforwardLimit", "Gender", "MarkedAs", "ConsiderWeeklyOff", "ConsiderHoliday", "IsAllowNegativeBalance", "Description"}
+
         Public Shared Sub AddLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
             Try
                 Dim arrColumns As String() = DatabaseConnection.StoredColumns("LeaveTypes", GetType(LeaveType), Nothing).Where(Function(strColumn) strColumn <> "LeaveTypeId").ToArray()
@@ -18,11 +21,21 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateLeaveType(ByVal objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrParameters As New List(Of Object)(DatabaseConnection.ObjectParameters(objLeaveType, arrLeaveTypeColumns, Nothing))
+                arrParameters.AddRange({"@LeaveTypeId", objLeaveType.LeaveTypeId})
+                DatabaseConnection.ExecuteNonQuery("UPDATE LeaveTypes SET " & String.Join(", ", arrLeaveTypeColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE LeaveTypeId=@LeaveTypeId", arrParameters.ToArray())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteLeaveType(ByVal intLeaveTypeId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", intLeaveTypeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Every leave type with its rules (the LeaveTypes row), by short name.</summary>

@@ -76,7 +76,7 @@ done
 
 # The two applications, behind nginx. Mono's OleDbConnection (the Excel imports' OLE DB) throws
 # even from its finalizer: with Mono's configuration plus legacyUnhandledExceptionPolicy such an
-# exception off the request threads is logged instead of ending the server.
+# exception off the request threads no longer ends the server.
 sed 's|</configuration>|<legacyUnhandledExceptionPolicy enabled="true" /></configuration>|' /etc/mono/config >"$RUN/mono-config"
 if [ ! -f "$RUN/fastcgi.pid" ] || ! kill -0 "$(cat "$RUN/fastcgi.pid")" 2>/dev/null; then
   (cd "$RUN" && MONO_CONFIG="$RUN/mono-config" MONO_IOMAP=all exec fastcgi-mono-server4 /applications=/:"$WEB"/,/ESS:"$ESS"/ \

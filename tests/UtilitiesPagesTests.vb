@@ -37,6 +37,7 @@ Public Class UtilitiesPagesTests
         objClient.PostBackFile("fleup_Employee", "schedule.xls", arrTemplate, "", "btn_OK", "Import")
 
         Assert.StartsWith("Please check file format.", objClient.Text("tdMessage"))
+        Assert.Contains("OleDb is not implemented.", objClient.Text("tdMessage"))
     End Sub
 
     <Fact>

@@ -160,15 +160,7 @@ Namespace Manage
                             Return objError.Message
                         End If
                     End If
-                    Dim intId As Integer = If(objId Is Nothing, 0, CInt(objId))
-                    Select Case arrPart(0)
-                        Case "Company"
-                            objEmployee.CompanyId = intId
-                        Case "Department"
-                            objEmployee.DepartmentId = intId
-                        Case Else
-                            objEmployee.CategoryId = intId
-                    End Select
+                    CallByName(objEmployee, arrPart(0) & "Id", CallType.Let, If(objId Is Nothing, 0, CInt(objId)))
                 Next
                 If objEmployee.ShiftRosterMasterName <> "" Then
                     Dim objRosterId As Object = DatabaseConnection.ExecuteScalar("SELECT ShiftRotationMasterId FROM ShiftRotationMasters WHERE ShiftRotationMasterName=@Name LIMIT 1", "@Name", objEmployee.ShiftRosterMasterName)

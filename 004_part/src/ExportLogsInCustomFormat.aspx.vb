@@ -523,7 +523,7 @@ Public Class Reports_ExportLogsInCustomFormat
         Return FieldValue
     End Function
     Sub ExportToFile(ByVal LogFormat As String, ByVal FileName As String)
-        Dim Filepath As String = txtPath.Text & "\" & FileName
+        Dim Filepath As String = txtPath.Text & "/" & FileName
         Dim fileStream As New System.IO.FileStream(Filepath, IO.FileMode.Append, IO.FileAccess.Write)
         Dim writer As New System.IO.StreamWriter(fileStream)
         writer.BaseStream.Seek(0, System.IO.SeekOrigin.End)
@@ -536,7 +536,7 @@ Public Class Reports_ExportLogsInCustomFormat
         If Not System.IO.Directory.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "Logs") Then
             System.IO.Directory.CreateDirectory(System.AppDomain.CurrentDomain.BaseDirectory & "Logs")
         End If
-        Dim filePath As String = System.AppDomain.CurrentDomain.BaseDirectory + "Logs\" + FileName
+        Dim filePath As String = System.AppDomain.CurrentDomain.BaseDirectory + "Logs/" + FileName
         Dim FoundDuplicate As Boolean = False
         Dim RecordCount As Integer = 0
         Try

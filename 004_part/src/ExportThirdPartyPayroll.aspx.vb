@@ -261,7 +261,7 @@ Partial Class Reports_ExportThirdPartyPayroll
 
 
             While (Currdate <= ToDate)
-                Filename = txtPath.Text + "\" + Currdate.ToString(Trim(drp_FileFormat.Text))
+                Filename = txtPath.Text + "/" + Currdate.ToString(Trim(drp_FileFormat.Text))
                 file = System.IO.File.CreateText(Filename + "." + Trim(txt_FileExtn.Text))
 
                 Dim dv_AttendanceData As New DataView(AttendanceData.Tables(0), "AttendanceDate=#" + Currdate.ToString("yyyy-MM-dd") + "#", "", DataViewRowState.CurrentRows)

@@ -136,7 +136,7 @@ Partial Class Reports_SAPExport
                                                     " and logDate <= " & "#" & FromDateCount.ToString("yyyy-MM-dd") & " 23:59:59" & "#", "logDate asc", DataViewRowState.CurrentRows)
                     If dvEmployees.Count > 0 Then
                         Dim i As Integer = 0
-                        Dim fileName As String = txtPath.Text & "\" & FromDateCount.ToString(Trim(drp_FileFormat.Text))
+                        Dim fileName As String = txtPath.Text & "/" & FromDateCount.ToString(Trim(drp_FileFormat.Text))
                         Dim sw As IO.StreamWriter = IO.File.CreateText(fileName & "." & txt_FileExtn.Text)
                         While dvEmployees.Count > i
                             Dim DeviceSName As String = dvEmployees.Item(i)("DeviceSName").ToString

@@ -1109,3 +1109,11 @@ CREATE TABLE FTPFormatSettings (
   BreakIn_txtbx_value VARCHAR(255) NOT NULL DEFAULT '',
   BreakOut_txtbx_value VARCHAR(255) NOT NULL DEFAULT ''
 );
+
+-- The layout the punch logs were last exported to text files in (Reports/ExportLogsInCustomFormat),
+-- one row once saved: the FTP export's file layout, and whether the logs go to text files.
+CREATE TABLE LogRecordsFormatSettings LIKE FTPFormatSettings;
+ALTER TABLE LogRecordsFormatSettings ADD COLUMN UploadlogToTxtFile SMALLINT NOT NULL DEFAULT 0;
+
+-- When a leave entry was last changed (the leave entries' lists show it).
+ALTER TABLE LeaveEntries ADD COLUMN LastModifiedDate DATETIME NULL;

@@ -38,8 +38,17 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The calculated days from strFromDate to strToDate with their employee's code (their in and
+        ''' out punches' times and devices), by day and code; added to dsAttendanceData as a table.
+        ''' </summary>
         Public Shared Sub LoadPayrollExportData(ByVal strFromDate As String, ByVal strToDate As String, ByRef dsAttendanceData As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsAttendanceData.Tables.Add(DatabaseConnection.GetDataTable("SELECT a.*, e.EmployeeCode, e.EmployeeCodeInDevice, e.EmployeeName FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId" &
+                    " WHERE e.RecordStatus=1 AND a.AttendanceDate BETWEEN @FromDate AND @ToDate ORDER BY a.AttendanceDate, e.EmployeeCode", "@FromDate", CDate(strFromDate), "@ToDate", CDate(strToDate)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

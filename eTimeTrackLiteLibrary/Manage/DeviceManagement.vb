@@ -616,22 +616,64 @@ Namespace Manage
                 "@From", dtFrom, "@To", dtFrom.AddDays(1), "@Temperature", Double.Parse(strTemperature, Globalization.CultureInfo.InvariantCulture)).ToString()
         End Function
 
+        ''' <summary>The direction ("in"/"out") of the employee's last punch before dtPunchDateTime.</summary>
         Public Shared Function GetLastDirection(ByVal dtPunchDateTime As Date, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj) As String
-            Throw New NotImplementedException()
+            Return ServiceManagement.GetLastDirection(dtPunchDateTime, strEmployeeCodeInDevice, objError, "", "")
         End Function
 #End Region
 
 #Region "Format Settings"
+        ''' <summary>
+        ''' The layout the punch logs were last exported to text files in (LogRecordsFormatSettings, one
+        ''' row once saved); blnSettingsExist tells whether one was, and every value is "" before.
+        ''' </summary>
         Public Shared Sub GetLogRecordsFormatSettings(ByRef blnUploadlogToTxtFile As Boolean, ByRef strFileName As String, ByRef strPrefixFileName As String, ByRef strFileExtension As String, ByRef strFieldSeperator As String, ByRef strField1Name As String, ByRef strField2Name As String, ByRef strField3Name As String, ByRef strField4Name As String, ByRef strField5Name As String, ByRef strField6Name As String, ByRef strField7Name As String, ByRef strField8Name As String, ByRef strInDirLabelName As String, ByRef strField1Format As String, ByRef strField2Format As String, ByRef strField3Format As String, ByRef strField4Format As String, ByRef strField5Format As String, ByRef strField6Format As String, ByRef strField7Format As String, ByRef strField8Format As String, ByRef strOutDirLabelName As String, ByRef strOutDirTextBoxName As String, ByRef strInDirTextBoxName As String, ByRef strInDirValue As String, ByRef strOutDirValue As String, ByRef strBreakInValue As String, ByRef strBreakOutValue As String, ByRef blnTimeText As Boolean, ByRef blnGetSettings As Boolean, ByRef blnSettingsExist As Boolean, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtSettings As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM LogRecordsFormatSettings WHERE FTPFormatSettingsId=1")
+                blnSettingsExist = dtSettings.Rows.Count > 0
+                blnGetSettings = blnSettingsExist
+                If Not blnSettingsExist Then
+                    Exit Sub
+                End If
+                Dim drSettings As DataRow = dtSettings.Rows(0)
+                blnUploadlogToTxtFile = CInt(drSettings("UploadlogToTxtFile")) <> 0
+                strFileName = drSettings("FileName").ToString()
+                strPrefixFileName = drSettings("PrefixFileName").ToString()
+                strFileExtension = drSettings("FileExtenstion").ToString()
+                strFieldSeperator = drSettings("FieldSeperator").ToString()
+                Dim arrNames As String() = Enumerable.Range(1, 8).Select(Function(i) drSettings("Field_" & i & "_Name").ToString()).ToArray()
+                Dim arrFormats As String() = Enumerable.Range(1, 8).Select(Function(i) drSettings("Field_" & i & "_Format").ToString()).ToArray()
+                strField1Name = arrNames(0) : strField2Name = arrNames(1) : strField3Name = arrNames(2) : strField4Name = arrNames(3)
+                strField5Name = arrNames(4) : strField6Name = arrNames(5) : strField7Name = arrNames(6) : strField8Name = arrNames(7)
+                strField1Format = arrFormats(0) : strField2Format = arrFormats(1) : strField3Format = arrFormats(2) : strField4Format = arrFormats(3)
+                strField5Format = arrFormats(4) : strField6Format = arrFormats(5) : strField7Format = arrFormats(6) : strField8Format = arrFormats(7)
+                strOutDirLabelName = drSettings("Out_Dir_lbl_Name").ToString()
+                strOutDirTextBoxName = drSettings("Out_Dir_txtBox_name").ToString()
+                strInDirValue = drSettings("In_Dir_txtbox_Value").ToString()
+                strOutDirValue = drSettings("Out_Dir_txtbox_Value").ToString()
+                strBreakInValue = drSettings("BreakIn_txtbx_value").ToString()
+                strBreakOutValue = drSettings("BreakOut_txtbx_value").ToString()
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetFTPRecordsFormatSettings(ByRef blnUploadlogToTxtFile As Boolean, ByRef strFileName As String, ByRef strPrefixFileName As String, ByRef strFileExtension As String, ByRef strFieldSeperator As String, ByRef strField1Name As String, ByRef strField2Name As String, ByRef strField3Name As String, ByRef strField4Name As String, ByRef strField5Name As String, ByRef strField6Name As String, ByRef strField7Name As String, ByRef strField8Name As String, ByRef strField9Name As String, ByRef strField1Format As String, ByRef strField2Format As String, ByRef strField3Format As String, ByRef strField4Format As String, ByRef strField5Format As String, ByRef strField6Format As String, ByRef strField7Format As String, ByRef strField8Format As String, ByRef strField9Format As String, ByRef strOutDirLabelName As String, ByRef strOutDirTextBoxName As String, ByRef strInDirValue As String, ByRef strOutDirValue As String, ByRef strBreakInValue As String, ByRef strBreakOutValue As String, ByRef blnSqlStatus As Boolean, ByRef blnOracleStatus As Boolean, ByRef blnMSAccessStatus As Boolean, ByRef strEnableFTPSettings As String, ByRef strSettingsType As String, ByRef strHostName As String, ByRef strUserName As String, ByRef strUserPassword As String, ByRef strPort As String, ByRef strDirectory As String, ByRef strEnableProxy As String, ByRef strProxyAddress As String, ByRef strProxyUserName As String, ByRef strProxyPassword As String, ByRef strDailyRunTime As String, ByRef strFTPReportType As String, ByRef strLastRunTime As String, ByRef objError As ErrorObj, ByRef objFormatSettings As FormatSettings)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Saves the layout of the punch logs' text export (GetLogRecordsFormatSettings reads it back).</summary>
         Public Shared Sub SaveFormatSettings(ByVal objFormatSettings As FormatSettings, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As New List(Of String) From {"UploadlogToTxtFile", "FileName", "PrefixFileName", "FileExtenstion", "FieldSeperator", "In_Dir_txtbox_Value", "Out_Dir_txtbox_Value", "Out_Dir_lbl_Name", "Out_Dir_txtBox_name", "BreakIn_txtbx_value", "BreakOut_txtbx_value"}
+                For i As Integer = 1 To 8
+                    arrColumns.AddRange({"Field_" & i & "_Name", "Field_" & i & "_Format"})
+                Next
+                DatabaseConnection.ExecuteNonQuery("REPLACE INTO LogRecordsFormatSettings (FTPFormatSettingsId, " & String.Join(", ", arrColumns) & ") VALUES (1, @" & String.Join(", @", arrColumns) & ")",
+                    DatabaseConnection.ObjectParameters(objFormatSettings, arrColumns.ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub SaveFTPFormatSettings(ByVal objFormatSettings As FormatSettings, ByRef objError As ErrorObj)

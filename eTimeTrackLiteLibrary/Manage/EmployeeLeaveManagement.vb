@@ -23,9 +23,17 @@ Namespace Manage
             End Try
         End Sub
 
-        ''' <summary>The leaves the employee has taken in the year, one row a leave type.</summary>
+        ''' <summary>
+        ''' The approved leaves the employee has taken in the year (those from a date in it), one row an
+        ''' entry: LeaveTypeId, LeaveTypeSName, FromDate, ToDate, LeaveStatus.
+        ''' </summary>
         Public Shared Sub GetLeaveSummary(ByVal intEmployeeId As Integer, ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvLeaveSummary = New DataView(DatabaseConnection.GetDataTable("SELECT le.LeaveEntryId, le.EmployeeId, le.LeaveTypeId, lt.LeaveTypeSName, le.FromDate, le.ToDate, le.LeaveStatus FROM LeaveEntries le INNER JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId" &
+                    " WHERE le.EmployeeId=@EmployeeId AND le.IsApproved<>0 AND YEAR(le.FromDate)=@Year ORDER BY le.FromDate", "@EmployeeId", intEmployeeId, "@Year", CInt(strYear)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

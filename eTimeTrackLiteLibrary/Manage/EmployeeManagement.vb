@@ -261,8 +261,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The e-mail address of the employee of the code, "" when there is none.</summary>
         Public Shared Function getEmployeeEmailbyEmployeeCode(ByVal strEmployeeCode As String, ByRef objError As ErrorObj) As String
-            Throw New NotImplementedException()
+            Try
+                Return If(DatabaseConnection.ExecuteScalar("SELECT Email FROM Employees WHERE EmployeeCode=@EmployeeCode AND RecordStatus=1", "@EmployeeCode", strEmployeeCode), "").ToString()
+            Catch ex As Exception
+                objError.Message = ex.Message
+                Return ""
+            End Try
         End Function
 
         ''' <summary>How the employee of the code in device verifies on the devices (a verification mode code), "" when unknown.</summary>
@@ -364,7 +370,7 @@ Namespace Manage
         ''' </summary>
         Public Shared Sub GetEmployeeDetailsInArraylist(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef arrEmployees As ArrayList, ByRef objError As ErrorObj, ByRef dtEmployees As DataTable)
             Try
-                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName" &
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, e.Status AS EmployeesStatus, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName" &
                     " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
                     " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
@@ -376,6 +382,8 @@ Namespace Manage
                 End If
                 dtEmployees = DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode")
                 For Each drEmployee As DataRow In dtEmployees.Rows
+                    ' An employee who has not resigned has no DOR; the reports take it as far ahead (3000-01-01, as the imports write it).
+                    If IsDBNull(drEmployee("DOR")) Then drEmployee("DOR") = #1/1/3000#
                     Dim objEmployee As New Employee
                     DatabaseConnection.LoadObject(drEmployee, objEmployee, dictEmployeeFields)
                     arrEmployees.Add(objEmployee)
@@ -438,8 +446,28 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' How many of the login's employees the condition selects hold each designation of each
+        ''' company: CompanyId, CompanySName, Designation, Count, by company and designation.
+        ''' </summary>
         Public Shared Sub GetEmployeesDesignationGroupwise(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef dtDesignationCounts As DataTable, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrEmployees As New ArrayList, dtEmployees As DataTable = Nothing
+                GetEmployeeDetailsInArraylist(strCompanyIdList, blnAccessInvisible, strFilterExpression, arrEmployees, objError, dtEmployees)
+                If objError.Message <> "" Then
+                    Exit Sub
+                End If
+                dtDesignationCounts = New DataTable
+                dtDesignationCounts.Columns.Add("CompanyId", GetType(Integer))
+                dtDesignationCounts.Columns.Add("CompanySName")
+                dtDesignationCounts.Columns.Add("Designation")
+                dtDesignationCounts.Columns.Add("Count", GetType(Integer))
+                For Each objGroup In dtEmployees.Rows.Cast(Of DataRow)().GroupBy(Function(dr) New With {Key .CompanyId = CInt(dr("CompanyId")), Key .Designation = dr("Designation").ToString()}).OrderBy(Function(g) g.Key.CompanyId).ThenBy(Function(g) g.Key.Designation)
+                    dtDesignationCounts.Rows.Add(objGroup.Key.CompanyId, objGroup.First()("CompanySName"), objGroup.Key.Designation, objGroup.Count())
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The punches of one device on one day (strLogDate yyyy-MM-dd), in the order they were made.</summary>

@@ -65,8 +65,27 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The leave entries of the employees of the given companies that the condition selects (on the
+        ''' entries' columns and EmployeeCode, EmployeeName, CompanyId, DepartmentId), with their type's
+        ''' names and their employee's, by FromDate in strSortOrder.
+        ''' </summary>
         Public Shared Sub GetLeaveEntryDetailsWithFilterExperession(ByRef dvLeaveEntries As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT le.*, lt.LeaveTypeSName, lt.LeaveTypeFName, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, c.CompanySName, d.DepartmentSName" &
+                    " FROM LeaveEntries le LEFT JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId INNER JOIN Employees e ON e.EmployeeId=le.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS LeaveEntries"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvLeaveEntries = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -141,8 +141,18 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The punches of the months from strFromDate to strToDate of the employees of the given
+        ''' companies that the condition selects (LogDate, Direction, AttDirection, IsApproved...), with
+        ''' their device's names and employee's code, by LogDate.
+        ''' </summary>
         Public Shared Sub GetEmployeeLogsForCustomExport(ByRef dvDeviceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String)
-            Throw New NotImplementedException()
+            Try
+                dvDeviceLogs = New DataView(ReportManagement.LogsTable(CDate(strFromDate), CDate(strToDate), ", e.EmployeeCodeInDevice", "",
+                    "CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ") AND (" & strFilterExpression & ")", " Asc"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -80,8 +80,15 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Saves the memos' subjects and texts of each kind and their signature.</summary>
         Public Shared Sub UpdateMemoDetails(ByVal objMasterSettings As MasterSettings, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = {"MemoAbsentSubject", "MemoAbsentText", "MemoHalfDayForLateEarlySubject", "MemoHalfDayForLateEarlyText", "MemoLateEarlySubject", "MemoLateEarlyText", "MemoMissedPunchSubject", "MemoMissedPunchText", "MemoSignature"}
+                DatabaseConnection.ExecuteNonQuery("UPDATE MasterSettings SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE MasterSettingsId=1",
+                    DatabaseConnection.ObjectParameters(objMasterSettings, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateLastAccessedDateForCloud()

@@ -16,7 +16,7 @@ Namespace Manage
                 Dim strSql As String = "SELECT * FROM (SELECT a.*, a.InTime AS InDateTime, a.OutTime AS OutDateTime, GREATEST(a.ShiftDuration - a.Duration, 0) AS LossOfHours," &
                     " e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.EmployementType, e.Location, e.Division, e.SubDepartment, e.Team, e.Grade, e.Gender, e.ContactNo, e.DOJ, e.Status AS EmployeesStatus," &
                     " c.CompanySName, c.CompanyFName, c.CompanyAddress, c.CompanyLogo AS Logo, d.DepartmentSName, d.DepartmentFName, cat.CategorySName," &
-                    " s.ShiftSName, s.ShiftFName, s.BeginTime, s.EndTime, COALESCE(s.Break1Duration, 0) AS Break1Duration, COALESCE(s.Break2Duration, 0) AS Break2Duration, s.IsPartialDayApplicable, s.PartialDay, s.PartialDayBeginTime, s.PartialDayEndTime" &
+                    " s.ShiftSName, s.ShiftFName, s.BeginTime, s.EndTime, s.Break1BeginTime, s.Break1EndTime, COALESCE(s.Break1Duration, 0) AS Break1Duration, COALESCE(s.Break2Duration, 0) AS Break2Duration, s.IsPartialDayApplicable, s.PartialDay, s.PartialDayBeginTime, s.PartialDayEndTime" &
                     " FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
                     " LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId LEFT JOIN Shifts s ON s.ShiftId=a.ShiftId WHERE e.RecordStatus=1) AS AttendanceLogs"
                 If strFilterExpression.Trim() <> "" Then
@@ -28,12 +28,14 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The calculated days the condition selects, as LoadReportData gives them (the matrix and graph reports).</summary>
         Public Shared Sub LoadReportDataForMatrix(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
-            Throw New NotImplementedException()
+            LoadReportData(strFilterExpression, objError, dsReport)
         End Sub
 
+        ''' <summary>The calculated days the condition selects, as LoadReportData gives them (the yearly summary).</summary>
         Public Shared Sub LoadReportDataForYearlySummary(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
-            Throw New NotImplementedException()
+            LoadReportData(strFilterExpression, objError, dsReport)
         End Sub
 
         ''' <summary>The punches of dtCheckTime's day up to that time, with their employees and in/out (AttDirection); added to dsReport as a table.</summary>
@@ -45,16 +47,63 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The status the attendance calculation gave the employee's day, "" when it is not calculated.</summary>
         Public Shared Function GetDayStatusByEmployeeIdAndAttDate(ByVal intEmployeeId As Integer, ByVal dtAttendanceDate As Date, ByRef objError As ErrorObj) As String
-            Throw New NotImplementedException()
+            Try
+                Return If(DatabaseConnection.ExecuteScalar("SELECT Status FROM AttendanceLogs WHERE EmployeeId=@EmployeeId AND AttendanceDate=@AttendanceDate", "@EmployeeId", intEmployeeId, "@AttendanceDate", dtAttendanceDate.Date), "").ToString()
+            Catch ex As Exception
+                objError.Message = ex.Message
+                Return ""
+            End Try
         End Function
 
+        ''' <summary>
+        ''' What the shift scheduler resolves each day's shift from, one table each: the employees the
+        ''' condition selects with their category's weekly offs (Employee&CategoryDetails, category 1 for
+        ''' one without), the employees' and the departments' shift ranges (EmployeeShift,
+        ''' Departmentshift) and shifts of a date (EmployeeShiftSchedule) of the range, the shifts and
+        ''' shift calendars (ShiftDetails), the calendars' shifts of a date (ShiftCalendershift) and the
+        ''' holidays of the range (HolidayDetails).
+        ''' </summary>
         Public Shared Sub GetEmployeeShiftSchedulerDetails(ByVal strFilterExpression As String, ByVal strFromDate As String, ByVal strToDate As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
-            Throw New NotImplementedException()
+            Try
+                Dim arrRange As Object() = {"@FromDate", CDate(strFromDate).Date, "@ToDate", CDate(strToDate).Date}
+                Dim strEmployees As String = "SELECT * FROM (SELECT e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.Location, e.EmployementType, e.Status AS EmployeesStatus," &
+                    " cat.WeeklyOff1, cat.WeeklyOff2, cat.SundayWeeklyOff, cat.SaturdayWeeklyOff, cat.WhichSaturday FROM Employees e INNER JOIN Categories cat ON cat.CategoryId=(SELECT MAX(CategoryId) FROM Categories WHERE CategoryId IN (e.CategoryId, 1))" &
+                    " WHERE e.RecordStatus=1) AS Employees"
+                If strFilterExpression.Trim() <> "" Then
+                    strEmployees &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                For Each kvTable As KeyValuePair(Of String, String) In New Dictionary(Of String, String) From {
+                        {"Employee&CategoryDetails", strEmployees},
+                        {"EmployeeShift", "SELECT EmployeeId, ShiftId, ShiftType, FromDate, ToDate FROM EmployeeShifts WHERE DATE(FromDate)<=@ToDate AND DATE(ToDate)>=@FromDate"},
+                        {"Departmentshift", "SELECT CompanyId, DepartmentId, ShiftId, ShiftType, FromDate, ToDate FROM CompanyDepartmentShifts WHERE DATE(FromDate)<=@ToDate AND DATE(ToDate)>=@FromDate"},
+                        {"EmployeeShiftSchedule", "SELECT EmployeeId, ShiftDate, ShiftId FROM EmployeeShiftSchedules WHERE ShiftDate BETWEEN @FromDate AND @ToDate"},
+                        {"ShiftDetails", "SELECT ShiftId, ShiftSName, ShiftFName, ShiftType, BeginTime, EndTime FROM Shifts"},
+                        {"ShiftCalendershift", "SELECT ShiftCalendarId, ShiftDate, ShiftId FROM ShiftCalendarShifts WHERE ShiftDate BETWEEN @FromDate AND @ToDate"},
+                        {"HolidayDetails", "SELECT HolidayId, HolidayName, HolidayDate, CompanyId FROM Holidays WHERE DATE(HolidayDate) BETWEEN @FromDate AND @ToDate"}}
+                    Dim dtTable As DataTable = DatabaseConnection.GetDataTable(kvTable.Value, arrRange)
+                    dtTable.TableName = kvTable.Key
+                    dsReport.Tables.Add(dtTable)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' The calculated days the condition selects (their status, late, early and missed punches,
+        ''' date, company and department) of the employees of the given companies, with their codes,
+        ''' names and company and department short names.
+        ''' </summary>
         Public Shared Sub GetGenerateMemoDetails(ByRef dvMemo As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvMemo = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM (SELECT a.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, c.CompanySName, d.DepartmentSName" &
+                    " FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS AttendanceLogs WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeCode"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region
@@ -128,7 +177,7 @@ Namespace Manage
         ''' The punches of the months from dtFromDate to dtToDate with their employees and devices (and
         ''' the columns and joins given) that the condition selects, by LogDate in strSortOrder.
         ''' </summary>
-        Private Shared Function LogsTable(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strColumns As String, ByVal strJoins As String, ByVal strFilterExpression As String, ByVal strSortOrder As String) As DataTable
+        Friend Shared Function LogsTable(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strColumns As String, ByVal strJoins As String, ByVal strFilterExpression As String, ByVal strSortOrder As String) As DataTable
             Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtFromDate, dtToDate)
             If arrTables.Count = 0 Then
                 arrTables.Add("DeviceLogs")
@@ -183,16 +232,34 @@ Namespace Manage
 
         #Region " Payroll "
 
+        ''' <summary>
+        ''' The loans the condition selects (on the loan's columns and its employee's), by LoanDate in
+        ''' strSortOrder; added to dsReport as a table.
+        ''' </summary>
         Public Shared Sub GetEmployeeLoanRecordInDatasset(ByRef dsReport As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            PayrollTable("SELECT x.*" & EntryEmployeeColumns & " FROM Loans x", "LoanDate", strFilterExpression, objError, dsReport, strSortOrder)
         End Sub
 
+        ''' <summary>The payslips the condition selects (PaySlipDate the first of their month), by PaySlipDate.</summary>
         Public Shared Sub GetEmployeePaySlipRecordInDatasset(ByRef dsReport As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            PayrollTable("SELECT x.*" & EntryEmployeeColumns & " FROM PaySlips x", "PaySlipDate", strFilterExpression, objError, dsReport, strSortOrder)
         End Sub
 
+        ''' <summary>The reimbursements the condition selects, by ReimbursementDate.</summary>
         Public Shared Sub GetEmployeeReimbursementRecordInDatasset(ByRef dsReport As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            PayrollTable("SELECT x.*" & EntryEmployeeColumns & " FROM Reimbursements x", "ReimbursementDate", strFilterExpression, objError, dsReport, strSortOrder)
+        End Sub
+
+        Private Shared Sub PayrollTable(ByVal strSelect As String, ByVal strDateColumn As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet, ByVal strSortOrder As String)
+            Try
+                Dim strSql As String = "SELECT * FROM (" & strSelect & EntryEmployeeJoin.Replace("{0}", "x") & ") AS Records"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dsReport.Tables.Add(DatabaseConnection.GetDataTable(strSql & " ORDER BY " & strDateColumn & " " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC")))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

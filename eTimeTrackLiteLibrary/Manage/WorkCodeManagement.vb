@@ -71,12 +71,28 @@ Namespace Manage
 
         #Region " Work Code Logs "
 
+        ''' <summary>The work codes the punches of the range that the condition selects carry, each once, by code.</summary>
         Public Shared Sub GetDistinctWorkCodeFromDevicelogs(ByRef alWorkCodes As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String)
-            Throw New NotImplementedException()
+            Try
+                For Each strWorkCode As String In ReportManagement.LogsTable(CDate(strFromDate), CDate(strToDate), "", "", strFilterExpression, " Asc").Rows.Cast(Of DataRow)().Select(Function(dr) dr("WorkCode").ToString()).Distinct().OrderBy(Function(strCode) strCode)
+                    alWorkCodes.Add(strWorkCode)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' The punches of the range that the condition selects with their employees, devices and the
+        ''' name of their work code (WorkCodeName, NULL for a code not in the list); added to
+        ''' dsDeviceLogs as a table.
+        ''' </summary>
         Public Shared Sub GetLogsforWorkCodeAttCalculation(ByRef dsDeviceLogs As DataSet, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                dsDeviceLogs.Tables.Add(ReportManagement.LogsTable(CDate(strFromDate), CDate(strToDate), ", w.WorkCodeName", " LEFT JOIN WorkCodes w ON w.WorkCode=dl.WorkCode", strFilterExpression, strSortOrder))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -130,10 +130,10 @@ Public Module TestSite
 
     ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
     Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
-        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
+        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>", RegexOptions.Singleline)
         Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
-        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
-            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
+        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(
+            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
     End Function
 
     Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
@@ -209,5 +209,25 @@ Public Module TestSite
         Dim objSelected As Match = Regex.Match(strSelect, "<option selected=""selected"" value=""([^""]*)""")
         Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
     End Function
+
+    ''' <summary>The commands queued for the device of the serial number, oldest first, as "title: command".</summary>
+    Public Function QueuedCommands(ByVal strSerialNumber As String) As List(Of String)
+        Dim dvCommands As New System.Data.DataView
+        Dim objError As New ErrorObj
+        DeviceManagement.GetDeviceCommands(dvCommands, "SerialNumber='" & strSerialNumber & "'", objError)
+        Assert.Equal("", objError.Message)
+        Return dvCommands.Cast(Of System.Data.DataRowView)().OrderBy(Function(drv) CInt(drv("DeviceCommandId"))).Select(Function(drv) drv("Title").ToString() & ": " & drv("DeviceCommand").ToString()).ToList()
+    End Function
+
+    ''' <summary>Removes the commands queued about the user of the pin from every device, so that the tests of the shared devices find only their own.</summary>
+    Public Sub DeleteQueuedCommands(ByVal strPin As String)
+        Dim dvCommands As New System.Data.DataView
+        Dim objError As New ErrorObj
+        DeviceManagement.GetDeviceCommands(dvCommands, "DeviceCommand LIKE '%PIN=" & strPin & "%'", objError)
+        For Each drvCommand As System.Data.DataRowView In dvCommands
+            DeviceManagement.DeleteDeviceCommandById(CInt(drvCommand("DeviceCommandId")), objError)
+        Next
+        Assert.Equal("", objError.Message)
+    End Sub
 
 End Module

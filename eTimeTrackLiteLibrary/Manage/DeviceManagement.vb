@@ -412,7 +412,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            EmployeeManagement.GetEmployeeBioWithFilterExperession(dvEmployeeBio, strFilterExpression, objError)
         End Sub
 
         ''' <summary>The picture a device enrolled for the employee of the code in device, and the employee's code.</summary>
@@ -512,8 +512,29 @@ Namespace Manage
             Next
         End Sub
 
+        ''' <remarks>
+        ''' The punches of the month's table (dl) on one device ("0": all) that the condition selects,
+        ''' with their device (d) and employee (Employees), and the table's name (TableName).
+        ''' </remarks>
         Public Shared Sub GetDeviceLogListForWeb(ByRef dvDeviceLogs As DataView, ByVal intMonth As Integer, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtMonth As New Date(CInt(strYear), intMonth, 1)
+                ' A month without punches has no table; the empty template then gives the columns.
+                Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT dl.*, '" & "DeviceLogs_" & intMonth & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, d.SerialNumber, Employees.EmployeeName, Employees.EmployeeCode" &
+                    " FROM " & strTable & " dl INNER JOIN Devices d ON d.DeviceId=dl.DeviceId LEFT JOIN Employees ON Employees.EmployeeCodeInDevice=dl.UserId AND Employees.RecordStatus=1" &
+                    " WHERE (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                If CInt(strDeviceId) <> 0 Then
+                    strSql &= " AND dl.DeviceId=" & CInt(strDeviceId)
+                End If
+                If Text.RegularExpressions.Regex.IsMatch(strSortBy, "^\w+$") Then
+                    strSql &= " ORDER BY " & strSortBy & If(strSortOrder.Trim().ToLower() = "desc", " DESC", " ASC")
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetBlacklistedLogList(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)

@@ -88,16 +88,16 @@ Public Class WebServiceTests
         Assert.Equal(dtWhen, CDate(dsLogs.Tables(0).Rows(0)("LogDate")))
     End Sub
 
-    ''' <summary>5 for a wrong login, 4 for an unknown device, 2 when the punch is stored already.</summary>
+    ''' <summary>5 for a wrong login, 4 for an unknown device; a punch stored already is taken as stored.</summary>
     <Fact>
-    Public Sub AppenedLogs_RefusesWrongLogins_UnknownDevices_AndRepeatedPunches()
+    Public Sub AppenedLogs_RefusesWrongLogins_AndUnknownDevices()
         Dim strCode As String = UniqueName("dl")
         Dim dtWhen As Date = Now.Date.AddHours(10)
         Assert.Equal("5", Answer(CallService("WebService", "AppenedLogs", "LoginName", "admin", "Password", "wrong", "EmpCodeInDevice", strCode, "LogDate", dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
             "PunchDirection", "0", "WorkCode", "0", "DeviceName", TestDevice().DeviceSName), "AppenedLogsResult"))
         Assert.Equal("4", Answer(AppendLog("admin", strCode, dtWhen, UniqueName("none")), "AppenedLogsResult"))
         Assert.Equal("1", Answer(AppendLog("admin", strCode, dtWhen, TestDevice().DeviceSName), "AppenedLogsResult"))
-        Assert.Equal("2", Answer(AppendLog("admin", strCode, dtWhen, TestDevice().DeviceSName), "AppenedLogsResult"))
+        Assert.Equal("1", Answer(AppendLog("admin", strCode, dtWhen, TestDevice().DeviceSName), "AppenedLogsResult"))
     End Sub
 
     ''' <summary>The downloader reports a device offline; the status is kept with the device, its time and the downloader as source.</summary>

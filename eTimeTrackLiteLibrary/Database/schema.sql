@@ -1127,6 +1127,14 @@ CREATE TABLE ShiftGroups (
   ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
 );
 
+-- The layout the punch logs were last exported to text files in (Reports/ExportLogsInCustomFormat),
+-- one row once saved: the FTP export's file layout, and whether the logs go to text files.
+CREATE TABLE LogRecordsFormatSettings LIKE FTPFormatSettings;
+ALTER TABLE LogRecordsFormatSettings ADD COLUMN UploadlogToTxtFile SMALLINT NOT NULL DEFAULT 0;
+
+-- When a leave entry was last changed (the leave entries' lists show it).
+ALTER TABLE LeaveEntries ADD COLUMN LastModifiedDate DATETIME NULL;
+
 -- A device's going online or offline ("Online", "Offline"), as the downloader (Source) saw it.
 CREATE TABLE DeviceConnectivityLogs (
   DeviceConnectivityLogId INT AUTO_INCREMENT PRIMARY KEY,

@@ -210,4 +210,19 @@ Public Module TestSite
         Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
     End Function
 
+    ''' <summary>The administrator in Main, then on the page as its menu opens it.</summary>
+    Public Function AdminPage(ByVal strPath As String) As SiteClient
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get(strPath)
+        Assert.EndsWith(strPath.Split("?"c)(0), objClient.Url.AbsolutePath)
+        Return objClient
+    End Function
+
+    ''' <summary>A data- attribute of the element with this id (a row's Edit link carries its record so).</summary>
+    Public Function DataOf(ByVal objClient As SiteClient, ByVal strId As String, ByVal strName As String) As String
+        Dim strTag As String = Regex.Match(objClient.Html, "<[a-z]+[^>]*\bid=""" & Regex.Escape(strId) & """[^>]*>", RegexOptions.Singleline).Value
+        Return Net.WebUtility.HtmlDecode(Regex.Match(strTag, "\bdata-" & strName & "=""([^""]*)""").Groups(1).Value)
+    End Function
+
 End Module

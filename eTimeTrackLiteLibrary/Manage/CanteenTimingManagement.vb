@@ -15,11 +15,21 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateCanteenTiming(ByVal objCanteenTiming As CanteenTiming, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE CanteenTimings SET CanteenTimingName=@CanteenTimingName, CanteenTimingCode=@CanteenTimingCode, BeginTime=@BeginTime, EndTime=@EndTime, DefaultItem=@DefaultItem WHERE CanteenTimingId=@CanteenTimingId",
+                    "@CanteenTimingName", objCanteenTiming.CanteenTimingName, "@CanteenTimingCode", objCanteenTiming.CanteenTimingCode, "@BeginTime", objCanteenTiming.BeginTime, "@EndTime", objCanteenTiming.EndTime,
+                    "@DefaultItem", objCanteenTiming.DefaultItem, "@CanteenTimingId", objCanteenTiming.CanteenTimingId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteCanteenTiming(ByVal intCanteenTimingId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM CanteenTimings WHERE CanteenTimingId=@CanteenTimingId", "@CanteenTimingId", intCanteenTimingId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The timings by begin time, with their default item's short name and contributions.</summary>

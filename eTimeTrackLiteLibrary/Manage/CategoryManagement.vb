@@ -15,15 +15,30 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateCategoryById(ByVal objCategory As Category, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Categories", GetType(Category), Nothing).Where(Function(strColumn) strColumn <> "CategoryId").ToArray()
+                Dim arrParameters As New List(Of Object)(DatabaseConnection.ObjectParameters(objCategory, arrColumns, Nothing))
+                arrParameters.AddRange({"@CategoryId", objCategory.CategoryId})
+                DatabaseConnection.ExecuteNonQuery("UPDATE Categories SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE CategoryId=@CategoryId", arrParameters.ToArray())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteCategoryById(ByVal intCategoryId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Categories WHERE CategoryId=@CategoryId", "@CategoryId", intCategoryId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetCategoryDetails(ByRef dvCategories As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvCategories = DatabaseConnection.GetDataTable("SELECT * FROM Categories ORDER BY CategoryId").DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetCategoryDetailsById(ByRef objCategory As Category, ByRef objError As ErrorObj)

@@ -18,11 +18,20 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateGeofence(ByVal objGeofence As Geofence, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Geofences SET GeofenceName=@GeofenceName, Description=@Description, Locations=@Locations WHERE GeofenceId=@GeofenceId",
+                    "@GeofenceName", objGeofence.GeofenceName, "@Description", objGeofence.Description, "@Locations", objGeofence.Locations, "@GeofenceId", objGeofence.GeofenceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteGeofence(ByVal intGeofenceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Geofences WHERE GeofenceId=@GeofenceId", "@GeofenceId", intGeofenceId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Loads the geofence; its Locations are "latitude,longitude,radius in metres" entries joined by ":".</summary>
@@ -38,7 +47,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetGeofenceList(ByRef dvGeofences As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvGeofences = DatabaseConnection.GetDataTable("SELECT GeofenceId, GeofenceName, Description, Locations FROM Geofences ORDER BY GeofenceName").DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetGeofenceNamesList(ByRef alGeofences As ArrayList, ByRef objError As ErrorObj)

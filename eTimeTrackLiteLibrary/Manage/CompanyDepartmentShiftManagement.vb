@@ -17,8 +17,22 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The department shift periods of the listed companies that the condition selects, by
+        ''' FromDate, with the shift's (or shift calendar's) short name and the department's and
+        ''' company's short names.
+        ''' </summary>
         Public Shared Sub GetDepartmentDetailsWithFilterExperession(ByRef dvDepartmentShifts As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT cds.*, s.ShiftSName, d.DepartmentSName, c.CompanySName FROM CompanyDepartmentShifts cds LEFT JOIN Shifts s ON s.ShiftId=cds.ShiftId" &
+                    " LEFT JOIN Departments d ON d.DepartmentId=cds.DepartmentId LEFT JOIN Companies c ON c.CompanyId=cds.CompanyId WHERE cds.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS CompanyDepartmentShifts"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDepartmentShifts = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
     End Class

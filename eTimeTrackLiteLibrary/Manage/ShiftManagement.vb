@@ -76,12 +76,29 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The shifts of the type but the weekly off (shift 1), which the calendars set apart.</summary>
         Public Shared Sub GetShiftNamesListByShiftTypewithoutWeeklyOff(ByVal strShiftType As String, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetShiftNamesList(strShiftType, 1, alShifts, objError)
         End Sub
 
+        ''' <summary>The shifts of the type (ShiftId, ShiftSName) as the first table of dsShifts.</summary>
         Public Shared Sub GetShiftNamesListByShiftTypeToDataview(ByVal strShiftType As String, ByRef dsShifts As DataSet, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dsShifts.Tables.Add(DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType ORDER BY ShiftSName", "@ShiftType", strShiftType))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        ''' <summary>The shifts of the type as RecordList items (Id, Name: the short name), but the one intLeftOutShiftId names.</summary>
+        Private Shared Sub GetShiftNamesList(ByVal strShiftType As String, ByVal intLeftOutShiftId As Integer, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
+            Try
+                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType AND ShiftId<>@ShiftId ORDER BY ShiftSName", "@ShiftType", strShiftType, "@ShiftId", intLeftOutShiftId).Rows
+                    alShifts.Add(New RecordList With {.Id = CInt(drShift("ShiftId")), .Name = drShift("ShiftSName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -6,15 +6,33 @@ Namespace Manage
     Public Class CompanyDepartmentShiftManagement
 
         Public Shared Sub AddCompanyDepartmentShift(ByVal objCompanyDepartmentShift As CompanyDepartmentShift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                With objCompanyDepartmentShift
+                    .CompanyDepartmentShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO CompanyDepartmentShifts (CompanyId, DepartmentId, ShiftId, ShiftType, FromDate, ToDate) VALUES (@CompanyId, @DepartmentId, @ShiftId, @ShiftType, @FromDate, @ToDate)",
+                        "@CompanyId", .CompanyId, "@DepartmentId", .DepartmentId, "@ShiftId", .ShiftId, "@ShiftType", .ShiftType, "@FromDate", .FromDate, "@ToDate", .ToDate)
+                End With
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateCompanyDepartmentShift(ByVal objCompanyDepartmentShift As CompanyDepartmentShift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                With objCompanyDepartmentShift
+                    DatabaseConnection.ExecuteNonQuery("UPDATE CompanyDepartmentShifts SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, ShiftId=@ShiftId, ShiftType=@ShiftType, FromDate=@FromDate, ToDate=@ToDate WHERE CompanyDepartmentShiftId=@CompanyDepartmentShiftId",
+                        "@CompanyId", .CompanyId, "@DepartmentId", .DepartmentId, "@ShiftId", .ShiftId, "@ShiftType", .ShiftType, "@FromDate", .FromDate, "@ToDate", .ToDate, "@CompanyDepartmentShiftId", .CompanyDepartmentShiftId)
+                End With
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteCompanyDepartmentShift(ByVal arrCompanyDepartmentShiftIds As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM CompanyDepartmentShifts WHERE CompanyDepartmentShiftId IN (" & DatabaseConnection.ToIdList(String.Join(",", arrCompanyDepartmentShiftIds.ToArray())) & ")")
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

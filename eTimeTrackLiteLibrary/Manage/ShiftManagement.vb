@@ -26,15 +26,34 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                If objShift.ShiftType = "" Then
+                    objShift.ShiftType = "Shift"
+                End If
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Shifts", GetType(Shift), dictShiftFields).Where(Function(strColumn) strColumn <> "ShiftId").ToArray()
+                Dim arrParameters As New List(Of Object)(DatabaseConnection.ObjectParameters(objShift, arrColumns, dictShiftFields))
+                arrParameters.AddRange({"@ShiftId", objShift.ShiftId})
+                DatabaseConnection.ExecuteNonQuery("UPDATE Shifts SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE ShiftId=@ShiftId", arrParameters.ToArray())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteShift(ByVal intShiftId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Shifts WHERE ShiftId=@ShiftId", "@ShiftId", intShiftId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The shifts (not the shift calendars), with their break durations.</summary>
         Public Shared Sub GetShiftDetails(ByRef dvShifts As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvShifts = DatabaseConnection.GetDataTable("SELECT * FROM Shifts WHERE ShiftType='Shift' ORDER BY ShiftId").DefaultView
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Fills objShift (by its ShiftId); its ShiftId becomes 0 when there is no such shift.</summary>

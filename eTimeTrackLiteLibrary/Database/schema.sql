@@ -1118,3 +1118,10 @@ CREATE TABLE ShiftGroups (
   ShiftGroupFName VARCHAR(100) NOT NULL DEFAULT '',
   ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
 );
+
+-- Manage_ShiftGroups (009): the shifts each shift group allows.
+CREATE TABLE ShiftGroupShifts (
+  ShiftGroupId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftGroupId, ShiftId)
+);

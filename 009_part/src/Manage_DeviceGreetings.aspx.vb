@@ -99,10 +99,9 @@ Partial Class Manage_DeviceGreetings
         Greeting.GreetingType = drp_GreetingType.SelectedItem.Text
 
         Try
-            ' The string is day-month-year and is parsed with the current culture, so a culture
-            ' that reads month first would swap day and month. Day 5, month 3 at 09:30 becomes
-            ' "...-03-05 09:30". Impossible dates such as 31-2 throw and fall into the catch.
-            Greeting.StartTime = CType(drp_ToDateday.SelectedValue & "-" & drp_ToDatemonth.SelectedValue & "-" & drp_ToDateYear.SelectedValue & " " & msktxt_HHBeginTime.SelectedValue & ":" & msktxt_mmBeginTime.SelectedValue, Date).ToString("yyyy-MM-dd HH:mm")
+            ' The string is year-month-day, which every culture reads alike. Day 5, month 3 at
+            ' 09:30 becomes "...-03-05 09:30". Impossible dates such as 31-2 throw and fall into the catch.
+            Greeting.StartTime = CType(drp_ToDateYear.SelectedValue & "-" & drp_ToDatemonth.SelectedValue & "-" & drp_ToDateday.SelectedValue & " " & msktxt_HHBeginTime.SelectedValue & ":" & msktxt_mmBeginTime.SelectedValue, Date).ToString("yyyy-MM-dd HH:mm")
         Catch ex As Exception
             ' Text set in the "Error" field is what the grid reports back. Exiting here means
             ' nothing is saved.

@@ -1125,3 +1125,14 @@ CREATE TABLE ShiftGroupShifts (
   ShiftId INT NOT NULL,
   PRIMARY KEY (ShiftGroupId, ShiftId)
 );
+
+-- Manage_DeviceGreetings (009): a message a device shows from StartTime ("yyyy-MM-dd HH:mm") for
+-- ValidMinutes; GreetingType "Public" (to all) or "Personal" (to the employees it is assigned to).
+CREATE TABLE DeviceGreetings (
+  DeviceGreetingId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceId INT NOT NULL,
+  Content VARCHAR(500) NOT NULL DEFAULT '',
+  GreetingType VARCHAR(20) NOT NULL DEFAULT 'Public',
+  StartTime VARCHAR(16) NOT NULL DEFAULT '',
+  ValidMinutes INT NOT NULL DEFAULT 0
+);

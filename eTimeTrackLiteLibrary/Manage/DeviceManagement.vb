@@ -80,8 +80,16 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Fills the device (by its DeviceId) with what Devices holds of it.</summary>
         Public Shared Sub GetDeviceDetailsById(ByRef objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDevices As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Devices WHERE DeviceId=@DeviceId", "@DeviceId", objDevice.DeviceId)
+                If dtDevices.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDevices.Rows(0), objDevice, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceIdByName(ByVal strDeviceName As String, ByRef intDeviceId As Integer, ByRef objError As ErrorObj)

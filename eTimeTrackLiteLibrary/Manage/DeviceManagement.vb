@@ -207,8 +207,17 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The operation logs the devices sent (newest first) that the condition selects, with the device's names.</summary>
         Public Shared Sub GetDeviceOperationLogs(ByRef dvDeviceOperationLogs As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT o.*, d.DeviceFName, d.DeviceSName FROM DeviceOperationLogs o LEFT JOIN Devices d ON d.DeviceId=o.DeviceId) DeviceOperationLogs"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDeviceOperationLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDateTime DESC, DeviceOperationLogId DESC"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

@@ -40,7 +40,8 @@ Public Class SiteClient
 
     ''' <summary>
     ''' Posts the current page's form back: every input and select keeps its value unless given in
-    ''' arrFields (name, value pairs); strEventTarget names the control that raised the postback.
+    ''' arrFields (name, value pairs; Nothing leaves the field out, as an unchecked box);
+    ''' strEventTarget names the control that raised the postback.
     ''' A button is "clicked" by passing its name with its caption.
     ''' </summary>
     Public Function PostBack(ByVal strEventTarget As String, ByVal ParamArray arrFields As String()) As String
@@ -74,7 +75,11 @@ Public Class SiteClient
         dictFields("__EVENTTARGET") = strEventTarget
         dictFields("__EVENTARGUMENT") = ""
         For nIndex As Integer = 0 To arrFields.Length - 1 Step 2
-            dictFields(arrFields(nIndex)) = arrFields(nIndex + 1)
+            If arrFields(nIndex + 1) Is Nothing Then
+                dictFields.Remove(arrFields(nIndex))
+            Else
+                dictFields(arrFields(nIndex)) = arrFields(nIndex + 1)
+            End If
         Next
         Return dictFields
     End Function

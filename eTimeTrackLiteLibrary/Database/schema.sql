@@ -1136,3 +1136,7 @@ CREATE TABLE DeviceGreetings (
   StartTime VARCHAR(16) NOT NULL DEFAULT '',
   ValidMinutes INT NOT NULL DEFAULT 0
 );
+
+-- EmployeesLeaveEntries and Manage_EmployeeOutDoorEntries (009) show when an entry last changed.
+ALTER TABLE LeaveEntries ADD COLUMN LastModifiedDate DATETIME NULL ON UPDATE CURRENT_TIMESTAMP;
+ALTER TABLE SpecialEntries ADD COLUMN LastModifiedDate DATETIME NULL ON UPDATE CURRENT_TIMESTAMP;

@@ -15,17 +15,7 @@ Namespace Manage
             Try
                 Dim arrEmployeeIds As ArrayList = If(objLeaveEntry.EmployeeList.Count > 0, objLeaveEntry.EmployeeList, New ArrayList From {objLeaveEntry.EmployeeId})
                 Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
-                Dim dblDays As Double
-                Select Case strLeaveStatus
-                    Case "3/4Day"
-                        dblDays = 0.75
-                    Case "HalfDay"
-                        dblDays = 0.5
-                    Case "QuarterDay"
-                        dblDays = 0.25
-                    Case Else
-                        dblDays = (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
-                End Select
+                Dim dblDays As Double = LeaveDays(objLeaveEntry, strLeaveStatus)
                 Dim dtLeaveType As DataTable = DatabaseConnection.GetDataTable("SELECT YearlyLimit, IsAllowNegativeBalance FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveEntry.LeaveTypeId)
                 For Each objEmployeeId As Object In arrEmployeeIds
                     If dtLeaveType.Rows.Count > 0 AndAlso CInt(dtLeaveType.Rows(0)("IsAllowNegativeBalance")) = 0 AndAlso CDbl(dtLeaveType.Rows(0)("YearlyLimit")) > 0 Then
@@ -48,12 +38,40 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The days a leave takes: a fraction of a day, or the days from FromDate to ToDate.</summary>
+        Private Shared Function LeaveDays(ByVal objLeaveEntry As LeaveEntry, ByVal strLeaveStatus As String) As Double
+            Select Case strLeaveStatus
+                Case "3/4Day"
+                    Return 0.75
+                Case "HalfDay"
+                    Return 0.5
+                Case "QuarterDay"
+                    Return 0.25
+                Case Else
+                    Return (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
+            End Select
+        End Function
+
+        ''' <summary>Saves the entry's type, dates, day fraction, remarks and approval over the entry with its LeaveEntryId.</summary>
         Public Shared Sub UpdateLeaveEntryById(ByVal objLeaveEntry As LeaveEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
+                DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET LeaveTypeId=@LeaveTypeId, FromDate=@FromDate, ToDate=@ToDate, LeaveDuration=@LeaveDuration, LeaveStatus=@LeaveStatus, Remarks=@Remarks," &
+                    " IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy WHERE LeaveEntryId=@LeaveEntryId",
+                    "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", LeaveDays(objLeaveEntry, strLeaveStatus),
+                    "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy,
+                    "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@LeaveEntryId", objLeaveEntry.LeaveEntryId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteLeaveEntryById(ByVal alLeaveEntryIds As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM LeaveEntries WHERE LeaveEntryId IN (" & DatabaseConnection.ToIdList(String.Join(",", alLeaveEntryIds.ToArray())) & ")")
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Fills dtLeaveEntry with the entry of the same employee, type and dates, if any; returns "" or an error message.</summary>
@@ -65,8 +83,26 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' The leave entries of the listed companies' employees that the condition selects, by FromDate,
+        ''' with the employee (EmployeeCode, EmployeeName, CompanyId, DepartmentId) and the leave type's names.
+        ''' </summary>
         Public Shared Sub GetLeaveEntryDetailsWithFilterExperession(ByRef dvLeaveEntries As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT le.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, d.DepartmentSName, lt.LeaveTypeFName, lt.LeaveTypeSName" &
+                    " FROM LeaveEntries le INNER JOIN Employees e ON e.EmployeeId=le.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " LEFT JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS LeaveEntries"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvLeaveEntries = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC") & ", LeaveEntryId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -24,16 +24,49 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the entry's dates, times, duration, remarks and approval over the entry with its SpecialEntryId.</summary>
         Public Shared Sub UpdateSpecialEntryById(ByVal objSpecialEntry As SpecialEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                With objSpecialEntry
+                    DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET FromDate=@FromDate, ToDate=@ToDate, SpecialType=@SpecialType, BeginTime=@BeginTime, EndTime=@EndTime, BeginTime2=@BeginTime2, EndTime2=@EndTime2," &
+                        " Duration=@Duration, Remarks=@Remarks, IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy WHERE SpecialEntryId=@SpecialEntryId",
+                        "@FromDate", .FromDate.Date, "@ToDate", .ToDate.Date, "@SpecialType", If(.SpecialType = "", "OD", .SpecialType), "@BeginTime", .BeginTime, "@EndTime", .EndTime,
+                        "@BeginTime2", .BeginTime2, "@EndTime2", .EndTime2, "@Duration", .Duration, "@Remarks", .Remarks, "@IsApproved", .IsApproved, "@ApprovedBy", .ApprovedBy,
+                        "@LastModifiedBy", .LastModifiedBy, "@SpecialEntryId", .SpecialEntryId)
+                End With
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteSpecialEntryById(ByVal alSpecialEntryIds As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM SpecialEntries WHERE SpecialEntryId IN (" & DatabaseConnection.ToIdList(String.Join(",", alSpecialEntryIds.ToArray())) & ")")
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' The entries of the listed companies' employees that the condition selects, by FromDate, with
+        ''' the employee (EmployeeCode, EmployeeName, CompanyId, DepartmentId, DepartmentSName).
+        ''' </summary>
         Public Shared Sub GetSpecialEntryDetailsWithFilterExperession(ByRef dvSpecialEntries As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT se.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, d.DepartmentSName" &
+                    " FROM SpecialEntries se INNER JOIN Employees e ON e.EmployeeId=se.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS SpecialEntries"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvSpecialEntries = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC") & ", SpecialEntryId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

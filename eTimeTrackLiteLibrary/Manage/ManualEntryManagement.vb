@@ -133,8 +133,26 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Every punch of the month (its table's name in TableName) of the employees of the given companies that the
+        ''' condition selects, with the device's and the employee's names, its state (C4), verification (C5) and kind (C7).
+        ''' </summary>
         Public Shared Sub GetEmployeeLogDetailsWithFilterExperession(ByRef dvDeviceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strMonth As String, ByVal strYear As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+                Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtMonth, dtMonth)
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT * FROM (SELECT dl.DeviceLogId, dl.LogDate, dl.DeviceId, d.DeviceSName, d.DeviceFName, dl.UserId, e.EmployeeId, e.EmployeeCode, e.EmployeeName," &
+                    " dl.Direction, dl.WorkCode, dl.IsApproved, dl.C2 AS EntryBy, dl.C3 AS EntryStatus, dl.C4, dl.C5, dl.C7, dl.Remarks, dl.CreatedDate, dl.LastModifiedDate, dl.Longitude, dl.Latitude, '" & strTable & "' AS TableName" &
+                    " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId" &
+                    " WHERE e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS dl"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate, EmployeeCode"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetESSEmployeeLogDetailsWithFilterExperession(ByRef dvDeviceLogs As DataView, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strMonth As String, ByVal strYear As String)

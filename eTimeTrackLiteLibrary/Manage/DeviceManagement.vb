@@ -41,12 +41,24 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Makes the device a slave of the master, which becomes (or stays) a master device (MasterId 1).</summary>
         Public Shared Sub AddSlaveDevices(ByVal strSlaveDeviceId As String, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("INSERT IGNORE INTO SlaveDevices (MasterDeviceId, SlaveDeviceId) VALUES (@MasterDeviceId, @SlaveDeviceId)", "@MasterDeviceId", CInt(strMasterDeviceId), "@SlaveDeviceId", CInt(strSlaveDeviceId))
+                DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET MasterId=1 WHERE DeviceId=@DeviceId", "@DeviceId", CInt(strMasterDeviceId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Deletes the master device; its slaves are devices of their own again.</summary>
         Public Shared Sub DeleteMasterDevice(ByVal strDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM SlaveDevices WHERE MasterDeviceId=@DeviceId", "@DeviceId", CInt(strDeviceId))
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM Devices WHERE DeviceId=@DeviceId AND MasterId=1", "@DeviceId", CInt(strDeviceId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceDetails(ByRef dvDevices As DataView, ByRef objError As ErrorObj, ByVal strSortBy As String, ByVal strFilterExpression As String)
@@ -364,8 +376,14 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The employees enrolled on the master device, with what a device keeps of them (C7 their privilege).</summary>
         Public Shared Sub GetEmployeesByMasterId(ByRef dvEmployees As DataView, ByVal strMasterDeviceId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable("SELECT e.EmployeeId, e.EmployeeName, e.EmployeeCode, e.EmployeeCodeInDevice, e.Privilege AS C7, e.EmployeeRFIDNumber, e.EmployeeDevicePassword, e.EmployeeDeviceGroup" &
+                    " FROM DeviceUsers du INNER JOIN Employees e ON e.EmployeeId=du.EmployeeId WHERE du.DeviceId=@DeviceId AND e.RecordStatus=1 ORDER BY e.EmployeeCode", "@DeviceId", CInt(strMasterDeviceId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -475,12 +493,24 @@ Namespace Manage
                 "@FaceBio1", If(strBioType = "Face", strBio, ""), "@BiodataType", strBiodataType)
         End Sub
 
+        ''' <summary>Keeps the fingerprint templates a browser's reader captured as the employee's finger intBioIndex.</summary>
         Public Shared Sub SaveEmployeeBioSensorFromWeb(ByVal intEmployeeId As Integer, ByVal strEmployeeName As String, ByVal strPassword As String, ByVal intPrivilege As Integer, ByVal arrTemplates As ArrayList, ByVal strCardNumber As String, ByVal strBioVersion As String, ByRef objError As ErrorObj, ByVal intBioIndex As Integer)
-            Throw New NotImplementedException()
+            Try
+                For Each objTemplate As Object In arrTemplates
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@EmployeeId, 'Fingerprint', @BioId, @Bio, @BioVersion) ON DUPLICATE KEY UPDATE Bio=@Bio, BioVersion=@BioVersion",
+                        "@EmployeeId", intEmployeeId, "@BioId", intBioIndex, "@Bio", CStr(objTemplate), "@BioVersion", strBioVersion)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteEmployeeFingerBioFromWeb(ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeesBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
@@ -554,8 +584,32 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The blacklisted punches of the month's table (punches of faces the device did not know,
+        ''' kept as user "0" with their photo) of the device (all for "0") that the condition selects
+        ''' (it names the punch table dl), with the table's name and the device's names.
+        ''' </summary>
         Public Shared Sub GetBlacklistedLogList(ByRef dvDeviceLogs As DataView, ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String, ByRef objError As ErrorObj, ByVal strFilterExpression As String, ByVal strSortBy As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+                Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
+                ' A month without punches has no table; the empty template then gives the columns.
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT dl.DeviceLogId, '" & strTable & "' AS TableName, dl.FileName, dl.DownloadDate, dl.LogDate, dl.DeviceId, dl.UserId, d.DeviceFName, d.DeviceSName, d.SerialNumber" &
+                    " FROM " & strTable & " dl LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE dl.UserId='0'"
+                If CInt(strDeviceId) <> 0 Then
+                    strSql &= " AND dl.DeviceId=" & CInt(strDeviceId)
+                End If
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                If strSortBy.Trim() <> "" Then
+                    strSql &= " ORDER BY " & strSortBy & If(strSortOrder.Trim().ToUpper() = "DESC", " DESC", " ASC")
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

@@ -300,7 +300,7 @@ Public Class Manage_AttendenceLog
 
 
     ''' <summary>
-    ''' With an empty list, only a prompt is shown. Otherwise existing logs are deleted by filter
+    ''' With an empty list, only a prompt is shown. Otherwise the selected employees' logs are deleted
     ''' first, then each employee is recalculated over one shared connection.
     ''' </summary>
     Private Sub calculateAttendance(ByVal FromDate As Date, ByVal Todate As Date, ByVal arrEmployees As ArrayList)
@@ -309,7 +309,7 @@ Public Class Manage_AttendenceLog
             Dim dsProcessedEmployeeList As DataSet = Nothing
 
             Dim objErr As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
-            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), User).CompanyIdList, FilterExpression, FromDate, Todate, objErr)
+            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), User).CompanyIdList, " EmployeeId in (" & String.Join(",", arrEmployees.ToArray()) & ")", FromDate, Todate, objErr)
             If objErr.Message <> "" Then
                 ShowMessage("Error: " & objErr.Message)
             Else

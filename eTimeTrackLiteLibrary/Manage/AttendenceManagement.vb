@@ -45,7 +45,11 @@ Namespace Manage
 
 #Region "Update"
         Public Shared Sub UpdateAttRemarks(ByVal arrAttendanceLogIds As ArrayList, ByVal strRemarks As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE AttendanceLogs SET Remarks=@Remarks WHERE AttendanceLogId IN (" & DatabaseConnection.ToIdList(String.Join(",", arrAttendanceLogIds.ToArray())) & ")", "@Remarks", strRemarks)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

@@ -10,12 +10,64 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Fills objAttendenceLogs with the employee's log of the day, its Status then "yes" (left as it is when the day has
+        ''' none). The OT registers name the employee by the first cell of their rows: the code (009) or the id (017).
+        ''' </summary>
         Public Shared Sub GetEmployeeAttendanceLogDetailsByAttDate(ByVal strEmployeeId As String, ByVal strAttendanceDate As String, ByRef objAttendenceLogs As AttendenceLogs, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLogs As DataTable = DatabaseConnection.GetDataTable("SELECT a.* FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId" &
+                    " WHERE a.AttendanceDate=@AttendanceDate AND e.RecordStatus=1 AND (e.EmployeeCode=@Employee OR CAST(e.EmployeeId AS CHAR)=@Employee) ORDER BY e.EmployeeCode=@Employee DESC LIMIT 1",
+                    "@AttendanceDate", CDate(strAttendanceDate).Date, "@Employee", strEmployeeId.Trim())
+                If dtLogs.Rows.Count > 0 Then
+                    dtLogs.Columns.Remove("Status")
+                    DatabaseConnection.LoadObject(dtLogs.Rows(0), objAttendenceLogs, Nothing)
+                    objAttendenceLogs.Status = "yes"
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' The OT register of the month: a row for each employee of the listed companies the condition selects (aliases
+        ''' Employees, Departments, Companies), with the day's status code in column "d" and its overtime in minutes in
+        ''' "OTd" ("-" for a day without attendance) for each day d of the month.
+        ''' </summary>
         Public Shared Sub GetEmployeeAttendanceOvertimeDetails(ByRef dsOvertime As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal dtMonthDate As Date)
-            Throw New NotImplementedException()
+            Try
+                Dim dtFirst As New Date(dtMonthDate.Year, dtMonthDate.Month, 1)
+                Dim intDays As Integer = Date.DaysInMonth(dtFirst.Year, dtFirst.Month)
+                Dim strSql As String = "SELECT Employees.EmployeeId, Employees.EmployeeCode, Employees.EmployeeName, Departments.DepartmentSName, Companies.CompanySName" &
+                    " FROM Employees LEFT JOIN Companies ON Companies.CompanyId=Employees.CompanyId LEFT JOIN Departments ON Departments.DepartmentId=Employees.DepartmentId" &
+                    " WHERE Employees.RecordStatus=1 AND Employees.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (Companies.IsVisible IS NULL OR Companies.IsVisible<>0)"
+                End If
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                Dim dtOvertime As DataTable = DatabaseConnection.GetDataTable(strSql & " ORDER BY Employees.EmployeeCode")
+                For intDay As Integer = 1 To intDays
+                    dtOvertime.Columns.Add(CStr(intDay), GetType(String)).DefaultValue = ""
+                    dtOvertime.Columns.Add("OT" & intDay, GetType(String)).DefaultValue = "-"
+                Next
+                Dim dtLogs As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeId, DAY(AttendanceDate) AS AttendanceDay, StatusCode, OverTime FROM AttendanceLogs WHERE AttendanceDate BETWEEN @FromDate AND @ToDate",
+                    "@FromDate", dtFirst, "@ToDate", dtFirst.AddDays(intDays - 1))
+                For Each drEmployee As DataRow In dtOvertime.Rows
+                    For intDay As Integer = 1 To intDays
+                        drEmployee(CStr(intDay)) = ""
+                        drEmployee("OT" & intDay) = "-"
+                    Next
+                    For Each drLog As DataRow In dtLogs.Select("EmployeeId=" & CInt(drEmployee("EmployeeId")))
+                        drEmployee(drLog("AttendanceDay").ToString()) = drLog("StatusCode").ToString()
+                        drEmployee("OT" & drLog("AttendanceDay").ToString()) = drLog("OverTime").ToString()
+                    Next
+                Next
+                dsOvertime.Tables.Add(dtOvertime)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeAttendenceDetails(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef dvAttendanceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)

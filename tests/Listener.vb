@@ -11,7 +11,7 @@ Imports System.Threading
 ''' settings at its Port.
 ''' Received holds, for SMTP, each mail as "To: ...", "Subject: ..." and its decoded body; for HTTP,
 ''' each request as "METHOD /path?query" and its body; for FTP, each stored file as "STOR /path" and
-''' its contents (a line break between the two parts).
+''' its contents (a line break between the two parts); it holds no files to send (RETR: 550 File not found).
 ''' </summary>
 Public Class Listener
     Implements IDisposable
@@ -233,6 +233,7 @@ Public Class Listener
                     Reply(objStream, "250 OK")
                 Case "TYPE", "MODE", "STRU", "OPTS" : Reply(objStream, "200 OK")
                 Case "MKD" : Reply(objStream, "257 """ & strArgument & """ created")
+                Case "RETR", "SIZE" : Reply(objStream, "550 File not found")
                 Case "PASV", "EPSV"
                     objData = New TcpListener(IPAddress.Loopback, 0)
                     objData.Start()

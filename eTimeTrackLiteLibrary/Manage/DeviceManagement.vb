@@ -718,16 +718,45 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The export and upload settings (FTPFormatSettings), each in its argument and in objFormatSettings; without any the arguments keep their values.</summary>
         Public Shared Sub GetFTPRecordsFormatSettings(ByRef blnUploadlogToTxtFile As Boolean, ByRef strFileName As String, ByRef strPrefixFileName As String, ByRef strFileExtension As String, ByRef strFieldSeperator As String, ByRef strField1Name As String, ByRef strField2Name As String, ByRef strField3Name As String, ByRef strField4Name As String, ByRef strField5Name As String, ByRef strField6Name As String, ByRef strField7Name As String, ByRef strField8Name As String, ByRef strField9Name As String, ByRef strField1Format As String, ByRef strField2Format As String, ByRef strField3Format As String, ByRef strField4Format As String, ByRef strField5Format As String, ByRef strField6Format As String, ByRef strField7Format As String, ByRef strField8Format As String, ByRef strField9Format As String, ByRef strOutDirLabelName As String, ByRef strOutDirTextBoxName As String, ByRef strInDirValue As String, ByRef strOutDirValue As String, ByRef strBreakInValue As String, ByRef strBreakOutValue As String, ByRef blnSqlStatus As Boolean, ByRef blnOracleStatus As Boolean, ByRef blnMSAccessStatus As Boolean, ByRef strEnableFTPSettings As String, ByRef strSettingsType As String, ByRef strHostName As String, ByRef strUserName As String, ByRef strUserPassword As String, ByRef strPort As String, ByRef strDirectory As String, ByRef strEnableProxy As String, ByRef strProxyAddress As String, ByRef strProxyUserName As String, ByRef strProxyPassword As String, ByRef strDailyRunTime As String, ByRef strFTPReportType As String, ByRef strLastRunTime As String, ByRef objError As ErrorObj, ByRef objFormatSettings As FormatSettings)
-            Throw New NotImplementedException()
+            Try
+                Dim dtSettings As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM FTPFormatSettings WHERE FTPFormatSettingsId=1")
+                If dtSettings.Rows.Count = 0 Then
+                    Exit Sub
+                End If
+                DatabaseConnection.LoadObject(dtSettings.Rows(0), objFormatSettings, Nothing)
+                With objFormatSettings
+                    blnUploadlogToTxtFile = True
+                    strFileName = .FileName : strPrefixFileName = .PrefixFileName : strFileExtension = .FileExtenstion : strFieldSeperator = .FieldSeperator
+                    strField1Name = .Field_1_Name : strField2Name = .Field_2_Name : strField3Name = .Field_3_Name : strField4Name = .Field_4_Name : strField5Name = .Field_5_Name
+                    strField6Name = .Field_6_Name : strField7Name = .Field_7_Name : strField8Name = .Field_8_Name : strField9Name = .Field_9_Name
+                    strField1Format = .Field_1_Format : strField2Format = .Field_2_Format : strField3Format = .Field_3_Format : strField4Format = .Field_4_Format : strField5Format = .Field_5_Format
+                    strField6Format = .Field_6_Format : strField7Format = .Field_7_Format : strField8Format = .Field_8_Format : strField9Format = .Field_9_Format
+                    strOutDirLabelName = .Out_Dir_lbl_Name : strOutDirTextBoxName = .Out_Dir_txtBox_name : strInDirValue = .In_Dir_txtbox_Value : strOutDirValue = .Out_Dir_txtbox_Value
+                    strBreakInValue = .BreakIn_txtbx_value : strBreakOutValue = .BreakOut_txtbx_value
+                    strEnableFTPSettings = .EnableFTPSettings : strSettingsType = .SettingsType : strHostName = .HostName : strUserName = .UserName : strUserPassword = .UserPassword
+                    strPort = .Port : strDirectory = .Directory : strEnableProxy = .EnableProxy : strProxyAddress = .ProxyAddress : strProxyUserName = .ProxyUserName : strProxyPassword = .ProxyPassword
+                    strDailyRunTime = .DailyRunTime : strFTPReportType = .FTPReportType : strLastRunTime = .LastRunTime
+                End With
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub SaveFormatSettings(ByVal objFormatSettings As FormatSettings, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Saves the settings as the one row of FTPFormatSettings, which the scheduled export reads.</summary>
         Public Shared Sub SaveFTPFormatSettings(ByVal objFormatSettings As FormatSettings, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("FTPFormatSettings", GetType(FormatSettings), Nothing)
+                DatabaseConnection.ExecuteNonQuery("REPLACE INTO FTPFormatSettings (FTPFormatSettingsId, " & String.Join(", ", arrColumns) & ") VALUES (1, @" & String.Join(", @", arrColumns) & ")",
+                    DatabaseConnection.ObjectParameters(objFormatSettings, arrColumns, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

@@ -1127,6 +1127,14 @@ CREATE TABLE ShiftGroups (
   ShiftGroupSName VARCHAR(50) NOT NULL DEFAULT ''
 );
 
+-- The layout the punch logs were last exported to text files in (Reports/ExportLogsInCustomFormat),
+-- one row once saved: the FTP export's file layout, and whether the logs go to text files.
+CREATE TABLE LogRecordsFormatSettings LIKE FTPFormatSettings;
+ALTER TABLE LogRecordsFormatSettings ADD COLUMN UploadlogToTxtFile SMALLINT NOT NULL DEFAULT 0;
+
+-- When a leave entry was last changed (the leave entries' lists show it).
+ALTER TABLE LeaveEntries ADD COLUMN LastModifiedDate DATETIME NULL;
+
 -- Manage_ShiftGroups (009): the shifts each shift group allows.
 CREATE TABLE ShiftGroupShifts (
   ShiftGroupId INT NOT NULL,
@@ -1145,6 +1153,5 @@ CREATE TABLE DeviceGreetings (
   ValidMinutes INT NOT NULL DEFAULT 0
 );
 
--- EmployeesLeaveEntries and Manage_EmployeeOutDoorEntries (009) show when an entry last changed.
-ALTER TABLE LeaveEntries ADD COLUMN LastModifiedDate DATETIME NULL ON UPDATE CURRENT_TIMESTAMP;
+-- Manage_EmployeeOutDoorEntries (009) shows when an entry last changed.
 ALTER TABLE SpecialEntries ADD COLUMN LastModifiedDate DATETIME NULL ON UPDATE CURRENT_TIMESTAMP;

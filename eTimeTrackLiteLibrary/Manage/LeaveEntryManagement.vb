@@ -57,7 +57,7 @@ Namespace Manage
             Try
                 Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
                 DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET LeaveTypeId=@LeaveTypeId, FromDate=@FromDate, ToDate=@ToDate, LeaveDuration=@LeaveDuration, LeaveStatus=@LeaveStatus, Remarks=@Remarks," &
-                    " IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy WHERE LeaveEntryId=@LeaveEntryId",
+                    " IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy, LastModifiedDate=NOW() WHERE LeaveEntryId=@LeaveEntryId",
                     "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", LeaveDays(objLeaveEntry, strLeaveStatus),
                     "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy,
                     "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@LeaveEntryId", objLeaveEntry.LeaveEntryId)
@@ -84,14 +84,15 @@ Namespace Manage
         End Sub
 
         ''' <summary>
-        ''' The leave entries of the listed companies' employees that the condition selects, by FromDate,
-        ''' with the employee (EmployeeCode, EmployeeName, CompanyId, DepartmentId) and the leave type's names.
+        ''' The leave entries of the employees of the given companies that the condition selects (on the
+        ''' entries' columns and EmployeeCode, EmployeeName, CompanyId, DepartmentId), with their type's
+        ''' names and their employee's, by FromDate in strSortOrder.
         ''' </summary>
         Public Shared Sub GetLeaveEntryDetailsWithFilterExperession(ByRef dvLeaveEntries As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
             Try
-                Dim strSql As String = "SELECT * FROM (SELECT le.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, d.DepartmentSName, lt.LeaveTypeFName, lt.LeaveTypeSName" &
-                    " FROM LeaveEntries le INNER JOIN Employees e ON e.EmployeeId=le.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
-                    " LEFT JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                Dim strSql As String = "SELECT * FROM (SELECT le.*, lt.LeaveTypeSName, lt.LeaveTypeFName, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, c.CompanySName, d.DepartmentSName" &
+                    " FROM LeaveEntries le LEFT JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId INNER JOIN Employees e ON e.EmployeeId=le.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
                     strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
                 End If
@@ -99,7 +100,7 @@ Namespace Manage
                 If strFilterExpression.Trim() <> "" Then
                     strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
                 End If
-                dvLeaveEntries = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC") & ", LeaveEntryId"))
+                dvLeaveEntries = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC")))
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try

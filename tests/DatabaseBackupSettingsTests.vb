@@ -34,6 +34,7 @@ Public Class DatabaseBackupSettingsTests
     <Fact>
     Public Sub Save_StoresTheAutoBackup()
         Dim objClient As SiteClient = AdminPage(PagePath)
+        Dim objBefore As MasterSettings = Stored()
         objClient.PostBack("chk_AutoBackup", "chk_AutoBackup", "on")
         objClient.PostBack("", "drp_DaysBackup", "7", "Btn_Save", "Save")
         Try
@@ -42,8 +43,8 @@ Public Class DatabaseBackupSettingsTests
             Assert.Equal({"True", "7"}, {objSettings.IsAutoBackUp.ToString(), objSettings.BackUpdays.ToString()})
             Assert.EndsWith("/Manage/MasterSettings/DatabaseBackupFolder", objSettings.AutoBackuppath)
         Finally
-            objClient.PostBack("chk_AutoBackup", "chk_AutoBackup", Nothing)
-            objClient.PostBack("", "chk_AutoBackup", Nothing, "drp_DaysBackup", "1", "Btn_Save", "Save")
+            ' The page also saves the employee code as alphanumeric; the settings go back as they were.
+            MasterSettingsManagement.UpdateMasterDetails(objBefore, New ErrorObj)
         End Try
         Assert.Equal("", Stored().AutoBackuppath)
     End Sub

@@ -274,7 +274,7 @@ Public Partial Class Manage_EmployeeEditMenu
             Me.drp_department.Value = objEmployee.DepartmentId
             Me.drp_category.Value = objEmployee.CategoryId
 
-            Me.drp_ShiftGroup.ValidationGroup = objEmployee.ShiftGroupId
+            Me.drp_ShiftGroup.SelectedValue = objEmployee.ShiftGroupId
             Me.drp_Status.Value = objEmployee.Status
 
             Dim DT As DateTime

@@ -323,8 +323,16 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Fills the employee (by EmployeeId) with all its row holds: its personal details, e-mail and login among them.</summary>
         Public Shared Sub GetEmployeeotherDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeotherDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)

@@ -272,6 +272,12 @@ Public Module TestSite
         End Using
     End Function
 
+    ''' <summary>A data- attribute of the element with this id (a row's Edit link carries its record so).</summary>
+    Public Function DataOf(ByVal objClient As SiteClient, ByVal strId As String, ByVal strName As String) As String
+        Dim strTag As String = Regex.Match(objClient.Html, "<[a-z]+[^>]*\bid=""" & Regex.Escape(strId) & """[^>]*>", RegexOptions.Singleline).Value
+        Return Net.WebUtility.HtmlDecode(Regex.Match(strTag, "\bdata-" & strName & "=""([^""]*)""").Groups(1).Value)
+    End Function
+
     ''' <summary>The commands queued for the device of the serial number, oldest first, as "title: command".</summary>
     Public Function QueuedCommands(ByVal strSerialNumber As String) As List(Of String)
         Dim dvCommands As New System.Data.DataView

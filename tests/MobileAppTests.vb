@@ -4,6 +4,7 @@ Imports System.Drawing.Imaging
 Imports System.IO
 Imports System.Net.Http
 Imports System.Text
+Imports System.Text.RegularExpressions
 Imports System.Xml.Linq
 Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Common
@@ -241,33 +242,40 @@ Public Class MobileAppTests
         Assert.Empty(Records("GetShifts", "LoginName", objEmployee.LoginName, "FromDate", "2031-04-16", "ToDate", "2031-04-20", "AccessType", "self", "EmployeeCode", ""))
     End Sub
 
-    Private Shared Function MakeLeaveType() As LeaveType
-        Dim objLeaveType As New LeaveType With {.LeaveTypeSName = UniqueName("L"), .LeaveTypeFName = "Casual Leave", .YearlyLimit = 12, .Gender = "All"}
+    ''' <summary>A leave type for all with this yearly limit, named LT&lt;id&gt;.</summary>
+    Private Shared Function MakeLeaveType(ByVal dblYearlyLimit As Double) As Integer
+        Dim intLeaveTypeId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (LeaveTypeFName, YearlyLimit, Gender) VALUES ('Casual Leave', @YearlyLimit, 'All')", "@YearlyLimit", dblYearlyLimit)
+        DatabaseConnection.ExecuteNonQuery("UPDATE LeaveTypes SET LeaveTypeSName=CONCAT('LT', LeaveTypeId) WHERE LeaveTypeId=@Id", "@Id", intLeaveTypeId)
+        Return intLeaveTypeId
+    End Function
+
+    ''' <summary>A leave application of the employee, approved (-1) or pending (0), through the library.</summary>
+    Private Shared Function MakeLeave(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLeaveStatus As String, ByVal intIsApproved As Integer) As Integer
+        Dim objLeaveEntry As New LeaveEntry With {.LeaveTypeId = intLeaveTypeId, .FromDate = dtFromDate, .ToDate = dtToDate, .LeaveStatus = strLeaveStatus, .IsApproved = intIsApproved.ToString(), .Remarks = "Family function"}
+        objLeaveEntry.EmployeeList.Add(intEmployeeId)
         Dim objError As New ErrorObj
-        LeaveTypeManagement.AddLeaveType(objLeaveType, objError)
+        LeaveEntryManagement.AddLeaveEntry(objLeaveEntry, New ArrayList, objError, False)
         Assert.Equal("", objError.Message)
-        Return objLeaveType
+        Return objLeaveEntry.LeaveEntryId
     End Function
 
     <Fact>
     Public Sub GetEmployeeLeaveEntries_ListsTheLeavesByApproval()
         Dim objEmployee As Employee = MakeMobileEmployee(0)
-        Dim objLeaveType As LeaveType = MakeLeaveType()
-        Dim objLeave As New LeaveEntry With {.EmployeeId = objEmployee.EmployeeId, .LeaveTypeId = objLeaveType.LeaveTypeId, .FromDate = #2031-04-14#, .ToDate = #2031-04-15#, .IsApproved = "-1"}
-        Dim objError As New ErrorObj
-        LeaveEntryManagement.AddLeaveEntry(objLeave, New ArrayList, objError, False)
+        Dim intLeaveType As Integer = MakeLeaveType(12)
+        Dim intLeaveEntryId As Integer = MakeLeave(objEmployee.EmployeeId, intLeaveType, #2031-04-14#, #2031-04-15#, "FullDay", -1)
         Dim arrArguments As String() = {"LoginName", objEmployee.LoginName, "FromDate", "2031-04-01", "ToDate", "2031-04-30", "AccessType", "self", "EmployeeCode", ""}
 
         Dim dictLeave As Dictionary(Of String, Object) = Records("GetEmployeeLeaveEntries", arrArguments.Concat({"LeaveStatus", "Approved"}).ToArray()).Single()
-        Assert.Equal({objLeave.LeaveEntryId.ToString(), objLeaveType.LeaveTypeSName, "2031-04-14", "2031-04-15", "FullDay", "-1"},
+        Assert.Equal({intLeaveEntryId.ToString(), "LT" & intLeaveType, "2031-04-14", "2031-04-15", "FullDay", "-1"},
             {"LeaveEntryId", "LeaveTypeCode", "FromDate", "ToDate", "LeaveStatus", "IsApproved"}.Select(Function(strField) CStr(dictLeave(strField))))
         Assert.Empty(Records("GetEmployeeLeaveEntries", arrArguments.Concat({"LeaveStatus", "NotApproved"}).ToArray()))
     End Sub
 
     <Fact>
     Public Sub GetLeaveTypes_ListsTheLeaveTypes()
-        Dim objLeaveType As LeaveType = MakeLeaveType()
-        Assert.Contains(objLeaveType.LeaveTypeSName, Values(Records("GetLeaveTypes", "LoginName", MakeMobileEmployee(0).LoginName), "LeaveTypeCode"))
+        Dim intLeaveType As Integer = MakeLeaveType(12)
+        Assert.Contains("LT" & intLeaveType, Values(Records("GetLeaveTypes", "LoginName", MakeMobileEmployee(0).LoginName), "LeaveTypeCode"))
         Assert.Empty(Records("GetLeaveTypes", "LoginName", UniqueName("nobody")))
     End Sub
 
@@ -316,6 +324,144 @@ Public Class MobileAppTests
             Assert.Contains("Client visit", strMail)
         End Using
         Assert.Equal({"2031-04-17 2031-04-18 10:00 12:30 150"}, ODEntries(arrTeam(1), "NotApproved").Select(Function(d) String.Join(" ", d("FromDate"), d("ToDate"), d("BeginTime"), d("EndTime"), d("Duration"))))
+    End Sub
+
+    ''' <summary>
+    ''' The balance of a type is what the employee is allowed (the type's yearly limit, or the
+    ''' employee's own allowance for the year) less the approved leaves of the year, a half day
+    ''' counting half.
+    ''' </summary>
+    <Fact>
+    Public Sub GetEmployeeLeaveBalance_IsTheAllowanceLessTheApprovedLeaves()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim intLimited As Integer = MakeLeaveType(12), intAllowed As Integer = MakeLeaveType(12)
+        MakeLeave(objEmployee.EmployeeId, intLimited, #2030-02-04#, #2030-02-05#, "FullDay", -1)
+        MakeLeave(objEmployee.EmployeeId, intLimited, #2030-02-06#, #2030-02-06#, "HalfDay", -1)
+        MakeLeave(objEmployee.EmployeeId, intLimited, #2030-02-07#, #2030-02-07#, "FullDay", 0)
+        Dim objError As New ErrorObj
+        EmployeeLeaveManagement.UpdateActualLeavesByEmployeeIdAndYear(objEmployee.EmployeeId, intAllowed, "2030", 5, objError)
+        Assert.Equal("", objError.Message)
+
+        Dim arrBalances As List(Of Dictionary(Of String, Object)) = Records("GetEmployeeLeaveBalance", "LoginName", objEmployee.LoginName, "EmployeeId", objEmployee.EmployeeId.ToString(), "LeaveYear", "2030")
+        For Each arrExpected As String() In {New String() {intLimited.ToString(), "12", "2.5", "9.5"}, New String() {intAllowed.ToString(), "5", "0", "5"}}
+            Dim dictBalance As Dictionary(Of String, Object) = arrBalances.Single(Function(d) CStr(d("LeaveTypeId")) = arrExpected(0))
+            Assert.Equal(arrExpected, {"LeaveTypeId", "ActualLeaves", "LeaveTaken", "LeaveBalance"}.Select(Function(strField) CStr(dictBalance(strField))))
+        Next
+    End Sub
+
+    ''' <summary>The heads of the employee's department who receive notifications, as "code:name".</summary>
+    <Fact>
+    Public Sub GetDepartmentHeads_ListsTheHeadsWhoAreNotified()
+        Dim arrTeam As Employee() = MakeTeam()
+        MakeEmployee(UniqueName("quiet"), "pass", arrTeam(1).DepartmentId)
+        Assert.Equal({arrTeam(0).EmployeeCode & ":" & arrTeam(0).EmployeeName}, Values(Records("GetDepartmentHeads", "LoginName", arrTeam(1).LoginName), "EmployeeName"))
+    End Sub
+
+    Private Shared Function ApplyLeave(ByVal objEmployee As Employee, ByVal intLeaveTypeId As Integer, ByVal strFrom As String, ByVal strTo As String, ByVal strDuration As String, ByVal strHeads As String) As String
+        Return CallService("ApplyEmployeeLeave", "LoginName", objEmployee.LoginName, "EmployeeId", objEmployee.EmployeeId.ToString(), "FromDate", strFrom, "ToDate", strTo, "LeaveTypeId", intLeaveTypeId.ToString(),
+            "LeaveDurationStatus", strDuration, "Remarks", "Dentist", "LeaveTypeName", "LT" & intLeaveTypeId, "DepartmentHeads", strHeads)
+    End Function
+
+    ''' <summary>The leave waits for approval; the heads named get the application with the employee's leave summary.</summary>
+    <Fact>
+    Public Sub ApplyEmployeeLeave_StoresTheLeave_AndMailsTheHeads()
+        Dim arrTeam As Employee() = MakeTeam()
+        Dim intLeaveType As Integer = MakeLeaveType(12)
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Assert.Equal("Leave Request Submitted Successfully. ", ApplyLeave(arrTeam(1), intLeaveType, "2030-03-04", "2030-03-06", "HalfDay", arrTeam(0).EmployeeCode & ":" & arrTeam(0).EmployeeName))
+
+            Dim strMail As String = objSmtp.WaitFor().Single()
+            Assert.StartsWith("To: " & arrTeam(0).Email & vbLf & "Subject: LT" & intLeaveType & " Leave Applied By Employee '" & arrTeam(1).EmployeeCode & ":" & arrTeam(1).EmployeeName & "' from 2030-03-04 To 2030-03-06" & vbLf, strMail)
+            Assert.Contains("Leave Summary", strMail)
+        End Using
+        Assert.Equal({"2030-03-04 2030-03-04 HalfDay 0"}, LeaveEntries(arrTeam(1)))
+    End Sub
+
+    <Fact>
+    Public Sub ApplyEmployeeLeave_RefusesLeavePastTheBalance_AndUnknownLogins()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim intLeaveType As Integer = MakeLeaveType(1)
+        Assert.Equal("No sufficient balance to apply leave.", ApplyLeave(objEmployee, intLeaveType, "2030-03-04", "2030-03-05", "FullDay", ""))
+        Assert.Empty(LeaveEntries(objEmployee))
+        Assert.Equal("Logged in employee not exists in DB.", ApplyLeave(New Employee With {.LoginName = UniqueName("nobody")}, intLeaveType, "2030-03-04", "2030-03-04", "FullDay", ""))
+    End Sub
+
+    ''' <summary>The employee's leave entries of March 2030 as "from to status approval".</summary>
+    Private Shared Function LeaveEntries(ByVal objEmployee As Employee) As List(Of String)
+        Return Records("GetEmployeeLeaveEntries", "LoginName", objEmployee.LoginName, "FromDate", "2030-03-01", "ToDate", "2030-03-31", "AccessType", "self", "LeaveStatus", "All", "EmployeeCode", "").Select(
+            Function(d) String.Join(" ", d("FromDate"), d("ToDate"), d("LeaveStatus"), d("IsApproved"))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub DeleteLeaveEntry_DeletesTheLeave()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim intLeaveEntryId As Integer = MakeLeave(objEmployee.EmployeeId, MakeLeaveType(12), #2030-03-11#, #2030-03-11#, "FullDay", 0)
+        Assert.Equal("Leave Entry Deleted Successfully. ", CallService("DeleteLeaveEntry", "LoginName", objEmployee.LoginName, "LeaveEntryId", intLeaveEntryId.ToString()))
+        Assert.Empty(LeaveEntries(objEmployee))
+    End Sub
+
+    Private Shared Function UpdateLeave(ByVal objHead As Employee, ByVal objEmployee As Employee, ByVal intLeaveTypeId As Integer, ByVal intLeaveEntryId As Integer, ByVal blnApproved As Boolean, ByVal blnPreviouslyApproved As Boolean) As String
+        Return CallService("UpdateEmployeeLeave", "LoginName", objHead.LoginName, "EmployeeId", objEmployee.EmployeeId.ToString(), "FromDate", "2030-03-12", "ToDate", "2030-03-13", "LeaveTypeId", intLeaveTypeId.ToString(),
+            "LeaveTypeName", "LT" & intLeaveTypeId, "LeaveDurationStatus", "FullDay", "Remarks", "Enjoy", "IsApproved", blnApproved.ToString().ToLower(), "ApprovedBy", "", "LeaveEntryId", intLeaveEntryId.ToString(),
+            "PreviousApproved", blnPreviouslyApproved.ToString().ToLower(), "CreatedDate", "2030-03-01 10:00")
+    End Function
+
+    ''' <summary>A head approves a leave of the department; the employee gets the answer by mail.</summary>
+    <Fact>
+    Public Sub UpdateEmployeeLeave_ApprovesTheLeave_AndMailsTheEmployee()
+        Dim arrTeam As Employee() = MakeTeam()
+        Dim intLeaveType As Integer = MakeLeaveType(12)
+        Dim intLeaveEntryId As Integer = MakeLeave(arrTeam(1).EmployeeId, intLeaveType, #2030-03-12#, #2030-03-12#, "HalfDay", 0)
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Assert.Equal("Leave Entry Updated Successfully. ", UpdateLeave(arrTeam(0), arrTeam(1), intLeaveType, intLeaveEntryId, True, False))
+            Dim strMail As String = objSmtp.WaitFor().Single()
+            Assert.StartsWith("To: " & arrTeam(1).Email & vbLf & "Subject: Your leave request has been Approved" & vbLf, strMail)
+            Assert.Contains(arrTeam(0).EmployeeName, strMail)
+        End Using
+        Assert.Equal({"2030-03-12 2030-03-13 FullDay -1"}, LeaveEntries(arrTeam(1)))
+    End Sub
+
+    ''' <summary>A leave refused tells the employee it is not approved; one approved before and now refused, that it is cancelled.</summary>
+    <Fact>
+    Public Sub UpdateEmployeeLeave_TellsRefusedAndCancelledLeaves()
+        Dim arrTeam As Employee() = MakeTeam()
+        Dim intLeaveType As Integer = MakeLeaveType(12)
+        Dim intLeaveEntryId As Integer = MakeLeave(arrTeam(1).EmployeeId, intLeaveType, #2030-03-12#, #2030-03-13#, "FullDay", 0)
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            UpdateLeave(arrTeam(0), arrTeam(1), intLeaveType, intLeaveEntryId, False, False)
+            UpdateLeave(arrTeam(0), arrTeam(1), intLeaveType, intLeaveEntryId, False, True)
+            Assert.Equal({"Not Approved", "Cancelled"}, objSmtp.WaitFor(2).Select(Function(strMail) Regex.Match(strMail, "Subject: Your leave request has been (.*)\n").Groups(1).Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeleteODEntry_DeletesTheEntry()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim objEntry As New SpecialEntry With {.EmployeeId = objEmployee.EmployeeId, .FromDate = #2031-04-21#, .ToDate = #2031-04-21#, .BeginTime = "10:00", .EndTime = "11:00", .Duration = 60}
+        Dim objError As New ErrorObj
+        SpecialEntryManagement.AddSpecialEntry(objEntry, objError)
+        Assert.Equal("OD Entry Deleted Successfully. ", CallService("DeleteODEntry", "LoginName", objEmployee.LoginName, "ODEntryId", objEntry.SpecialEntryId.ToString()))
+        Assert.Empty(ODEntries(objEmployee, "All"))
+    End Sub
+
+    ''' <summary>A head approves an out-door entry of the department; the employee gets the answer by mail.</summary>
+    <Fact>
+    Public Sub UpdateEmployeeOD_ApprovesTheEntry_AndMailsTheEmployee()
+        Dim arrTeam As Employee() = MakeTeam()
+        Dim objEntry As New SpecialEntry With {.EmployeeId = arrTeam(1).EmployeeId, .FromDate = #2031-04-22#, .ToDate = #2031-04-22#, .BeginTime = "10:00", .EndTime = "11:00", .Duration = 60}
+        Dim objError As New ErrorObj
+        SpecialEntryManagement.AddSpecialEntry(objEntry, objError)
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Assert.Equal("OD Entry Updated Successfully. ", CallService("UpdateEmployeeOD", "LoginName", arrTeam(0).LoginName, "EmployeeId", arrTeam(1).EmployeeId.ToString(), "FromDate", "2031-04-22", "ToDate", "2031-04-22",
+                "BeginTime", "09:00", "EndTime", "11:00", "Duration", "120", "Remarks", "Fine", "IsApproved", "true", "ApprovedBy", "", "ODEntryId", objEntry.SpecialEntryId.ToString(), "PreviousApproved", "false", "CreatedDate", "2031-04-20 10:00"))
+            Assert.StartsWith("To: " & arrTeam(1).Email & vbLf & "Subject: Your OD request has been Approved" & vbLf, objSmtp.WaitFor().Single())
+        End Using
+        Dim dictEntry As Dictionary(Of String, Object) = ODEntries(arrTeam(1), "Approved").Single()
+        Assert.Equal({"09:00", "11:00", "120"}, {"BeginTime", "EndTime", "Duration"}.Select(Function(strField) CStr(dictEntry(strField))))
     End Sub
 
 #End Region

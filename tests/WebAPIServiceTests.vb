@@ -256,9 +256,9 @@ Public Class WebAPIServiceTests
         Return objLeaveType.LeaveTypeSName
     End Function
 
-    Private Shared Function LeaveJson(ByVal strCode As String, ByVal strLeaveType As String, ByVal strFrom As String, ByVal strTo As String, ByVal strDuration As String) As String
+    Private Shared Function LeaveJson(ByVal strCode As String, ByVal strLeaveType As String, ByVal strFrom As String, ByVal strTo As String, ByVal strDuration As String, Optional ByVal strIsApproved As String = "True") As String
         Return "{""EmployeeCode"":""" & strCode & """,""LeaveFromDate"":""" & strFrom & """,""LeaveToDate"":""" & strTo & """,""LeaveDuration"":""" & strDuration &
-            """,""LeaveTypeSName"":""" & strLeaveType & """,""IsApproved"":""True"",""Remarks"":""From the HR system""}"
+            """,""LeaveTypeSName"":""" & strLeaveType & """,""IsApproved"":""" & strIsApproved & """,""Remarks"":""From the HR system""}"
     End Function
 
     Private Shared Function ImportLeaves(ByVal ParamArray arrJson As String()) As String
@@ -276,7 +276,7 @@ Public Class WebAPIServiceTests
             CDate(drLeave("ToDate")).ToString("yyyy-MM-dd"), drLeave("LeaveStatus"), drLeave("IsApproved"))).ToList()
     End Function
 
-    ''' <summary>A half day covers the from date only.</summary>
+    ''' <summary>A half day covers the from date only; a leave of the same days posted again is updated, not added twice.</summary>
     <Fact>
     Public Sub AddMultipleLeaveEntries_AddsTheLeaves()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("api"), "pass")
@@ -284,6 +284,9 @@ Public Class WebAPIServiceTests
 
         Assert.Equal("", ImportLeaves(LeaveJson(objEmployee.EmployeeCode, strLeaveType, "2031-05-05", "2031-05-06", "full day"), LeaveJson(objEmployee.EmployeeCode, strLeaveType, "2031-05-08", "2031-05-09", "half day")))
         Assert.Equal({strLeaveType & " 2031-05-08 2031-05-08 HalfDay -1", strLeaveType & " 2031-05-05 2031-05-06 FullDay -1"}, Leaves(objEmployee))
+
+        Assert.Equal("", ImportLeaves(LeaveJson(objEmployee.EmployeeCode, strLeaveType, "2031-05-05", "2031-05-06", "full day", "false")))
+        Assert.Equal({strLeaveType & " 2031-05-08 2031-05-08 HalfDay -1", strLeaveType & " 2031-05-05 2031-05-06 FullDay 0"}, Leaves(objEmployee))
     End Sub
 
     <Fact>

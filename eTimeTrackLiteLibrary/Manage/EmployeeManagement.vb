@@ -605,7 +605,16 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDepartmentHeadListByDepartmentId(ByRef arrDepartmentHeads As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The heads of the departments the condition (on CompanyId, DepartmentId) selects, each as Id and
+            ' "EmployeeCode:EmployeeName".
+            Try
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT EmployeeId, EmployeeCode, EmployeeName FROM (SELECT dh.DepartmentId, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.CompanyId FROM DepartmentHeads dh INNER JOIN Employees e ON e.EmployeeId=dh.EmployeeId WHERE e.RecordStatus=1) AS Heads" &
+                    " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeCode").Rows
+                    arrDepartmentHeads.Add(New RecordList With {.Id = CInt(drEmployee("EmployeeId")), .Name = drEmployee("EmployeeCode").ToString() & ":" & drEmployee("EmployeeName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

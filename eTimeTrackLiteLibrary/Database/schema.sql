@@ -156,6 +156,8 @@ CREATE TABLE Employees (
   LoginPassword VARCHAR(255) NOT NULL DEFAULT '',
   MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
   LastVisited VARCHAR(30) NOT NULL DEFAULT '',
+  -- The code of the last password-reset link mailed to the employee (ForgotPassword).
+  ResetPasswordCode VARCHAR(64) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
@@ -192,6 +194,8 @@ CREATE TABLE Devices (
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
 
+-- A punch entered by hand (a manual entry) waits with IsApproved 0 until a department head
+-- approves it; C2 keeps who approved it and C3 the remarks.
 -- Punches are kept a table a month, DeviceLogs_<M>_<YYYY>, each made from this one when first needed.
 -- A punch sent twice (same device, user and second) breaks the primary key, which the callers take
 -- as "already stored". A mobile punch keeps its place and photo (NULL for a device's punches).
@@ -205,8 +209,8 @@ CREATE TABLE DeviceLogs (
   AttDirection VARCHAR(10) NOT NULL DEFAULT '',
   WorkCode VARCHAR(20) NOT NULL DEFAULT '',
   C1 VARCHAR(50) NOT NULL DEFAULT '',
-  C2 VARCHAR(50) NOT NULL DEFAULT '',
-  C3 VARCHAR(50) NOT NULL DEFAULT '',
+  C2 VARCHAR(255) NOT NULL DEFAULT '',
+  C3 VARCHAR(255) NOT NULL DEFAULT '',
   C4 VARCHAR(50) NOT NULL DEFAULT '',
   C5 VARCHAR(50) NOT NULL DEFAULT '',
   C6 VARCHAR(50) NOT NULL DEFAULT '',
@@ -253,6 +257,7 @@ CREATE TABLE AttendanceLogs (
   KEY (EmployeeId, AttendanceDate)
 );
 
+-- LeaveStatus is FullDay, 3/4Day, HalfDay or QuarterDay; ApprovalRemarks are the approver's.
 CREATE TABLE LeaveEntries (
   LeaveEntryId INT AUTO_INCREMENT PRIMARY KEY,
   EmployeeId INT NOT NULL,
@@ -260,29 +265,36 @@ CREATE TABLE LeaveEntries (
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
   LeaveDuration DOUBLE NOT NULL DEFAULT 0,
+  LeaveStatus VARCHAR(20) NOT NULL DEFAULT 'FullDay',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(100) NOT NULL DEFAULT '',
+  ApprovalRemarks VARCHAR(255) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '',
+  LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
 );
 
 -- Out-door (OD) and other special entries.
+-- BeginTime and EndTime "H:m" each day of the range (BeginTime2, EndTime2 a second time, or ""),
+-- Duration in minutes; SpecialType "OD".
 CREATE TABLE SpecialEntries (
   SpecialEntryId INT AUTO_INCREMENT PRIMARY KEY,
   EmployeeId INT NOT NULL,
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
+  BeginTime VARCHAR(10) NOT NULL DEFAULT '',
+  EndTime VARCHAR(10) NOT NULL DEFAULT '',
+  BeginTime2 VARCHAR(10) NOT NULL DEFAULT '',
+  EndTime2 VARCHAR(10) NOT NULL DEFAULT '',
+  Duration INT NOT NULL DEFAULT 0,
+  SpecialType VARCHAR(20) NOT NULL DEFAULT 'OD',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
-  CreatedDate DATETIME NULL
-);
-
-CREATE TABLE ManualEntries (
-  ManualEntryId INT AUTO_INCREMENT PRIMARY KEY,
-  EmployeeId INT NOT NULL,
-  LogDate DATETIME NOT NULL,
-  Direction VARCHAR(10) NOT NULL DEFAULT '',
-  Remarks VARCHAR(255) NOT NULL DEFAULT '',
-  IsApproved SMALLINT NOT NULL DEFAULT 0,
+  ApprovedBy VARCHAR(100) NOT NULL DEFAULT '',
+  ApprovalRemarks VARCHAR(255) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '',
+  LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
 );
 
@@ -295,10 +307,17 @@ CREATE TABLE Geofences (
   Locations VARCHAR(1000) NOT NULL DEFAULT ''
 );
 
+-- The weekly offs of a category: WeeklyOff1 (a day of the week, 0 Sunday) when SundayWeeklyOff is
+-- set, WeeklyOff2 in the weeks of the month WhichSaturday lists ("2,4,") when SaturdayWeeklyOff is.
 CREATE TABLE Categories (
   CategoryId INT AUTO_INCREMENT PRIMARY KEY,
   CategoryFName VARCHAR(100) NOT NULL DEFAULT '',
-  CategorySName VARCHAR(50) NOT NULL DEFAULT ''
+  CategorySName VARCHAR(50) NOT NULL DEFAULT '',
+  SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff1 INT NOT NULL DEFAULT 0,
+  SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  WeeklyOff2 INT NOT NULL DEFAULT 6,
+  WhichSaturday VARCHAR(20) NOT NULL DEFAULT ''
 );
 
 -- The loans and salary advances given to employees, and their monthly
@@ -430,4 +449,94 @@ CREATE TABLE WorkCodes (
   WorkCode VARCHAR(20) NOT NULL PRIMARY KEY,
   WorkCodeName VARCHAR(100) NOT NULL DEFAULT '',
   Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- The employee self-service site (001, 002, 012, 017): leave types and the leaves an employee is
+-- allowed a year, holidays, shifts and shift calendars, and the shifts given to employees and
+-- departments for a range of days (ShiftType "Shift": ShiftId is a shift; "ShiftCalendar": it is a
+-- shift calendar, whose ShiftCalendarShifts give the shift of each date).
+CREATE TABLE LeaveTypes (
+  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
+  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
+  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
+  -- Male, Female or All: whom the yearly limit is for.
+  Gender VARCHAR(10) NOT NULL DEFAULT 'All',
+  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
+  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
+  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
+  MarkedAs VARCHAR(50) NOT NULL DEFAULT ''
+);
+
+-- The leaves of a type an employee is allowed in a year, where they differ from the yearly limit.
+CREATE TABLE EmployeeLeaves (
+  EmployeeId INT NOT NULL,
+  LeaveTypeId INT NOT NULL,
+  LeaveYear INT NOT NULL,
+  AllowedLeaves DOUBLE NOT NULL DEFAULT 0,
+  PRIMARY KEY (EmployeeId, LeaveTypeId, LeaveYear)
+);
+
+-- HolidayGroups lists the holiday groups a holiday is for ("2,5,"), empty for all; CompanyId 0 is
+-- every company.
+CREATE TABLE Holidays (
+  HolidayId INT AUTO_INCREMENT PRIMARY KEY,
+  HolidayName VARCHAR(100) NOT NULL DEFAULT '',
+  HolidayDate DATETIME NOT NULL,
+  CompanyId INT NOT NULL DEFAULT 0,
+  HolidayGroups VARCHAR(255) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT ''
+);
+
+-- Times "HH:mm"; shift 1 is the weekly off.
+CREATE TABLE Shifts (
+  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
+  ShiftBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  ShiftEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
+  Break1 SMALLINT NOT NULL DEFAULT 0,
+  Break1BeginTime VARCHAR(10) NOT NULL DEFAULT '',
+  Break1EndTime VARCHAR(10) NOT NULL DEFAULT '',
+  Break2 SMALLINT NOT NULL DEFAULT 0,
+  Break2BeginTime VARCHAR(10) NOT NULL DEFAULT '',
+  Break2EndTime VARCHAR(10) NOT NULL DEFAULT ''
+);
+
+INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName) VALUES (1, 'Weekly Off', 'WO');
+
+CREATE TABLE ShiftCalendars (
+  ShiftCalendarId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftCalendarFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftCalendarSName VARCHAR(50) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE ShiftCalendarShifts (
+  ShiftCalendarId INT NOT NULL,
+  ShiftDate DATE NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftCalendarId, ShiftDate)
+);
+
+CREATE TABLE EmployeeShifts (
+  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '',
+  KEY (EmployeeId)
+);
+
+CREATE TABLE CompanyDepartmentShifts (
+  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  CompanyId INT NOT NULL DEFAULT 0,
+  DepartmentId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL
 );

@@ -9,12 +9,24 @@ Namespace Manage
 
         ''' <summary>The allowed leaves of the employee for the year, one row a leave type; strLeaveTypeId "" for every type.</summary>
         Public Shared Sub GetEmployeeLeaveSummary(ByVal intEmployeeId As Integer, ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByRef objError As ErrorObj, ByVal strLeaveTypeId As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT EmployeeId, LeaveTypeId, LeaveYear, AllowedLeaves FROM EmployeeLeaves WHERE EmployeeId=@EmployeeId AND LeaveYear=@LeaveYear"
+                If strLeaveTypeId <> "" Then
+                    strSql &= " AND LeaveTypeId=" & CInt(strLeaveTypeId)
+                End If
+                dvLeaveSummary = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY LeaveTypeId", "@EmployeeId", intEmployeeId, "@LeaveYear", CInt(strYear)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
-        ''' <summary>The leaves the employee has taken in the year, one row a leave type.</summary>
+        ''' <summary>The leaves the employee has taken in the year (approved), one row a leave entry: LeaveTypeId, FromDate, ToDate, LeaveStatus.</summary>
         Public Shared Sub GetLeaveSummary(ByVal intEmployeeId As Integer, ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvLeaveSummary = New DataView(TakenLeaves(intEmployeeId, CInt(strYear)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region
@@ -29,6 +41,28 @@ Namespace Manage
         Public Shared Sub UpdateActualLeavesByEmployeeIdAndYear(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal strYear As String, ByVal dblActualLeaves As Double, ByRef objError As ErrorObj)
             Throw New NotImplementedException()
         End Sub
+
+        #End Region
+
+        #Region " Leaves Taken "
+
+        Friend Shared Function TakenLeaves(ByVal intEmployeeId As Integer, ByVal intYear As Integer) As DataTable
+            Return DatabaseConnection.GetDataTable("SELECT LeaveEntryId, LeaveTypeId, FromDate, ToDate, LeaveStatus FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND IsApproved<>0 AND YEAR(FromDate)=@Year ORDER BY FromDate", "@EmployeeId", intEmployeeId, "@Year", intYear)
+        End Function
+
+        ''' <summary>The days a leave counts: its days, a half, a quarter or three quarters each as LeaveStatus says.</summary>
+        Friend Shared Function LeaveDays(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLeaveStatus As String) As Double
+            Dim dblDays As Double = Math.Abs((dtToDate.Date - dtFromDate.Date).TotalDays) + 1
+            Select Case strLeaveStatus
+                Case "HalfDay"
+                    Return dblDays / 2
+                Case "QuarterDay"
+                    Return dblDays / 4
+                Case "3/4Day"
+                    Return dblDays * 0.75
+            End Select
+            Return dblDays
+        End Function
 
         #End Region
 

@@ -29,7 +29,13 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateEmployeeotherDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET FatherName=@FatherName, MotherName=@MotherName, Nomenee1=@Nomenee1, Nomenee2=@Nomenee2, PermanentAddress=@PermanentAddress, PlaceOfBirth=@PlaceOfBirth, ResidentialAddress=@ResidentialAddress, BloodGroup=@BloodGroup, DOB=@DOB, ContactNo=@ContactNo, Email=@Email, Remarks=@Remarks," &
+                    " EmergencyContact=@EmergencyContact, MaritalStatus=@MaritalStatus, Nationality=@Nationality, OverallExperience=@OverallExperience, PassportNumber=@PassportNumber, Qualifications=@Qualifications, ReferenceDetail=@ReferenceDetail, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId",
+                    DatabaseConnection.ObjectParameters(objEmployee, {"FatherName", "MotherName", "Nomenee1", "Nomenee2", "PermanentAddress", "PlaceOfBirth", "ResidentialAddress", "BloodGroup", "DOB", "ContactNo", "Email", "Remarks", "EmergencyContact", "MaritalStatus", "Nationality", "OverallExperience", "PassportNumber", "Qualifications", "ReferenceDetail", "LastModifiedBy", "EmployeeId"}, Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeRegistrationDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
@@ -54,7 +60,27 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateMultipleEmployeeEntries(ByVal arrRecordIds As ArrayList, ByVal intIsApproved As Integer, ByVal strRemarks As String, ByVal strEntryType As String, ByVal strApprovedBy As String, ByVal strModifiedBy As String, ByRef arrTableNames As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The leave applications ("Leave"), out-door entries ("OD") or punches entered by hand
+            ' ("ManualLog", each in the month's table arrTableNames gives at the same place) approved (-1)
+            ' or not (0) at once; strApprovedBy is kept only for an approval.
+            Try
+                Dim strApprovedBy2 As String = If(intIsApproved <> 0, strApprovedBy, "")
+                For nIndex As Integer = 0 To arrRecordIds.Count - 1
+                    Select Case strEntryType
+                        Case "Leave"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, ApprovalRemarks=@Remarks, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE LeaveEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@ApprovedBy", strApprovedBy2, "@Remarks", strRemarks, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "OD"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, ApprovalRemarks=@Remarks, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE SpecialEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@ApprovedBy", strApprovedBy2, "@Remarks", strRemarks, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "ManualLog"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE " & ManualEntryManagement.LogTableName(CStr(arrTableNames(nIndex))) & " SET IsApproved=@IsApproved, C2=@ApprovedBy, C3=@Remarks WHERE DeviceLogId=@Id",
+                                "@IsApproved", intIsApproved, "@ApprovedBy", strApprovedBy2, "@Remarks", strRemarks, "@Id", CInt(arrRecordIds(nIndex)))
+                    End Select
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Returns "" when the employee is imported, otherwise the error.</summary>
@@ -127,33 +153,68 @@ Namespace Manage
         End Sub
 
         Public Shared Sub ChangePassword(ByVal intEmployeeId As Integer, ByVal strPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE EmployeeId=@EmployeeId", "@LoginPassword", strPassword, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub ChangeEmployeePassword(ByVal intEmployeeId As Integer, ByVal strPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE EmployeeId=@EmployeeId", "@LoginPassword", strPassword, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub CheckValidEmployeeEmailID(ByRef objEmployee As Employee, ByVal strEmailId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The employee with this e-mail address; its code stays "" when there is none.
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeId, EmployeeCode, EmployeeName, Email, LoginName FROM Employees WHERE Email=@Email AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@Email", strEmailId.Trim())
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateUniqueCodeToEmployeeValidateForgotPasswordLink(ByVal objEmployee As Employee, ByVal strUniqueCode As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The code the password-reset link carries; "" makes the link invalid.
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET ResetPasswordCode=@Code WHERE EmployeeId=@EmployeeId", "@Code", strUniqueCode, "@EmployeeId", objEmployee.EmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateUniqueCodeToValidateForgotPasswordLink(ByVal objEmployee As Employee, ByVal strUniqueCode As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The code the password-reset link carries; "" makes the link invalid.
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET ResetPasswordCode=@Code WHERE EmployeeId=@EmployeeId", "@Code", strUniqueCode, "@EmployeeId", objEmployee.EmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Function GetEmployeeDetailToResetPasswordViaMailLink(ByVal strEmployeeId As String, ByVal strEmailId As String, ByVal strUniqueCode As String) As String
-            Throw New NotImplementedException()
+            ' "" when the link's employee, e-mail address and code match the last reset asked for.
+            Dim objCount As Object = DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE EmployeeId=@EmployeeId AND Email=@Email AND ResetPasswordCode=@Code AND ResetPasswordCode<>'' AND RecordStatus=1", "@EmployeeId", CInt(strEmployeeId), "@Email", strEmailId, "@Code", strUniqueCode)
+            If CInt(objCount) = 0 Then
+                Return "This link has expired or is invalid. Please contact admin for further detail or click below."
+            End If
+            Return ""
         End Function
 #End Region
 
 #Region "Employee Details"
         Public Shared Sub GetEmployeeDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                LoadEmployeeById(objEmployee)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
@@ -161,7 +222,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeotherDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                LoadEmployeeById(objEmployee)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeotherDetailsByCode(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
@@ -205,7 +270,13 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByLoginEmployeeId(ByRef dsEmployeeDetails As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The signed-in employee's row with the names of the company, department and category.
+            Try
+                dsEmployeeDetails = New DataSet
+                dsEmployeeDetails.Tables.Add(DatabaseConnection.GetDataTable(EmployeeSelect & " WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", CInt(strEmployeeId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDepartmentsListForESS(ByRef dsDepartments As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
@@ -228,7 +299,20 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (" & EmployeeSelect & " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & strSortOrder)
+                    dvEmployees = New DataView(dtEmployees)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsWithFilterExperession_Payroll(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
@@ -291,11 +375,27 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeNamesListByFilterExpression(ByRef arrEmployees As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The employees the condition selects, each as Id and "EmployeeCode:EmployeeName", by code.
+            Try
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable("SELECT EmployeeId, EmployeeCode, EmployeeName FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ") ORDER BY EmployeeCode").Rows
+                    arrEmployees.Add(New RecordList With {.Id = CInt(drEmployee("EmployeeId")), .Name = drEmployee("EmployeeCode").ToString() & ":" & drEmployee("EmployeeName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDepartmentHeadListByDepartmentId(ByRef arrDepartmentHeads As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The heads of the departments the condition (on CompanyId, DepartmentId) selects, each as Id and
+            ' "EmployeeCode:EmployeeName".
+            Try
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable("SELECT DISTINCT EmployeeId, EmployeeCode, EmployeeName FROM (SELECT dh.DepartmentId, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.CompanyId FROM DepartmentHeads dh INNER JOIN Employees e ON e.EmployeeId=dh.EmployeeId WHERE e.RecordStatus=1) AS Heads" &
+                    " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeCode").Rows
+                    arrDepartmentHeads.Add(New RecordList With {.Id = CInt(drEmployee("EmployeeId")), .Name = drEmployee("EmployeeCode").ToString() & ":" & drEmployee("EmployeeName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsForExport(ByRef dsEmployees As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
@@ -433,7 +533,16 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetManualRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            GetCountForESS(strTotalCount, "SELECT COUNT(*) FROM ManualEntries WHERE IsApproved=0 AND " & SubordinatesCondition(strFilterExpression), objError)
+            ' Punches entered by hand wait for approval in the month tables (ManualEntryManagement).
+            Try
+                Dim arrCounts As New List(Of String)
+                For Each strTable As String In ManualEntryManagement.AllLogTables()
+                    arrCounts.Add("SELECT COUNT(*) AS Pending FROM " & strTable & " WHERE IsApproved=0 AND UserId IN (SELECT EmployeeCodeInDevice FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & "))")
+                Next
+                strTotalCount = If(arrCounts.Count = 0, "0", DatabaseConnection.ExecuteScalar("SELECT SUM(Pending) FROM (" & String.Join(" UNION ALL ", arrCounts) & ") AS Counts").ToString())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
@@ -449,6 +558,19 @@ Namespace Manage
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
+        End Sub
+#End Region
+
+#Region "Self-service details"
+        ' The employee rows with the names of their company, department and category.
+        Private Const EmployeeSelect As String = "SELECT e.*, c.CompanySName, c.CompanyFName, d.DepartmentSName, d.DepartmentFName, cat.CategorySName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId"
+
+        ''' <summary>Fills the employee objEmployee.EmployeeId names; it stays as it is when there is none.</summary>
+        Private Shared Sub LoadEmployeeById(ByVal objEmployee As Employee)
+            Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable(EmployeeSelect & " WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+            If dtEmployees.Rows.Count > 0 Then
+                DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+            End If
         End Sub
 #End Region
 

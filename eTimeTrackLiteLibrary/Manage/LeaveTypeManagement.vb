@@ -21,11 +21,22 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetLeaveTypeDetails(ByRef dvLeaveTypes As DataView, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvLeaveTypes = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes ORDER BY LeaveTypeSName"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetLeaveTypeDetailsById(ByRef objLeaveType As LeaveType, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtLeaveTypes As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveType.LeaveTypeId)
+                If dtLeaveTypes.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtLeaveTypes.Rows(0), objLeaveType, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets LeaveTypeId of the leave type whose short name objLeaveType carries.</summary>
@@ -34,7 +45,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetLeaveTypeNamesList(ByRef alLeaveTypes As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' Each leave type as Id and its short name.
+            Try
+                For Each drLeaveType As DataRow In DatabaseConnection.GetDataTable("SELECT LeaveTypeId, LeaveTypeSName FROM LeaveTypes ORDER BY LeaveTypeSName").Rows
+                    alLeaveTypes.Add(New RecordList With {.Id = CInt(drLeaveType("LeaveTypeId")), .Name = drLeaveType("LeaveTypeSName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

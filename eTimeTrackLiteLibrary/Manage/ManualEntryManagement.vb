@@ -14,7 +14,18 @@ Namespace Manage
 
         ''' <summary>A manual entry an employee applies for from the self-service site.</summary>
         Public Shared Sub AddManualEntryESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' A punch of each employee of EmployeeList (their codes in the devices) in the month's table,
+            ' waiting for approval (IsApproved 0) or approved as the entry says; C2 keeps who approved it,
+            ' C3 the remarks.
+            Try
+                For Each objUserId As Object In objManualEntry.EmployeeList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceManagement.DeviceLogTable(objManualEntry.ManualEntryDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, WorkCode, C1, C2, C3, IsApproved) VALUES (@Now, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @WorkCode, @Direction, @EntryBy, @EntryStatus, @IsApproved)",
+                        "@Now", Now, "@DeviceId", objManualEntry.DeviceId, "@UserId", CStr(objUserId), "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction,
+                        "@WorkCode", objManualEntry.WorkCode, "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateManualEntryById(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
@@ -22,11 +33,21 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateManualEntryByIdESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE " & LogTableName(objManualEntry.EntryTableName) & " SET LogDate=@LogDate, Direction=@Direction, AttDirection=@Direction, C1=@Direction, DeviceId=@DeviceId, WorkCode=@WorkCode, C2=@EntryBy, C3=@EntryStatus, IsApproved=@IsApproved WHERE DeviceLogId=@DeviceLogId",
+                    "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction, "@DeviceId", objManualEntry.DeviceId, "@WorkCode", objManualEntry.WorkCode,
+                    "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved, "@DeviceLogId", objManualEntry.ManualEntryId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteManualEntryById(ByVal intManualEntryId As Integer, ByRef objError As ErrorObj, ByVal strLogTableName As String)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM " & LogTableName(strLogTableName) & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", intManualEntryId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetManualLogDetailsWithFilterExperession(ByRef dvManualLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal intMonth As Integer, ByVal strYear As String)
@@ -51,7 +72,8 @@ Namespace Manage
 
         ''' <summary>The devices manual entries can be made on; strMode is "Add" or "".</summary>
         Public Shared Sub GetManualEntriersDeviceList(ByRef alDevices As ArrayList, ByRef objError As ErrorObj, ByVal strMode As String)
-            Throw New NotImplementedException()
+            ' A punch entered by hand is put on one of the devices, so both modes list them all.
+            GetDeviceList(alDevices, objError, "")
         End Sub
 
         #End Region
@@ -67,12 +89,44 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetESSEmployeeLogDetailsWithFilterExperession(ByRef dvDeviceLogs As DataView, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strMonth As String, ByVal strYear As String)
-            Throw New NotImplementedException()
+            ' The punches of the month (those entered by hand too) of the company's employees that the
+            ' condition selects, latest first, with the device, the employee and the table they are in.
+            Try
+                Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+                Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtMonth, dtMonth)
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT * FROM (SELECT dl.DeviceLogId, dl.DeviceId, dl.UserId, dl.LogDate, dl.Direction, dl.WorkCode, dl.IsApproved, dl.FileName, dl.Latitude, dl.Longitude, dl.C2 AS ApprovedBy, dl.C3 AS Remarks, dl.DownloadDate AS CreatedDate," &
+                    " '" & "DeviceLogs_" & dtMonth.Month & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId" &
+                    " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE e.CompanyId=@CompanyId) AS DeviceLogs"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate DESC", "@CompanyId", CInt(strCompanyId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeLogsForCustomExport(ByRef dvDeviceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strFromDate As String, ByVal strToDate As String)
             Throw New NotImplementedException()
         End Sub
+
+        #End Region
+
+        #Region " Log Tables "
+
+        ''' <summary>A month's punch table named by a page (DeviceLogs_<M>_<YYYY>); another name is refused.</summary>
+        Friend Shared Function LogTableName(ByVal strTableName As String) As String
+            If Not Text.RegularExpressions.Regex.IsMatch(strTableName, "^DeviceLogs_[0-9]{1,2}_[0-9]{4}$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                Throw New ArgumentException("Invalid log table " & strTableName & ".")
+            End If
+            Return strTableName
+        End Function
+
+        ''' <summary>Every month's punch table there is.</summary>
+        Friend Shared Function AllLogTables() As List(Of String)
+            Return DatabaseConnection.GetDataTable("SELECT TABLE_NAME FROM information_schema.TABLES WHERE TABLE_SCHEMA=DATABASE() AND TABLE_NAME LIKE 'devicelogs\\_%\\_%'").Rows.Cast(Of DataRow)().Select(Function(dr) dr(0).ToString()).ToList()
+        End Function
 
         #End Region
 

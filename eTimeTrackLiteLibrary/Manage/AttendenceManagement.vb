@@ -11,11 +11,54 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeAttendanceLogDetailsByAttDate(ByVal strEmployeeId As String, ByVal strAttendanceDate As String, ByRef objAttendenceLogs As AttendenceLogs, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The employee's attendance log of the day; Status is "yes" when there is one.
+            Try
+                Dim dtLogs As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM AttendanceLogs WHERE EmployeeId=@EmployeeId AND AttendanceDate=@AttendanceDate", "@EmployeeId", CInt(strEmployeeId), "@AttendanceDate", CDate(strAttendanceDate).Date)
+                If dtLogs.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtLogs.Rows(0), objAttendenceLogs, Nothing)
+                    objAttendenceLogs.Status = "yes"
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeAttendanceOvertimeDetails(ByRef dsOvertime As DataSet, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal dtMonthDate As Date)
-            Throw New NotImplementedException()
+            ' The month's overtime register: a row an employee the condition selects (it names the tables
+            ' Employees, Companies and Departments), with the overtime of each day in a column "1".."31"
+            ' ("-" without an attendance log) and whether it is kept on recalculation in "OT1".."OT31".
+            Try
+                Dim strSql As String = "SELECT Employees.EmployeeId, Employees.EmployeeCode, Employees.EmployeeName FROM Employees LEFT JOIN Companies ON Companies.CompanyId=Employees.CompanyId LEFT JOIN Departments ON Departments.DepartmentId=Employees.DepartmentId" &
+                    " WHERE Employees.RecordStatus=1 AND Employees.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (Companies.IsVisible IS NULL OR Companies.IsVisible<>0)"
+                End If
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                Dim dtRegister As DataTable = DatabaseConnection.GetDataTable(strSql & " ORDER BY Employees.EmployeeCode")
+                Dim intDays As Integer = Date.DaysInMonth(dtMonthDate.Year, dtMonthDate.Month)
+                For intDay As Integer = 1 To intDays
+                    dtRegister.Columns.Add(intDay.ToString())
+                    dtRegister.Columns.Add("OT" & intDay, GetType(Boolean))
+                Next
+                Dim dtMonth As New Date(dtMonthDate.Year, dtMonthDate.Month, 1)
+                For Each drEmployee As DataRow In dtRegister.Rows
+                    For intDay As Integer = 1 To intDays
+                        drEmployee(intDay.ToString()) = "-"
+                        drEmployee("OT" & intDay) = False
+                    Next
+                    For Each drLog As DataRow In DatabaseConnection.GetDataTable("SELECT AttendanceDate, OverTime, PreserveOverTime FROM AttendanceLogs WHERE EmployeeId=@EmployeeId AND AttendanceDate>=@FromDate AND AttendanceDate<@ToDate", "@EmployeeId", drEmployee("EmployeeId"), "@FromDate", dtMonth, "@ToDate", dtMonth.AddMonths(1)).Rows
+                        Dim intDay As Integer = CDate(drLog("AttendanceDate")).Day
+                        drEmployee(intDay.ToString()) = drLog("OverTime").ToString()
+                        drEmployee("OT" & intDay) = CInt(drLog("PreserveOverTime")) <> 0
+                    Next
+                Next
+                dsOvertime = New DataSet
+                dsOvertime.Tables.Add(dtRegister)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeAttendenceDetails(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef dvAttendanceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)

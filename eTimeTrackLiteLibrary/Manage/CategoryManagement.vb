@@ -22,7 +22,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetCategoryDetailsById(ByRef objCategory As Category, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtCategories As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Categories WHERE CategoryId=@CategoryId", "@CategoryId", objCategory.CategoryId)
+                If dtCategories.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtCategories.Rows(0), objCategory, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Every category as a RecordList item (Id, Name: the full name), added after what the list holds.</summary>

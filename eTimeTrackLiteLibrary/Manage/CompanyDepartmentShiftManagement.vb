@@ -6,19 +6,49 @@ Namespace Manage
     Public Class CompanyDepartmentShiftManagement
 
         Public Shared Sub AddCompanyDepartmentShift(ByVal objCompanyDepartmentShift As CompanyDepartmentShift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objCompanyDepartmentShift.CompanyDepartmentShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO CompanyDepartmentShifts (CompanyId, DepartmentId, ShiftId, ShiftType, FromDate, ToDate) VALUES (@CompanyId, @DepartmentId, @ShiftId, @ShiftType, @FromDate, @ToDate)",
+                    "@CompanyId", objCompanyDepartmentShift.CompanyId, "@DepartmentId", objCompanyDepartmentShift.DepartmentId, "@ShiftId", objCompanyDepartmentShift.ShiftId, "@ShiftType", If(objCompanyDepartmentShift.ShiftType = "", "Shift", objCompanyDepartmentShift.ShiftType),
+                    "@FromDate", objCompanyDepartmentShift.FromDate.Date, "@ToDate", objCompanyDepartmentShift.ToDate.Date)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateCompanyDepartmentShift(ByVal objCompanyDepartmentShift As CompanyDepartmentShift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE CompanyDepartmentShifts SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, ShiftId=@ShiftId, ShiftType=@ShiftType, FromDate=@FromDate, ToDate=@ToDate WHERE CompanyDepartmentShiftId=@Id", "@Id", objCompanyDepartmentShift.CompanyDepartmentShiftId,
+                    "@CompanyId", objCompanyDepartmentShift.CompanyId, "@DepartmentId", objCompanyDepartmentShift.DepartmentId, "@ShiftId", objCompanyDepartmentShift.ShiftId, "@ShiftType", If(objCompanyDepartmentShift.ShiftType = "", "Shift", objCompanyDepartmentShift.ShiftType),
+                    "@FromDate", objCompanyDepartmentShift.FromDate.Date, "@ToDate", objCompanyDepartmentShift.ToDate.Date)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteCompanyDepartmentShift(ByVal arrCompanyDepartmentShiftIds As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM CompanyDepartmentShifts WHERE CompanyDepartmentShiftId IN (" & DatabaseConnection.ToIdList(String.Join(",", arrCompanyDepartmentShiftIds.ToArray())) & ")")
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDepartmentDetailsWithFilterExperession(ByRef dvDepartmentShifts As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The shifts given to departments of the companies that the condition selects, by FromDate, with
+            ' the company's and department's names and the shift's (or shift calendar's) short name.
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT cds.*, c.CompanySName, d.DepartmentSName, d.DepartmentFName," &
+                    " CASE WHEN cds.ShiftType='ShiftCalendar' THEN sc.ShiftCalendarSName ELSE s.ShiftSName END AS ShiftSName" &
+                    " FROM CompanyDepartmentShifts cds LEFT JOIN Companies c ON c.CompanyId=cds.CompanyId LEFT JOIN Departments d ON d.DepartmentId=cds.DepartmentId" &
+                    " LEFT JOIN Shifts s ON s.ShiftId=cds.ShiftId LEFT JOIN ShiftCalendars sc ON sc.ShiftCalendarId=cds.ShiftId" &
+                    " WHERE cds.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS CompanyDepartmentShifts"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDepartmentShifts = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY FromDate, CompanyDepartmentShiftId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
     End Class

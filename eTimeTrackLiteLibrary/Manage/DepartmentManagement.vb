@@ -43,7 +43,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDepartmentNamesListESS(ByRef arrDepartments As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The departments the condition selects, as GetDepartmentNamesList gives them.
+            Try
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentFName FROM Departments WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ") ORDER BY DepartmentFName").Rows
+                    arrDepartments.Add(New RecordList With {.Id = CInt(drDepartment("DepartmentId")), .Name = drDepartment("DepartmentFName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 

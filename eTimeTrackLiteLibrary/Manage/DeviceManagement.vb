@@ -287,7 +287,17 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDeviceLogPhotoById(ByRef bytPhoto As Byte(), ByVal strTableName As String, ByVal strDeviceLogId As String, ByRef objError As ErrorObj, ByRef strLongitude As String, ByRef strLatitude As String)
-            Throw New NotImplementedException()
+            ' The photo and place of a punch (a mobile punch's), from its month's table.
+            Try
+                Dim dtLogs As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeImage, Longitude, Latitude FROM " & ManualEntryManagement.LogTableName(strTableName) & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", CInt(strDeviceLogId))
+                If dtLogs.Rows.Count > 0 Then
+                    If Not IsDBNull(dtLogs.Rows(0)("EmployeeImage")) Then bytPhoto = CType(dtLogs.Rows(0)("EmployeeImage"), Byte())
+                    strLongitude = Convert.ToString(dtLogs.Rows(0)("Longitude"))
+                    strLatitude = Convert.ToString(dtLogs.Rows(0)("Latitude"))
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Function GetDeviceLogsNormalTempCount(ByVal strLogDate As String, ByVal strNormalTemperature As String) As String

@@ -25,7 +25,20 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetHolidayDetailsWithFilterExperession(ByRef dvHolidays As DataView, ByVal blnAccessInvisible As Boolean, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The holidays of the given companies and of every company (0) that the condition selects, by
+            ' date; the condition names the table Holidays.
+            Try
+                Dim strSql As String = "SELECT Holidays.*, c.CompanySName FROM Holidays LEFT JOIN Companies c ON c.CompanyId=Holidays.CompanyId WHERE (Holidays.CompanyId=0 OR Holidays.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & "))"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                End If
+                dvHolidays = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY Holidays.HolidayDate"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Checks a holiday before it is saved; returns "" or what is wrong with it.</summary>

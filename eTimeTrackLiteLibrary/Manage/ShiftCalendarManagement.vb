@@ -42,7 +42,13 @@ Namespace Manage
 
         ''' <summary>The shift of the calendar date the condition selects.</summary>
         Public Shared Sub GetShiftCalendarshiftsWithFilterExpression(ByRef intShiftId As Integer, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The shift of the calendar's day the condition (ShiftCalendarId, ShiftDate) selects, or 0.
+            Try
+                Dim objShiftId As Object = DatabaseConnection.ExecuteScalar("SELECT ShiftId FROM ShiftCalendarShifts WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " LIMIT 1")
+                intShiftId = If(objShiftId Is Nothing, 0, CInt(objShiftId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         #End Region

@@ -52,7 +52,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetWorkCodeNamesList(ByRef alWorkCodes As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' Each work code as Id (the code) and its name.
+            Try
+                For Each drWorkCode As DataRow In DatabaseConnection.GetDataTable("SELECT WorkCode, WorkCodeName FROM WorkCodes ORDER BY CAST(WorkCode AS UNSIGNED)").Rows
+                    alWorkCodes.Add(New RecordList With {.Id = CInt(drWorkCode("WorkCode")), .Name = drWorkCode("WorkCodeName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetWorkCodeForCanteenList(ByRef dvWorkCodes As DataView, ByRef objError As ErrorObj)

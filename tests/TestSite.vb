@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Net
 Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Admin
@@ -102,6 +103,63 @@ Public Module TestSite
     ''' <summary>The ids of the menu items rendered disabled.</summary>
     Public Function DisabledMenuItems(ByVal strHtml As String) As List(Of String)
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
+    End Function
+
+    ''' <summary>A leave type for all with this yearly limit, named LT&lt;id&gt;.</summary>
+    Public Function MakeLeaveType(ByVal dblYearlyLimit As Double) As Integer
+        Dim intLeaveTypeId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (LeaveTypeFName, YearlyLimit, Gender) VALUES ('Casual Leave', @YearlyLimit, 'All')", "@YearlyLimit", dblYearlyLimit)
+        DatabaseConnection.ExecuteNonQuery("UPDATE LeaveTypes SET LeaveTypeSName=CONCAT('LT', LeaveTypeId) WHERE LeaveTypeId=@Id", "@Id", intLeaveTypeId)
+        Return intLeaveTypeId
+    End Function
+
+    ''' <summary>A leave application of the employee, approved (-1) or pending (0), through the library.</summary>
+    Public Function MakeLeave(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLeaveStatus As String, ByVal intIsApproved As Integer) As Integer
+        Dim objLeaveEntry As New LeaveEntry With {.LeaveTypeId = intLeaveTypeId, .FromDate = dtFromDate, .ToDate = dtToDate, .LeaveStatus = strLeaveStatus, .IsApproved = intIsApproved.ToString(), .Remarks = "Family function"}
+        objLeaveEntry.EmployeeList.Add(intEmployeeId)
+        Dim objError As New ErrorObj
+        LeaveEntryManagement.AddLeaveEntry(objLeaveEntry, New ArrayList, objError, False)
+        Assert.Equal("", objError.Message)
+        Return objLeaveEntry.LeaveEntryId
+    End Function
+
+    ''' <summary>A punch of the employee entered by hand, waiting for approval, on the manual-entry device 1.</summary>
+    Public Sub MakeManualPunch(ByVal objEmployee As Employee, ByVal dtLogDate As Date)
+        Dim objManualEntry As New ManualEntry With {.DeviceId = 1, .ManualEntryDate = dtLogDate, .Direction = "out", .EntryStatus = "Left early"}
+        objManualEntry.EmployeeList.Add(objEmployee.DeviceCode)
+        Dim objError As New ErrorObj
+        ManualEntryManagement.AddManualEntryESS(objManualEntry, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>A holiday for the holiday groups listed ("" for all) of the company (0 for all); its name.</summary>
+    Public Function MakeHoliday(ByVal strHolidayGroups As String, ByVal intCompanyId As Integer, Optional ByVal dtHolidayDate As Date = #2025-01-26#) As String
+        Dim strName As String = UniqueName("Festival ")
+        DatabaseConnection.ExecuteInsert("INSERT INTO Holidays (HolidayName, HolidayDate, CompanyId, HolidayGroups) VALUES (@Name, @Date, @CompanyId, @Groups)", "@Name", strName, "@Date", dtHolidayDate, "@CompanyId", intCompanyId, "@Groups", strHolidayGroups)
+        Return strName
+    End Function
+
+    Public Function MakeCompany() As Integer
+        Dim objCompany As New Company With {.CompanySName = UniqueName("C"), .CompanyFName = UniqueName("Company ")}
+        Dim objError As New ErrorObj
+        CompanyManagement.AddCompany(objCompany, 1, objError)
+        Assert.Equal("", objError.Message)
+        Return objCompany.CompanyId
+    End Function
+
+    ''' <summary>The text of the cells of each data row of the obout grid on the page (no selection cell).</summary>
+    Public Function GridRows(ByVal objClient As SiteClient, Optional ByVal strGridId As String = "") As List(Of String())
+        Dim strTable As String = Regex.Match(objClient.Html.Substring(objClient.Html.IndexOf("id=""" & strGridId)), "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value
+        Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) Cells(m.Groups(1).Value)).Where(Function(arrCells) arrCells.Length > 0).ToList()
+    End Function
+
+    ''' <summary>The text of a row's td cells, the grid's selection and "no records" cells left out.</summary>
+    Public Function Cells(ByVal strRow As String) As String()
+        Return Regex.Matches(strRow, "<td([^>]*)>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) Not m.Groups(1).Value.Contains("colspan") AndAlso Not m.Groups(2).Value.Contains("$sel""")).Select(Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim()).ToArray()
+    End Function
+
+    ''' <summary>The message the grid shows after a command (the handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal objClient As SiteClient) As String
+        Return WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
     End Function
 
 End Module

@@ -34,8 +34,8 @@ Partial Class MyEntries_ApplyManualEntry
             drp_ddFromDate.Value = Now.Day
             drp_mmFromDate.Value = Now.Month
             drp_yyyyFromDate.Value = Now.Year
-            drp_HHBeginTime.SelectedValue = Now.Hour
-            drp_mmBeginTime.SelectedValue = Now.Minute
+            drp_HHBeginTime.SelectedValue = Now.ToString("HH")
+            drp_mmBeginTime.SelectedValue = Now.ToString("mm")
             LoadDepartmentHeads()
             txt_EmployeeName.Text = CType(Session("LoginEmployee"), Data.Master.Employee).EmployeeCode & ":" & CType(Session("LoginEmployee"), Data.Master.Employee).EmployeeName
         End If

@@ -39,11 +39,11 @@ Partial Public Class ApplyOD
         drp_mmToDate.Value = Now.Month
         drp_yyyyToDate.Value = Now.Year
 
-        drp_HHBeginTime.SelectedValue = Now.Hour
-        drp_mmBeginTime.SelectedValue = Now.Minute
+        drp_HHBeginTime.SelectedValue = Now.ToString("HH")
+        drp_mmBeginTime.SelectedValue = Now.ToString("mm")
 
-        drp_HHEndTime.SelectedValue = Now.Hour
-        drp_mmEndTime.SelectedValue = Now.Minute
+        drp_HHEndTime.SelectedValue = Now.ToString("HH")
+        drp_mmEndTime.SelectedValue = Now.ToString("mm")
         LoadDepartmentHeads()
 
         txt_EmployeeName.Text = (CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee)).EmployeeCode + ":" + (CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee)).EmployeeName

@@ -63,8 +63,8 @@ Namespace Manage
 
         Public Shared Sub GetEmployeeAttendenceDetails(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef dvAttendanceLogs As DataView, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
             Try
-                Dim strSql As String = "SELECT * FROM (SELECT a.*, e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.EmployementType, e.Location, e.Team, e.Grade, e.Status AS EmployeeStatus, c.CompanySName, d.DepartmentSName" &
-                    " FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                Dim strSql As String = "SELECT * FROM (SELECT a.*, e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.EmployementType, e.Location, e.Team, e.Grade, e.Status AS EmployeeStatus, c.CompanySName, d.DepartmentSName, s.ShiftSName" &
+                    " FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Shifts s ON s.ShiftId=a.ShiftId" &
                     " WHERE a.AttendanceDate BETWEEN @FromDate AND @ToDate AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
                     strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"

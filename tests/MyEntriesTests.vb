@@ -32,30 +32,48 @@ Public Class MyEntriesTests
     End Sub
 
     <Fact>
-    Public Sub ApplyLeave_SavesAPendingApplication()
+    Public Sub ApplyLeave_SavesAPendingApplication_AndMailsTheDepartmentHead()
         Dim intLeaveTypeId As Integer = MakeLeaveType(5)
-        Dim objEmployee As Employee = MakeEmployee(UniqueName("emp"), "pass")
-        Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyLeave.aspx")
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
+            Dim objHead As Employee = MakeStaff(0, intDepartmentId, intDepartmentId)
+            Dim objEmployee As Employee = MakeStaff(0, intDepartmentId)
+            Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyLeave.aspx")
 
-        PostDates(objClient, "drp_LeaveType", intLeaveTypeId.ToString(), "rbtn_LeaveDays", "HalfDay", "txt_Remarks", "Fever",
-            "drp_FromDateday", "05", "drp_FromDatemonth", "03", "drp_FromDateYear", Today.Year.ToString(), "drp_ToDateday", "09", "drp_ToDatemonth", "03", "drp_ToDateYear", Today.Year.ToString(), "btn_Save", "Apply")
+            PostDates(objClient, "drp_LeaveType", intLeaveTypeId.ToString(), "rbtn_LeaveDays", "HalfDay", "txt_Remarks", "Fever",
+                "drp_FromDateday", "05", "drp_FromDatemonth", "03", "drp_FromDateYear", Today.Year.ToString(), "drp_ToDateday", "09", "drp_ToDatemonth", "03", "drp_ToDateYear", Today.Year.ToString(), "btn_Save", "Apply")
 
-        Assert.Equal("Leave Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
-        Dim drEntry As DataRow = LeaveEntries(objEmployee.EmployeeId).Single()
-        Assert.Equal(New Date(Today.Year, 3, 5), CDate(drEntry("ToDate")))
-        Assert.Equal("HalfDay", drEntry("LeaveStatus"))
-        Assert.Equal(0, CInt(drEntry("IsApproved")))
+            Assert.Equal("Leave Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
+            Dim drEntry As DataRow = LeaveEntries(objEmployee.EmployeeId).Single()
+            Assert.Equal(New Date(Today.Year, 3, 5), CDate(drEntry("ToDate")))
+            Assert.Equal("HalfDay", drEntry("LeaveStatus"))
+            Assert.Equal(0, CInt(drEntry("IsApproved")))
+            Dim strMail As String = objSmtp.WaitFor().Single()
+            Assert.StartsWith("To: " & objHead.Email & vbLf & "Subject: LT" & intLeaveTypeId & " Leave Applied By Employee '" & objEmployee.EmployeeCode & ":" & objEmployee.EmployeeName & "' from 05-03-", strMail)
+            Assert.Contains("/ESS/Default.aspx?Page=DepartmentEntries/LeaveRecords.aspx&LoginName=" & objHead.LoginName & "&LoginPassword=" & objHead.LoginPassword, strMail)
+        End Using
     End Sub
 
     <Fact>
-    Public Sub ApplyManualEntry_SavesAPendingPunch_ThatThePunchRecordsList()
-        Dim objEmployee As Employee = MakeEmployee(UniqueName("emp"), "pass")
+    Public Sub ApplyManualEntry_SavesAPendingPunch_ThatThePunchRecordsList_AndMailsTheDepartmentHead()
         Dim strDeviceId As String = objDevice.Value.DeviceId.ToString()
-        Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyManualEntry.aspx")
+        Dim objEmployee As Employee
+        Dim objClient As SiteClient
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
+            Dim objHead As Employee = MakeStaff(0, intDepartmentId, intDepartmentId)
+            objEmployee = MakeStaff(0, intDepartmentId)
+            objClient = OpenPage(objEmployee, "MyEntries/ApplyManualEntry.aspx")
 
-        objClient.PostBack("", "drp_ddFromDate", "04", "drp_mmFromDate", "02", "drp_yyyyFromDate", "2025", "drp_HHBeginTime", "09", "drp_mmBeginTime", "15",
-            "drp_Direcion", "in", "drp_DeviceName", strDeviceId, "txt_Remarks", "Forgot my card", "btn_Save", "Apply")
-        Assert.Equal("Manual Entry Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
+            objClient.PostBack("", "drp_ddFromDate", "04", "drp_mmFromDate", "02", "drp_yyyyFromDate", "2025", "drp_HHBeginTime", "09", "drp_mmBeginTime", "15",
+                "drp_Direcion", "in", "drp_DeviceName", strDeviceId, "txt_Remarks", "Forgot my card", "btn_Save", "Apply")
+            Assert.Equal("Manual Entry Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
+            Dim strMail As String = objSmtp.WaitFor().Single()
+            Assert.StartsWith("To: " & objHead.Email & vbLf & "Subject: Manual Entry Applied By Employee '" & objEmployee.EmployeeCode & ":" & objEmployee.EmployeeName & "' for 04-Feb-2025", strMail)
+            Assert.Contains("/ESS/Default.aspx?Page=DepartmentEntries/OutDoorEntries.aspx&LoginName=" & objHead.LoginName, strMail)
+        End Using
 
         objClient.Get("/ESS/MyEntries/EmployeePunchRecords.aspx")
         objClient.PostBack("", "drp_SelectMonth", "2", "txt_Year", "2025", "drp_ApprovedStatus", "Not Approved")
@@ -77,14 +95,23 @@ Public Class MyEntriesTests
     End Sub
 
     <Fact>
-    Public Sub ApplyOD_SavesAPendingOutDoorEntry()
-        Dim objEmployee As Employee = MakeEmployee(UniqueName("emp"), "pass")
-        Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyOD.aspx")
+    Public Sub ApplyOD_SavesAPendingOutDoorEntry_AndMailsTheDepartmentHead()
+        Dim objEmployee As Employee
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
+            Dim objHead As Employee = MakeStaff(0, intDepartmentId, intDepartmentId)
+            objEmployee = MakeStaff(0, intDepartmentId)
+            Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyOD.aspx")
 
-        PostDates(objClient, "drp_ddFromDate", "10", "drp_mmFromDate", "04", "drp_yyyyFromDate", "2025", "drp_ddToDate", "11", "drp_mmToDate", "04", "drp_yyyyToDate", "2025",
-            "drp_HHBeginTime", "10", "drp_mmBeginTime", "00", "drp_HHEndTime", "13", "drp_mmEndTime", "30", "hdn_Duration", "210", "txt_Remarks", "Client visit", "btn_Save", "Apply")
+            PostDates(objClient, "drp_ddFromDate", "10", "drp_mmFromDate", "04", "drp_yyyyFromDate", "2025", "drp_ddToDate", "11", "drp_mmToDate", "04", "drp_yyyyToDate", "2025",
+                "drp_HHBeginTime", "10", "drp_mmBeginTime", "00", "drp_HHEndTime", "13", "drp_mmEndTime", "30", "hdn_Duration", "210", "txt_Remarks", "Client visit", "btn_Save", "Apply")
 
-        Assert.Equal("OD Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
+            Assert.Equal("OD Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
+            Dim strMail As String = objSmtp.WaitFor().Single()
+            Assert.StartsWith("To: " & objHead.Email & vbLf & "Subject: OD Applied By Employee '" & objEmployee.EmployeeCode & ":" & objEmployee.EmployeeName & "' from 10-Apr-2025 To 11-Apr-2025", strMail)
+            Assert.Contains("/ESS/Default.aspx?Page=DepartmentEntries/OutDoorEntries.aspx&LoginName=" & objHead.LoginName, strMail)
+        End Using
         Dim drEntry As DataRow = DatabaseConnection.GetDataTable("SELECT * FROM SpecialEntries WHERE EmployeeId=@Id", "@Id", objEmployee.EmployeeId).Rows.Cast(Of DataRow).Single()
         Assert.Equal({"10:00", "13:30", "210", "0", "OD"}, {drEntry("BeginTime"), drEntry("EndTime"), drEntry("Duration"), drEntry("IsApproved"), drEntry("SpecialType")}.Select(Function(o) o.ToString()).ToArray())
     End Sub

@@ -1,4 +1,5 @@
 Imports System.Net
+Imports System.Text.RegularExpressions
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
@@ -81,23 +82,48 @@ Public Class SelfServiceAccountTests
     End Sub
 
     <Fact>
+    Public Sub ForgotPassword_MailsALinkThatOpensTheResetForm()
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Dim objEmployee As Employee = MakeStaff(0, 0)
+            Dim objClient As New SiteClient
+            objClient.Get("/ESS/Default.aspx")
+            objClient.Get("/ESS/ForgotPassword.aspx")
+
+            objClient.PostBack("", "txt_EmailId", objEmployee.Email, "btnSave", "Send")
+
+            Assert.Equal("eMail Sent successfully.", objClient.Text("lblError"))
+            Dim strMail As String = objSmtp.WaitFor().Single()
+            Assert.StartsWith("To: " & objEmployee.Email & vbLf & "Subject: (eTimeTrackLite) Forgot Password", strMail)
+            Assert.Contains("Your LoginName is: " & objEmployee.LoginName, strMail)
+            objClient.Get(ResetLink(strMail))
+            Assert.Equal("", objClient.Text("lblError"))
+            Assert.Contains("txt_NewPassword", objClient.Html)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ResetLink_SetsTheNewPassword_AndThenNoLongerWorks()
-        Dim strLogin As String = UniqueName("emp")
-        Dim objEmployee As Employee = MakeEmployee(strLogin, "forgotten")
-        Dim strLink As String = ResetLink(objEmployee)
-        Dim objClient As New SiteClient
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Dim objEmployee As Employee = MakeStaff(0, 0)
+            Dim objClient As New SiteClient
+            objClient.Get("/ESS/Default.aspx")
+            objClient.Get("/ESS/ForgotPassword.aspx")
+            objClient.PostBack("", "txt_EmailId", objEmployee.Email, "btnSave", "Send")
+            Dim strLink As String = ResetLink(objSmtp.WaitFor().Single())
 
-        objClient.Get(strLink)
-        Assert.Equal("", objClient.Text("lblError"))
-        objClient.PostBack("", "txt_NewPassword", "reset-pass", "txt_ConfirmPassword", "reset-pass", "Btn_Save", "Save")
-        Assert.Equal("Password Changed Successfully", objClient.Text("Lbl_Error"))
+            objClient.Get(strLink)
+            objClient.PostBack("", "txt_NewPassword", "reset-pass", "txt_ConfirmPassword", "reset-pass", "Btn_Save", "Save")
+            Assert.Equal("Password Changed Successfully", objClient.Text("Lbl_Error"))
 
-        EssLogin(objClient, strLogin, "reset-pass")
-        Assert.EndsWith("/ESS/Main.aspx", objClient.Url.AbsolutePath)
-        objClient = New SiteClient
-        objClient.Get(strLink)
-        Assert.Equal("This link has expired or is invalid. Please contact admin for further detail or click below.", objClient.Text("lblError"))
-        Assert.DoesNotContain("txt_NewPassword", objClient.Html)
+            EssLogin(objClient, objEmployee.LoginName, "reset-pass")
+            Assert.EndsWith("/ESS/Main.aspx", objClient.Url.AbsolutePath)
+            objClient = New SiteClient
+            objClient.Get(strLink)
+            Assert.Equal("This link has expired or is invalid. Please contact admin for further detail or click below.", objClient.Text("lblError"))
+            Assert.DoesNotContain("txt_NewPassword", objClient.Html)
+        End Using
     End Sub
 
 #End Region
@@ -145,15 +171,9 @@ Public Class SelfServiceAccountTests
 
 #Region "Helpers"
 
-    ''' <summary>The link ForgotPassword mails, made as it makes it (the code set through the library).</summary>
-    Private Function ResetLink(ByVal objEmployee As Employee) As String
-        Dim objError As New ErrorObj
-        objEmployee.Email = objEmployee.LoginName & "@example.com"
-        EmployeeManagement.UpdateEmployeeotherDetailsById(objEmployee, objError)
-        Dim strCode As String = Guid.NewGuid().ToString()
-        EmployeeManagement.UpdateUniqueCodeToEmployeeValidateForgotPasswordLink(objEmployee, strCode, objError)
-        Assert.Equal("", objError.Message)
-        Return "/ESS/ResetPassword.aspx?EmployeeId=" & Encryption64.Encrypt_QueryString(objEmployee.EmployeeId.ToString()) & "&Email=" & Encryption64.Encrypt_QueryString(objEmployee.Email) & "&UCode=" & Encryption64.Encrypt_QueryString(strCode)
+    ''' <summary>The reset link in the mail ForgotPassword sends.</summary>
+    Private Function ResetLink(ByVal strMail As String) As String
+        Return Regex.Match(strMail, "http://\S*/ResetPassword\.aspx\?EmployeeId=[^<\s]*").Value
     End Function
 
 #End Region

@@ -162,4 +162,25 @@ Public Module TestSite
         Return WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
     End Function
 
+    ''' <summary>The mail settings pointed at the listener, which then receives the site's mails.</summary>
+    Public Sub SendMailTo(ByVal objListener As Listener)
+        Dim objError As New ErrorObj
+        MailManagement.UpdateMailDetails(New MailDetails With {.email = "ess@example.com", .SMTPHost = "127.0.0.1", .Port = objListener.Port}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>
+    ''' An employee of the company and department (self-service password "pass", e-mail
+    ''' &lt;login&gt;@example.com), heading the departments given; a head receives the notifications.
+    ''' </summary>
+    Public Function MakeStaff(ByVal intCompanyId As Integer, ByVal intDepartmentId As Integer, ByVal ParamArray arrHeadOfDepartmentIds As Integer()) As Employee
+        Dim objEmployee As Employee = MakeEmployee(UniqueName(If(arrHeadOfDepartmentIds.Length > 0, "head", "emp")), "pass", arrHeadOfDepartmentIds)
+        objEmployee.CompanyId = intCompanyId
+        objEmployee.DepartmentId = intDepartmentId
+        objEmployee.Email = objEmployee.LoginName & "@example.com"
+        DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, Email=@Email, IsRecieveNotification=-1 WHERE EmployeeId=@EmployeeId",
+            "@CompanyId", intCompanyId, "@DepartmentId", intDepartmentId, "@Email", objEmployee.Email, "@EmployeeId", objEmployee.EmployeeId)
+        Return objEmployee
+    End Function
+
 End Module

@@ -15,9 +15,6 @@ Imports eTimeTrackLiteLibrary.Utilities
 ''' </summary>
 Public Class MyEntriesTests
 
-    ' The device the manual punches are put on (the trial allows five in all).
-    Private Shared ReadOnly objDevice As New Lazy(Of Device)(Function() MakeDevice())
-
 #Region "Jobs"
 
     <Fact>
@@ -57,7 +54,7 @@ Public Class MyEntriesTests
 
     <Fact>
     Public Sub ApplyManualEntry_SavesAPendingPunch_ThatThePunchRecordsList_AndMailsTheDepartmentHead()
-        Dim strDeviceId As String = objDevice.Value.DeviceId.ToString()
+        Dim strDeviceId As String = EssDevice.Value.DeviceId.ToString()
         Dim objEmployee As Employee
         Dim objClient As SiteClient
         Using objSmtp As Listener = Listener.Smtp()
@@ -77,7 +74,7 @@ Public Class MyEntriesTests
 
         objClient.Get("/ESS/MyEntries/EmployeePunchRecords.aspx")
         objClient.PostBack("", "drp_SelectMonth", "2", "txt_Year", "2025", "drp_ApprovedStatus", "Not Approved")
-        Assert.Equal({objEmployee.EmployeeCode, objDevice.Value.DeviceSName, "04/02/2025", "09:15", "in", "Forgot my card", "0", "Delete"}, GridRows(objClient).Single())
+        Assert.Equal({objEmployee.EmployeeCode, EssDevice.Value.DeviceSName, "04/02/2025", "09:15", "in", "Forgot my card", "0", "Delete"}, GridRows(objClient).Single())
     End Sub
 
     <Fact>
@@ -271,8 +268,12 @@ Public Class MyEntriesTests
 
 #Region "Helpers"
 
-    ''' <summary>The employee signed in, then the page opened from the menu.</summary>
+    ''' <summary>
+    ''' The employee signed in, then the page opened from the menu (the punch pages list the devices,
+    ''' and their device filter fails when there is none).
+    ''' </summary>
     Private Function OpenPage(ByVal objEmployee As Employee, ByVal strPage As String) As SiteClient
+        Dim objDevice As Device = EssDevice.Value
         Dim objClient As New SiteClient
         EssLogin(objClient, objEmployee.LoginName, "pass")
         objClient.Get("/ESS/" & strPage)
@@ -292,14 +293,6 @@ Public Class MyEntriesTests
 
     Private Function LeaveTypeRow(ByVal objClient As SiteClient, ByVal intLeaveTypeId As Integer) As String()
         Return GridRows(objClient).Single(Function(arrCells) arrCells(0) = "LT" & intLeaveTypeId)
-    End Function
-
-    Private Shared Function MakeDevice() As Device
-        Dim objNew As New Device With {.DeviceSName = UniqueName("Desk"), .DeviceFName = UniqueName("Front desk "), .SerialNumber = UniqueName("SN")}
-        Dim objError As New ErrorObj
-        DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
-        Assert.Equal("", objError.Message)
-        Return objNew
     End Function
 
     Private Function LeaveEntries(ByVal intEmployeeId As Integer) As List(Of DataRow)

@@ -183,4 +183,13 @@ Public Module TestSite
         Return objEmployee
     End Function
 
+    ''' <summary>The device the self-service tests put punches on (the trial allows five in all).</summary>
+    Public ReadOnly EssDevice As New Lazy(Of Device)(Function()
+                                                          Dim objNew As New Device With {.DeviceSName = UniqueName("Desk"), .DeviceFName = UniqueName("Front desk "), .SerialNumber = UniqueName("SN")}
+                                                          Dim objError As New ErrorObj
+                                                          DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+                                                          Assert.Equal("", objError.Message)
+                                                          Return objNew
+                                                      End Function)
+
 End Module

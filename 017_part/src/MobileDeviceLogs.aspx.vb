@@ -7,7 +7,7 @@ Partial Class DepartmentEntries_MobileDeviceLogs
         If Not IsPostBack Then
             Dim err As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
             'delete old file
-            Dim ImagePath As String = AppDomain.CurrentDomain.BaseDirectory & "\Images\MobilePic.jpg"
+            Dim ImagePath As String = AppDomain.CurrentDomain.BaseDirectory & "Images/MobilePic.jpg"
             If System.IO.File.Exists(ImagePath) Then
                 System.IO.File.Delete(ImagePath)
             End If

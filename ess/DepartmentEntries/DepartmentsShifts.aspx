@@ -37,6 +37,9 @@
         <obout:Grid ID="Dg_DepartmentShift" runat="server" AllowRecordSelection="false" OnRebind="RebindGrid" OnInsertCommand="InsertRecord" OnDeleteCommand="DeleteRecord">
             <Columns>
                 <obout:Column DataField="CompanyDepartmentShiftId" Visible="false" />
+                <obout:Column DataField="CompanyId" Visible="false" />
+                <obout:Column DataField="DepartmentId" Visible="false" />
+                <obout:Column DataField="ShiftId" Visible="false" />
                 <obout:Column DataField="CompanySName" HeaderText="Company" />
                 <obout:Column DataField="DepartmentSName" HeaderText="Department" />
                 <obout:Column DataField="ShiftType" HeaderText="Shift Type" />

@@ -37,6 +37,8 @@
         <obout:Grid ID="Dg_EmployeeShifts" runat="server" AllowRecordSelection="false" OnRebind="RebindGrid" OnInsertCommand="InsertRecord" OnDeleteCommand="DeleteRecord">
             <Columns>
                 <obout:Column DataField="EmployeeShiftId" Visible="false" />
+                <obout:Column DataField="EmployeeId" Visible="false" />
+                <obout:Column DataField="ShiftId" Visible="false" />
                 <obout:Column DataField="EmployeeCode" HeaderText="Employee Code" />
                 <obout:Column DataField="EmployeeName" HeaderText="Employee Name" />
                 <obout:Column DataField="ShiftType" HeaderText="Shift Type" />

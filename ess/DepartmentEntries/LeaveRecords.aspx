@@ -95,7 +95,7 @@
                 <tr><td>Modified</td><td><asp:TextBox ID="txt_ModifiedDate" runat="server" ReadOnly="true" /></td></tr>
                 <tr><td colspan="2"><asp:Label ID="Lbl_InvalidError" runat="server" CssClass="error" /></td></tr>
                 <tr><td colspan="2">
-                    <input type="button" value="Save" onclick="__doPostBack('Dg_EmployeeLeaveEntries', 'Insert');" />
+                    <input type="button" value="Save" onclick="PostEnabled(['drp_FromDateday', 'drp_FromDatemonth', 'drp_FromDateYear', 'drp_ToDateday', 'drp_ToDatemonth', 'drp_ToDateYear'], 'Dg_EmployeeLeaveEntries', 'Insert');" />
                     <input type="button" value="Cancel" onclick="Flyout1.Close();" /></td></tr>
             </table>
         </obout:Flyout>

@@ -19,10 +19,6 @@
             Flyout1.Open();
             return false;
         }
-        function SavePunch() {
-            ['drp_yyyyFromDate', 'drp_mmFromDate', 'drp_ddFromDate', 'drp_HHBeginTime', 'drp_mmBeginTime'].forEach(function (id) { document.getElementById(id).disabled = false; });
-            __doPostBack('Dg_EmployeeLogRecords', 'Insert');
-        }
         function DeletePunch(link, grid, row) {
             if (confirm('Delete this punch?')) {
                 var d = link.dataset;
@@ -113,7 +109,7 @@
                 <tr><td>Created</td><td><asp:TextBox ID="txt_CreatedDate" runat="server" ReadOnly="true" /></td></tr>
                 <tr><td>Modified</td><td><asp:TextBox ID="txt_ModifiedDate" runat="server" ReadOnly="true" /></td></tr>
                 <tr><td colspan="2"><asp:Label ID="Lbl_InvalidError" runat="server" CssClass="error" /></td></tr>
-                <tr><td colspan="2"><input type="button" value="Save" onclick="SavePunch();" /> <input type="button" value="Cancel" onclick="Flyout1.Close();" /></td></tr>
+                <tr><td colspan="2"><input type="button" value="Save" onclick="PostEnabled(['drp_yyyyFromDate', 'drp_mmFromDate', 'drp_ddFromDate', 'drp_HHBeginTime', 'drp_mmBeginTime'], 'Dg_EmployeeLogRecords', 'Insert');" /> <input type="button" value="Cancel" onclick="Flyout1.Close();" /></td></tr>
             </table>
         </obout:Flyout>
         <obout:Window ID="Wnd_UpdateWhcichEmpDetails" runat="server" Title="Approve / Cancel the selected manual and mobile punches" Width="420">

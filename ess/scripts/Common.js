@@ -51,3 +51,10 @@ function CheckedValue(listId) {
     var checked = document.querySelector('#' + listId + ' input:checked');
     return checked ? checked.value : 'Shift';
 }
+
+// Lists the page shows disabled (a date not changed there) are enabled before a form is posted, so
+// that their values reach the server.
+function PostEnabled(ids, target, argument) {
+    ids.forEach(function (id) { document.getElementById(id).disabled = false; });
+    __doPostBack(target, argument);
+}

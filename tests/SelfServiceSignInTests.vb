@@ -116,6 +116,30 @@ Public Class SelfServiceSignInTests
     End Sub
 
     <Fact>
+    Public Sub Workerpage_CountsThePendingRequestsOfTheChosenDepartment()
+        Dim intCompanyId As Integer = MakeCompany()
+        Dim intDepartmentA As Integer = MakeDepartment(UniqueName("A"))
+        Dim intDepartmentB As Integer = MakeDepartment(UniqueName("B"))
+        Dim objHead As Employee = MakeStaff(intCompanyId, intDepartmentA, intDepartmentA, intDepartmentB)
+        Dim objStaff As Employee = MakeStaff(intCompanyId, intDepartmentA)
+        MakeLeave(objStaff.EmployeeId, MakeLeaveType(10), #2025-07-01#, #2025-07-01#, "FullDay", 0)
+        MakeManualPunch(objStaff, #2025-07-02 09:00#)
+        MakeManualPunch(objStaff, #2025-08-02 09:00#)
+        Dim objOutDoorEntry As New SpecialEntry With {.FromDate = #2025-07-03#, .ToDate = #2025-07-03#, .BeginTime = "10:00", .EndTime = "12:00", .Duration = 120}
+        objOutDoorEntry.EmployeeList.Add(objStaff.EmployeeId)
+        Dim objError As New ErrorObj
+        SpecialEntryManagement.AddSpecialEntry(objOutDoorEntry, objError)
+
+        Dim objClient As New SiteClient
+        EssLogin(objClient, objHead.LoginName, "pass")
+        objClient.Get("/ESS/Workerpage.aspx")
+        Assert.Equal({"1", "1", "1", "2"}, {objClient.Text("lbl_TotalEmployees"), objClient.Text("lnk_Leave"), objClient.Text("lnk_OD"), objClient.Text("lnk_ManualEntry")})
+
+        objClient.PostBack("ddl_department", "ddl_department", intDepartmentB.ToString())
+        Assert.Equal({"0", "0", "0", "0"}, {objClient.Text("lbl_TotalEmployees"), objClient.Text("lnk_Leave"), objClient.Text("lnk_OD"), objClient.Text("lnk_ManualEntry")})
+    End Sub
+
+    <Fact>
     Public Sub LogOut_ClearsTheSession_SoMainSendsBackToSignIn()
         Dim strLogin As String = UniqueName("emp")
         MakeEmployee(strLogin, "pass6")

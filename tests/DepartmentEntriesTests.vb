@@ -112,7 +112,7 @@ Public Class DepartmentEntriesTests
     <Fact>
     Public Sub PunchRecords_ApprovesAManualPunch_AndMailsTheEmployee()
         Dim objTeam As Team = MakeTeam()
-        Dim strDeviceId As String = EssDevice.Value.DeviceId.ToString()
+        Dim strDeviceId As String = TestDevice().DeviceId.ToString()
         MakeManualPunch(objTeam.Staff, #2025-09-04 18:30#)
         Using objSmtp As Listener = Listener.Smtp()
             SendMailTo(objSmtp)
@@ -384,22 +384,23 @@ Public Class DepartmentEntriesTests
     <Fact>
     Public Sub EmployeeOTRegister_ShowsTheMonthsOvertime_AndUpdatesADay()
         Dim objTeam As Team = MakeTeam()
-        Dim dtDay As New Date(Today.Year, Today.Month, 3)
+        Dim dtDay As Date = Today
         Dim intLogId As Integer = MakeAttendanceLog(objTeam.Staff.EmployeeId, dtDay, "09:00", "19:00")
         DatabaseConnection.ExecuteNonQuery("UPDATE AttendanceLogs SET OverTime=30 WHERE AttendanceLogId=@Id", "@Id", intLogId)
         Dim objClient As SiteClient = OpenPage(objTeam, "EmployeeOTRegister.aspx")
         Dim arrRow As String() = OTRows(objClient).Single()
-        Assert.Equal({objTeam.Staff.EmployeeId.ToString(), objTeam.Staff.EmployeeCode, objTeam.Staff.EmployeeName, "-", "-", "30", "-"}, arrRow.Take(7).ToArray())
+        Assert.Equal({objTeam.Staff.EmployeeId.ToString(), objTeam.Staff.EmployeeCode, objTeam.Staff.EmployeeName, "30"}, arrRow.Take(3).Concat({arrRow(2 + dtDay.Day)}).ToArray())
+        Assert.Equal(Date.DaysInMonth(dtDay.Year, dtDay.Month) - 1, arrRow.Count(Function(strCell) strCell = "-"))
 
         objClient.PostBack("dg_AttendanceLogsForOT", "__EVENTARGUMENT", "Edit$0")
-        Dim strTextBox As String = Regex.Match(objClient.Html, "name=""([^""]*txt_3)""").Groups(1).Value
-        Dim strCheckBox As String = Regex.Match(objClient.Html, "name=""([^""]*chk_3)""").Groups(1).Value
+        Dim strTextBox As String = Regex.Match(objClient.Html, "name=""([^""]*txt_" & dtDay.Day & ")""").Groups(1).Value
+        Dim strCheckBox As String = Regex.Match(objClient.Html, "name=""([^""]*chk_" & dtDay.Day & ")""").Groups(1).Value
         Dim strUpdate As String = Regex.Match(objClient.Html, "__doPostBack\(&#39;(dg_AttendanceLogsForOT\$ctl02\$\w+)&#39;,&#39;&#39;\)").Groups(1).Value
         objClient.PostBack(strUpdate, strTextBox, "45", strCheckBox, "on")
 
         Dim drLog As DataRow = Entry("AttendanceLogs", "AttendanceLogId", intLogId)
         Assert.Equal({"45", "-1"}, {drLog("OverTime").ToString(), drLog("PreserveOverTime").ToString()})
-        Assert.Equal("45", OTRows(objClient).Single()(5))
+        Assert.Equal("45", OTRows(objClient).Single()(2 + dtDay.Day))
     End Sub
 
 #End Region
@@ -457,7 +458,7 @@ Public Class DepartmentEntriesTests
     ''' devices, and their device filter fails when there is none).
     ''' </summary>
     Private Function OpenPage(ByVal objTeam As Team, ByVal strPage As String) As SiteClient
-        Dim objDevice As Device = EssDevice.Value
+        TestDevice()
         Dim objClient As New SiteClient
         EssLogin(objClient, objTeam.Head.LoginName, "pass")
         objClient.Get("/ESS/DepartmentEntries/" & strPage)
@@ -484,13 +485,13 @@ Public Class DepartmentEntriesTests
 
     ''' <summary>A shift named S&lt;id&gt;.</summary>
     Private Function MakeShift() As Integer
-        Dim intShiftId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (ShiftFName, ShiftBeginTime, ShiftEndTime) VALUES ('General', '09:00', '18:00')")
+        Dim intShiftId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (ShiftFName, BeginTime, EndTime) VALUES ('General', '09:00', '18:00')")
         DatabaseConnection.ExecuteNonQuery("UPDATE Shifts SET ShiftSName=CONCAT('S', ShiftId) WHERE ShiftId=@Id", "@Id", intShiftId)
         Return intShiftId
     End Function
 
     Private Sub MakeShiftCalendar()
-        DatabaseConnection.ExecuteInsert("INSERT INTO ShiftCalendars (ShiftCalendarFName, ShiftCalendarSName) VALUES ('Rotation', @Name)", "@Name", UniqueName("R"))
+        DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (ShiftFName, ShiftSName, ShiftType) VALUES ('Rotation', @Name, 'ShiftCalendar')", "@Name", UniqueName("R"))
     End Sub
 
     Private Function AssignShift(ByVal intEmployeeId As Integer, ByVal intShiftId As Integer, ByVal dtFromDate As Date, ByVal dtToDate As Date) As Integer

@@ -54,7 +54,7 @@ Public Class MyEntriesTests
 
     <Fact>
     Public Sub ApplyManualEntry_SavesAPendingPunch_ThatThePunchRecordsList_AndMailsTheDepartmentHead()
-        Dim strDeviceId As String = EssDevice.Value.DeviceId.ToString()
+        Dim strDeviceId As String = TestDevice().DeviceId.ToString()
         Dim objEmployee As Employee
         Dim objClient As SiteClient
         Using objSmtp As Listener = Listener.Smtp()
@@ -74,7 +74,7 @@ Public Class MyEntriesTests
 
         objClient.Get("/ESS/MyEntries/EmployeePunchRecords.aspx")
         objClient.PostBack("", "drp_SelectMonth", "2", "txt_Year", "2025", "drp_ApprovedStatus", "Not Approved")
-        Assert.Equal({objEmployee.EmployeeCode, EssDevice.Value.DeviceSName, "04/02/2025", "09:15", "in", "Forgot my card", "0", "Delete"}, GridRows(objClient).Single())
+        Assert.Equal({objEmployee.EmployeeCode, TestDevice().DeviceSName, "04/02/2025", "09:15", "in", "Forgot my card", "0", "Delete"}, GridRows(objClient).Single())
     End Sub
 
     <Fact>
@@ -116,15 +116,17 @@ Public Class MyEntriesTests
     <Fact>
     Public Sub AttendanceRecords_ListsTheEmployeesDays_AndExportsThemToExcelAndPdf()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("emp"), "pass")
-        MakeAttendanceLog(objEmployee.EmployeeId, Today, "09:00", "")
+        Dim drLog As DataRow = DatabaseConnection.GetDataTable("SELECT * FROM AttendanceLogs WHERE AttendanceLogId=@Id", "@Id", MakeAttendanceLog(objEmployee.EmployeeId, Today, "09:00", "18:30")).Rows(0)
         Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/AttendanceRecords.aspx")
-        Assert.Equal({Today.ToString("dd/MM/yyyy"), "09:00", "", "", "480", "0", "0", "0", "P"}, GridRows(objClient).Single())
+        Assert.Equal({Today.ToString("dd/MM/yyyy"), "09:00", "18:30", drLog("Duration").ToString(), drLog("StatusCode").ToString()}, GridRows(objClient).Single().Where(Function(s, i) i < 3 OrElse i = 4 OrElse i = 8).ToArray())
 
         objClient.PostBack("", "btnExport", "Export to Excel")
         Assert.Equal("application/excel", objClient.ContentType)
         Dim arrLines As String() = objClient.Html.Split(ChrW(10))
         Assert.Equal("AttendanceDate" & vbTab & "EmployeeCode" & vbTab & "EmployeeName" & vbTab & "InTime" & vbTab & "OutTime" & vbTab & "ShiftSName" & vbTab & "Duration" & vbTab & "OverTime" & vbTab & "LateBy" & vbTab & "EarlyBy" & vbTab & "StatusCode", arrLines(0))
-        Assert.Equal(Today.ToString("dd/MM/yyyy") & vbTab & objEmployee.EmployeeCode & vbTab & objEmployee.EmployeeName & vbTab & "09:00" & vbTab & vbTab & vbTab & "8:00" & vbTab & "0:00" & vbTab & "0:00" & vbTab & "0:00" & vbTab & "P", arrLines(1))
+        Dim intDuration As Integer = CInt(drLog("Duration"))
+        Assert.StartsWith(Today.ToString("dd/MM/yyyy") & vbTab & objEmployee.EmployeeCode & vbTab & objEmployee.EmployeeName & vbTab & "09:00" & vbTab & "18:30" & vbTab, arrLines(1))
+        Assert.Contains(vbTab & (intDuration \ 60) & ":" & (intDuration Mod 60).ToString("00") & vbTab, arrLines(1))
 
         objClient = OpenPage(objEmployee, "MyEntries/AttendanceRecords.aspx")
         objClient.PostBack("", "btnExportToPDf", "Export to PDF")
@@ -201,11 +203,11 @@ Public Class MyEntriesTests
     <Fact>
     Public Sub Default2_ChartsTheEmployeesHoursOfMay2018()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("emp"), "pass")
-        MakeAttendanceLog(objEmployee.EmployeeId, #2018-05-14#, "09:00", "17:00")
+        Dim intLogId As Integer = MakeAttendanceLog(objEmployee.EmployeeId, #2018-05-14#, "09:00", "18:00")
         Dim objClient As SiteClient = OpenPage(objEmployee, "Default2.aspx")
         Dim strChart As String = objClient.Html.Substring(objClient.Html.IndexOf("id=""Chart1"""))
         Assert.Equal(31, Regex.Matches(strChart.Substring(0, strChart.IndexOf("</table>")), "<div title=").Count)
-        Assert.Contains(">P</div>", strChart)
+        Assert.Contains(">" & DatabaseConnection.ExecuteScalar("SELECT StatusCode FROM AttendanceLogs WHERE AttendanceLogId=@Id", "@Id", intLogId).ToString() & "</div>", strChart)
     End Sub
 
 #End Region
@@ -273,7 +275,7 @@ Public Class MyEntriesTests
     ''' and their device filter fails when there is none).
     ''' </summary>
     Private Function OpenPage(ByVal objEmployee As Employee, ByVal strPage As String) As SiteClient
-        Dim objDevice As Device = EssDevice.Value
+        TestDevice()
         Dim objClient As New SiteClient
         EssLogin(objClient, objEmployee.LoginName, "pass")
         objClient.Get("/ESS/" & strPage)

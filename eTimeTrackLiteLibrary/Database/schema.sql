@@ -28,7 +28,9 @@ CREATE TABLE Users (
   AccessI SMALLINT NOT NULL DEFAULT 0,
   IsAdmin SMALLINT NOT NULL DEFAULT 0,
   IsWebAPI SMALLINT NOT NULL DEFAULT 0,
-  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1
+  MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
+  -- The code of the user's password-reset link.
+  UniqueCode VARCHAR(100) NOT NULL DEFAULT ''
 );
 
 -- The permissions a user may be given (the ids of the permission tree of the user pages).
@@ -178,6 +180,8 @@ CREATE TABLE Employees (
   DeviceExpiryEndDate VARCHAR(20) NOT NULL DEFAULT '',
   IsRecieveNotification SMALLINT NOT NULL DEFAULT 0,
   EmployeePhoto LONGBLOB NULL,
+  -- The picture a device enrolled for the employee.
+  EmployeeEnrolledDevicePic LONGBLOB NULL,
   LoginName VARCHAR(50) NOT NULL DEFAULT '',
   LoginPassword VARCHAR(255) NOT NULL DEFAULT '',
   MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
@@ -214,6 +218,14 @@ CREATE TABLE Devices (
   -- In minutes ("+330"); the device named "Mobile" stands for the mobile app.
   TimeZone VARCHAR(50) NOT NULL DEFAULT '',
   DeviceActivationCode VARCHAR(255) NOT NULL DEFAULT '',
+  -- "Valid", or "W-Error" when the device failed the activation check.
+  ValidActivationStatus VARCHAR(20) NOT NULL DEFAULT '',
+  -- 1 for a master device, whose users go on to its slave devices.
+  MasterId INT NOT NULL DEFAULT 0,
+  -- How far a push device has uploaded its punches, operations and photos.
+  TransactionStamp VARCHAR(50) NOT NULL DEFAULT '0',
+  OPStamp VARCHAR(50) NOT NULL DEFAULT '0',
+  PhotoStamp VARCHAR(50) NOT NULL DEFAULT '0',
   C5 VARCHAR(100) NOT NULL DEFAULT '',
   C6 VARCHAR(100) NOT NULL DEFAULT '',
   C7 VARCHAR(100) NOT NULL DEFAULT '',
@@ -249,6 +261,9 @@ CREATE TABLE DeviceLogs (
   LocationAddress VARCHAR(1000) NULL,
   EmployeeImage LONGBLOB NULL,
   IsInGeofence SMALLINT NOT NULL DEFAULT 0,
+  -- A temperature device's (FaceTMP, ExternalTMP) reading and mask check.
+  BodyTemperature DECIMAL(5,2) NOT NULL DEFAULT 0,
+  IsMaskOn SMALLINT NOT NULL DEFAULT 0,
   PRIMARY KEY (DeviceId, UserId, LogDate),
   KEY (UserId, LogDate)
 );
@@ -270,8 +285,15 @@ CREATE TABLE AttendanceLogs (
   PreserveOverTime SMALLINT NOT NULL DEFAULT 0,
   IsOnLeave SMALLINT NOT NULL DEFAULT 0,
   LeaveType VARCHAR(50) NOT NULL DEFAULT '',
+  LeaveTypeId INT NOT NULL DEFAULT 0,
+  -- The part of the day on leave (1, 0.75, 0.5, 0.25).
+  LeaveDuration DOUBLE NOT NULL DEFAULT 0,
   IsonSpecialOff SMALLINT NOT NULL DEFAULT 0,
+  SpecialOffType VARCHAR(20) NOT NULL DEFAULT '',
   SpecialOffDuration INT NOT NULL DEFAULT 0,
+  -- The shift's minutes less its breaks; -1 in MissedOutPunch when the day's last punch is an in.
+  ShiftDuration INT NOT NULL DEFAULT 0,
+  MissedOutPunch SMALLINT NOT NULL DEFAULT 0,
   Present DOUBLE NOT NULL DEFAULT 0,
   Absent DOUBLE NOT NULL DEFAULT 0,
   WeeklyOff DOUBLE NOT NULL DEFAULT 0,
@@ -283,7 +305,6 @@ CREATE TABLE AttendanceLogs (
   KEY (EmployeeId, AttendanceDate)
 );
 
--- LeaveStatus is FullDay, 3/4Day, HalfDay or QuarterDay; ApprovalRemarks are the approver's.
 CREATE TABLE LeaveEntries (
   LeaveEntryId INT AUTO_INCREMENT PRIMARY KEY,
   EmployeeId INT NOT NULL,
@@ -291,36 +312,47 @@ CREATE TABLE LeaveEntries (
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
   LeaveDuration DOUBLE NOT NULL DEFAULT 0,
+  -- FullDay, 3/4Day, HalfDay or QuarterDay.
   LeaveStatus VARCHAR(20) NOT NULL DEFAULT 'FullDay',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
-  ApprovedBy VARCHAR(100) NOT NULL DEFAULT '',
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
+  -- The approver's remarks.
   ApprovalRemarks VARCHAR(255) NOT NULL DEFAULT '',
-  LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
 );
 
 -- Out-door (OD) and other special entries.
--- BeginTime and EndTime "H:m" each day of the range (BeginTime2, EndTime2 a second time, or ""),
--- Duration in minutes; SpecialType "OD".
 CREATE TABLE SpecialEntries (
   SpecialEntryId INT AUTO_INCREMENT PRIMARY KEY,
   EmployeeId INT NOT NULL,
   FromDate DATETIME NOT NULL,
   ToDate DATETIME NOT NULL,
-  BeginTime VARCHAR(10) NOT NULL DEFAULT '',
-  EndTime VARCHAR(10) NOT NULL DEFAULT '',
-  BeginTime2 VARCHAR(10) NOT NULL DEFAULT '',
-  EndTime2 VARCHAR(10) NOT NULL DEFAULT '',
-  Duration INT NOT NULL DEFAULT 0,
+  -- "OD"; times "HH:mm" ("" for the whole day), Duration in minutes.
   SpecialType VARCHAR(20) NOT NULL DEFAULT 'OD',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  BeginTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  EndTime2 VARCHAR(5) NOT NULL DEFAULT '',
+  Duration INT NOT NULL DEFAULT 0,
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
-  ApprovedBy VARCHAR(100) NOT NULL DEFAULT '',
+  ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
   ApprovalRemarks VARCHAR(255) NOT NULL DEFAULT '',
-  LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '',
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedDate DATETIME NULL,
+  CreatedDate DATETIME NULL
+);
+
+CREATE TABLE ManualEntries (
+  ManualEntryId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  LogDate DATETIME NOT NULL,
+  Direction VARCHAR(10) NOT NULL DEFAULT '',
+  Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  IsApproved SMALLINT NOT NULL DEFAULT 0,
   CreatedDate DATETIME NULL
 );
 
@@ -333,18 +365,53 @@ CREATE TABLE Geofences (
   Locations VARCHAR(1000) NOT NULL DEFAULT ''
 );
 
--- The weekly offs of a category: WeeklyOff1 (a day of the week, 0 Sunday) when SundayWeeklyOff is
--- set, WeeklyOff2 in the weeks of the month WhichSaturday lists ("2,4,") when SaturdayWeeklyOff is.
+-- A category holds the attendance rules of its employees (minutes; flags -1/0): grace times, half
+-- and absent days by work minutes (P...: on a shift's partial day), half days for late coming or
+-- early going, the overtime formula with its minimum and maximum, which punches count, and the
+-- weekly offs (WeeklyOff1 and WeeklyOff2 are days of the week, Sunday 0; WhichSaturday the weeks of
+-- the month of the second, "2,4," or "Every", "Alt(2,4)", "1st"...). Category 1 is the default one.
 CREATE TABLE Categories (
   CategoryId INT AUTO_INCREMENT PRIMARY KEY,
   CategoryFName VARCHAR(100) NOT NULL DEFAULT '',
   CategorySName VARCHAR(50) NOT NULL DEFAULT '',
+  OvertimeFormula VARCHAR(50) NOT NULL DEFAULT 'OT Not Applicable',
+  MinOT INT NOT NULL DEFAULT 0,
+  MaxOT INT NOT NULL DEFAULT 0,
+  GraceTime INT NOT NULL DEFAULT 0,
+  EarlyGoingGraceTime INT NOT NULL DEFAULT 0,
+  ConsiderFirstLastPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderEarlyPunch SMALLINT NOT NULL DEFAULT 0,
+  ConsiderLatePunch SMALLINT NOT NULL DEFAULT 0,
+  DeductBreakHours SMALLINT NOT NULL DEFAULT 0,
+  ForMissedPunch SMALLINT NOT NULL DEFAULT 0,
+  CalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  HalfDayMins INT NOT NULL DEFAULT 0,
+  CalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  AbsentDayMins INT NOT NULL DEFAULT 0,
+  PCalculateHalfDay SMALLINT NOT NULL DEFAULT 0,
+  PHalfDayMins INT NOT NULL DEFAULT 0,
+  PCalculateAbsentDay SMALLINT NOT NULL DEFAULT 0,
+  PAbsentDayMins INT NOT NULL DEFAULT 0,
+  ChkMarkHalfDayLate SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayLateMins INT NOT NULL DEFAULT 0,
+  ChkMarkEarlyGoing SMALLINT NOT NULL DEFAULT 0,
+  MarkHalfDayEarlyGoingMins INT NOT NULL DEFAULT 0,
+  MarkWOandHAsAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsPreDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkWOandHAsBothDayAbsent SMALLINT NOT NULL DEFAULT 0,
+  MarkAsAbsentForLate SMALLINT NOT NULL DEFAULT 0,
+  ContiousLateDay INT NOT NULL DEFAULT 0,
+  AbsentDayType VARCHAR(20) NOT NULL DEFAULT '',
+  TransferHPintoCompOff SMALLINT NOT NULL DEFAULT 0,
+  TransferWOPintoCompOff SMALLINT NOT NULL DEFAULT 0,
   SundayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
   WeeklyOff1 INT NOT NULL DEFAULT 0,
   SaturdayWeeklyOff SMALLINT NOT NULL DEFAULT 0,
   WeeklyOff2 INT NOT NULL DEFAULT 6,
   WhichSaturday VARCHAR(20) NOT NULL DEFAULT ''
 );
+
+INSERT INTO Categories (CategoryId, CategoryFName, CategorySName, SundayWeeklyOff) VALUES (1, 'Default', 'Default', -1);
 
 -- The loans and salary advances given to employees, and their monthly
 -- repayments (a loan belongs to an employee, so one for no employee is refused).
@@ -477,36 +544,109 @@ CREATE TABLE WorkCodes (
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
 
--- The employee self-service site (001, 002, 012, 017): leave types and the leaves an employee is
--- allowed a year, holidays, shifts and shift calendars, and the shifts given to employees and
--- departments for a range of days (ShiftType "Shift": ShiftId is a shift; "ShiftCalendar": it is a
--- shift calendar, whose ShiftCalendarShifts give the shift of each date).
-CREATE TABLE LeaveTypes (
-  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
-  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
-  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
-  Description VARCHAR(255) NOT NULL DEFAULT '',
-  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
-  -- Male, Female or All: whom the yearly limit is for.
-  Gender VARCHAR(10) NOT NULL DEFAULT 'All',
-  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
-  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
-  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
-  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
-  MarkedAs VARCHAR(50) NOT NULL DEFAULT ''
+-- The commands queued for the devices: a device fetches its pending ones (getrequest.aspx,
+-- DeviceCommandGet.aspx) and reports each one's result in Status (devicecmd.aspx,
+-- DeviceCommandPost.aspx). A face or photo sent apart from the command line is in DeviceFaceBio.
+CREATE TABLE DeviceCommands (
+  DeviceCommandId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceId INT NOT NULL DEFAULT 0,
+  SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
+  Title VARCHAR(255) NOT NULL DEFAULT '',
+  Type VARCHAR(100) NOT NULL DEFAULT '',
+  DeviceCommand LONGTEXT NULL,
+  DeviceFaceBio LONGTEXT NULL,
+  DeviceFaceBioId VARCHAR(20) NOT NULL DEFAULT '',
+  FaceDeviceType VARCHAR(50) NOT NULL DEFAULT '',
+  CreationDate DATETIME NOT NULL,
+  ExecutionDate DATETIME NULL,
+  Status VARCHAR(50) NOT NULL DEFAULT 'Pending',
+  KEY (SerialNumber, Status)
 );
 
--- The leaves of a type an employee is allowed in a year, where they differ from the yearly limit.
-CREATE TABLE EmployeeLeaves (
+-- What went wrong with a device's request, and what it sent.
+CREATE TABLE DeviceErrorMessages (
+  DeviceErrorMessageId INT AUTO_INCREMENT PRIMARY KEY,
+  SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
+  ErrorMessage TEXT NULL,
+  Content LONGTEXT NULL,
+  ErrorDateTime DATETIME NOT NULL
+);
+
+-- The attendance calculation (CalculateAttendenceManagement) and what it reads.
+-- Shifts and shift calendars share one table and one id space (ShiftType 'Shift' or 'ShiftCalendar');
+-- times are "HH:mm", durations minutes, PartialDay a day of the week (Sunday 0). Shift 1 is the
+-- weekly off the rosters give to off days; 2 the General shift a day without one works.
+CREATE TABLE Shifts (
+  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
+  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  Break1 SMALLINT NOT NULL DEFAULT 0,
+  Break1BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2 SMALLINT NOT NULL DEFAULT 0,
+  Break2BeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break2EndTime VARCHAR(5) NOT NULL DEFAULT '',
+  Break1Duration INT AS (IF(Break1<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break1EndTime, Break1BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  Break2Duration INT AS (IF(Break2<>0, COALESCE(TIME_TO_SEC(TIMEDIFF(Break2EndTime, Break2BeginTime)) DIV 60, 0), 0)) VIRTUAL,
+  -- How many minutes before the shift begins its day's punches start.
+  PunchBeginDuration INT NOT NULL DEFAULT 0,
+  PunchEndDuration INT NOT NULL DEFAULT 0,
+  IsGraceTimeApplicable SMALLINT NOT NULL DEFAULT 0,
+  GraceTime VARCHAR(10) NOT NULL DEFAULT '',
+  IsPartialDayApplicable SMALLINT NOT NULL DEFAULT 0,
+  PartialDay VARCHAR(10) NOT NULL DEFAULT '',
+  PartialDayBeginTime VARCHAR(5) NOT NULL DEFAULT '',
+  PartialDayEndTime VARCHAR(5) NOT NULL DEFAULT '',
+  FlexibleShift INT NOT NULL DEFAULT 0
+);
+
+INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName, BeginTime, EndTime) VALUES
+  (1, 'Weekly Off', 'WO', '00:00', '00:00'),
+  (2, 'General', 'GS', '09:00', '18:00');
+
+-- The shift of each date of a shift calendar.
+CREATE TABLE ShiftCalendarShifts (
+  ShiftCalendarId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftCalendarId, ShiftDate)
+);
+
+-- The shift or shift calendar an employee, or a department of a company, works between two dates,
+-- and an employee's shift of one date (the shift schedule), which comes first.
+CREATE TABLE EmployeeShifts (
+  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
   EmployeeId INT NOT NULL,
-  LeaveTypeId INT NOT NULL,
-  LeaveYear INT NOT NULL,
-  AllowedLeaves DOUBLE NOT NULL DEFAULT 0,
-  PRIMARY KEY (EmployeeId, LeaveTypeId, LeaveYear)
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL,
+  LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  KEY (EmployeeId)
 );
 
--- HolidayGroups lists the holiday groups a holiday is for ("2,5,"), empty for all; CompanyId 0 is
--- every company.
+CREATE TABLE CompanyDepartmentShifts (
+  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
+  CompanyId INT NOT NULL,
+  DepartmentId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
+  FromDate DATETIME NOT NULL,
+  ToDate DATETIME NOT NULL
+);
+
+CREATE TABLE EmployeeShiftSchedules (
+  EmployeeId INT NOT NULL,
+  ShiftDate DATETIME NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (EmployeeId, ShiftDate)
+);
+
+-- A holiday of one company (CompanyId 0: of all) for the holiday groups listed ("1,3"; "" for every
+-- employee; an employee in group -1 has only the holidays of every group).
 CREATE TABLE Holidays (
   HolidayId INT AUTO_INCREMENT PRIMARY KEY,
   HolidayName VARCHAR(100) NOT NULL DEFAULT '',
@@ -516,53 +656,138 @@ CREATE TABLE Holidays (
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
 
--- Times "HH:mm"; shift 1 is the weekly off.
-CREATE TABLE Shifts (
-  ShiftId INT AUTO_INCREMENT PRIMARY KEY,
-  ShiftFName VARCHAR(100) NOT NULL DEFAULT '',
-  ShiftSName VARCHAR(50) NOT NULL DEFAULT '',
-  ShiftBeginTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  ShiftEndTime VARCHAR(10) NOT NULL DEFAULT '00:00',
-  Break1 SMALLINT NOT NULL DEFAULT 0,
-  Break1BeginTime VARCHAR(10) NOT NULL DEFAULT '',
-  Break1EndTime VARCHAR(10) NOT NULL DEFAULT '',
-  Break2 SMALLINT NOT NULL DEFAULT 0,
-  Break2BeginTime VARCHAR(10) NOT NULL DEFAULT '',
-  Break2EndTime VARCHAR(10) NOT NULL DEFAULT ''
+-- A leave type; a leave taken on a weekly off or holiday counts only where ConsiderWeeklyOff or
+-- ConsiderHoliday says so; MarkedAs "Absent" for leave without pay.
+CREATE TABLE LeaveTypes (
+  LeaveTypeId INT AUTO_INCREMENT PRIMARY KEY,
+  LeaveTypeFName VARCHAR(100) NOT NULL DEFAULT '',
+  LeaveTypeSName VARCHAR(50) NOT NULL DEFAULT '',
+  Description VARCHAR(255) NOT NULL DEFAULT '',
+  YearlyLimit DOUBLE NOT NULL DEFAULT 0,
+  CarryforwardLimit DOUBLE NOT NULL DEFAULT 0,
+  IsAllowNegativeBalance SMALLINT NOT NULL DEFAULT 0,
+  ConsiderWeeklyOff SMALLINT NOT NULL DEFAULT 0,
+  ConsiderHoliday SMALLINT NOT NULL DEFAULT 0,
+  MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
+  Gender VARCHAR(10) NOT NULL DEFAULT ''
 );
 
-INSERT INTO Shifts (ShiftId, ShiftFName, ShiftSName) VALUES (1, 'Weekly Off', 'WO');
-
-CREATE TABLE ShiftCalendars (
-  ShiftCalendarId INT AUTO_INCREMENT PRIMARY KEY,
-  ShiftCalendarFName VARCHAR(100) NOT NULL DEFAULT '',
-  ShiftCalendarSName VARCHAR(50) NOT NULL DEFAULT ''
+-- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
+CREATE TABLE CustomOTSettings (
+  CustomOTSettingsId INT PRIMARY KEY,
+  WorkDurationTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  HolidayOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  WeeklyOffOTTransactionCode VARCHAR(50) NOT NULL DEFAULT '',
+  NormalOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  HolidayOTMultiplyBy DOUBLE NOT NULL DEFAULT 1,
+  WeekOffOTMultiplyBy DOUBLE NOT NULL DEFAULT 1
 );
 
-CREATE TABLE ShiftCalendarShifts (
-  ShiftCalendarId INT NOT NULL,
-  ShiftDate DATE NOT NULL,
-  ShiftId INT NOT NULL,
-  PRIMARY KEY (ShiftCalendarId, ShiftDate)
+-- The canteen: its items (CanteenItemCode is the work code a canteen device sends with a punch) with
+-- what the employee and the employer pay, and its sessions, each with the item it serves by default.
+CREATE TABLE CanteenItems (
+  CanteenItemId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenItemName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenItemSName VARCHAR(50) NOT NULL DEFAULT '',
+  CanteenItemCode VARCHAR(20) NOT NULL DEFAULT '',
+  EmployeeContribution DOUBLE NOT NULL DEFAULT 0,
+  EmployerContribution DOUBLE NOT NULL DEFAULT 0
 );
 
-CREATE TABLE EmployeeShifts (
-  EmployeeShiftId INT AUTO_INCREMENT PRIMARY KEY,
+CREATE TABLE CanteenTimings (
+  CanteenTimingId INT AUTO_INCREMENT PRIMARY KEY,
+  CanteenTimingName VARCHAR(100) NOT NULL DEFAULT '',
+  CanteenTimingCode VARCHAR(50) NOT NULL DEFAULT '',
+  BeginTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  EndTime VARCHAR(5) NOT NULL DEFAULT '00:00',
+  DefaultItem INT NOT NULL DEFAULT 0
+);
+
+-- The users each device holds (the device's verification group with them).
+-- The employees enrolled on each device.
+CREATE TABLE DeviceUsers (
+  DeviceId INT NOT NULL,
   EmployeeId INT NOT NULL,
-  ShiftId INT NOT NULL,
-  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
-  FromDate DATETIME NOT NULL,
-  ToDate DATETIME NOT NULL,
-  LastModifiedBy VARCHAR(100) NOT NULL DEFAULT '',
-  KEY (EmployeeId)
+  VerifyGroup VARCHAR(20) NOT NULL DEFAULT '',
+  PRIMARY KEY (DeviceId, EmployeeId)
 );
 
-CREATE TABLE CompanyDepartmentShifts (
-  CompanyDepartmentShiftId INT AUTO_INCREMENT PRIMARY KEY,
-  CompanyId INT NOT NULL DEFAULT 0,
-  DepartmentId INT NOT NULL,
-  ShiftId INT NOT NULL,
-  ShiftType VARCHAR(20) NOT NULL DEFAULT 'Shift',
-  FromDate DATETIME NOT NULL,
-  ToDate DATETIME NOT NULL
+-- What the devices upload, queued until the background loop imports it (DeviceType "" for push
+-- devices, "MUAI" for face devices); each row is named "<kind>_<stamp or serial>_..." by the page
+-- that queued it.
+CREATE TABLE DeviceTransactionDump (
+  DeviceTransactionId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceTransactionName VARCHAR(255) NOT NULL,
+  DeviceTransactionData LONGTEXT NOT NULL,
+  DeviceType VARCHAR(20) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE DeviceUserDump (
+  DeviceUserId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceUserName VARCHAR(255) NOT NULL,
+  DeviceUserData LONGTEXT NOT NULL,
+  DeviceType VARCHAR(20) NOT NULL DEFAULT ''
+);
+
+CREATE TABLE AttendancePhotoDump (
+  AttendancePhotoId INT AUTO_INCREMENT PRIMARY KEY,
+  AttendancePhotoName VARCHAR(255) NOT NULL,
+  AttendancePhotoData LONGBLOB NOT NULL
+);
+
+-- The slave devices of a master device (Devices.MasterId 1), which get the users enrolled on it.
+CREATE TABLE SlaveDevices (
+  MasterDeviceId INT NOT NULL,
+  SlaveDeviceId INT NOT NULL,
+  PRIMARY KEY (MasterDeviceId, SlaveDeviceId)
+);
+
+-- The operations the devices logged (OPLOG).
+CREATE TABLE DeviceOperationLogs (
+  DeviceOperationLogId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceId INT NOT NULL DEFAULT 0,
+  SerialNumber VARCHAR(50) NOT NULL DEFAULT '',
+  LogType INT NOT NULL,
+  LogDateTime DATETIME NOT NULL
+);
+
+-- The employees' biometric templates: BioType "Fingerprint", "Palm" or "Face", BioId the finger,
+-- palm or face index (121: face photo). A face is kept in Bio and in FaceBio1 (FaceBio1 and FaceBio2
+-- together hold it where a database splits it).
+CREATE TABLE EmployeesBio (
+  EmployeeBioId INT AUTO_INCREMENT PRIMARY KEY,
+  EmployeeId INT NOT NULL,
+  BioType VARCHAR(20) NOT NULL DEFAULT '',
+  BioId INT NOT NULL DEFAULT 0,
+  Bio LONGTEXT NULL,
+  BioVersion VARCHAR(20) NOT NULL DEFAULT '',
+  FaceBio1 LONGTEXT NULL,
+  FaceBio2 LONGTEXT NULL,
+  BiodataType VARCHAR(10) NOT NULL DEFAULT '',
+  UNIQUE KEY (EmployeeId, BioType, BioId)
+);
+
+-- The devices' verification modes by code (the codes the employee pages and imports use).
+CREATE TABLE VerificationModes (
+  VerifyMode INT PRIMARY KEY,
+  VerifyModeName VARCHAR(100) NOT NULL
+);
+INSERT INTO VerificationModes (VerifyMode, VerifyModeName) VALUES
+  (0, 'Finger or Face or Card or Password'), (1, 'Finger'), (2, 'User ID'), (3, 'Password'), (4, 'Card'),
+  (5, 'Finger or Password'), (6, 'Finger or Card'), (7, 'Card or Password'), (8, 'User ID and Finger'),
+  (9, 'Finger and Password'), (10, 'Card and Finger'), (11, 'Card and Password'), (12, 'Finger and Card and Password'),
+  (13, 'User ID and Finger and Password'), (14, 'User ID and Finger or Card and Finger'), (15, 'Face'),
+  (16, 'Face and Finger'), (17, 'Face and Password'), (18, 'Face and Card'), (19, 'Face and Finger and Card'),
+  (20, 'Face and Finger and Password'), (25, 'Palm'), (26, 'Palm and Card'), (27, 'Palm and Face'),
+  (28, 'Palm and Finger'), (29, 'Palm and Finger and Face'), (200, 'Other');
+
+-- The leaves of a type an employee is allowed in a year, where they differ from the yearly limit
+-- (the self-service leave balance).
+CREATE TABLE EmployeeLeaves (
+  EmployeeId INT NOT NULL,
+  LeaveTypeId INT NOT NULL,
+  LeaveYear INT NOT NULL,
+  AllowedLeaves DOUBLE NOT NULL DEFAULT 0,
+  PRIMARY KEY (EmployeeId, LeaveTypeId, LeaveYear)
 );

@@ -38,9 +38,9 @@ Namespace Manage
             ' the company's and department's names and the shift's (or shift calendar's) short name.
             Try
                 Dim strSql As String = "SELECT * FROM (SELECT cds.*, c.CompanySName, d.DepartmentSName, d.DepartmentFName," &
-                    " CASE WHEN cds.ShiftType='ShiftCalendar' THEN sc.ShiftCalendarSName ELSE s.ShiftSName END AS ShiftSName" &
+                    " s.ShiftSName" &
                     " FROM CompanyDepartmentShifts cds LEFT JOIN Companies c ON c.CompanyId=cds.CompanyId LEFT JOIN Departments d ON d.DepartmentId=cds.DepartmentId" &
-                    " LEFT JOIN Shifts s ON s.ShiftId=cds.ShiftId LEFT JOIN ShiftCalendars sc ON sc.ShiftCalendarId=cds.ShiftId" &
+                    " LEFT JOIN Shifts s ON s.ShiftId=cds.ShiftId" &
                     " WHERE cds.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS CompanyDepartmentShifts"
                 If strFilterExpression.Trim() <> "" Then
                     strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)

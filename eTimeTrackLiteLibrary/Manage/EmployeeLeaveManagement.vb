@@ -50,20 +50,6 @@ Namespace Manage
             Return DatabaseConnection.GetDataTable("SELECT LeaveEntryId, LeaveTypeId, FromDate, ToDate, LeaveStatus FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND IsApproved<>0 AND YEAR(FromDate)=@Year ORDER BY FromDate", "@EmployeeId", intEmployeeId, "@Year", intYear)
         End Function
 
-        ''' <summary>The days a leave counts: its days, a half, a quarter or three quarters each as LeaveStatus says.</summary>
-        Friend Shared Function LeaveDays(ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLeaveStatus As String) As Double
-            Dim dblDays As Double = Math.Abs((dtToDate.Date - dtFromDate.Date).TotalDays) + 1
-            Select Case strLeaveStatus
-                Case "HalfDay"
-                    Return dblDays / 2
-                Case "QuarterDay"
-                    Return dblDays / 4
-                Case "3/4Day"
-                    Return dblDays * 0.75
-            End Select
-            Return dblDays
-        End Function
-
         #End Region
 
     End Class

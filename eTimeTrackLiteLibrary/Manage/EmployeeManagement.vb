@@ -261,8 +261,9 @@ Namespace Manage
             Throw New NotImplementedException()
         End Function
 
+        ''' <summary>How the employee of the code in device verifies on the devices (a verification mode code), "" when unknown.</summary>
         Public Shared Function getVerificationTypebyEmployeeCode(ByVal strEmployeeCode As String) As String
-            Throw New NotImplementedException()
+            Return If(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCode), "").ToString()
         End Function
 
         Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)
@@ -354,9 +355,26 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The ids of the employees of the given companies that the condition selects, by code.</summary>
         Public Shared Sub GetEmployeeIdList(ByRef arrEmployeeIds As ArrayList, ByVal strCompanyIdList As String, ByVal strFilterExpression As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable(EmployeeIdsSql(strCompanyIdList, strFilterExpression) & " ORDER BY EmployeeCode " & strSortOrder).Rows
+                    arrEmployeeIds.Add(CInt(drEmployee("EmployeeId")))
+                Next
+            Catch ex As Exception
+            End Try
         End Sub
+
+        ''' <summary>The query of the ids (and codes) of the employees of the given companies that the condition selects.</summary>
+        Friend Shared Function EmployeeIdsSql(ByVal strCompanyIdList As String, ByVal strFilterExpression As String) As String
+            Dim strSql As String = "SELECT EmployeeId, EmployeeCode FROM (SELECT e.*, c.CompanySName, d.DepartmentSName, cat.CategorySName, e.Status AS EmployeesStatus" &
+                " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")) AS Employees"
+            If strFilterExpression.Trim() <> "" Then
+                strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+            End If
+            Return strSql
+        End Function
 
         ''' <summary>The employees of the given companies, each as Id and "EmployeeCode:EmployeeName", by code.</summary>
         Public Shared Sub GetEmployeeCodeList(ByRef arrEmployeeCodes As ArrayList, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
@@ -498,8 +516,9 @@ Namespace Manage
             Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
+        ''' <summary>The employees of the companies who still work (Status "Working").</summary>
         Public Shared Function GetActiveEmployeeCount(ByVal strCompanyIdList As String) As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE RecordStatus=1 AND Status='Working' AND CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")").ToString()
         End Function
 
         ''' <summary>The employees of the given companies whose attendance today counts them present.</summary>
@@ -512,8 +531,9 @@ Namespace Manage
             Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1 AND LastPing>=@Since", "@Since", Now.AddMinutes(-5)).ToString()
         End Function
 
+        ''' <summary>The devices that have not pinged in the last five minutes (or never).</summary>
         Public Shared Function GetInActiveDevicesCount() As String
-            Throw New NotImplementedException()
+            Return DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Devices WHERE RecordStatus=1 AND (LastPing IS NULL OR LastPing<@Since)", "@Since", Now.AddMinutes(-5)).ToString()
         End Function
 
         Public Shared Sub GetEmployeesCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)

@@ -8,26 +8,17 @@ Namespace Manage
 
         #Region " Employee Shifts "
 
+        ''' <summary>Gives the shift (or shift calendar, by ShiftType) from FromDate to ToDate to each employee of EmployeeList, or to EmployeeId when the list is empty.</summary>
         Public Shared Sub AddEmployeeShift(ByVal objEmployeeShift As EmployeeShift, ByRef objError As ErrorObj)
-            ' Each employee of EmployeeList gets the shift for the days FromDate to ToDate, which it no
-            ' longer has from the assignments it had (they are cut around these days).
             Try
-                For Each objEmployeeId As Object In objEmployeeShift.EmployeeList
-                    Dim intEmployeeId As Integer = CInt(objEmployeeId)
-                    Dim dtFrom As Date = objEmployeeShift.FromDate.Date
-                    Dim dtTo As Date = objEmployeeShift.ToDate.Date
-                    For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT * FROM EmployeeShifts WHERE EmployeeId=@EmployeeId AND FromDate<=@ToDate AND ToDate>=@FromDate", "@EmployeeId", intEmployeeId, "@FromDate", dtFrom, "@ToDate", dtTo).Rows
-                        Dim dtOldFrom As Date = CDate(drShift("FromDate"))
-                        Dim dtOldTo As Date = CDate(drShift("ToDate"))
-                        DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeeShifts WHERE EmployeeShiftId=@EmployeeShiftId", "@EmployeeShiftId", drShift("EmployeeShiftId"))
-                        If dtOldFrom < dtFrom Then
-                            InsertEmployeeShift(intEmployeeId, CInt(drShift("ShiftId")), drShift("ShiftType").ToString(), dtOldFrom, dtFrom.AddDays(-1), drShift("LastModifiedBy").ToString())
-                        End If
-                        If dtOldTo > dtTo Then
-                            InsertEmployeeShift(intEmployeeId, CInt(drShift("ShiftId")), drShift("ShiftType").ToString(), dtTo.AddDays(1), dtOldTo, drShift("LastModifiedBy").ToString())
-                        End If
-                    Next
-                    objEmployeeShift.EmployeeShiftId = InsertEmployeeShift(intEmployeeId, objEmployeeShift.ShiftId, objEmployeeShift.ShiftType, dtFrom, dtTo, objEmployeeShift.LastModifiedBy)
+                Dim arrEmployeeIds As ArrayList = If(objEmployeeShift.EmployeeList.Count > 0, objEmployeeShift.EmployeeList, New ArrayList From {objEmployeeShift.EmployeeId})
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    ' The days given no longer keep the shift the employee had for them (a day set from the
+                    ' shift calendar replaces the assignment it falls in).
+                    CutEmployeeShifts(CInt(objEmployeeId), objEmployeeShift.FromDate.Date, objEmployeeShift.ToDate.Date)
+                    objEmployeeShift.EmployeeShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO EmployeeShifts (EmployeeId, ShiftId, ShiftType, FromDate, ToDate, LastModifiedBy) VALUES (@EmployeeId, @ShiftId, @ShiftType, @FromDate, @ToDate, @LastModifiedBy)",
+                        "@EmployeeId", CInt(objEmployeeId), "@ShiftId", objEmployeeShift.ShiftId, "@ShiftType", If(objEmployeeShift.ShiftType = "", "Shift", objEmployeeShift.ShiftType),
+                        "@FromDate", objEmployeeShift.FromDate.Date, "@ToDate", objEmployeeShift.ToDate.Date, "@LastModifiedBy", objEmployeeShift.LastModifiedBy)
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message
@@ -60,9 +51,9 @@ Namespace Manage
             ' employee's code, name and department and the shift's (or shift calendar's) short name.
             Try
                 Dim strSql As String = "SELECT * FROM (SELECT es.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, d.DepartmentSName," &
-                    " CASE WHEN es.ShiftType='ShiftCalendar' THEN sc.ShiftCalendarSName ELSE s.ShiftSName END AS ShiftSName" &
+                    " s.ShiftSName" &
                     " FROM EmployeeShifts es INNER JOIN Employees e ON e.EmployeeId=es.EmployeeId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId" &
-                    " LEFT JOIN Shifts s ON s.ShiftId=es.ShiftId LEFT JOIN ShiftCalendars sc ON sc.ShiftCalendarId=es.ShiftId" &
+                    " LEFT JOIN Shifts s ON s.ShiftId=es.ShiftId" &
                     " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
                     strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
@@ -95,10 +86,18 @@ Namespace Manage
 
         #Region " Helpers "
 
-        Private Shared Function InsertEmployeeShift(ByVal intEmployeeId As Integer, ByVal intShiftId As Integer, ByVal strShiftType As String, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLastModifiedBy As String) As Integer
-            Return DatabaseConnection.ExecuteInsert("INSERT INTO EmployeeShifts (EmployeeId, ShiftId, ShiftType, FromDate, ToDate, LastModifiedBy) VALUES (@EmployeeId, @ShiftId, @ShiftType, @FromDate, @ToDate, @LastModifiedBy)",
-                "@EmployeeId", intEmployeeId, "@ShiftId", intShiftId, "@ShiftType", If(strShiftType = "", "Shift", strShiftType), "@FromDate", dtFromDate, "@ToDate", dtToDate, "@LastModifiedBy", strLastModifiedBy)
-        End Function
+        ''' <summary>Cuts the employee's assignments around the days dtFrom to dtTo.</summary>
+        Private Shared Sub CutEmployeeShifts(ByVal intEmployeeId As Integer, ByVal dtFrom As Date, ByVal dtTo As Date)
+            For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT * FROM EmployeeShifts WHERE EmployeeId=@EmployeeId AND FromDate<=@ToDate AND ToDate>=@FromDate", "@EmployeeId", intEmployeeId, "@FromDate", dtFrom, "@ToDate", dtTo).Rows
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM EmployeeShifts WHERE EmployeeShiftId=@EmployeeShiftId", "@EmployeeShiftId", drShift("EmployeeShiftId"))
+                For Each arrPart As Date() In {New Date() {CDate(drShift("FromDate")), dtFrom.AddDays(-1)}, New Date() {dtTo.AddDays(1), CDate(drShift("ToDate"))}}
+                    If arrPart(0) <= arrPart(1) Then
+                        DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeeShifts (EmployeeId, ShiftId, ShiftType, FromDate, ToDate, LastModifiedBy) VALUES (@EmployeeId, @ShiftId, @ShiftType, @FromDate, @ToDate, @LastModifiedBy)",
+                            "@EmployeeId", intEmployeeId, "@ShiftId", drShift("ShiftId"), "@ShiftType", drShift("ShiftType"), "@FromDate", arrPart(0), "@ToDate", arrPart(1), "@LastModifiedBy", drShift("LastModifiedBy"))
+                    End If
+                Next
+            Next
+        End Sub
 
         #End Region
 

@@ -9,24 +9,39 @@ Namespace Manage
         #Region " Leave Entries "
 
         ''' <summary>Adds the leave for each employee of objLeaveEntry.EmployeeList; the ids of employees whose balance would go negative come back in alNegativeBalanceEmployees.</summary>
+        ''' <remarks>A leave of a type that allows no negative balance is not added for an employee whose
+        ''' leaves of the type in the year would pass its yearly limit.</remarks>
         Public Shared Sub AddLeaveEntry(ByVal objLeaveEntry As LeaveEntry, ByRef alNegativeBalanceEmployees As ArrayList, ByRef objError As ErrorObj, ByVal blnFromWebAPI As Boolean)
-            ' An employee whose allowed leaves of the type for the year (EmployeeLeaves, or the type's
-            ' yearly limit when the type is for the employee's gender or all) would be passed by the leaves
-            ' taken and this one gets no entry, unless the type allows a negative balance.
             Try
-                Dim objLeaveType As New LeaveType With {.LeaveTypeId = objLeaveEntry.LeaveTypeId}
-                LeaveTypeManagement.GetLeaveTypeDetailsById(objLeaveType, objError)
-                Dim dblDays As Double = EmployeeLeaveManagement.LeaveDays(objLeaveEntry.FromDate, objLeaveEntry.ToDate, objLeaveEntry.LeaveStatus)
-                For Each objEmployeeId As Object In objLeaveEntry.EmployeeList
-                    Dim intEmployeeId As Integer = CInt(objEmployeeId)
-                    If Not objLeaveType.IsAllowNegativeBalance AndAlso LeaveBalance(intEmployeeId, objLeaveType, objLeaveEntry.FromDate.Year) < dblDays Then
-                        alNegativeBalanceEmployees.Add(intEmployeeId)
-                        Continue For
+                Dim arrEmployeeIds As ArrayList = If(objLeaveEntry.EmployeeList.Count > 0, objLeaveEntry.EmployeeList, New ArrayList From {objLeaveEntry.EmployeeId})
+                Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
+                Dim dblDays As Double
+                Select Case strLeaveStatus
+                    Case "3/4Day"
+                        dblDays = 0.75
+                    Case "HalfDay"
+                        dblDays = 0.5
+                    Case "QuarterDay"
+                        dblDays = 0.25
+                    Case Else
+                        dblDays = (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
+                End Select
+                Dim dtLeaveType As DataTable = DatabaseConnection.GetDataTable("SELECT YearlyLimit, IsAllowNegativeBalance FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveEntry.LeaveTypeId)
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    If dtLeaveType.Rows.Count > 0 AndAlso CInt(dtLeaveType.Rows(0)("IsAllowNegativeBalance")) = 0 AndAlso CDbl(dtLeaveType.Rows(0)("YearlyLimit")) > 0 Then
+                        Dim dblTaken As Double = CDbl(DatabaseConnection.ExecuteScalar("SELECT COALESCE(SUM(LeaveDuration), 0) FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND YEAR(FromDate)=@Year",
+                            "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@Year", objLeaveEntry.FromDate.Year))
+                        If dblTaken + dblDays > CDbl(dtLeaveType.Rows(0)("YearlyLimit")) Then
+                            If alNegativeBalanceEmployees IsNot Nothing Then
+                                alNegativeBalanceEmployees.Add(CInt(objEmployeeId))
+                            End If
+                            Continue For
+                        End If
                     End If
-                    objLeaveEntry.LeaveEntryId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveEntries (EmployeeId, LeaveTypeId, FromDate, ToDate, LeaveDuration, LeaveStatus, Remarks, IsApproved, ApprovedBy, LastModifiedBy, LastModifiedDate, CreatedDate) VALUES (@EmployeeId, @LeaveTypeId, @FromDate, @ToDate, @LeaveDuration, @LeaveStatus, @Remarks, @IsApproved, @ApprovedBy, @LastModifiedBy, @Now, @Now)",
-                        "@EmployeeId", intEmployeeId, "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", dblDays,
-                        "@LeaveStatus", If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus), "@Remarks", objLeaveEntry.Remarks, "@IsApproved", ApprovedFlag(objLeaveEntry.IsApproved),
-                        "@ApprovedBy", objLeaveEntry.ApprovedBy, "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@Now", Now)
+                    objLeaveEntry.LeaveEntryId = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveEntries (EmployeeId, LeaveTypeId, FromDate, ToDate, LeaveDuration, LeaveStatus, Remarks, IsApproved, ApprovedBy, LastModifiedBy, CreatedDate)" &
+                        " VALUES (@EmployeeId, @LeaveTypeId, @FromDate, @ToDate, @LeaveDuration, @LeaveStatus, @Remarks, @IsApproved, @ApprovedBy, @LastModifiedBy, @CreatedDate)",
+                        "@EmployeeId", CInt(objEmployeeId), "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", dblDays,
+                        "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy, "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@CreatedDate", Now)
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message
@@ -103,24 +118,6 @@ Namespace Manage
         ''' <summary>IsApproved as the pages give it ("-1", "True", "0"...) as the flag stored.</summary>
         Private Shared Function ApprovedFlag(ByVal strIsApproved As String) As Integer
             Return If(strIsApproved <> "" AndAlso strIsApproved <> "0" AndAlso strIsApproved.ToLower() <> "false", -1, 0)
-        End Function
-
-        ''' <summary>The leaves of the type the employee has left in the year.</summary>
-        Private Shared Function LeaveBalance(ByVal intEmployeeId As Integer, ByVal objLeaveType As LeaveType, ByVal intYear As Integer) As Double
-            Dim objAllowed As Object = DatabaseConnection.ExecuteScalar("SELECT AllowedLeaves FROM EmployeeLeaves WHERE EmployeeId=@EmployeeId AND LeaveTypeId=@LeaveTypeId AND LeaveYear=@Year", "@EmployeeId", intEmployeeId, "@LeaveTypeId", objLeaveType.LeaveTypeId, "@Year", intYear)
-            Dim dblBalance As Double
-            If objAllowed IsNot Nothing Then
-                dblBalance = CDbl(objAllowed)
-            Else
-                Dim objGender As Object = DatabaseConnection.ExecuteScalar("SELECT Gender FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", intEmployeeId)
-                dblBalance = If(objLeaveType.Gender = "All" OrElse objLeaveType.Gender = Convert.ToString(objGender), objLeaveType.YearlyLimit, 0)
-            End If
-            For Each drLeave As DataRow In EmployeeLeaveManagement.TakenLeaves(intEmployeeId, intYear).Rows
-                If CInt(drLeave("LeaveTypeId")) = objLeaveType.LeaveTypeId Then
-                    dblBalance -= EmployeeLeaveManagement.LeaveDays(CDate(drLeave("FromDate")), CDate(drLeave("ToDate")), drLeave("LeaveStatus").ToString())
-                End If
-            Next
-            Return dblBalance
         End Function
 
         #End Region

@@ -8,8 +8,21 @@ Namespace Manage
 
         #Region " Shifts "
 
+        ' Columns of Shifts whose property in Shift has another name.
+        Private Shared ReadOnly dictShiftFields As New Dictionary(Of String, String) From {
+            {"ShiftFName", "ShiftFullName"}, {"ShiftSName", "ShiftShortName"}, {"BeginTime", "ShiftBeginTime"}, {"EndTime", "ShiftEndTime"}, {"PunchEndDuration", "punchEndDuration"}}
+
+        ''' <summary>Adds the shift (a shift calendar is added as a shift of type ShiftCalendar); its new id is set in objShift.</summary>
         Public Shared Sub AddShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                If objShift.ShiftType = "" Then
+                    objShift.ShiftType = "Shift"
+                End If
+                Dim arrColumns As String() = DatabaseConnection.StoredColumns("Shifts", GetType(Shift), dictShiftFields).Where(Function(strColumn) strColumn <> "ShiftId").ToArray()
+                objShift.ShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (" & String.Join(", ", arrColumns) & ") VALUES (@" & String.Join(", @", arrColumns) & ")", DatabaseConnection.ObjectParameters(objShift, arrColumns, dictShiftFields))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateShift(ByVal objShift As Shift, ByRef objError As ErrorObj)
@@ -28,7 +41,7 @@ Namespace Manage
             Try
                 Dim dtShifts As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Shifts WHERE ShiftId=@ShiftId", "@ShiftId", objShift.ShiftId)
                 If dtShifts.Rows.Count > 0 Then
-                    DatabaseConnection.LoadObject(dtShifts.Rows(0), objShift, New Dictionary(Of String, String) From {{"ShiftFName", "ShiftFullName"}, {"ShiftSName", "ShiftShortName"}})
+                    DatabaseConnection.LoadObject(dtShifts.Rows(0), objShift, dictShiftFields)
                 End If
             Catch ex As Exception
                 objError.Message = ex.Message
@@ -45,10 +58,9 @@ Namespace Manage
 
         ''' <summary>strShiftType is "Shift" or "ShiftCalendar".</summary>
         Public Shared Sub GetShiftNamesListByShiftType(ByVal strShiftType As String, ByRef alShifts As ArrayList, ByRef objError As ErrorObj)
-            ' "Shift": the shifts; "ShiftCalendar": the shift calendars; each as Id and short name.
+            ' The shifts (or shift calendars) of the type, each as Id and short name.
             Try
-                Dim strSql As String = If(strShiftType = "ShiftCalendar", "SELECT ShiftCalendarId, ShiftCalendarSName FROM ShiftCalendars ORDER BY ShiftCalendarSName", "SELECT ShiftId, ShiftSName FROM Shifts ORDER BY ShiftId")
-                For Each drShift As DataRow In DatabaseConnection.GetDataTable(strSql).Rows
+                For Each drShift As DataRow In DatabaseConnection.GetDataTable("SELECT ShiftId, ShiftSName FROM Shifts WHERE ShiftType=@ShiftType ORDER BY ShiftId", "@ShiftType", strShiftType).Rows
                     alShifts.Add(New RecordList With {.Id = CInt(drShift(0)), .Name = drShift(1).ToString()})
                 Next
             Catch ex As Exception

@@ -8,14 +8,16 @@ Namespace Manage
 
         #Region " Special Entries "
 
+        ''' <summary>Adds the entry for each employee of EmployeeList, or for EmployeeId when the list is empty.</summary>
         Public Shared Sub AddSpecialEntry(ByVal objSpecialEntry As SpecialEntry, ByRef objError As ErrorObj)
-            ' The entry for each employee of EmployeeList.
             Try
-                For Each objEmployeeId As Object In objSpecialEntry.EmployeeList
-                    objSpecialEntry.SpecialEntryId = DatabaseConnection.ExecuteInsert("INSERT INTO SpecialEntries SET EmployeeId=@EmployeeId, CreatedDate=@Now, FromDate=@FromDate, ToDate=@ToDate, BeginTime=@BeginTime, EndTime=@EndTime, BeginTime2=@BeginTime2, EndTime2=@EndTime2, Duration=@Duration, SpecialType=@SpecialType, Remarks=@Remarks, IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy, LastModifiedDate=@Now", "@EmployeeId", CInt(objEmployeeId),
-                        "@FromDate", objSpecialEntry.FromDate.Date, "@ToDate", objSpecialEntry.ToDate.Date, "@BeginTime", objSpecialEntry.BeginTime, "@EndTime", objSpecialEntry.EndTime, "@BeginTime2", objSpecialEntry.BeginTime2, "@EndTime2", objSpecialEntry.EndTime2,
-                        "@Duration", objSpecialEntry.Duration, "@SpecialType", If(objSpecialEntry.SpecialType = "", "OD", objSpecialEntry.SpecialType), "@Remarks", objSpecialEntry.Remarks, "@IsApproved", If(objSpecialEntry.IsApproved <> 0, -1, 0),
-                        "@ApprovedBy", objSpecialEntry.ApprovedBy, "@LastModifiedBy", objSpecialEntry.LastModifiedBy, "@Now", Now)
+                Dim arrEmployeeIds As ArrayList = If(objSpecialEntry.EmployeeList.Count > 0, objSpecialEntry.EmployeeList, New ArrayList From {objSpecialEntry.EmployeeId})
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    objSpecialEntry.SpecialEntryId = DatabaseConnection.ExecuteInsert("INSERT INTO SpecialEntries (EmployeeId, FromDate, ToDate, SpecialType, BeginTime, EndTime, BeginTime2, EndTime2, Duration, Remarks, IsApproved, ApprovedBy, LastModifiedBy, CreatedDate)" &
+                        " VALUES (@EmployeeId, @FromDate, @ToDate, @SpecialType, @BeginTime, @EndTime, @BeginTime2, @EndTime2, @Duration, @Remarks, @IsApproved, @ApprovedBy, @LastModifiedBy, @CreatedDate)",
+                        "@EmployeeId", CInt(objEmployeeId), "@FromDate", objSpecialEntry.FromDate.Date, "@ToDate", objSpecialEntry.ToDate.Date, "@SpecialType", If(objSpecialEntry.SpecialType = "", "OD", objSpecialEntry.SpecialType),
+                        "@BeginTime", objSpecialEntry.BeginTime, "@EndTime", objSpecialEntry.EndTime, "@BeginTime2", objSpecialEntry.BeginTime2, "@EndTime2", objSpecialEntry.EndTime2, "@Duration", objSpecialEntry.Duration,
+                        "@Remarks", objSpecialEntry.Remarks, "@IsApproved", objSpecialEntry.IsApproved, "@ApprovedBy", objSpecialEntry.ApprovedBy, "@LastModifiedBy", objSpecialEntry.LastModifiedBy, "@CreatedDate", Now)
                 Next
             Catch ex As Exception
                 objError.Message = ex.Message

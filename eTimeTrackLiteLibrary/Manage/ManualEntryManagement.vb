@@ -47,7 +47,7 @@ Namespace Manage
 
         Public Shared Sub UpdateManualEntryByIdESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
             Try
-                DatabaseConnection.ExecuteNonQuery("UPDATE " & LogTableName(objManualEntry.EntryTableName) & " SET LogDate=@LogDate, Direction=@Direction, AttDirection=@Direction, C1=@Direction, DeviceId=@DeviceId, WorkCode=@WorkCode, C2=@EntryBy, C3=@EntryStatus, IsApproved=@IsApproved WHERE DeviceLogId=@DeviceLogId",
+                DatabaseConnection.ExecuteNonQuery("UPDATE " & DeviceManagement.LogTableName(objManualEntry.EntryTableName) & " SET LogDate=@LogDate, Direction=@Direction, AttDirection=@Direction, C1=@Direction, DeviceId=@DeviceId, WorkCode=@WorkCode, C2=@EntryBy, C3=@EntryStatus, IsApproved=@IsApproved WHERE DeviceLogId=@DeviceLogId",
                     "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction, "@DeviceId", objManualEntry.DeviceId, "@WorkCode", objManualEntry.WorkCode,
                     "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved, "@DeviceLogId", objManualEntry.ManualEntryId)
             Catch ex As Exception
@@ -57,7 +57,7 @@ Namespace Manage
 
         Public Shared Sub DeleteManualEntryById(ByVal intManualEntryId As Integer, ByRef objError As ErrorObj, ByVal strLogTableName As String)
             Try
-                DatabaseConnection.ExecuteNonQuery("DELETE FROM " & LogTableName(strLogTableName) & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", intManualEntryId)
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM " & DeviceManagement.LogTableName(strLogTableName) & " WHERE DeviceLogId=@DeviceLogId", "@DeviceLogId", intManualEntryId)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -127,14 +127,6 @@ Namespace Manage
         #End Region
 
         #Region " Log Tables "
-
-        ''' <summary>A month's punch table named by a page (DeviceLogs_<M>_<YYYY>); another name is refused.</summary>
-        Friend Shared Function LogTableName(ByVal strTableName As String) As String
-            If Not Text.RegularExpressions.Regex.IsMatch(strTableName, "^DeviceLogs_[0-9]{1,2}_[0-9]{4}$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
-                Throw New ArgumentException("Invalid log table " & strTableName & ".")
-            End If
-            Return strTableName
-        End Function
 
         ''' <summary>Every month's punch table there is.</summary>
         Friend Shared Function AllLogTables() As List(Of String)

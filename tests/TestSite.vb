@@ -107,6 +107,129 @@ Public Module TestSite
         Return Regex.Matches(strHtml, "<div[^>]*class=""ob_menuitemdisabled""[^>]*id=""([^""]+)""|<div[^>]*id=""([^""]+)""[^>]*class=""ob_menuitemdisabled""").Cast(Of Match)().Select(Function(m) m.Groups(1).Value & m.Groups(2).Value).ToList()
     End Function
 
+    ''' <summary>The message an obout grid shows after a command (its handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal strHtml As String) As String
+        Return WebUtility.HtmlDecode(Regex.Match(strHtml, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The text of the cells of each data row of the grid with this id (tags removed).</summary>
+    Public Function GridRows(ByVal strHtml As String, ByVal strGridId As String) As List(Of String())
+        Dim strTable As String = Regex.Match(strHtml, "<div[^>]*id=""" & strGridId & """[^>]*>.*?<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value
+        Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Skip(1).Select(
+            Function(objRow) Regex.Matches(objRow.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(
+                Function(m) WebUtility.HtmlDecode(Regex.Replace(m.Groups(1).Value, "<[^>]+>", "")).Trim()).ToArray()).ToList()
+    End Function
+
+    ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
+    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0, Optional ByVal strWorkCode As String = "0")
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
+            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = strWorkCode}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
+    Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
+        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
+        Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
+        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
+            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
+    End Function
+
+    Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP", .DeviceType = "Canteen"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    ''' <summary>
+    ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
+    ''' pages and the device pages that need a device (the trial allows five in all); the canteen
+    ''' reports' device too.
+    ''' </summary>
+    Public Function RootPagesDevice() As Device
+        Return objRootPagesDevice.Value
+    End Function
+
+    ''' <summary>The answer to the captcha's question on the current page ("What is a + b?").</summary>
+    Public Function CaptchaAnswer(ByVal objClient As SiteClient) As String
+        Dim objQuestion As Match = Regex.Match(objClient.Html, "What is (\d+) \+ (\d+)\?")
+        Assert.True(objQuestion.Success, "The page asks no captcha question.")
+        Return CStr(CInt(objQuestion.Groups(1).Value) + CInt(objQuestion.Groups(2).Value))
+    End Function
+
+    ''' <summary>
+    ''' On the administrator site's employee login (EmployeeLogin.aspx), fills in the login and the
+    ''' captcha's answer (by default the right one) and signs in.
+    ''' </summary>
+    Public Function EmployeeSignIn(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String, Optional ByVal strAnswer As String = Nothing) As String
+        Dim strAnswerField As String = Regex.Match(objClient.Html, "<input[^>]*name=""([^""]+)""[^>]*id=""CaptchaControl1_Answer""").Groups(1).Value
+        Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
+    End Function
+
+    ''' <summary>
+    ''' The push device the tests share (the trial allows 5 devices in all, and the reports refuse to
+    ''' run past that): its punches are read in and out in turn ("altinout").
+    ''' </summary>
+    Private ReadOnly objTestDevice As New Lazy(Of Device)(
+        Function()
+            Dim objNew As New Device With {.DeviceSName = UniqueName("Gate"), .DeviceFName = UniqueName("Main gate "), .SerialNumber = UniqueName("SN"), .DeviceDirection = "altinout"}
+            Dim objError As New ErrorObj
+            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
+            Assert.Equal("", objError.Message)
+            Return objNew
+        End Function)
+
+    Public Function TestDevice() As Device
+        Return objTestDevice.Value
+    End Function
+
+    ''' <summary>The message the grid shows after a command (the handler's e.Record("Error")).</summary>
+    Public Function GridMessage(ByVal objClient As SiteClient) As String
+        Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
+    End Function
+
+    ''' <summary>The first row (its HTML) of the obout grids on the page that holds the text; Nothing when none does.</summary>
+    Public Function RowWith(ByVal objClient As SiteClient, ByVal strText As String) As String
+        Dim strGrids As String = String.Concat(Regex.Matches(objClient.Html, "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value))
+        Return Regex.Matches(strGrids, "<tr[^>]*>(?:(?!</tr>).)*</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value).FirstOrDefault(Function(strRow) strRow.Contains(strText))
+    End Function
+
+    ''' <summary>The text of a row's td cells, the grid's selection and "no records" cells left out.</summary>
+    Public Function Cells(ByVal strRow As String) As String()
+        Return Regex.Matches(strRow, "<td([^>]*)>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) Not m.Groups(1).Value.Contains("colspan") AndAlso Not m.Groups(2).Value.Contains("$sel""")).Select(Function(m) Net.WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim()).ToArray()
+    End Function
+
+    ''' <summary>The option a list shows: the one selected, else the first.</summary>
+    Public Function SelectedOption(ByVal objClient As SiteClient, ByVal strId As String) As String
+        Dim strSelect As String = Regex.Match(objClient.Html, "<select[^>]*id=""" & strId & """.*?</select>", RegexOptions.Singleline).Value
+        Dim objSelected As Match = Regex.Match(strSelect, "<option selected=""selected"" value=""([^""]*)""")
+        Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
+    End Function
+
+    ''' <summary>The commands queued for the device of the serial number, oldest first, as "title: command".</summary>
+    Public Function QueuedCommands(ByVal strSerialNumber As String) As List(Of String)
+        Dim dvCommands As New System.Data.DataView
+        Dim objError As New ErrorObj
+        DeviceManagement.GetDeviceCommands(dvCommands, "SerialNumber='" & strSerialNumber & "'", objError)
+        Assert.Equal("", objError.Message)
+        Return dvCommands.Cast(Of System.Data.DataRowView)().OrderBy(Function(drv) CInt(drv("DeviceCommandId"))).Select(Function(drv) drv("Title").ToString() & ": " & drv("DeviceCommand").ToString()).ToList()
+    End Function
+
+    ''' <summary>Removes the commands queued about the user of the pin from every device, so that the tests of the shared devices find only their own.</summary>
+    Public Sub DeleteQueuedCommands(ByVal strPin As String)
+        Dim dvCommands As New System.Data.DataView
+        Dim objError As New ErrorObj
+        DeviceManagement.GetDeviceCommands(dvCommands, "DeviceCommand LIKE '%PIN=" & strPin & "%'", objError)
+        For Each drvCommand As System.Data.DataRowView In dvCommands
+            DeviceManagement.DeleteDeviceCommandById(CInt(drvCommand("DeviceCommandId")), objError)
+        Next
+        Assert.Equal("", objError.Message)
+    End Sub
+
     ''' <summary>A leave type for all with this yearly limit, named LT&lt;id&gt;.</summary>
     Public Function MakeLeaveType(ByVal dblYearlyLimit As Double) As Integer
         Dim intLeaveTypeId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (LeaveTypeFName, YearlyLimit, Gender) VALUES ('Casual Leave', @YearlyLimit, 'All')", "@YearlyLimit", dblYearlyLimit)
@@ -173,95 +296,6 @@ Public Module TestSite
         DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, Email=@Email, IsRecieveNotification=-1 WHERE EmployeeId=@EmployeeId",
             "@CompanyId", intCompanyId, "@DepartmentId", intDepartmentId, "@Email", objEmployee.Email, "@EmployeeId", objEmployee.EmployeeId)
         Return objEmployee
-    End Function
-
-    ''' <summary>A punch of the device code as the background loop stores what a device sends (device 0 unless given).</summary>
-    Public Sub Punch(ByVal strCodeInDevice As String, ByVal dtWhen As Date, Optional ByVal intDeviceId As Integer = 0, Optional ByVal strWorkCode As String = "0")
-        Dim objError As New ErrorObj
-        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = intDeviceId, .DeviceEmpCode = strCodeInDevice, .LogDateInString = dtWhen.ToString("yyyy-MM-dd HH:mm:ss"),
-            .DownloadDate = Now.ToString("yyyy-MM-dd HH:mm"), .WorkCode = strWorkCode}, objError)
-        Assert.Equal("", objError.Message)
-    End Sub
-
-    ''' <summary>The rows of a data source the report viewer shows, each by column name.</summary>
-    Public Function ReportRows(ByVal strHtml As String, ByVal strDataSource As String) As List(Of Dictionary(Of String, String))
-        Dim objTable As Match = Regex.Match(strHtml, "<caption[^>]*>" & Regex.Escape(strDataSource) & "</caption><tr>(.*?)</tr>(.*?)</table>")
-        Dim arrColumns As String() = Regex.Matches(objTable.Groups(1).Value, "<th>(.*?)</th>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value).ToArray()
-        Return Regex.Matches(objTable.Groups(2).Value, "<tr>(.*?)</tr>").Cast(Of Match)().Select(
-            Function(r) Regex.Matches(r.Groups(1).Value, "<td>(.*?)</td>").Cast(Of Match)().Select(Function(c, i) New KeyValuePair(Of String, String)(arrColumns(i), Net.WebUtility.HtmlDecode(c.Groups(1).Value))).ToDictionary(Function(kv) kv.Key, Function(kv) kv.Value)).ToList()
-    End Function
-
-    Private ReadOnly objRootPagesDevice As New Lazy(Of Device)(
-        Function()
-            Dim objNew As New Device With {.DeviceSName = UniqueName("Tmp"), .DeviceFName = UniqueName("Temperature "), .SerialNumber = UniqueName("SN"), .DeviceLocation = UniqueName("Hall"), .FaceDeviceType = "FaceTMP"}
-            Dim objError As New ErrorObj
-            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
-            Assert.Equal("", objError.Message)
-            Return objNew
-        End Function)
-
-    ''' <summary>
-    ''' A temperature device (FaceTMP) at a location of its own, made once for the tests of the root
-    ''' pages that need a device (the trial allows five in all).
-    ''' </summary>
-    Public Function RootPagesDevice() As Device
-        Return objRootPagesDevice.Value
-    End Function
-
-    ''' <summary>The answer to the captcha's question on the current page ("What is a + b?").</summary>
-    Public Function CaptchaAnswer(ByVal objClient As SiteClient) As String
-        Dim objQuestion As Match = Regex.Match(objClient.Html, "What is (\d+) \+ (\d+)\?")
-        Assert.True(objQuestion.Success, "The page asks no captcha question.")
-        Return CStr(CInt(objQuestion.Groups(1).Value) + CInt(objQuestion.Groups(2).Value))
-    End Function
-
-    ''' <summary>
-    ''' On the administrator site's employee login (EmployeeLogin.aspx), fills in the login and the
-    ''' captcha's answer (by default the right one) and signs in.
-    ''' </summary>
-    Public Function EmployeeSignIn(ByVal objClient As SiteClient, ByVal strLoginName As String, ByVal strPassword As String, Optional ByVal strAnswer As String = Nothing) As String
-        Dim strAnswerField As String = Regex.Match(objClient.Html, "<input[^>]*name=""([^""]+)""[^>]*id=""CaptchaControl1_Answer""").Groups(1).Value
-        Return objClient.PostBack("", "txt_LoginName", strLoginName, "Txt_Password", strPassword, strAnswerField, If(strAnswer, CaptchaAnswer(objClient)), "Btn_Ok", "Sign In")
-    End Function
-
-    ''' <summary>
-    ''' The push device the tests share (the trial allows 5 devices in all, and the reports refuse to
-    ''' run past that): its punches are read in and out in turn ("altinout").
-    ''' </summary>
-    Private ReadOnly objTestDevice As New Lazy(Of Device)(
-        Function()
-            Dim objNew As New Device With {.DeviceSName = UniqueName("Gate"), .DeviceFName = UniqueName("Main gate "), .SerialNumber = UniqueName("SN"), .DeviceDirection = "altinout"}
-            Dim objError As New ErrorObj
-            DeviceManagement.AddDevice(objNew.DeviceId, objNew, objError)
-            Assert.Equal("", objError.Message)
-            Return objNew
-        End Function)
-
-    Public Function TestDevice() As Device
-        Return objTestDevice.Value
-    End Function
-
-    ''' <summary>The message the grid shows after a command (the handler's e.Record("Error")).</summary>
-    Public Function GridMessage(ByVal objClient As SiteClient) As String
-        Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)
-    End Function
-
-    ''' <summary>The first row (its HTML) of the obout grids on the page that holds the text; Nothing when none does.</summary>
-    Public Function RowWith(ByVal objClient As SiteClient, ByVal strText As String) As String
-        Dim strGrids As String = String.Concat(Regex.Matches(objClient.Html, "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value))
-        Return Regex.Matches(strGrids, "<tr[^>]*>(?:(?!</tr>).)*</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) m.Value).FirstOrDefault(Function(strRow) strRow.Contains(strText))
-    End Function
-
-    ''' <summary>The text of a row's td cells, the grid's selection and "no records" cells left out.</summary>
-    Public Function Cells(ByVal strRow As String) As String()
-        Return Regex.Matches(strRow, "<td([^>]*)>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Where(Function(m) Not m.Groups(1).Value.Contains("colspan") AndAlso Not m.Groups(2).Value.Contains("$sel""")).Select(Function(m) Net.WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim()).ToArray()
-    End Function
-
-    ''' <summary>The option a list shows: the one selected, else the first.</summary>
-    Public Function SelectedOption(ByVal objClient As SiteClient, ByVal strId As String) As String
-        Dim strSelect As String = Regex.Match(objClient.Html, "<select[^>]*id=""" & strId & """.*?</select>", RegexOptions.Singleline).Value
-        Dim objSelected As Match = Regex.Match(strSelect, "<option selected=""selected"" value=""([^""]*)""")
-        Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
     End Function
 
 End Module

@@ -10,6 +10,11 @@ Namespace Manage
             {"EmployeeCodeInDevice", "DeviceCode"}, {"EmployeePhoto", "EmployeePic"},
             {"DeviceExpiryStartDate", "DeviceExpirySartDate"}, {"LastVisited", "C1"}}
 
+        ' The registration details (columns named as Employee's properties).
+        Private Shared ReadOnly RegistrationColumns As String() = {"RegAadhaar", "RegCategory", "RegPosition", "RegDepartment", "RegPosting", "RegDate", "RegLocation", "RegOfficerName", "RegOdfficerDesignation",
+            "RegPersonalName1", "RegPersonalDesignation1", "RegPersonalDepartment1", "RegPersonalOrganization1", "RegPersonalName2", "RegPersonalDesignation2", "RegPersonalDepartment2", "RegPersonalOrganization2",
+            "RegPersonalName3", "RegPersonalDesignation3", "RegPersonalDepartment3", "RegPersonalOrganization3", "RegPersonalName4", "RegPersonalDesignation4", "RegPersonalDepartment4", "RegPersonalOrganization4"}
+
 #Region "Add / Update / Delete"
         Public Shared Sub AddEmployee(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
             Try
@@ -20,31 +25,54 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Saves the employee's master details (not the personal details, the login or the photos).</summary>
         Public Shared Sub UpdateEmployeeById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeColumns(objEmployee, arrMasterColumns, objError)
         End Sub
 
+        ''' <summary>The employee leaves the lists (RecordStatus 0); the login that deleted it is kept.</summary>
         Public Shared Sub DeleteEmployeeById(ByVal intEmployeeId As Integer, ByVal strLoginUser As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET RecordStatus=0, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId", "@LastModifiedBy", strLoginUser, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Saves the employee's personal details.</summary>
         Public Shared Sub UpdateEmployeeotherDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
+            UpdateEmployeeColumns(objEmployee, arrOtherColumns, objError)
+        End Sub
+
+        ' The columns the employee master's form saves, and those of its personal details form.
+        Private Shared ReadOnly arrMasterColumns As String() = {"EmployeeName", "EmployeeCode", "EmployeeCodeInDevice", "CompanyId", "DepartmentId", "CategoryId", "ShiftGroupId", "Status",
+            "VerificationType", "GeofenceId", "DeviceExpiryRule", "DeviceExpiryStartDate", "DeviceExpiryEndDate", "DOJ", "DOC", "DOR", "Designation", "EmployementType", "Location", "Gender",
+            "Grade", "Team", "HolidayGroup", "ShiftRosterId", "BloodGroup", "SubDepartment", "Division", "AadhaarNumber", "EmployeeRFIDNumber", "LastModifiedBy"}
+        Private Shared ReadOnly arrOtherColumns As String() = {"FatherName", "MotherName", "Nomenee1", "Nomenee2", "PermanentAddress", "PlaceOfBirth", "ResidentialAddress", "DOB", "BloodGroup",
+            "ContactNo", "Email", "Remarks", "MaritalStatus", "Nationality", "PassportNumber", "OverallExperience", "Qualifications", "ReferenceDetail", "EmergencyContact", "LastModifiedBy"}
+
+        Private Shared Sub UpdateEmployeeColumns(ByVal objEmployee As Employee, ByVal arrColumns As String(), ByRef objError As ErrorObj)
             Try
-                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET FatherName=@FatherName, MotherName=@MotherName, Nomenee1=@Nomenee1, Nomenee2=@Nomenee2, PermanentAddress=@PermanentAddress, PlaceOfBirth=@PlaceOfBirth, ResidentialAddress=@ResidentialAddress, BloodGroup=@BloodGroup, DOB=@DOB, ContactNo=@ContactNo, Email=@Email, Remarks=@Remarks," &
-                    " EmergencyContact=@EmergencyContact, MaritalStatus=@MaritalStatus, Nationality=@Nationality, OverallExperience=@OverallExperience, PassportNumber=@PassportNumber, Qualifications=@Qualifications, ReferenceDetail=@ReferenceDetail, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId",
-                    DatabaseConnection.ObjectParameters(objEmployee, {"FatherName", "MotherName", "Nomenee1", "Nomenee2", "PermanentAddress", "PlaceOfBirth", "ResidentialAddress", "BloodGroup", "DOB", "ContactNo", "Email", "Remarks", "EmergencyContact", "MaritalStatus", "Nationality", "OverallExperience", "PassportNumber", "Qualifications", "ReferenceDetail", "LastModifiedBy", "EmployeeId"}, Nothing))
+                Dim arrParameters As New List(Of Object)(DatabaseConnection.ObjectParameters(objEmployee, arrColumns, dictEmployeeFields))
+                arrParameters.AddRange({"@EmployeeId", objEmployee.EmployeeId})
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & String.Join(", ", arrColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId", arrParameters.ToArray())
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeRegistrationDetailsById(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & String.Join(", ", RegistrationColumns.Select(Function(strColumn) strColumn & "=@" & strColumn)) & " WHERE EmployeeId=@EmployeeId",
+                    DatabaseConnection.ObjectParameters(objEmployee, RegistrationColumns.Concat({"EmployeeId"}).ToArray(), Nothing))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateEmployeeLoginDetailsByEmployeeId(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
             Try
-                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginName=@LoginName, LoginPassword=@LoginPassword WHERE EmployeeId=@EmployeeId", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword, "@EmployeeId", objEmployee.EmployeeId)
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginName=@LoginName, LoginPassword=@LoginPassword, IsRecieveNotification=@IsRecieveNotification WHERE EmployeeId=@EmployeeId", "@LoginName", objEmployee.LoginName, "@LoginPassword", objEmployee.LoginPassword, "@IsRecieveNotification", objEmployee.IsRecieveNotification, "@EmployeeId", objEmployee.EmployeeId)
                 ' The departments whose entries the login may see and approve.
                 DatabaseConnection.ExecuteNonQuery("DELETE FROM DepartmentHeads WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
                 For Each objDepartmentId As Object In objEmployee.EmployeeDepartmentList
@@ -55,27 +83,40 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Sets one detail (a column of Employees, or EmploymentType) to the same value for each employee.</summary>
         Public Shared Sub UpdateMultipleEmployee(ByVal arrEmployeeIds As ArrayList, ByVal strDetailField As String, ByVal strActionValue As String, ByVal strUserName As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Dim strColumn As String = If(strDetailField = "EmploymentType", "EmployementType", strDetailField)
+            If Not {"Status", "HolidayGroup", "CompanyId", "DepartmentId", "CategoryId", "ShiftGroupId", "GeofenceId", "Designation", "EmployementType", "Location", "Grade", "Team", "SubDepartment", "Division"}.Contains(strColumn) Then
+                objError.Message = strDetailField & " can't be updated for several employees."
+                Exit Sub
+            End If
+            Try
+                For Each objEmployeeId As Object In arrEmployeeIds
+                    DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & strColumn & "=@Value, LastModifiedBy=@LastModifiedBy WHERE EmployeeId=@EmployeeId", "@Value", strActionValue, "@LastModifiedBy", strUserName, "@EmployeeId", CInt(objEmployeeId))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' Approves (intIsApproved -1) or disapproves the entries with these ids, with the remarks, who approved
+        ''' them and who changed them: leave entries ("Leave"), out-door entries ("OD") or punches entered by hand
+        ''' ("ManualLog", in the month tables arrTableNames names in the same order; the approver in C2).
+        ''' </summary>
         Public Shared Sub UpdateMultipleEmployeeEntries(ByVal arrRecordIds As ArrayList, ByVal intIsApproved As Integer, ByVal strRemarks As String, ByVal strEntryType As String, ByVal strApprovedBy As String, ByVal strModifiedBy As String, ByRef arrTableNames As ArrayList, ByRef objError As ErrorObj)
-            ' The leave applications ("Leave"), out-door entries ("OD") or punches entered by hand
-            ' ("ManualLog", each in the month's table arrTableNames gives at the same place) approved (-1)
-            ' or not (0) at once; strApprovedBy is kept only for an approval.
             Try
-                Dim strApprovedBy2 As String = If(intIsApproved <> 0, strApprovedBy, "")
                 For nIndex As Integer = 0 To arrRecordIds.Count - 1
                     Select Case strEntryType
-                        Case "Leave"
-                            DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, ApprovalRemarks=@Remarks, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE LeaveEntryId=@Id",
-                                "@IsApproved", intIsApproved, "@ApprovedBy", strApprovedBy2, "@Remarks", strRemarks, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
-                        Case "OD"
-                            DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, ApprovalRemarks=@Remarks, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE SpecialEntryId=@Id",
-                                "@IsApproved", intIsApproved, "@ApprovedBy", strApprovedBy2, "@Remarks", strRemarks, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
                         Case "ManualLog"
-                            DatabaseConnection.ExecuteNonQuery("UPDATE " & DeviceManagement.LogTableName(CStr(arrTableNames(nIndex))) & " SET IsApproved=@IsApproved, C2=@ApprovedBy, C3=@Remarks WHERE DeviceLogId=@Id",
-                                "@IsApproved", intIsApproved, "@ApprovedBy", strApprovedBy2, "@Remarks", strRemarks, "@Id", CInt(arrRecordIds(nIndex)))
+                            DatabaseConnection.ExecuteNonQuery("UPDATE " & ManualEntryManagement.LogTableName(CStr(arrTableNames(nIndex))) & " SET IsApproved=@IsApproved, Remarks=@Remarks, C2=@EntryBy, LastModifiedBy=@ModifiedBy, LastModifiedDate=@Now WHERE DeviceLogId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@EntryBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Now", Now, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "Leave"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET IsApproved=@IsApproved, Remarks=@Remarks, ApprovedBy=@ApprovedBy, LastModifiedBy=@ModifiedBy WHERE LeaveEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@ApprovedBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Id", CInt(arrRecordIds(nIndex)))
+                        Case "OD"
+                            DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET IsApproved=@IsApproved, Remarks=@Remarks, ApprovedBy=@ApprovedBy, LastModifiedBy=@ModifiedBy WHERE SpecialEntryId=@Id",
+                                "@IsApproved", intIsApproved, "@Remarks", strRemarks, "@ApprovedBy", strApprovedBy, "@ModifiedBy", strModifiedBy, "@Id", CInt(arrRecordIds(nIndex)))
                     End Select
                 Next
             Catch ex As Exception
@@ -96,23 +137,46 @@ Namespace Manage
 
 #Region "Photos"
         Public Shared Sub UpdateEmployeePhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeePhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The Aadhaar card's image, which the page hands in as EmployeePic; Nothing removes it.</summary>
         Public Shared Sub UpdateEmployeeAadhaarPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeeAadhaarPhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The identity card's image, which the page hands in as EmployeePic; Nothing removes it.</summary>
         Public Shared Sub UpdateEmployeeIDCardPhoto(ByVal objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            UpdateEmployeeImage("EmployeeIDCardPhoto", objEmployee.EmployeeId, objEmployee.EmployeePic, objError)
         End Sub
 
+        ''' <summary>The photo the devices show for the employee (bytBioPhoto stays Nothing when there is none).</summary>
         Public Shared Sub GetEmployeeBioPhotoById(ByVal strEmployeeId As String, ByRef bytBioPhoto As Byte(), ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objPhoto As Object = DatabaseConnection.ExecuteScalar("SELECT EmployeeBioPhoto FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", CInt(strEmployeeId))
+                If objPhoto IsNot Nothing AndAlso Not IsDBNull(objPhoto) Then
+                    bytBioPhoto = CType(objPhoto, Byte())
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>strBioPhoto is the JPEG in Base64.</summary>
         Public Shared Sub UpdateEmployeeBioPhoto(ByVal strEmployeeId As String, ByVal strBioPhoto As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                UpdateEmployeeImage("EmployeeBioPhoto", CInt(strEmployeeId), Convert.FromBase64String(strBioPhoto), objError)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
+        End Sub
+
+        Private Shared Sub UpdateEmployeeImage(ByVal strColumn As String, ByVal intEmployeeId As Integer, ByVal bytImage As Byte(), ByRef objError As ErrorObj)
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET " & strColumn & "=@Image WHERE EmployeeId=@EmployeeId", "@Image", bytImage, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
@@ -209,9 +273,13 @@ Namespace Manage
 #End Region
 
 #Region "Employee Details"
+        ''' <summary>Fills objEmployee (by its EmployeeId) with its row, company, department and category; unchanged when there is none.</summary>
         Public Shared Sub GetEmployeeDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
             Try
-                LoadEmployeeById(objEmployee)
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -234,11 +302,26 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeRegistrationDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT " & String.Join(", ", RegistrationColumns) & " FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The ids of the departments the employee heads, into EmployeeDepartmentList.</summary>
         Public Shared Sub GetEmployeeDepartmentsList(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                objEmployee.EmployeeDepartmentList = New ArrayList
+                For Each drDepartment As DataRow In DatabaseConnection.GetDataTable("SELECT DepartmentId FROM DepartmentHeads WHERE EmployeeId=@EmployeeId ORDER BY DepartmentId", "@EmployeeId", objEmployee.EmployeeId).Rows
+                    objEmployee.EmployeeDepartmentList.Add(CInt(drDepartment("DepartmentId")))
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets the EmployeeId of the employee with objEmployee's EmployeeCode; it stays as it is when there is none.</summary>
@@ -266,8 +349,18 @@ Namespace Manage
             Return If(DatabaseConnection.ExecuteScalar("SELECT VerificationType FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1", "@Code", strEmployeeCode), "").ToString()
         End Function
 
+        ''' <summary>The name, device code and device password of the employee with this code in device.</summary>
         Public Shared Sub GetEmployeeBioInfoByEmployeeDeviceCode(ByVal strEmployeeCodeInDevice As String, ByRef strEmployeeName As String, ByRef strEmployeeDeviceCode As String, ByRef strPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeName, EmployeeCodeInDevice, EmployeeDevicePassword FROM Employees WHERE EmployeeCodeInDevice=@Code AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@Code", strEmployeeCodeInDevice)
+                If dtEmployees.Rows.Count > 0 Then
+                    strEmployeeName = dtEmployees.Rows(0)("EmployeeName").ToString()
+                    strEmployeeDeviceCode = dtEmployees.Rows(0)("EmployeeCodeInDevice").ToString()
+                    strPassword = dtEmployees.Rows(0)("EmployeeDevicePassword").ToString()
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByLoginEmployeeId(ByRef dsEmployeeDetails As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
@@ -299,9 +392,17 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The employees of the given companies that the condition selects, by code, with their
+        ''' company, department, category, shift group and geofence names; the condition may name
+        ''' the status EmployeesStatus.
+        ''' </summary>
         Public Shared Sub GetEmployeeDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
             Try
-                Dim strSql As String = "SELECT * FROM (" & EmployeeSelect & " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, e.Status AS EmployeesStatus, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, cat.CategoryFName, cat.CategorySName, sg.ShiftGroupFName, g.GeofenceName" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
+                    " LEFT JOIN ShiftGroups sg ON sg.ShiftGroupId=e.ShiftGroupId LEFT JOIN Geofences g ON g.GeofenceId=e.GeofenceId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
                     strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
                 End If
@@ -309,8 +410,7 @@ Namespace Manage
                 If strFilterExpression.Trim() <> "" Then
                     strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
                 End If
-                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & strSortOrder)
-                    dvEmployees = New DataView(dtEmployees)
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC")))
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -337,12 +437,43 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>
+        ''' The employees of the given companies that the condition selects, by code, with what the
+        ''' devices get: their templates counted by kind (FPCount, PalmCount, FaceCount, AIFaceCount:
+        ''' the face template of an AI device, BioId 122), the bio photo (BIOPhoto1 in Base64,
+        ''' BIOPhotoPic), the device password and privilege (DevicePassword, C7). With
+        ''' blnWithBioDetails only the employees with a template (of strBioType, or "All") are listed.
+        ''' </summary>
         Public Shared Sub GetEmployeeBioDetailsWithFilterExperession(ByRef dvEmployees As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal blnWithBioDetails As Boolean, ByVal strBioType As String, ByVal strSortOrder As String)
-            Throw New NotImplementedException()
+            Try
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanyFName, c.CompanySName, d.DepartmentFName, d.DepartmentSName, e.EmployeeDevicePassword AS DevicePassword, e.Privilege AS C7," &
+                    " TO_BASE64(e.EmployeeBioPhoto) AS BIOPhoto1, e.EmployeeBioPhoto AS BIOPhotoPic," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Fingerprint') AS FPCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Palm') AS PalmCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId<>122) AS FaceCount," &
+                    " (SELECT COUNT(*) FROM EmployeesBio b WHERE b.EmployeeId=e.EmployeeId AND b.BioType='Face' AND b.BioId=122) AS AIFaceCount" &
+                    " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
+                    " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
+                If Not blnAccessInvisible Then
+                    strSql &= " AND (c.IsVisible IS NULL OR c.IsVisible<>0)"
+                End If
+                strSql &= ") AS Employees WHERE (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
+                If blnWithBioDetails Then
+                    strSql &= " AND EXISTS (SELECT * FROM EmployeesBio b WHERE b.EmployeeId=Employees.EmployeeId AND (@BioType='All' OR b.BioType=@BioType))"
+                End If
+                dvEmployees = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY EmployeeCode " & If(strSortOrder.Trim().ToLower() = "desc", "DESC", "ASC"), "@BioType", strBioType))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The templates (EmployeesBio: BioType Fingerprint, Palm or Face, BioId, Bio, BioVersion, FaceBio1/2) the condition selects.</summary>
         Public Shared Sub GetEmployeeBioWithFilterExperession(ByRef dvEmployeeBio As DataView, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                dvEmployeeBio = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM EmployeesBio WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression) & " ORDER BY EmployeeId, BioType, BioId"))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -465,7 +596,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetDivisionFromEmployee(ByRef arrDivisions As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrDivisions, "Division", objError)
         End Sub
 
         Public Shared Sub GetEmployeementTypeFromEmployee(ByRef arrEmployementTypes As ArrayList, ByRef objError As ErrorObj)
@@ -473,7 +604,7 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetGradeFromEmployee(ByRef arrGrades As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrGrades, "Grade", objError)
         End Sub
 
         Public Shared Sub GetLocationFromEmployee(ByRef arrLocations As ArrayList, ByRef objError As ErrorObj)
@@ -481,11 +612,11 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetSubDepartmentFromEmployee(ByRef arrSubDepartments As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrSubDepartments, "SubDepartment", objError)
         End Sub
 
         Public Shared Sub GetTeamFromEmployee(ByRef arrTeams As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            GetValuesFromEmployee(arrTeams, "Team", objError)
         End Sub
 
         ''' <summary>The banks the employees' pay details name, each once, in order.</summary>

@@ -25,6 +25,7 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every leave type with its rules (the LeaveTypes row), by short name.</summary>
         Public Shared Sub GetLeaveTypeDetails(ByRef dvLeaveTypes As DataView, ByRef objError As ErrorObj)
             Try
                 dvLeaveTypes = New DataView(DatabaseConnection.GetDataTable("SELECT * FROM LeaveTypes ORDER BY LeaveTypeSName"))
@@ -49,8 +50,8 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Every leave type as a RecordList item (Id, Name: the short name, which names its column in the leave summary).</summary>
         Public Shared Sub GetLeaveTypeNamesList(ByRef alLeaveTypes As ArrayList, ByRef objError As ErrorObj)
-            ' Each leave type as Id and its short name.
             Try
                 For Each drLeaveType As DataRow In DatabaseConnection.GetDataTable("SELECT LeaveTypeId, LeaveTypeSName FROM LeaveTypes ORDER BY LeaveTypeSName").Rows
                     alLeaveTypes.Add(New RecordList With {.Id = CInt(drLeaveType("LeaveTypeId")), .Name = drLeaveType("LeaveTypeSName").ToString()})

@@ -77,7 +77,7 @@ Public Class DepartmentEntriesTests
 
             Assert.Contains("alert('1 Employees Leave Entry Status Updated Successfully')", objClient.Html)
             Dim drEntry As DataRow = Entry("LeaveEntries", "LeaveEntryId", intLeaveEntryId)
-            Assert.Equal({"-1", "Manager", "All approved"}, {drEntry("IsApproved").ToString(), drEntry("ApprovedBy").ToString(), drEntry("ApprovalRemarks").ToString()})
+            Assert.Equal({"-1", "Manager", "All approved"}, {drEntry("IsApproved").ToString(), drEntry("ApprovedBy").ToString(), drEntry("Remarks").ToString()})
             Assert.StartsWith("To: " & objTeam.Staff.Email & vbLf & "Subject: Your leave request has been Approved", objSmtp.WaitFor().Single())
         End Using
     End Sub

@@ -319,8 +319,6 @@ CREATE TABLE LeaveEntries (
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
-  -- The approver's remarks.
-  ApprovalRemarks VARCHAR(255) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
@@ -342,7 +340,6 @@ CREATE TABLE SpecialEntries (
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
-  ApprovalRemarks VARCHAR(255) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL

@@ -304,6 +304,10 @@ CREATE TABLE AttendanceLogs (
   StatusCode VARCHAR(20) NOT NULL DEFAULT '',
   PunchRecords VARCHAR(1000) NOT NULL DEFAULT '',
   Remarks VARCHAR(255) NOT NULL DEFAULT '',
+  -- The day's status in each of its periods, which the periodwise report shows.
+  P1Status VARCHAR(20) NOT NULL DEFAULT '',
+  P2Status VARCHAR(20) NOT NULL DEFAULT '',
+  P3Status VARCHAR(20) NOT NULL DEFAULT '',
   KEY (EmployeeId, AttendanceDate)
 );
 
@@ -772,6 +776,11 @@ CREATE TABLE LeaveTypes (
   MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
   Gender VARCHAR(10) NOT NULL DEFAULT ''
 );
+-- CL, SL and PL (ids 1 to 3) are kept: the leave types page may not rename or delete them.
+INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit) VALUES
+  (1, 'Casual Leave', 'CL', 12),
+  (2, 'Sick Leave', 'SL', 12),
+  (3, 'Privilege Leave', 'PL', 15);
 
 -- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
 CREATE TABLE CustomOTSettings (
@@ -805,7 +814,6 @@ CREATE TABLE CanteenTimings (
   DefaultItem INT NOT NULL DEFAULT 0
 );
 
--- The users each device holds (the device's verification group with them).
 -- The employees enrolled on each device.
 CREATE TABLE DeviceUsers (
   DeviceId INT NOT NULL,

@@ -23,7 +23,7 @@ Public Class DepartmentEntriesTests
         MakeLeave(objTeam.Staff.EmployeeId, intLeaveTypeId, #2025-07-08#, #2025-07-08#, "HalfDay", -1)
 
         Dim objClient As SiteClient = OpenPage(objTeam, "LeaveRecords.aspx")
-        Assert.Equal({objTeam.Staff.EmployeeCode, "LT" & intLeaveTypeId, "FullDay", "01/07/2025", "02/07/2025", "Family function", "0"}, GridRows(objClient).Single().Take(8).Where(Function(s, i) i <> 1).ToArray())
+        Assert.Equal({objTeam.Staff.EmployeeCode, "LT" & intLeaveTypeId, "FullDay", "01/07/2025", "02/07/2025", "Family function", "0"}, GridRows(objClient).Single().Skip(1).Take(8).Where(Function(s, i) i <> 1).ToArray())
         objClient.PostBack("drp_ApprovedStatus", "drp_ApprovedStatus", "All")
         Assert.Equal(2, GridRows(objClient).Count)
     End Sub
@@ -106,7 +106,7 @@ Public Class DepartmentEntriesTests
         Dim objClient As SiteClient = OpenPage(objTeam, "PunchRecords.aspx")
         objClient.PostBack("", "drp_SelectMonth", "9", "txt_Year", "2025")
 
-        Assert.Equal({objTeam.Staff.EmployeeCode, objTeam.Staff.EmployeeName, "03/09/2025", "18:30", "out", "Left early", "0"}, GridRows(objClient).Single().Take(8).Where(Function(s, i) i <> 2).ToArray())
+        Assert.Equal({objTeam.Staff.EmployeeCode, objTeam.Staff.EmployeeName, "03/09/2025", "18:30", "out", "Left early", "0"}, GridRows(objClient).Single().Skip(1).Take(8).Where(Function(s, i) i <> 2).ToArray())
     End Sub
 
     <Fact>
@@ -199,7 +199,7 @@ Public Class DepartmentEntriesTests
         MakeOutDoorEntry(objTeam.Staff.EmployeeId, #2025-04-10#)
         MakeOutDoorEntry(objTeam.Head.EmployeeId, #2025-04-11#)
         Dim objClient As SiteClient = OpenPage(objTeam, "OutDoorEntries.aspx")
-        Assert.Equal({objTeam.Staff.EmployeeCode, objTeam.Staff.EmployeeName, "10/04/2025", "10/04/2025", "10:00", "13:30", "210", "Client visit", "0"}, GridRows(objClient).Single().Take(9).ToArray())
+        Assert.Equal({objTeam.Staff.EmployeeCode, objTeam.Staff.EmployeeName, "10/04/2025", "10/04/2025", "10:00", "13:30", "210", "Client visit", "0"}, GridRows(objClient).Single().Skip(1).Take(9).ToArray())
     End Sub
 
     <Fact>
@@ -348,7 +348,7 @@ Public Class DepartmentEntriesTests
         Dim intShiftId As Integer = MakeShift()
         MakeShiftCalendar()
         Dim objClient As SiteClient = OpenPage(objTeam, "AssignEmployeeShift.aspx")
-        Assert.Equal(objTeam.Staff.EmployeeCode, GridRows(objClient).Single()(0))
+        Assert.Equal(objTeam.Staff.EmployeeCode, GridRows(objClient).Single()(1))
 
         objClient.PostBack("", "Dg_Employees$sel", "0", "hdn_ShiftType", "Shift", "hdn_ShiftId", intShiftId.ToString(),
             "drp_Fromday", "01", "drp_Frommonth", "08", "drp_FromYear", "2025", "drp_Today", "31", "drp_Tomonth", "08", "drp_ToYear", "2025", "btn_AssignShift", "Assign Shift")

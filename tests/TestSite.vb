@@ -301,20 +301,6 @@ Public Module TestSite
         Return strName
     End Function
 
-    Public Function MakeCompany() As Integer
-        Dim objCompany As New Company With {.CompanySName = UniqueName("C"), .CompanyFName = UniqueName("Company ")}
-        Dim objError As New ErrorObj
-        CompanyManagement.AddCompany(objCompany, 1, objError)
-        Assert.Equal("", objError.Message)
-        Return objCompany.CompanyId
-    End Function
-
-    ''' <summary>The text of the cells of each data row of the obout grid on the page (no selection cell).</summary>
-    Public Function GridRows(ByVal objClient As SiteClient, Optional ByVal strGridId As String = "") As List(Of String())
-        Dim strTable As String = Regex.Match(objClient.Html.Substring(objClient.Html.IndexOf("id=""" & strGridId)), "<table class=""ob_grid"".*?</table>", RegexOptions.Singleline).Value
-        Return Regex.Matches(strTable, "<tr[^>]*>(.*?)</tr>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(m) Cells(m.Groups(1).Value)).Where(Function(arrCells) arrCells.Length > 0).ToList()
-    End Function
-
     ''' <summary>The mail settings pointed at the listener, which then receives the site's mails.</summary>
     Public Sub SendMailTo(ByVal objListener As Listener)
         Dim objError As New ErrorObj

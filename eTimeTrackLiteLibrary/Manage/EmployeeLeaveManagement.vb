@@ -23,10 +23,14 @@ Namespace Manage
             End Try
         End Sub
 
-        ''' <summary>The leaves the employee has taken in the year (approved), one row a leave entry: LeaveTypeId, FromDate, ToDate, LeaveStatus.</summary>
+        ''' <summary>
+        ''' The approved leaves the employee has taken in the year (those from a date in it), one row an
+        ''' entry: LeaveTypeId, LeaveTypeSName, FromDate, ToDate, LeaveStatus.
+        ''' </summary>
         Public Shared Sub GetLeaveSummary(ByVal intEmployeeId As Integer, ByVal strYear As String, ByRef dvLeaveSummary As DataView, ByRef objError As ErrorObj)
             Try
-                dvLeaveSummary = New DataView(TakenLeaves(intEmployeeId, CInt(strYear)))
+                dvLeaveSummary = New DataView(DatabaseConnection.GetDataTable("SELECT le.LeaveEntryId, le.EmployeeId, le.LeaveTypeId, lt.LeaveTypeSName, le.FromDate, le.ToDate, le.LeaveStatus FROM LeaveEntries le INNER JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId" &
+                    " WHERE le.EmployeeId=@EmployeeId AND le.IsApproved<>0 AND YEAR(le.FromDate)=@Year ORDER BY le.FromDate", "@EmployeeId", intEmployeeId, "@Year", CInt(strYear)))
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -57,14 +61,6 @@ Namespace Manage
                 objError.Message = ex.Message
             End Try
         End Sub
-
-        #End Region
-
-        #Region " Leaves Taken "
-
-        Friend Shared Function TakenLeaves(ByVal intEmployeeId As Integer, ByVal intYear As Integer) As DataTable
-            Return DatabaseConnection.GetDataTable("SELECT LeaveEntryId, LeaveTypeId, FromDate, ToDate, LeaveStatus FROM LeaveEntries WHERE EmployeeId=@EmployeeId AND IsApproved<>0 AND YEAR(FromDate)=@Year ORDER BY FromDate", "@EmployeeId", intEmployeeId, "@Year", intYear)
-        End Function
 
         #End Region
 

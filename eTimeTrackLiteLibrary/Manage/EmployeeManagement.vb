@@ -405,8 +405,14 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>The e-mail address of the employee of the code, "" when there is none.</summary>
         Public Shared Function getEmployeeEmailbyEmployeeCode(ByVal strEmployeeCode As String, ByRef objError As ErrorObj) As String
-            Throw New NotImplementedException()
+            Try
+                Return If(DatabaseConnection.ExecuteScalar("SELECT Email FROM Employees WHERE EmployeeCode=@EmployeeCode AND RecordStatus=1", "@EmployeeCode", strEmployeeCode), "").ToString()
+            Catch ex As Exception
+                objError.Message = ex.Message
+                Return ""
+            End Try
         End Function
 
         ''' <summary>How the employee of the code in device verifies on the devices (a verification mode code), "" when unknown.</summary>
@@ -547,7 +553,7 @@ Namespace Manage
         ''' </summary>
         Public Shared Sub GetEmployeeDetailsInArraylist(ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef arrEmployees As ArrayList, ByRef objError As ErrorObj, ByRef dtEmployees As DataTable)
             Try
-                Dim strSql As String = "SELECT * FROM (SELECT e.*, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName" &
+                Dim strSql As String = "SELECT * FROM (SELECT e.*, e.Status AS EmployeesStatus, c.CompanySName, c.CompanyAddress, c.CompanyLogo, d.DepartmentSName, cat.CategorySName" &
                     " FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId" &
                     " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then
@@ -564,6 +570,7 @@ Namespace Manage
                     If IsDBNull(drEmployee("DOR")) Then
                         ' Not resigned: the reports count the days up to the resignation date.
                         objEmployee.DOR = New Date(9999, 12, 31)
+                        drEmployee("DOR") = objEmployee.DOR
                     End If
                     arrEmployees.Add(objEmployee)
                 Next

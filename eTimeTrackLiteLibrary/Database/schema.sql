@@ -324,7 +324,6 @@ CREATE TABLE LeaveEntries (
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
-  LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
 );
 

@@ -7,10 +7,9 @@ Namespace Manage
 
         Public Shared Sub AddCompanyDepartmentShift(ByVal objCompanyDepartmentShift As CompanyDepartmentShift, ByRef objError As ErrorObj)
             Try
-                With objCompanyDepartmentShift
-                    .CompanyDepartmentShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO CompanyDepartmentShifts (CompanyId, DepartmentId, ShiftId, ShiftType, FromDate, ToDate) VALUES (@CompanyId, @DepartmentId, @ShiftId, @ShiftType, @FromDate, @ToDate)",
-                        "@CompanyId", .CompanyId, "@DepartmentId", .DepartmentId, "@ShiftId", .ShiftId, "@ShiftType", .ShiftType, "@FromDate", .FromDate, "@ToDate", .ToDate)
-                End With
+                objCompanyDepartmentShift.CompanyDepartmentShiftId = DatabaseConnection.ExecuteInsert("INSERT INTO CompanyDepartmentShifts (CompanyId, DepartmentId, ShiftId, ShiftType, FromDate, ToDate) VALUES (@CompanyId, @DepartmentId, @ShiftId, @ShiftType, @FromDate, @ToDate)",
+                    "@CompanyId", objCompanyDepartmentShift.CompanyId, "@DepartmentId", objCompanyDepartmentShift.DepartmentId, "@ShiftId", objCompanyDepartmentShift.ShiftId, "@ShiftType", If(objCompanyDepartmentShift.ShiftType = "", "Shift", objCompanyDepartmentShift.ShiftType),
+                    "@FromDate", objCompanyDepartmentShift.FromDate.Date, "@ToDate", objCompanyDepartmentShift.ToDate.Date)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -18,10 +17,9 @@ Namespace Manage
 
         Public Shared Sub UpdateCompanyDepartmentShift(ByVal objCompanyDepartmentShift As CompanyDepartmentShift, ByRef objError As ErrorObj)
             Try
-                With objCompanyDepartmentShift
-                    DatabaseConnection.ExecuteNonQuery("UPDATE CompanyDepartmentShifts SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, ShiftId=@ShiftId, ShiftType=@ShiftType, FromDate=@FromDate, ToDate=@ToDate WHERE CompanyDepartmentShiftId=@CompanyDepartmentShiftId",
-                        "@CompanyId", .CompanyId, "@DepartmentId", .DepartmentId, "@ShiftId", .ShiftId, "@ShiftType", .ShiftType, "@FromDate", .FromDate, "@ToDate", .ToDate, "@CompanyDepartmentShiftId", .CompanyDepartmentShiftId)
-                End With
+                DatabaseConnection.ExecuteNonQuery("UPDATE CompanyDepartmentShifts SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, ShiftId=@ShiftId, ShiftType=@ShiftType, FromDate=@FromDate, ToDate=@ToDate WHERE CompanyDepartmentShiftId=@Id", "@Id", objCompanyDepartmentShift.CompanyDepartmentShiftId,
+                    "@CompanyId", objCompanyDepartmentShift.CompanyId, "@DepartmentId", objCompanyDepartmentShift.DepartmentId, "@ShiftId", objCompanyDepartmentShift.ShiftId, "@ShiftType", If(objCompanyDepartmentShift.ShiftType = "", "Shift", objCompanyDepartmentShift.ShiftType),
+                    "@FromDate", objCompanyDepartmentShift.FromDate.Date, "@ToDate", objCompanyDepartmentShift.ToDate.Date)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try

@@ -27,7 +27,18 @@ Namespace Manage
 
         ''' <summary>A manual entry an employee applies for from the self-service site.</summary>
         Public Shared Sub AddManualEntryESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' A punch of each employee of EmployeeList (their codes in the devices) in the month's table,
+            ' marked "Manual" in C7 as AddManualEntry marks it, waiting for approval (IsApproved 0) or
+            ' approved as the entry says; C2 keeps who approved it, C3 the remarks.
+            Try
+                For Each objUserId As Object In objManualEntry.EmployeeList
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO " & DeviceManagement.DeviceLogTable(objManualEntry.ManualEntryDate) & " (DownloadDate, DeviceId, UserId, LogDate, Direction, AttDirection, WorkCode, C1, C2, C3, C7, IsApproved) VALUES (@Now, @DeviceId, @UserId, @LogDate, @Direction, @Direction, @WorkCode, @Direction, @EntryBy, @EntryStatus, 'Manual', @IsApproved)",
+                        "@Now", Now, "@DeviceId", objManualEntry.DeviceId, "@UserId", CStr(objUserId), "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction,
+                        "@WorkCode", objManualEntry.WorkCode, "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -55,7 +66,13 @@ Namespace Manage
         End Sub
 
         Public Shared Sub UpdateManualEntryByIdESS(ByVal objManualEntry As ManualEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE " & DeviceManagement.LogTableName(objManualEntry.EntryTableName) & " SET LogDate=@LogDate, Direction=@Direction, AttDirection=@Direction, C1=@Direction, DeviceId=@DeviceId, WorkCode=@WorkCode, C2=@EntryBy, C3=@EntryStatus, IsApproved=@IsApproved WHERE DeviceLogId=@DeviceLogId",
+                    "@LogDate", objManualEntry.ManualEntryDate, "@Direction", objManualEntry.Direction, "@DeviceId", objManualEntry.DeviceId, "@WorkCode", objManualEntry.WorkCode,
+                    "@EntryBy", objManualEntry.EntryBy, "@EntryStatus", objManualEntry.EntryStatus, "@IsApproved", objManualEntry.IsApproved, "@DeviceLogId", objManualEntry.ManualEntryId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Deletes the punch with this DeviceLogId from its month table.</summary>
@@ -163,7 +180,22 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetESSEmployeeLogDetailsWithFilterExperession(ByRef dvDeviceLogs As DataView, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strMonth As String, ByVal strYear As String)
-            Throw New NotImplementedException()
+            ' The punches of the month (those entered by hand too) of the company's employees that the
+            ' condition selects, latest first, with the device, the employee and the table they are in.
+            Try
+                Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
+                Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtMonth, dtMonth)
+                Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
+                Dim strSql As String = "SELECT * FROM (SELECT dl.DeviceLogId, dl.DeviceId, dl.UserId, dl.LogDate, dl.Direction, dl.WorkCode, dl.IsApproved, dl.FileName, dl.Latitude, dl.Longitude, dl.C2 AS ApprovedBy, dl.C3 AS Remarks, dl.DownloadDate AS CreatedDate," &
+                    " '" & "DeviceLogs_" & dtMonth.Month & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId" &
+                    " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE e.CompanyId=@CompanyId) AS DeviceLogs"
+                If strFilterExpression.Trim() <> "" Then
+                    strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)
+                End If
+                dvDeviceLogs = New DataView(DatabaseConnection.GetDataTable(strSql & " ORDER BY LogDate DESC", "@CompanyId", CInt(strCompanyId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -179,6 +211,15 @@ Namespace Manage
                 objError.Message = ex.Message
             End Try
         End Sub
+
+        #End Region
+
+        #Region " Log Tables "
+
+        ''' <summary>Every month's punch table there is.</summary>
+        Friend Shared Function AllLogTables() As List(Of String)
+            Return DatabaseConnection.GetDataTable("SELECT TABLE_NAME FROM information_schema.TABLES WHERE TABLE_SCHEMA=DATABASE() AND TABLE_NAME LIKE 'devicelogs\\_%\\_%'").Rows.Cast(Of DataRow)().Select(Function(dr) dr(0).ToString()).ToList()
+        End Function
 
         #End Region
 

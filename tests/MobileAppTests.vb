@@ -161,20 +161,6 @@ Public Class MobileAppTests
         Return arrRecords.Select(Function(dictRecord) CStr(dictRecord(strField))).ToList()
     End Function
 
-    ''' <summary>
-    ''' An employee of the company and department (self-service password "pass", e-mail
-    ''' &lt;login&gt;@example.com), heading the departments given; a head receives the notifications.
-    ''' </summary>
-    Private Shared Function MakeStaff(ByVal intCompanyId As Integer, ByVal intDepartmentId As Integer, ByVal ParamArray arrHeadOfDepartmentIds As Integer()) As Employee
-        Dim objEmployee As Employee = MakeEmployee(UniqueName(If(arrHeadOfDepartmentIds.Length > 0, "head", "emp")), "pass", arrHeadOfDepartmentIds)
-        objEmployee.CompanyId = intCompanyId
-        objEmployee.DepartmentId = intDepartmentId
-        objEmployee.Email = objEmployee.LoginName & "@example.com"
-        DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, Email=@Email, IsRecieveNotification=-1 WHERE EmployeeId=@EmployeeId",
-            "@CompanyId", intCompanyId, "@DepartmentId", intDepartmentId, "@Email", objEmployee.Email, "@EmployeeId", objEmployee.EmployeeId)
-        Return objEmployee
-    End Function
-
     ''' <summary>A department's head and one of its employees.</summary>
     Private Shared Function MakeTeam() As Employee()
         Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
@@ -242,23 +228,6 @@ Public Class MobileAppTests
         Assert.Empty(Records("GetShifts", "LoginName", objEmployee.LoginName, "FromDate", "2031-04-16", "ToDate", "2031-04-20", "AccessType", "self", "EmployeeCode", ""))
     End Sub
 
-    ''' <summary>A leave type for all with this yearly limit, named LT&lt;id&gt;.</summary>
-    Private Shared Function MakeLeaveType(ByVal dblYearlyLimit As Double) As Integer
-        Dim intLeaveTypeId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (LeaveTypeFName, YearlyLimit, Gender) VALUES ('Casual Leave', @YearlyLimit, 'All')", "@YearlyLimit", dblYearlyLimit)
-        DatabaseConnection.ExecuteNonQuery("UPDATE LeaveTypes SET LeaveTypeSName=CONCAT('LT', LeaveTypeId) WHERE LeaveTypeId=@Id", "@Id", intLeaveTypeId)
-        Return intLeaveTypeId
-    End Function
-
-    ''' <summary>A leave application of the employee, approved (-1) or pending (0), through the library.</summary>
-    Private Shared Function MakeLeave(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLeaveStatus As String, ByVal intIsApproved As Integer) As Integer
-        Dim objLeaveEntry As New LeaveEntry With {.LeaveTypeId = intLeaveTypeId, .FromDate = dtFromDate, .ToDate = dtToDate, .LeaveStatus = strLeaveStatus, .IsApproved = intIsApproved.ToString(), .Remarks = "Family function"}
-        objLeaveEntry.EmployeeList.Add(intEmployeeId)
-        Dim objError As New ErrorObj
-        LeaveEntryManagement.AddLeaveEntry(objLeaveEntry, New ArrayList, objError, False)
-        Assert.Equal("", objError.Message)
-        Return objLeaveEntry.LeaveEntryId
-    End Function
-
     <Fact>
     Public Sub GetEmployeeLeaveEntries_ListsTheLeavesByApproval()
         Dim objEmployee As Employee = MakeMobileEmployee(0)
@@ -302,12 +271,6 @@ Public Class MobileAppTests
         Assert.Equal({objEntry.SpecialEntryId.ToString(), "OD", "2031-04-16", "10:00", "13:00", "180", "-1"},
             {"SpecialEntryId", "SpecialType", "FromDate", "BeginTime", "EndTime", "Duration", "IsApproved"}.Select(Function(strField) CStr(dictEntry(strField))))
         Assert.Empty(ODEntries(objEmployee, "NotApproved"))
-    End Sub
-
-    Private Shared Sub SendMailTo(ByVal objListener As Listener)
-        Dim objError As New ErrorObj
-        MailManagement.UpdateMailDetails(New MailDetails With {.email = "ess@example.com", .SMTPHost = "127.0.0.1", .Port = objListener.Port}, objError)
-        Assert.Equal("", objError.Message)
     End Sub
 
     ''' <summary>The out-door entry waits for approval; the heads named get the application by mail.</summary>

@@ -298,4 +298,58 @@ Public Module TestSite
         Assert.Equal("", objError.Message)
     End Sub
 
+    ''' <summary>A leave type for all with this yearly limit, named LT&lt;id&gt;.</summary>
+    Public Function MakeLeaveType(ByVal dblYearlyLimit As Double) As Integer
+        Dim intLeaveTypeId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO LeaveTypes (LeaveTypeFName, YearlyLimit, Gender) VALUES ('Casual Leave', @YearlyLimit, 'All')", "@YearlyLimit", dblYearlyLimit)
+        DatabaseConnection.ExecuteNonQuery("UPDATE LeaveTypes SET LeaveTypeSName=CONCAT('LT', LeaveTypeId) WHERE LeaveTypeId=@Id", "@Id", intLeaveTypeId)
+        Return intLeaveTypeId
+    End Function
+
+    ''' <summary>A leave application of the employee, approved (-1) or pending (0), through the library.</summary>
+    Public Function MakeLeave(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLeaveStatus As String, ByVal intIsApproved As Integer) As Integer
+        Dim objLeaveEntry As New LeaveEntry With {.LeaveTypeId = intLeaveTypeId, .FromDate = dtFromDate, .ToDate = dtToDate, .LeaveStatus = strLeaveStatus, .IsApproved = intIsApproved.ToString(), .Remarks = "Family function"}
+        objLeaveEntry.EmployeeList.Add(intEmployeeId)
+        Dim objError As New ErrorObj
+        LeaveEntryManagement.AddLeaveEntry(objLeaveEntry, New ArrayList, objError, False)
+        Assert.Equal("", objError.Message)
+        Return objLeaveEntry.LeaveEntryId
+    End Function
+
+    ''' <summary>A punch of the employee entered by hand, waiting for approval, on the manual-entry device 1.</summary>
+    Public Sub MakeManualPunch(ByVal objEmployee As Employee, ByVal dtLogDate As Date)
+        Dim objManualEntry As New ManualEntry With {.DeviceId = 1, .ManualEntryDate = dtLogDate, .Direction = "out", .EntryStatus = "Left early"}
+        objManualEntry.EmployeeList.Add(objEmployee.DeviceCode)
+        Dim objError As New ErrorObj
+        ManualEntryManagement.AddManualEntryESS(objManualEntry, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>A holiday for the holiday groups listed ("" for all) of the company (0 for all); its name.</summary>
+    Public Function MakeHoliday(ByVal strHolidayGroups As String, ByVal intCompanyId As Integer, Optional ByVal dtHolidayDate As Date = #2025-01-26#) As String
+        Dim strName As String = UniqueName("Festival ")
+        DatabaseConnection.ExecuteInsert("INSERT INTO Holidays (HolidayName, HolidayDate, CompanyId, HolidayGroups) VALUES (@Name, @Date, @CompanyId, @Groups)", "@Name", strName, "@Date", dtHolidayDate, "@CompanyId", intCompanyId, "@Groups", strHolidayGroups)
+        Return strName
+    End Function
+
+    ''' <summary>The mail settings pointed at the listener, which then receives the site's mails.</summary>
+    Public Sub SendMailTo(ByVal objListener As Listener)
+        Dim objError As New ErrorObj
+        MailManagement.UpdateMailDetails(New MailDetails With {.email = "ess@example.com", .SMTPHost = "127.0.0.1", .Port = objListener.Port}, objError)
+        Assert.Equal("", objError.Message)
+    End Sub
+
+    ''' <summary>
+    ''' An employee of the company and department (self-service password "pass", e-mail
+    ''' &lt;login&gt;@example.com), heading the departments given; a head receives the notifications.
+    ''' </summary>
+    Public Function MakeStaff(ByVal intCompanyId As Integer, ByVal intDepartmentId As Integer, ByVal ParamArray arrHeadOfDepartmentIds As Integer()) As Employee
+        Dim objEmployee As Employee = MakeEmployee(UniqueName(If(arrHeadOfDepartmentIds.Length > 0, "head", "emp")), "pass", arrHeadOfDepartmentIds)
+        objEmployee.CompanyId = intCompanyId
+        objEmployee.DepartmentId = intDepartmentId
+        objEmployee.Email = objEmployee.LoginName & "@example.com"
+        DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET CompanyId=@CompanyId, DepartmentId=@DepartmentId, Email=@Email, IsRecieveNotification=-1 WHERE EmployeeId=@EmployeeId",
+            "@CompanyId", intCompanyId, "@DepartmentId", intDepartmentId, "@Email", objEmployee.Email, "@EmployeeId", objEmployee.EmployeeId)
+        Return objEmployee
+    End Function
+
 End Module

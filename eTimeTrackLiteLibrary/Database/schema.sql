@@ -188,6 +188,8 @@ CREATE TABLE Employees (
   LoginPassword VARCHAR(255) NOT NULL DEFAULT '',
   MigrateToOtherCryptography SMALLINT NOT NULL DEFAULT 1,
   LastVisited VARCHAR(30) NOT NULL DEFAULT '',
+  -- The code of the last password-reset link mailed to the employee (ForgotPassword).
+  ResetPasswordCode VARCHAR(64) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
@@ -232,6 +234,8 @@ CREATE TABLE Devices (
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
 
+-- A punch entered by hand (a manual entry) waits with IsApproved 0 until a department head
+-- approves it; C2 keeps who approved it and C3 the remarks.
 -- Punches are kept a table a month, DeviceLogs_<M>_<YYYY>, each made from this one when first needed.
 -- A punch sent twice (same device, user and second) breaks the primary key, which the callers take
 -- as "already stored". A mobile punch keeps its place and photo (NULL for a device's punches).
@@ -245,8 +249,8 @@ CREATE TABLE DeviceLogs (
   AttDirection VARCHAR(10) NOT NULL DEFAULT '',
   WorkCode VARCHAR(20) NOT NULL DEFAULT '',
   C1 VARCHAR(50) NOT NULL DEFAULT '',
-  C2 VARCHAR(50) NOT NULL DEFAULT '',
-  C3 VARCHAR(50) NOT NULL DEFAULT '',
+  C2 VARCHAR(255) NOT NULL DEFAULT '',
+  C3 VARCHAR(255) NOT NULL DEFAULT '',
   C4 VARCHAR(50) NOT NULL DEFAULT '',
   C5 VARCHAR(50) NOT NULL DEFAULT '',
   C6 VARCHAR(50) NOT NULL DEFAULT '',
@@ -340,6 +344,7 @@ CREATE TABLE SpecialEntries (
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
 );
 

@@ -282,27 +282,58 @@ Namespace Manage
         End Sub
 
         Public Shared Sub ChangePassword(ByVal intEmployeeId As Integer, ByVal strPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE EmployeeId=@EmployeeId", "@LoginPassword", strPassword, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub ChangeEmployeePassword(ByVal intEmployeeId As Integer, ByVal strPassword As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET LoginPassword=@LoginPassword, MigrateToOtherCryptography=1 WHERE EmployeeId=@EmployeeId", "@LoginPassword", strPassword, "@EmployeeId", intEmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub CheckValidEmployeeEmailID(ByRef objEmployee As Employee, ByVal strEmailId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The employee with this e-mail address; its code stays "" when there is none.
+            Try
+                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT EmployeeId, EmployeeCode, EmployeeName, Email, LoginName FROM Employees WHERE Email=@Email AND RecordStatus=1 ORDER BY EmployeeId LIMIT 1", "@Email", strEmailId.Trim())
+                If dtEmployees.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateUniqueCodeToEmployeeValidateForgotPasswordLink(ByVal objEmployee As Employee, ByVal strUniqueCode As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The code the password-reset link carries; "" makes the link invalid.
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET ResetPasswordCode=@Code WHERE EmployeeId=@EmployeeId", "@Code", strUniqueCode, "@EmployeeId", objEmployee.EmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub UpdateUniqueCodeToValidateForgotPasswordLink(ByVal objEmployee As Employee, ByVal strUniqueCode As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The code the password-reset link carries; "" makes the link invalid.
+            Try
+                DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET ResetPasswordCode=@Code WHERE EmployeeId=@EmployeeId", "@Code", strUniqueCode, "@EmployeeId", objEmployee.EmployeeId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Function GetEmployeeDetailToResetPasswordViaMailLink(ByVal strEmployeeId As String, ByVal strEmailId As String, ByVal strUniqueCode As String) As String
-            Throw New NotImplementedException()
+            ' "" when the link's employee, e-mail address and code match the last reset asked for.
+            Dim objCount As Object = DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM Employees WHERE EmployeeId=@EmployeeId AND Email=@Email AND ResetPasswordCode=@Code AND ResetPasswordCode<>'' AND RecordStatus=1", "@EmployeeId", CInt(strEmployeeId), "@Email", strEmailId, "@Code", strUniqueCode)
+            If CInt(objCount) = 0 Then
+                Return "This link has expired or is invalid. Please contact admin for further detail or click below."
+            End If
+            Return ""
         End Function
 #End Region
 
@@ -334,10 +365,7 @@ Namespace Manage
         ''' <summary>Fills the employee (by EmployeeId) with all its row holds: its personal details, e-mail and login among them.</summary>
         Public Shared Sub GetEmployeeotherDetailsById(ByRef objEmployee As Employee, ByRef objError As ErrorObj)
             Try
-                Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Employees WHERE EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
-                If dtEmployees.Rows.Count > 0 Then
-                    DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
-                End If
+                LoadEmployeeById(objEmployee)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -425,7 +453,13 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeDetailsByLoginEmployeeId(ByRef dsEmployeeDetails As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The signed-in employee's row with the names of the company, department and category.
+            Try
+                dsEmployeeDetails = New DataSet
+                dsEmployeeDetails.Tables.Add(DatabaseConnection.GetDataTable(EmployeeSelect & " WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", CInt(strEmployeeId)))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeDepartmentsListForESS(ByRef dsDepartments As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
@@ -601,7 +635,14 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetEmployeeNamesListByFilterExpression(ByRef arrEmployees As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The employees the condition selects, each as Id and "EmployeeCode:EmployeeName", by code.
+            Try
+                For Each drEmployee As DataRow In DatabaseConnection.GetDataTable("SELECT EmployeeId, EmployeeCode, EmployeeName FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ") ORDER BY EmployeeCode").Rows
+                    arrEmployees.Add(New RecordList With {.Id = CInt(drEmployee("EmployeeId")), .Name = drEmployee("EmployeeCode").ToString() & ":" & drEmployee("EmployeeName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDepartmentHeadListByDepartmentId(ByRef arrDepartmentHeads As ArrayList, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
@@ -813,7 +854,16 @@ Namespace Manage
         End Sub
 
         Public Shared Sub GetManualRequestsCountForESS(ByRef strTotalCount As String, ByVal strCompanyId As String, ByVal strFilterExpression As String, ByRef objError As ErrorObj)
-            GetCountForESS(strTotalCount, "SELECT COUNT(*) FROM ManualEntries WHERE IsApproved=0 AND " & SubordinatesCondition(strFilterExpression), objError)
+            ' Punches entered by hand wait for approval in the month tables (ManualEntryManagement).
+            Try
+                Dim arrCounts As New List(Of String)
+                For Each strTable As String In ManualEntryManagement.AllLogTables()
+                    arrCounts.Add("SELECT COUNT(*) AS Pending FROM " & strTable & " WHERE IsApproved=0 AND UserId IN (SELECT EmployeeCodeInDevice FROM Employees WHERE RecordStatus=1 AND (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & "))")
+                Next
+                strTotalCount = If(arrCounts.Count = 0, "0", DatabaseConnection.ExecuteScalar("SELECT SUM(Pending) FROM (" & String.Join(" UNION ALL ", arrCounts) & ") AS Counts").ToString())
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 #End Region
 
@@ -829,6 +879,19 @@ Namespace Manage
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
+        End Sub
+#End Region
+
+#Region "Self-service details"
+        ' The employee rows with the names of their company, department and category.
+        Private Const EmployeeSelect As String = "SELECT e.*, c.CompanySName, c.CompanyFName, d.DepartmentSName, d.DepartmentFName, cat.CategorySName FROM Employees e LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId LEFT JOIN Categories cat ON cat.CategoryId=e.CategoryId"
+
+        ''' <summary>Fills the employee objEmployee.EmployeeId names; it stays as it is when there is none.</summary>
+        Private Shared Sub LoadEmployeeById(ByVal objEmployee As Employee)
+            Dim dtEmployees As DataTable = DatabaseConnection.GetDataTable(EmployeeSelect & " WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", objEmployee.EmployeeId)
+            If dtEmployees.Rows.Count > 0 Then
+                DatabaseConnection.LoadObject(dtEmployees.Rows(0), objEmployee, dictEmployeeFields)
+            End If
         End Sub
 #End Region
 

@@ -54,13 +54,12 @@ Namespace Manage
 
         ''' <summary>Saves the entry's type, dates, day fraction, remarks and approval over the entry with its LeaveEntryId.</summary>
         Public Shared Sub UpdateLeaveEntryById(ByVal objLeaveEntry As LeaveEntry, ByRef objError As ErrorObj)
+            ' An empty LeaveStatus keeps the entry's.
             Try
-                Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
-                DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET LeaveTypeId=@LeaveTypeId, FromDate=@FromDate, ToDate=@ToDate, LeaveDuration=@LeaveDuration, LeaveStatus=@LeaveStatus, Remarks=@Remarks," &
-                    " IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy, LastModifiedDate=NOW() WHERE LeaveEntryId=@LeaveEntryId",
-                    "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", LeaveDays(objLeaveEntry, strLeaveStatus),
-                    "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy,
-                    "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@LeaveEntryId", objLeaveEntry.LeaveEntryId)
+                DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET FromDate=@FromDate, ToDate=@ToDate, LeaveTypeId=@LeaveTypeId, Remarks=@Remarks, IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LeaveStatus=COALESCE(NULLIF(@LeaveStatus, ''), LeaveStatus), LastModifiedBy=@LastModifiedBy, LastModifiedDate=@Now WHERE LeaveEntryId=@LeaveEntryId",
+                    "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", ApprovedFlag(objLeaveEntry.IsApproved),
+                    "@ApprovedBy", objLeaveEntry.ApprovedBy, "@LeaveStatus", objLeaveEntry.LeaveStatus, "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@Now", Now, "@LeaveEntryId", objLeaveEntry.LeaveEntryId)
+                DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET LeaveDuration=CASE LeaveStatus WHEN 'HalfDay' THEN 0.5 WHEN 'QuarterDay' THEN 0.25 WHEN '3/4Day' THEN 0.75 ELSE 1 END * (DATEDIFF(ToDate, FromDate)+1) WHERE LeaveEntryId=@LeaveEntryId", "@LeaveEntryId", objLeaveEntry.LeaveEntryId)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -86,7 +85,12 @@ Namespace Manage
         End Function
 
         Public Shared Sub GetLeaveEntryDetailsByEmployee(ByRef dvLeaveEntries As DataView, ByVal intEmployeeId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            ' The employee's approved leaves with their type's short name.
+            Try
+                dvLeaveEntries = New DataView(DatabaseConnection.GetDataTable("SELECT le.*, lt.LeaveTypeSName, lt.LeaveTypeFName FROM LeaveEntries le LEFT JOIN LeaveTypes lt ON lt.LeaveTypeId=le.LeaveTypeId WHERE le.EmployeeId=@EmployeeId AND le.IsApproved<>0 ORDER BY le.FromDate", "@EmployeeId", intEmployeeId))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -137,6 +141,15 @@ Namespace Manage
                 objError.Message = ex.Message
             End Try
         End Sub
+
+        #End Region
+
+        #Region " Helpers "
+
+        ''' <summary>IsApproved as the pages give it ("-1", "True", "0"...) as the flag stored.</summary>
+        Private Shared Function ApprovedFlag(ByVal strIsApproved As String) As Integer
+            Return If(strIsApproved <> "" AndAlso strIsApproved <> "0" AndAlso strIsApproved.ToLower() <> "false", -1, 0)
+        End Function
 
         #End Region
 

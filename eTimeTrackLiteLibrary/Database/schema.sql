@@ -344,7 +344,6 @@ CREATE TABLE SpecialEntries (
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
-  LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
 );
 

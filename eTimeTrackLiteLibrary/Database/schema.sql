@@ -1158,5 +1158,3 @@ CREATE TABLE DeviceGreetings (
   ValidMinutes INT NOT NULL DEFAULT 0
 );
 
--- Manage_EmployeeOutDoorEntries (009) shows when an entry last changed.
-ALTER TABLE SpecialEntries ADD COLUMN LastModifiedDate DATETIME NULL ON UPDATE CURRENT_TIMESTAMP;

@@ -67,7 +67,8 @@ Public Class BackgroundLoopTests
               "FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Size=4" & vbTab & "Valid=1" & vbTab & "TMP=ABCD" & vbLf &
               "OPLOG 4" & vbTab & "0" & vbTab & "2024-05-06 08:00:00" & vbTab & "1" & vbLf, "")
 
-        WaitFor(Function() CommandsFor(strPin).Count >= 2)
+        ' The loop stamps the device once it has handled the whole upload.
+        WaitFor(Function() CommandsFor(strPin).Count >= 2 AndAlso Scalar("SELECT OPStamp FROM Devices WHERE DeviceId=@Id", objDevice.Value.DeviceId).ToString() = "815")
         Dim intEmployeeId As Integer = CInt(Scalar("SELECT EmployeeId FROM Employees WHERE EmployeeCodeInDevice=@Id", strPin))
         Assert.Equal("Jo Bloggs 12 2", Scalar("SELECT CONCAT(EmployeeName, ' ', EmployeeDevicePassword, ' ', EmployeeDeviceGroup) FROM Employees WHERE EmployeeId=@Id", intEmployeeId))
         Assert.Equal("Fingerprint 3 ABCD 9", Scalar("SELECT CONCAT(BioType, ' ', BioId, ' ', Bio, ' ', BioVersion) FROM EmployeesBio WHERE EmployeeId=@Id", intEmployeeId))

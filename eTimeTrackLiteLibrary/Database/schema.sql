@@ -344,6 +344,7 @@ CREATE TABLE SpecialEntries (
   IsApproved SMALLINT NOT NULL DEFAULT 0,
   ApprovedBy VARCHAR(50) NOT NULL DEFAULT '',
   LastModifiedBy VARCHAR(50) NOT NULL DEFAULT '',
+  LastModifiedDate DATETIME NULL,
   CreatedDate DATETIME NULL
 );
 
@@ -1156,9 +1157,6 @@ CREATE TABLE DeviceGreetings (
   StartTime VARCHAR(16) NOT NULL DEFAULT '',
   ValidMinutes INT NOT NULL DEFAULT 0
 );
-
--- Manage_EmployeeOutDoorEntries (009) shows when an entry last changed.
-ALTER TABLE SpecialEntries ADD COLUMN LastModifiedDate DATETIME NULL ON UPDATE CURRENT_TIMESTAMP;
 
 -- A device's going online or offline ("Online", "Offline"), as the downloader (Source) saw it.
 CREATE TABLE DeviceConnectivityLogs (

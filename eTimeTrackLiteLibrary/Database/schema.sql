@@ -1109,3 +1109,70 @@ CREATE TABLE FTPFormatSettings (
   BreakIn_txtbx_value VARCHAR(255) NOT NULL DEFAULT '',
   BreakOut_txtbx_value VARCHAR(255) NOT NULL DEFAULT ''
 );
+
+-- The columns a custom export (CustomReport: "Attendance Logs", "Device Logs") writes, in order.
+CREATE TABLE CustomReportFields (
+  ReportName VARCHAR(100) NOT NULL,
+  FieldOrder INT NOT NULL DEFAULT 0,
+  FieldName VARCHAR(100) NOT NULL DEFAULT '',
+  FieldValueName VARCHAR(100) NOT NULL DEFAULT '',
+  KEY (ReportName)
+);
+
+-- Where the recalculated attendance is copied (one row): the parallel database and, for each
+-- detail, the column it goes into (blank: not copied) with its date or time format.
+CREATE TABLE ParallelAttLogExportDetails (
+  ParallelAttLogExportDetailsId INT PRIMARY KEY,
+  IsParallelDatabaseDowload INT NOT NULL DEFAULT 0,
+  DatabaseType VARCHAR(50) NOT NULL DEFAULT '',
+  ServerName VARCHAR(255) NOT NULL DEFAULT '',
+  Port VARCHAR(10) NOT NULL DEFAULT '',
+  Service VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseName VARCHAR(255) NOT NULL DEFAULT '',
+  DatabaseUserName VARCHAR(255) NOT NULL DEFAULT '',
+  DatabasePassword VARCHAR(255) NOT NULL DEFAULT '',
+  DBPath VARCHAR(255) NOT NULL DEFAULT '',
+  TableName VARCHAR(255) NOT NULL DEFAULT '',
+  EmployeeCode VARCHAR(255) NOT NULL DEFAULT '',
+  EmployeeName VARCHAR(255) NOT NULL DEFAULT '',
+  AttendanceDate VARCHAR(255) NOT NULL DEFAULT '',
+  AttendanceDateFormat VARCHAR(255) NOT NULL DEFAULT '',
+  Company VARCHAR(255) NOT NULL DEFAULT '',
+  Category VARCHAR(255) NOT NULL DEFAULT '',
+  Department VARCHAR(255) NOT NULL DEFAULT '',
+  Designation VARCHAR(255) NOT NULL DEFAULT '',
+  EmployementType VARCHAR(255) NOT NULL DEFAULT '',
+  InDate VARCHAR(255) NOT NULL DEFAULT '',
+  InDateFormat VARCHAR(255) NOT NULL DEFAULT '',
+  InTime VARCHAR(255) NOT NULL DEFAULT '',
+  InTimeFormat VARCHAR(255) NOT NULL DEFAULT '',
+  outDate VARCHAR(255) NOT NULL DEFAULT '',
+  outDateFormat VARCHAR(255) NOT NULL DEFAULT '',
+  outTime VARCHAR(255) NOT NULL DEFAULT '',
+  outTimeFormat VARCHAR(255) NOT NULL DEFAULT '',
+  Status VARCHAR(255) NOT NULL DEFAULT '',
+  StatusCode VARCHAR(255) NOT NULL DEFAULT '',
+  Duration VARCHAR(255) NOT NULL DEFAULT '',
+  LateBy VARCHAR(255) NOT NULL DEFAULT '',
+  EarlyBy VARCHAR(255) NOT NULL DEFAULT '',
+  OverTime VARCHAR(255) NOT NULL DEFAULT '',
+  IsOnLeave VARCHAR(255) NOT NULL DEFAULT '',
+  LeaveType VARCHAR(255) NOT NULL DEFAULT '',
+  IsOnOD VARCHAR(255) NOT NULL DEFAULT '',
+  ODDuration VARCHAR(255) NOT NULL DEFAULT '',
+  PunchRecords VARCHAR(255) NOT NULL DEFAULT '',
+  ShiftName VARCHAR(255) NOT NULL DEFAULT '',
+  InDevice VARCHAR(255) NOT NULL DEFAULT '',
+  InLocation VARCHAR(255) NOT NULL DEFAULT '',
+  outDevice VARCHAR(255) NOT NULL DEFAULT '',
+  outLocation VARCHAR(255) NOT NULL DEFAULT '',
+  IsReservedField1 INT NOT NULL DEFAULT 0,
+  ReservedField1 VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField1Value VARCHAR(255) NOT NULL DEFAULT '',
+  IsReservedField2 INT NOT NULL DEFAULT 0,
+  ReservedField2 VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField2Value VARCHAR(255) NOT NULL DEFAULT '',
+  IsReservedField3 INT NOT NULL DEFAULT 0,
+  ReservedField3 VARCHAR(255) NOT NULL DEFAULT '',
+  ReservedField3Value VARCHAR(255) NOT NULL DEFAULT ''
+);

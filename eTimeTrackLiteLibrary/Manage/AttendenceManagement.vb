@@ -6,8 +6,17 @@ Namespace Manage
     Public Class AttendenceManagement
 
 #Region "Get"
+        ''' <summary>The calculated attendance of every employee on the date, as AttendenceLogs items.</summary>
         Public Shared Sub GetAttendanceLogDetailsByAttDate(ByVal strAttendanceDate As String, ByRef arrAttendanceLogs As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                For Each drLog As DataRow In DatabaseConnection.GetDataTable("SELECT * FROM AttendanceLogs WHERE AttendanceDate=@AttendanceDate ORDER BY EmployeeId", "@AttendanceDate", CDate(strAttendanceDate).Date).Rows
+                    Dim objLog As New AttendenceLogs
+                    DatabaseConnection.LoadObject(drLog, objLog, Nothing)
+                    arrAttendanceLogs.Add(objLog)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetEmployeeAttendanceLogDetailsByAttDate(ByVal strEmployeeId As String, ByVal strAttendanceDate As String, ByRef objAttendenceLogs As AttendenceLogs, ByRef objError As ErrorObj)

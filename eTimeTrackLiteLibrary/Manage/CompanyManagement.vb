@@ -39,8 +39,16 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>Fills the company with its CompanyId from the database; one that isn't there stays as it is.</summary>
         Public Shared Sub GetCompanyDetailsById(ByRef objCompany As Company, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtCompanies As DataTable = DatabaseConnection.GetDataTable("SELECT CompanyId, CompanyFName, CompanySName, CompanyAddress AS Address, IsVisible FROM Companies WHERE CompanyId=@CompanyId", "@CompanyId", objCompany.CompanyId)
+                If dtCompanies.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtCompanies.Rows(0), objCompany, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub getCompanyIdbyCompanySName(ByRef objCompany As Company, ByRef objError As ErrorObj)

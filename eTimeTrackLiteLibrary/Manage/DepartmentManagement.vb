@@ -34,8 +34,16 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Fills the department with its DepartmentId from the database; one that isn't there stays as it is.</summary>
         Public Shared Sub GetDepartmentDetailsById(ByRef objDepartment As Department, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDepartments As DataTable = DatabaseConnection.GetDataTable("SELECT DepartmentId, DepartmentFName AS DepartmentFullName, DepartmentSName AS DepartmentShortName, Description FROM Departments WHERE DepartmentId=@DepartmentId", "@DepartmentId", objDepartment.DepartmentId)
+                If dtDepartments.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDepartments.Rows(0), objDepartment, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Every department (DepartmentId, DepartmentFName, DepartmentSName, Description), by short name.</summary>

@@ -80,12 +80,25 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Fills the device with its DeviceId from the database; one that isn't there stays as it is.</summary>
         Public Shared Sub GetDeviceDetailsById(ByRef objDevice As Device, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDevices As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM Devices WHERE DeviceId=@DeviceId", "@DeviceId", objDevice.DeviceId)
+                If dtDevices.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDevices.Rows(0), objDevice, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>The id of the device with this short name; 0 when there is none.</summary>
         Public Shared Sub GetDeviceIdByName(ByVal strDeviceName As String, ByRef intDeviceId As Integer, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                intDeviceId = CInt(If(DatabaseConnection.ExecuteScalar("SELECT DeviceId FROM Devices WHERE DeviceSName=@DeviceSName AND RecordStatus=1 ORDER BY DeviceId LIMIT 1", "@DeviceSName", strDeviceName), 0))
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The device of the serial number (0 when none), whether it is a master ("1"), its face-device type and its stored activation code.</summary>
@@ -652,8 +665,16 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Where the recalculated attendance is copied (ParallelAttLogExportDetails, one row); without it nothing is copied.</summary>
         Public Shared Sub GetAttendanceLogsParallelDatabaseDetails(ByRef objParallelAttLogExportDetails As ParallelAttLogExportDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDetails As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM ParallelAttLogExportDetails WHERE ParallelAttLogExportDetailsId=1")
+                If dtDetails.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDetails.Rows(0), objParallelAttLogExportDetails, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub GetDeviceLogListForParallelDB(ByRef dsDeviceLogs As DataSet, ByVal strFromDate As String, ByVal strToDate As String, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByRef objError As ErrorObj)
@@ -668,12 +689,45 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Puts a day's attendance into a parallel database reached through OLE DB (SQL Server, Oracle,
+        ''' MS Access): a row the check query finds is deleted first, then the row is inserted.
+        ''' </summary>
         Public Shared Sub AddAttendanceLogsToParallelDatabase(ByVal strInsertQuery As String, ByVal strCheckRecordExistsQuery As String, ByVal strDeleteQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Using objConnection As New System.Data.OleDb.OleDbConnection(strConnectionString)
+                    objConnection.Open()
+                    Dim objCommand As New System.Data.OleDb.OleDbCommand(strCheckRecordExistsQuery, objConnection)
+                    If objCommand.ExecuteScalar() IsNot Nothing Then
+                        objCommand.CommandText = strDeleteQuery
+                        objCommand.ExecuteNonQuery()
+                    End If
+                    objCommand.CommandText = strInsertQuery
+                    objCommand.ExecuteNonQuery()
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' As AddAttendanceLogsToParallelDatabase, for a MySQL parallel database named by an ODBC
+        ''' connection string (SERVER, Port, DATABASE, UID, PASSWORD; its DRIVER is not needed here).
+        ''' </summary>
         Public Shared Sub AddAttendanceLogsToParallelMySqlDatabase(ByVal strInsertQuery As String, ByVal strCheckRecordExistsQuery As String, ByVal strDeleteQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objOdbcString As New System.Data.Common.DbConnectionStringBuilder With {.ConnectionString = strConnectionString}
+                objOdbcString.Remove("DRIVER")
+                Using objConnection As New MySqlConnector.MySqlConnection(New MySqlConnector.MySqlConnectionStringBuilder(objOdbcString.ConnectionString).ConnectionString)
+                    objConnection.Open()
+                    If DatabaseConnection.GetDataTable(objConnection, DatabaseConnection.ToSqlCondition(strCheckRecordExistsQuery)).Rows.Count > 0 Then
+                        DatabaseConnection.ExecuteNonQuery(objConnection, DatabaseConnection.ToSqlCondition(strDeleteQuery))
+                    End If
+                    DatabaseConnection.ExecuteNonQuery(objConnection, strInsertQuery)
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

@@ -9,12 +9,14 @@ Namespace Manage
 
         ''' <summary>
         ''' The calculated days the condition selects, with their employees' details, company logo
-        ''' (Logo) and shift (its short name, times, breaks and partial day); added to dsReport as a table.
+        ''' (Logo) and shift (its short name, times, breaks and partial day), and the minutes the employee
+        ''' came before the shift's begin (EarlyComingBy); added to dsReport as a table.
         ''' </summary>
         Public Shared Sub LoadReportData(ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByRef dsReport As DataSet)
             Try
                 Dim strSql As String = "SELECT * FROM (SELECT a.*, a.InTime AS InDateTime, a.OutTime AS OutDateTime, GREATEST(a.ShiftDuration - a.Duration, 0) AS LossOfHours," &
-                    " e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.EmployementType, e.Location, e.Division, e.SubDepartment, e.Team, e.Grade, e.Gender, e.ContactNo, e.DOJ, e.Status AS EmployeesStatus," &
+                    " IF(YEAR(a.InTime)>1900 AND s.BeginTime<>'', GREATEST(TIMESTAMPDIFF(MINUTE, a.InTime, TIMESTAMP(DATE(a.AttendanceDate), s.BeginTime)), 0), 0) AS EarlyComingBy," &
+                    " e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId, e.CategoryId, e.Designation, e.EmployementType, e.Location, e.Division, e.SubDepartment, e.Team, e.Grade, e.Gender, e.ContactNo, e.DOJ, e.Status AS EmployeesStatus, e.RecordStatus," &
                     " c.CompanySName, c.CompanyFName, c.CompanyAddress, c.CompanyLogo AS Logo, d.DepartmentSName, d.DepartmentFName, cat.CategorySName," &
                     " s.ShiftSName, s.ShiftFName, s.BeginTime, s.EndTime, COALESCE(s.Break1Duration, 0) AS Break1Duration, COALESCE(s.Break2Duration, 0) AS Break2Duration, s.IsPartialDayApplicable, s.PartialDay, s.PartialDayBeginTime, s.PartialDayEndTime" &
                     " FROM AttendanceLogs a INNER JOIN Employees e ON e.EmployeeId=a.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
@@ -199,12 +201,29 @@ Namespace Manage
 
         #Region " Custom Reports "
 
+        ''' <summary>The saved columns of the custom export, in their order, as RecordList items (Id: the position, Name, Valuename: the column).</summary>
         Public Shared Sub GetCustomReportField(ByVal strReportName As String, ByRef objError As ErrorObj, ByRef alFields As ArrayList)
-            Throw New NotImplementedException()
+            Try
+                For Each drField As DataRow In DatabaseConnection.GetDataTable("SELECT FieldOrder, FieldName, FieldValueName FROM CustomReportFields WHERE ReportName=@ReportName ORDER BY FieldOrder", "@ReportName", strReportName).Rows
+                    alFields.Add(New RecordList With {.Id = CInt(drField("FieldOrder")), .Name = drField("FieldName").ToString(), .Valuename = drField("FieldValueName").ToString()})
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>Saves the columns of the custom export (RecordList items) in the list's order, in place of those saved before.</summary>
         Public Shared Sub SaveExportedList(ByVal strReportName As String, ByVal alFields As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM CustomReportFields WHERE ReportName=@ReportName", "@ReportName", strReportName)
+                For nIndex As Integer = 0 To alFields.Count - 1
+                    Dim objField As RecordList = CType(alFields(nIndex), RecordList)
+                    DatabaseConnection.ExecuteNonQuery("INSERT INTO CustomReportFields (ReportName, FieldOrder, FieldName, FieldValueName) VALUES (@ReportName, @FieldOrder, @FieldName, @FieldValueName)",
+                        "@ReportName", strReportName, "@FieldOrder", nIndex, "@FieldName", objField.Name, "@FieldValueName", objField.Valuename)
+                Next
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>The custom overtime report's settings: a table of their one row, or none before they are first saved.</summary>

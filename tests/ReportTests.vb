@@ -93,6 +93,84 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub ChangeType_ClearsTheReport_AndTheLogoOptionGoesWithDeviceWise()
+        Dim strCode As String = UniqueName("lr")
+        MakePunchingEmployee(strCode)
+        Punch(strCode, #2/20/2024 9:00:00 AM#, "in")
+        Dim objClient As SiteClient = OpenLogRecords()
+        objClient.PostBack("", DateFields(#2/20/2024#, #2/20/2024#, "btn_GenerateReport", "Generate Report", "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", strCode))
+        Assert.Contains("<h3>Log Records (Device Wise)</h3>", objClient.Html)
+
+        objClient.PostBack("drp_ReportType", "drp_ReportType", "Date Wise")
+        Assert.DoesNotContain("<h3>", objClient.Html)
+        Assert.Contains("chk_ShowCompanyLogo", objClient.Html)
+        objClient.PostBack("drp_ReportType", "drp_ReportType", "Device Wise")
+        Assert.DoesNotContain("chk_ShowCompanyLogo", objClient.Html)
+    End Sub
+
+    ''' <summary>The Covid-19 and device logs count modes the menu opens: their own options and titles.</summary>
+    <Fact>
+    Public Sub Open_InTheCovidOrCountMode_ShowsItsOptions()
+        Dim objDevice As Device = RootPagesDevice()
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get("/Reports/LogRecords.aspx?ReportName=Covid19")
+        Assert.Contains("<b>Covid-19 In/Out Logs</b>", objClient.Html)
+        Assert.Contains("ddl_TempFrom", objClient.Html)
+        Assert.Contains(">" & objDevice.DeviceFName & "<", objClient.Html)
+        Assert.DoesNotContain(">" & TestDevice().DeviceFName & "<", objClient.Html)
+
+        AdminMain(objClient)
+        objClient.Get("/Reports/LogRecords.aspx?ReportName=Device%20Logs%20Count%20Report")
+        Assert.Contains("drp_StartHour", objClient.Html)
+        Assert.DoesNotContain("Drp_ToDateDD", objClient.Html)
+        Assert.DoesNotContain("ddl_TempFrom", objClient.Html)
+    End Sub
+
+    ''' <summary>Readings of 36.5 (mask on), 38 (mask on) and 38.5 (mask off): from 37.5 with the mask on keeps the 38.</summary>
+    <Theory>
+    <InlineData("Device Wise", "", "Covid-19 Log Records (Device Wise)")>
+    <InlineData("Employee Wise", "", "Covid-19 Log Records (Employee Wise)")>
+    <InlineData("Date Wise", "on", "Covid-19 Log Records with Photo (Date Wise)")>
+    Public Sub Generate_Covid19_ListsTheReadingsInTheRangeAndMaskChosen(ByVal strReportType As String, ByVal strPhoto As String, ByVal strTitle As String)
+        Dim strCode As String = UniqueName("cv")
+        MakePunchingEmployee(strCode)
+        TemperatureReading(strCode, #2/21/2024 9:00:00 AM#, 36.5, True)
+        TemperatureReading(strCode, #2/21/2024 10:00:00 AM#, 38, True)
+        TemperatureReading(strCode, #2/21/2024 11:00:00 AM#, 38.5, False)
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get("/Reports/LogRecords.aspx?ReportName=Covid19")
+
+        objClient.PostBack("", DateFields(#2/21/2024#, #2/21/2024#, "btn_GenerateReport", "Generate Report", "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", strCode,
+            "drp_ReportType", strReportType, "chk_ShowAttPhoto", strPhoto, "ddl_TempFrom", "37.5", "ddl_Mask", "ON"))
+
+        Assert.Contains("<h3>" & strTitle & "</h3>", objClient.Html)
+        Dim drRow As Dictionary(Of String, String) = ReportRows(objClient.Html, "AttendanceDetails_LogRecords").Single()
+        Assert.Equal({strCode, "38.00", "True"}, {drRow("EmployeeCode"), drRow("Log15"), drRow("Log16")})
+    End Sub
+
+    ''' <summary>The count mode: how many punches each device took on the day between the times chosen.</summary>
+    <Fact>
+    Public Sub Generate_DeviceLogsCount_CountsTheDevicesPunchesInTheWindow()
+        Dim strCode As String = UniqueName("lc")
+        MakePunchingEmployee(strCode)
+        For Each dtPunch As Date In {#2/22/2024 9:00:00 AM#, #2/22/2024 11:30:00 AM#, #2/22/2024 1:00:00 PM#}
+            Punch(strCode, dtPunch, "in")
+        Next
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get("/Reports/LogRecords.aspx?ReportName=Device%20Logs%20Count%20Report")
+
+        objClient.PostBack("", "Drp_FromDateDD", "22", "Drp_FromDateMM", "2", "Drp_FromDateYYYY", "2024", "btn_GenerateReport", "Generate Report", "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", strCode,
+            "drp_StartHour", "08", "drp_StartMinuts", "00", "drp_EndHour", "12", "drp_EndMinuts", "00")
+
+        Assert.Contains("<h3>Device Logs Count</h3>", objClient.Html)
+        Dim drRow As Dictionary(Of String, String) = ReportRows(objClient.Html, "AttendanceDetails_LogRecords").Single()
+        Assert.Equal({TestDevice().DeviceFName, "22-Feb-2024", "2"}, {drRow("DeviceName"), drRow("LogDate"), drRow("Log1")})
+    End Sub
+
+    <Fact>
     Public Sub Open_WithoutTheReportPermission_ShowsThePermissionNotice()
         Dim objClient As SiteClient = UserMain(69)
         objClient.Get("/Reports/LogRecords.aspx")

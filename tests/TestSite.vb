@@ -210,4 +210,14 @@ Public Module TestSite
         Return If(objSelected.Success, objSelected, Regex.Match(strSelect, "<option value=""([^""]*)""")).Groups(1).Value
     End Function
 
+    ''' <summary>A punch of the temperature device (RootPagesDevice) with its reading, as the device sends them.</summary>
+    Public Sub TemperatureReading(ByVal strUserId As String, ByVal dtLogDate As Date, ByVal dblTemperature As Double, ByVal blnMaskOn As Boolean)
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = RootPagesDevice().DeviceId, .DeviceEmpCode = strUserId, .LogDate = dtLogDate, .DeviceDirection = "in", .WorkCode = "0"}, objError)
+        Assert.Equal("", objError.Message)
+        ' The reading comes with the device's punch through the background loop; here it is set on the punch stored.
+        DatabaseConnection.ExecuteNonQuery("UPDATE " & DeviceManagement.DeviceLogTable(dtLogDate) & " SET BodyTemperature=@BodyTemperature, IsMaskOn=@IsMaskOn WHERE DeviceId=@DeviceId AND UserId=@UserId AND LogDate=@LogDate",
+            "@BodyTemperature", dblTemperature, "@IsMaskOn", blnMaskOn, "@DeviceId", RootPagesDevice().DeviceId, "@UserId", strUserId, "@LogDate", dtLogDate)
+    End Sub
+
 End Module

@@ -86,15 +86,15 @@ Public Class DailyAttendanceReportTests
         Assert.DoesNotContain("<h3>", objClient.Html)
     End Sub
 
-    ''' <summary>The status filter keeps the days of the chosen status; a day without its out punch says so.</summary>
+    ''' <summary>The status filter keeps the days of the chosen status (here in before the shift's 09:00); a day without its out punch says so.</summary>
     <Fact>
     Public Sub Generate_WithAStatusFilter_KeepsTheDaysOfThatStatus()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("da"), "pass")
         MakeAttendanceLog(objEmployee.EmployeeId, #3/5/2024#, "09:00", "18:00")
-        MakeAttendanceLog(objEmployee.EmployeeId, #3/6/2024#, "10:00", "")
+        MakeAttendanceLog(objEmployee.EmployeeId, #3/6/2024#, "08:30", "")
         Dim objClient As SiteClient = OpenReport("")
 
-        objClient.PostBack("", Fields(#3/5/2024#, objEmployee.EmployeeCode, "Drp_ToDateDD", "6", "chk_SelectStatus", "on", "Lst_SelectStatus", "Late Coming"))
+        objClient.PostBack("", Fields(#3/5/2024#, objEmployee.EmployeeCode, "Drp_ToDateDD", "6", "chk_SelectStatus", "on", "Lst_SelectStatus", "Early Coming"))
 
         Dim drRow As Dictionary(Of String, String) = ReportRows(objClient.Html, "AttendanceDetails_AttendanceLog").Single()
         Assert.Equal("06-Mar-2024", drRow("AttendanceDate"))

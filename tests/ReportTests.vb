@@ -93,7 +93,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub ChangeType_ClearsTheReport_AndTheLogoOptionGoesWithDeviceWise()
+    Public Sub Generate_DeviceOrDateWise_AndATypeChangeClearsTheReport_TheLogoOptionGoingWithDeviceWise()
         Dim strCode As String = UniqueName("lr")
         MakePunchingEmployee(strCode)
         Punch(strCode, #2/20/2024 9:00:00 AM#, "in")
@@ -104,6 +104,9 @@ Public Class ReportTests
         objClient.PostBack("drp_ReportType", "drp_ReportType", "Date Wise")
         Assert.DoesNotContain("<h3>", objClient.Html)
         Assert.Contains("chk_ShowCompanyLogo", objClient.Html)
+        objClient.PostBack("", "btn_GenerateReport", "Generate Report")
+        Assert.Contains("<h3>Log Records (Date Wise)</h3><div>ShowLogo: N</div>", objClient.Html)
+        Assert.Equal(1, PunchRows(objClient.Html, strCode).Count)
         objClient.PostBack("drp_ReportType", "drp_ReportType", "Device Wise")
         Assert.DoesNotContain("chk_ShowCompanyLogo", objClient.Html)
     End Sub

@@ -770,6 +770,11 @@ CREATE TABLE LeaveTypes (
   MarkedAs VARCHAR(20) NOT NULL DEFAULT 'Present',
   Gender VARCHAR(10) NOT NULL DEFAULT ''
 );
+-- CL, SL and PL (ids 1 to 3) are kept: the leave types page may not rename or delete them.
+INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit) VALUES
+  (1, 'Casual Leave', 'CL', 12),
+  (2, 'Sick Leave', 'SL', 12),
+  (3, 'Privilege Leave', 'PL', 15);
 
 -- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
 CREATE TABLE CustomOTSettings (
@@ -803,7 +808,6 @@ CREATE TABLE CanteenTimings (
   DefaultItem INT NOT NULL DEFAULT 0
 );
 
--- The users each device holds (the device's verification group with them).
 -- The employees enrolled on each device.
 CREATE TABLE DeviceUsers (
   DeviceId INT NOT NULL,

@@ -1201,3 +1201,24 @@ ALTER TABLE LogRecordsFormatSettings ADD COLUMN UploadlogToTxtFile SMALLINT NOT 
 
 -- When a leave entry was last changed (the leave entries' lists show it).
 ALTER TABLE LeaveEntries ADD COLUMN LastModifiedDate DATETIME NULL;
+
+-- Manage_ShiftGroups (009): the shifts each shift group allows.
+CREATE TABLE ShiftGroupShifts (
+  ShiftGroupId INT NOT NULL,
+  ShiftId INT NOT NULL,
+  PRIMARY KEY (ShiftGroupId, ShiftId)
+);
+
+-- Manage_DeviceGreetings (009): a message a device shows from StartTime ("yyyy-MM-dd HH:mm") for
+-- ValidMinutes; GreetingType "Public" (to all) or "Personal" (to the employees it is assigned to).
+CREATE TABLE DeviceGreetings (
+  DeviceGreetingId INT AUTO_INCREMENT PRIMARY KEY,
+  DeviceId INT NOT NULL,
+  Content VARCHAR(500) NOT NULL DEFAULT '',
+  GreetingType VARCHAR(20) NOT NULL DEFAULT 'Public',
+  StartTime VARCHAR(16) NOT NULL DEFAULT '',
+  ValidMinutes INT NOT NULL DEFAULT 0
+);
+
+-- Manage_EmployeeOutDoorEntries (009) shows when an entry last changed.
+ALTER TABLE SpecialEntries ADD COLUMN LastModifiedDate DATETIME NULL ON UPDATE CURRENT_TIMESTAMP;

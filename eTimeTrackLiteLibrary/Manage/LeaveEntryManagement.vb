@@ -15,17 +15,7 @@ Namespace Manage
             Try
                 Dim arrEmployeeIds As ArrayList = If(objLeaveEntry.EmployeeList.Count > 0, objLeaveEntry.EmployeeList, New ArrayList From {objLeaveEntry.EmployeeId})
                 Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
-                Dim dblDays As Double
-                Select Case strLeaveStatus
-                    Case "3/4Day"
-                        dblDays = 0.75
-                    Case "HalfDay"
-                        dblDays = 0.5
-                    Case "QuarterDay"
-                        dblDays = 0.25
-                    Case Else
-                        dblDays = (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
-                End Select
+                Dim dblDays As Double = LeaveDays(objLeaveEntry, strLeaveStatus)
                 Dim dtLeaveType As DataTable = DatabaseConnection.GetDataTable("SELECT YearlyLimit, IsAllowNegativeBalance FROM LeaveTypes WHERE LeaveTypeId=@LeaveTypeId", "@LeaveTypeId", objLeaveEntry.LeaveTypeId)
                 For Each objEmployeeId As Object In arrEmployeeIds
                     If dtLeaveType.Rows.Count > 0 AndAlso CInt(dtLeaveType.Rows(0)("IsAllowNegativeBalance")) = 0 AndAlso CDbl(dtLeaveType.Rows(0)("YearlyLimit")) > 0 Then
@@ -48,12 +38,40 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>The days a leave takes: a fraction of a day, or the days from FromDate to ToDate.</summary>
+        Private Shared Function LeaveDays(ByVal objLeaveEntry As LeaveEntry, ByVal strLeaveStatus As String) As Double
+            Select Case strLeaveStatus
+                Case "3/4Day"
+                    Return 0.75
+                Case "HalfDay"
+                    Return 0.5
+                Case "QuarterDay"
+                    Return 0.25
+                Case Else
+                    Return (objLeaveEntry.ToDate.Date - objLeaveEntry.FromDate.Date).Days + 1
+            End Select
+        End Function
+
+        ''' <summary>Saves the entry's type, dates, day fraction, remarks and approval over the entry with its LeaveEntryId.</summary>
         Public Shared Sub UpdateLeaveEntryById(ByVal objLeaveEntry As LeaveEntry, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim strLeaveStatus As String = If(objLeaveEntry.LeaveStatus = "", "FullDay", objLeaveEntry.LeaveStatus)
+                DatabaseConnection.ExecuteNonQuery("UPDATE LeaveEntries SET LeaveTypeId=@LeaveTypeId, FromDate=@FromDate, ToDate=@ToDate, LeaveDuration=@LeaveDuration, LeaveStatus=@LeaveStatus, Remarks=@Remarks," &
+                    " IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy, LastModifiedDate=NOW() WHERE LeaveEntryId=@LeaveEntryId",
+                    "@LeaveTypeId", objLeaveEntry.LeaveTypeId, "@FromDate", objLeaveEntry.FromDate.Date, "@ToDate", objLeaveEntry.ToDate.Date, "@LeaveDuration", LeaveDays(objLeaveEntry, strLeaveStatus),
+                    "@LeaveStatus", strLeaveStatus, "@Remarks", objLeaveEntry.Remarks, "@IsApproved", CInt(Val(objLeaveEntry.IsApproved)), "@ApprovedBy", objLeaveEntry.ApprovedBy,
+                    "@LastModifiedBy", objLeaveEntry.LastModifiedBy, "@LeaveEntryId", objLeaveEntry.LeaveEntryId)
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         Public Shared Sub DeleteLeaveEntryById(ByVal alLeaveEntryIds As ArrayList, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                DatabaseConnection.ExecuteNonQuery("DELETE FROM LeaveEntries WHERE LeaveEntryId IN (" & DatabaseConnection.ToIdList(String.Join(",", alLeaveEntryIds.ToArray())) & ")")
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Fills dtLeaveEntry with the entry of the same employee, type and dates, if any; returns "" or an error message.</summary>

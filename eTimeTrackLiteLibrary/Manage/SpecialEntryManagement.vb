@@ -27,13 +27,10 @@ Namespace Manage
         ''' <summary>Saves the entry's dates, times, duration, remarks and approval over the entry with its SpecialEntryId.</summary>
         Public Shared Sub UpdateSpecialEntryById(ByVal objSpecialEntry As SpecialEntry, ByRef objError As ErrorObj)
             Try
-                With objSpecialEntry
-                    DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET FromDate=@FromDate, ToDate=@ToDate, SpecialType=@SpecialType, BeginTime=@BeginTime, EndTime=@EndTime, BeginTime2=@BeginTime2, EndTime2=@EndTime2," &
-                        " Duration=@Duration, Remarks=@Remarks, IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy WHERE SpecialEntryId=@SpecialEntryId",
-                        "@FromDate", .FromDate.Date, "@ToDate", .ToDate.Date, "@SpecialType", If(.SpecialType = "", "OD", .SpecialType), "@BeginTime", .BeginTime, "@EndTime", .EndTime,
-                        "@BeginTime2", .BeginTime2, "@EndTime2", .EndTime2, "@Duration", .Duration, "@Remarks", .Remarks, "@IsApproved", .IsApproved, "@ApprovedBy", .ApprovedBy,
-                        "@LastModifiedBy", .LastModifiedBy, "@SpecialEntryId", .SpecialEntryId)
-                End With
+                DatabaseConnection.ExecuteNonQuery("UPDATE SpecialEntries SET FromDate=@FromDate, ToDate=@ToDate, BeginTime=@BeginTime, EndTime=@EndTime, BeginTime2=@BeginTime2, EndTime2=@EndTime2, Duration=@Duration, SpecialType=@SpecialType, Remarks=@Remarks, IsApproved=@IsApproved, ApprovedBy=@ApprovedBy, LastModifiedBy=@LastModifiedBy, LastModifiedDate=@Now WHERE SpecialEntryId=@SpecialEntryId", "@SpecialEntryId", objSpecialEntry.SpecialEntryId,
+                    "@FromDate", objSpecialEntry.FromDate.Date, "@ToDate", objSpecialEntry.ToDate.Date, "@BeginTime", objSpecialEntry.BeginTime, "@EndTime", objSpecialEntry.EndTime, "@BeginTime2", objSpecialEntry.BeginTime2, "@EndTime2", objSpecialEntry.EndTime2,
+                    "@Duration", objSpecialEntry.Duration, "@SpecialType", If(objSpecialEntry.SpecialType = "", "OD", objSpecialEntry.SpecialType), "@Remarks", objSpecialEntry.Remarks, "@IsApproved", If(objSpecialEntry.IsApproved <> 0, -1, 0),
+                    "@ApprovedBy", objSpecialEntry.ApprovedBy, "@LastModifiedBy", objSpecialEntry.LastModifiedBy, "@Now", Now)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try
@@ -52,8 +49,10 @@ Namespace Manage
         ''' the employee (EmployeeCode, EmployeeName, CompanyId, DepartmentId, DepartmentSName).
         ''' </summary>
         Public Shared Sub GetSpecialEntryDetailsWithFilterExperession(ByRef dvSpecialEntries As DataView, ByVal strCompanyIdList As String, ByVal blnAccessInvisible As Boolean, ByVal strFilterExpression As String, ByRef objError As ErrorObj, ByVal strSortOrder As String)
+            ' The entries of the companies' employees the condition selects, by FromDate, with the
+            ' employee's code, name, company and department.
             Try
-                Dim strSql As String = "SELECT * FROM (SELECT se.*, e.EmployeeCode, e.EmployeeName, e.CompanyId, e.DepartmentId, d.DepartmentSName" &
+                Dim strSql As String = "SELECT * FROM (SELECT se.*, e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId, c.CompanySName, d.DepartmentSName" &
                     " FROM SpecialEntries se INNER JOIN Employees e ON e.EmployeeId=se.EmployeeId LEFT JOIN Companies c ON c.CompanyId=e.CompanyId LEFT JOIN Departments d ON d.DepartmentId=e.DepartmentId" &
                     " WHERE e.RecordStatus=1 AND e.CompanyId IN (" & DatabaseConnection.ToIdList(strCompanyIdList) & ")"
                 If Not blnAccessInvisible Then

@@ -60,8 +60,16 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Fills the company with its CompanyId from the database; one that isn't there stays as it is.</summary>
         Public Shared Sub GetCompanyDetailsById(ByRef objCompany As Company, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtCompanies As DataTable = DatabaseConnection.GetDataTable("SELECT CompanyId, CompanyFName, CompanySName, CompanyAddress AS Address, CompanyeMail, CompanyWebsite, IsVisible FROM Companies WHERE CompanyId=@CompanyId", "@CompanyId", objCompany.CompanyId)
+                If dtCompanies.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtCompanies.Rows(0), objCompany, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>Sets the CompanyId of the company with objCompany's short name; it stays as it is when there is none.</summary>

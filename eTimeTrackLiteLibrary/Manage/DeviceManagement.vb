@@ -848,8 +848,16 @@ Namespace Manage
             End Try
         End Sub
 
+        ''' <summary>Where the recalculated attendance is copied (ParallelAttLogExportDetails, one row); without it nothing is copied.</summary>
         Public Shared Sub GetAttendanceLogsParallelDatabaseDetails(ByRef objParallelAttLogExportDetails As ParallelAttLogExportDetails, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim dtDetails As DataTable = DatabaseConnection.GetDataTable("SELECT * FROM ParallelAttLogExportDetails WHERE ParallelAttLogExportDetailsId=1")
+                If dtDetails.Rows.Count > 0 Then
+                    DatabaseConnection.LoadObject(dtDetails.Rows(0), objParallelAttLogExportDetails, Nothing)
+                End If
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>
@@ -876,12 +884,45 @@ Namespace Manage
             Throw New NotImplementedException()
         End Sub
 
+        ''' <summary>
+        ''' Puts a day's attendance into a parallel database reached through OLE DB (SQL Server, Oracle,
+        ''' MS Access): a row the check query finds is deleted first, then the row is inserted.
+        ''' </summary>
         Public Shared Sub AddAttendanceLogsToParallelDatabase(ByVal strInsertQuery As String, ByVal strCheckRecordExistsQuery As String, ByVal strDeleteQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Using objConnection As New System.Data.OleDb.OleDbConnection(strConnectionString)
+                    objConnection.Open()
+                    Dim objCommand As New System.Data.OleDb.OleDbCommand(strCheckRecordExistsQuery, objConnection)
+                    If objCommand.ExecuteScalar() IsNot Nothing Then
+                        objCommand.CommandText = strDeleteQuery
+                        objCommand.ExecuteNonQuery()
+                    End If
+                    objCommand.CommandText = strInsertQuery
+                    objCommand.ExecuteNonQuery()
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
+        ''' <summary>
+        ''' As AddAttendanceLogsToParallelDatabase, for a MySQL parallel database named by an ODBC
+        ''' connection string (SERVER, Port, DATABASE, UID, PASSWORD; its DRIVER is not needed here).
+        ''' </summary>
         Public Shared Sub AddAttendanceLogsToParallelMySqlDatabase(ByVal strInsertQuery As String, ByVal strCheckRecordExistsQuery As String, ByVal strDeleteQuery As String, ByVal strConnectionString As String, ByRef objError As ErrorObj)
-            Throw New NotImplementedException()
+            Try
+                Dim objOdbcString As New System.Data.Common.DbConnectionStringBuilder With {.ConnectionString = strConnectionString}
+                objOdbcString.Remove("DRIVER")
+                Using objConnection As New MySqlConnector.MySqlConnection(New MySqlConnector.MySqlConnectionStringBuilder(objOdbcString.ConnectionString).ConnectionString)
+                    objConnection.Open()
+                    If DatabaseConnection.GetDataTable(objConnection, DatabaseConnection.ToSqlCondition(strCheckRecordExistsQuery)).Rows.Count > 0 Then
+                        DatabaseConnection.ExecuteNonQuery(objConnection, DatabaseConnection.ToSqlCondition(strDeleteQuery))
+                    End If
+                    DatabaseConnection.ExecuteNonQuery(objConnection, strInsertQuery)
+                End Using
+            Catch ex As Exception
+                objError.Message = ex.Message
+            End Try
         End Sub
 
         ''' <summary>

@@ -97,6 +97,8 @@ http {
   server {
     listen 127.0.0.1:$PORT;
     root $WEB;
+    # The pages are written in UTF-8 (as ASP.NET declares them); fastcgi-mono-server4 names no charset.
+    charset utf-8;
     location / {
       fastcgi_pass 127.0.0.1:$FCGIPORT;
       include /etc/nginx/fastcgi_params;

@@ -22,6 +22,8 @@ Public Class EmployeeOTRegisterTests
         Dim arrCells As String() = RowCells(objClient)
         Assert.Equal({objEmployee.EmployeeCode, objEmployee.EmployeeName}, arrCells.Take(2))
         Assert.Equal("P35", arrCells(2 + dtDay.Day))
+        ' The text it writes raw ("½CL") is UTF-8, and the page says so.
+        Assert.Equal("utf-8", objClient.CharSet)
         Assert.Equal("-", arrCells(2 + If(dtDay.Day = 1, 2, 1)))
 
         objClient.PostBack("", "txtName", "nobody-" & UniqueName(""), "btnGo", "Go")

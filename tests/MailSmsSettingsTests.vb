@@ -129,12 +129,14 @@ Public Class MailSmsSettingsTests
         objClient.PostBack("chk_IsAbsentSMS", "chk_IsAbsentSMS", "on")
         Assert.False(Disabled(objClient, "txt_AbsentTextFormat"))
         Assert.False(Disabled(objClient, "drp_ddFromDate"))
+        Assert.False(Disabled(objClient, "drp_HHBeginTime"))
 
         ' Unticked: the box is left out of the form.
         objClient.Html = Text.RegularExpressions.Regex.Replace(objClient.Html, "(<input[^>]*name=""chk_IsAbsentSMS""[^>]*?) checked=""checked""", "$1")
         objClient.PostBack("chk_IsAbsentSMS")
         Assert.True(Disabled(objClient, "txt_AbsentTextFormat"))
         Assert.True(Disabled(objClient, "drp_ddFromDate"))
+        Assert.True(Disabled(objClient, "drp_HHBeginTime"))
     End Sub
 
     <Fact>

@@ -280,7 +280,7 @@ Public Class PayrollPayslipTests
         PostSelected(objClient, "btn_recalculate")
 
         Assert.Equal({intPaySlipId, 9000}, {PaySlipId(objClient), LoadPaySlip(intPaySlipId).Basic})
-        Assert.Equal(2, Regex.Matches(PayslipRow(objClient), "<td class=""aspNetDisabled"">").Count)
+        Assert.Equal(2, Regex.Matches(PayslipRow(objClient), "<td disabled=""disabled"">").Count)
     End Sub
 
     ''' <summary>An employee with no structure in force gets a payslip of nothing; one who resigned before the month is not listed.</summary>

@@ -16,10 +16,11 @@ Public Class SiteClient
     Private ReadOnly objCookies As New CookieContainer()
     Private ReadOnly objHttp As HttpClient
 
-    ''' <summary>The page last loaded, and its address after redirects; a download's type and bytes.</summary>
+    ''' <summary>The page last loaded, and its address after redirects; a download's type, charset and bytes.</summary>
     Public Property Html As String = ""
     Public Property Url As Uri
     Public Property ContentType As String = ""
+    Public Property CharSet As String = ""
     Public Property Content As Byte()
 
     Public Sub New()
@@ -98,6 +99,7 @@ Public Class SiteClient
         Using objResponse As HttpResponseMessage = objHttp.SendAsync(objRequest).Result
             Content = objResponse.Content.ReadAsByteArrayAsync().Result
             ContentType = If(objResponse.Content.Headers.ContentType Is Nothing, "", objResponse.Content.Headers.ContentType.MediaType)
+            CharSet = If(objResponse.Content.Headers.ContentType Is Nothing, "", objResponse.Content.Headers.ContentType.CharSet)
             Url = objResponse.RequestMessage.RequestUri
         End Using
         Html = Encoding.UTF8.GetString(Content)

@@ -12,12 +12,12 @@
                 if (all || from.options[i].selected) { to.appendChild(from.options[i]); i--; }
             }
         }
-        // The lists' fields go back to the server in the hidden fields, each followed by a comma.
+        // The lists' fields go back to the server in the hidden fields, each followed by a comma; no list posts a selection.
         function KeepFields() {
             var lists = [['lst_exportToCsv', 'Hdn_ExportValueName', 'Hdn_ExportName'], ['lst_AvailableField', 'Hdn_SourceExportValueName', 'Hdn_SourceExportName']];
             for (var l = 0; l < lists.length; l++) {
                 var options = document.getElementById(lists[l][0]).options, values = '', names = '';
-                for (var i = 0; i < options.length; i++) { values += options[i].value + ','; names += options[i].text + ','; }
+                for (var i = 0; i < options.length; i++) { values += options[i].value + ','; names += options[i].text + ','; options[i].selected = false; }
                 document.getElementById(lists[l][1]).value = values;
                 document.getElementById(lists[l][2]).value = names;
             }

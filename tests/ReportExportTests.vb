@@ -96,16 +96,20 @@ Public Class ReportExportTests
         Assert.Equal({strCode & ",I,0540,0900,R2,", strCode & ",O,1080,1800,R2,"}, File.ReadAllLines(Path.Combine(strFolder, "20220908.txt")).Where(Function(strLine) strLine.Contains(strCode)).ToArray())
     End Sub
 
-    ''' <summary>The digits check reads the file extension box: a numeric extension is refused with the digits' message.</summary>
+    ''' <summary>The digits in the employee code are required and numeric.</summary>
     <Fact>
     Public Sub ThirdPartyPayroll_Export_ChecksItsFields()
         Dim objClient As SiteClient = OpenPage("/Reports/ExportThirdPartyPayroll.aspx")
-        Dim arrFields As String() = {"txtPath", NewFolder(), "txt_FileExtn", "txt", "drp_FileFormat", "yyyyMMdd", "drp_LogDateFormat", "HHmm", "txt_InSymbol", "I", "txt_OutSymbol", "O", "txt_ReservedField1", "R1", "txt_ReservedField2", "R2", "btn_Export", "Export"}
+        Dim arrFields As String() = {"txtPath", NewFolder(), "txt_FileExtn", "txt", "drp_FileFormat", "yyyyMMdd", "drp_LogDateFormat", "HHmm", "txt_InSymbol", "I", "txt_OutSymbol", "O", "txt_ReservedField1", "R1", "txt_ReservedField2", "R2",
+            "chk_DigitsInEmpCode", "on", "txt_DigitsInEmpCode", "6", "btn_Export", "Export"}
 
         objClient.PostBack("", Range(#9/8/2022#, #9/8/2022#, arrFields.Concat({"txt_InSymbol", ""}).ToArray()))
         Assert.Contains("alert('Please Enter InSymbol.')", objClient.Html)
 
-        objClient.PostBack("", Range(#9/8/2022#, #9/8/2022#, arrFields.Concat({"txt_FileExtn", "123"}).ToArray()))
+        objClient.PostBack("", Range(#9/8/2022#, #9/8/2022#, arrFields.Concat({"txt_DigitsInEmpCode", ""}).ToArray()))
+        Assert.Contains("alert('Please Enter Digits No. of Employee Code  .')", objClient.Html)
+
+        objClient.PostBack("", Range(#9/8/2022#, #9/8/2022#, arrFields.Concat({"txt_DigitsInEmpCode", "six"}).ToArray()))
         Assert.Contains("alert('Please Enter Digits No. of Employee Code should be Numeric only .')", objClient.Html)
 
         objClient.PostBack("", Range(#1/1/2021#, #1/1/2021#, arrFields))

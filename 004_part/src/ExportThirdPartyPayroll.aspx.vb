@@ -235,11 +235,11 @@ Partial Class Reports_ExportThirdPartyPayroll
             Exit Sub
         End If
 
-        If Trim(txt_FileExtn.Text) = "" Then
+        If Trim(txt_DigitsInEmpCode.Text) = "" Then
             ShowMessage("Please Enter Digits No. of Employee Code  .")
             Exit Sub
         End If
-        If Utilities.CommonFunctions.ValidateNumeric(txt_FileExtn.Text) = True Then
+        If Utilities.CommonFunctions.ValidateNumeric(txt_DigitsInEmpCode.Text) = False Then
             ShowMessage("Please Enter Digits No. of Employee Code should be Numeric only .")
             Exit Sub
         End If

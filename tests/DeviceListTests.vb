@@ -69,12 +69,15 @@ Public Class DeviceListTests
         End Try
     End Sub
 
+    ''' <summary>The row's Edit opens the form with the device's values: OpenDevice fills the device type and the Mobile time zone too (else the save writes Attendance and "+" over them).</summary>
     <Fact>
     Public Sub Edit_SavesTheFormOverTheDevice()
         Dim strSerial As String = UniqueName("EDIT")
         Dim intId As Integer = MakeDevice(strSerial)
         Try
             Dim objClient As SiteClient = OpenPage("")
+            Dim strOpen As String = Regex.Match(objClient.Html, "function OpenDevice.*?Flyout1\.Open", RegexOptions.Singleline).Value
+            Assert.All({"'rbtn_DeviceType'", "'drp_MobileTimeZone'", "'txt_MobileTimeZone'"}, Sub(strField) Assert.Contains(strField, strOpen))
             Save(objClient, intId.ToString(), strSerial, "Alternate In/Out Device")
 
             Assert.Equal("Device Updated Successfully", GridMessage(objClient.Html))

@@ -180,11 +180,15 @@
                 Field('txt_IpAddress').value = get('ip');
                 Field('drp_Location').value = get('location');
                 Field('txt_TimeZone').value = get('timezone');
+                Field('drp_MobileTimeZone').value = get('timezone').charAt(0) == '-' ? '-' : '+';
+                Field('txt_MobileTimeZone').value = get('timezone').replace(/^[+-]/, '');
                 Field('txt_TimeOut').value = get('timeout');
                 Field('drp_DeviceDiretion').value = directions[get('direction')] || 'In Device';
                 Field('drp_FaceDeviceType').value = get('face');
                 Field('txtCenterId').value = get('c5'); Field('txtUserName').value = get('c6'); Field('txtPassword').value = get('c7');
                 Field('rec_ShiftType').value = get('type');
+                var types = document.getElementsByName('rbtn_DeviceType');
+                for (var i = 0; i < types.length; i++) { types[i].checked = types[i].value == (link == null ? 'Attendance' : get('type')); }
                 Field('rec_DeviceActivationCode').value = get('activation');
                 Flyout1.Open();
                 return false;

@@ -256,12 +256,14 @@ Public Class DeviceListTests
         Assert.Equal({strCommand.Replace("\n", vbLf)}, TakeCommands(intLast, TestDevice()))
     End Sub
 
+    ''' <summary>The Upload Users link goes the Command list's way (its script names the command and ticks "Selected devices"), with the device face types the upload page needs.</summary>
     <Fact>
     Public Sub UploadUsersLink_OpensTheUploadPageForTheSelectedDevices()
         Dim objClient As SiteClient = OpenPage("")
-        objClient.PostBack("A1", Grid & "$sel", Row(objClient, TestDevice().SerialNumber).ToString())
+        objClient.PostBack("A1", Grid & "$sel", Row(objClient, TestDevice().SerialNumber).ToString(), "hidSelectedCommand", "Upload Users To Device", "chkSelected", "on")
         Assert.EndsWith("/Manage/UploadUsersToDevice.aspx", objClient.Url.AbsolutePath)
-        Assert.Equal("?DeviceId=" & TestDevice().DeviceId & ",&SerialNumber=" & TestDevice().SerialNumber & ",&DeviceName=" & TestDevice().DeviceSName & ",&MasterId=0,", WebUtility.UrlDecode(objClient.Url.Query))
+        Assert.Equal("?DeviceId=" & TestDevice().DeviceId & ",&SerialNumber=" & TestDevice().SerialNumber & ",&DeviceName=" & TestDevice().DeviceSName & ",&DeviceFaceType=,&MasterId=0,", WebUtility.UrlDecode(objClient.Url.Query))
+        Assert.Contains("<h3>Upload Users To Device</h3>", objClient.Html)
     End Sub
 
     ''' <summary>Cancel clears the grid's selection (a selection otherwise stays ticked across postbacks).</summary>

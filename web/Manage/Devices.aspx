@@ -33,7 +33,7 @@
                     <a id="btn_ResetOpStamp" runat="server" onserverclick="btn_ResetOpStamp_onserverclick">Reset OpStamp</a> |
                     <a id="btn_RestartDevice" runat="server" onserverclick="btn_RestartDevice_onserverclick">Restart</a> |
                     <a id="btn_ClearAdminPrivilege" runat="server" onserverclick="btn_ClearAdminPrivilege_onserverclick">Clear Admin Privilege</a> |
-                    <a id="A1" runat="server" onserverclick="btn_UploadUsersToDevice_onserverclick">Upload Users</a>
+                    <a id="A1" runat="server" onclick="Field('hidSelectedCommand').value = 'Upload Users To Device'; Field('chkSelected').checked = true;" onserverclick="btnOk_Click">Upload Users</a>
                 </td>
             </tr>
         </table>

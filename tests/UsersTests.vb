@@ -143,11 +143,11 @@ Public Class UsersTests
         Dim strLogin As String = UniqueName("clerk")
         Dim objAdmin As New SiteClient
         OpenUsers(objAdmin)
-        AddUser(objAdmin, strLogin, StrongPassword, "", {intCompanyId}, {"View Users"})
+        AddUser(objAdmin, strLogin, StrongPassword, strLogin & "@example.com", {intCompanyId}, {"View Users"})
         Dim strReports As String = PermissionId(objAdmin.Html, "Generate Reports")
 
         ' The row's Quick Edit fills the form from the row (EditUser), and Save posts the grid's Update.
-        Dim arrForm As String() = {"txt_Password", "", "txt_RoleName", "Supervisor", "txt_Email", "", "Hdn_PermissionsId", strReports, strReports, "on",
+        Dim arrForm As String() = {"txt_Password", "", "txt_RoleName", "Supervisor", "txt_Email", RowData(objAdmin.Html, strLogin, "email"), "Hdn_PermissionsId", strReports, strReports, "on",
             "Hdn_CompaniesId", intCompanyId.ToString(), "chkAccessInvisible", If(RowData(objAdmin.Html, strLogin, "access") = "-1", "on", "")}
         objAdmin.PostBack("grid_SystemUsers", arrForm.Concat({"__EVENTARGUMENT", "Update:" & UserRow(objAdmin.Html, "admin"), "Hdn_UserId", UserId(objAdmin.Html, "admin"), "txt_Login", "admin"}).ToArray())
         Assert.Equal("You can't edit yourself.", GridMessage(objAdmin.Html))
@@ -157,7 +157,7 @@ Public Class UsersTests
             "Hdn_LoginPassword", RowData(objAdmin.Html, strLogin, "password"), "txt_Login", strNewLogin}).ToArray())
         Assert.Equal("User Updated Successfully.", GridMessage(objAdmin.Html).Trim())
         Assert.Equal(-1, UserRow(objAdmin.Html, strLogin))
-        Assert.Equal("Supervisor", RowData(objAdmin.Html, strNewLogin, "role"))
+        Assert.Equal({"Supervisor", strLogin & "@example.com"}, {RowData(objAdmin.Html, strNewLogin, "role"), RowData(objAdmin.Html, strNewLogin, "email")})
 
         ' The password is kept; the login now has the reports and no longer the users page.
         Dim objUser As SiteClient = SignIn(strNewLogin, StrongPassword)

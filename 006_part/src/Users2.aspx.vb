@@ -104,6 +104,7 @@ Partial Class Admin_Users2
         UserDataTable.Columns.Add("PermissionsIds")
         UserDataTable.Columns.Add("LoginPassword")
         UserDataTable.Columns.Add("IsWebAPI")
+        UserDataTable.Columns.Add("C1")
 
         Dim CurUserId As Integer
         Dim PreUserId As Integer
@@ -136,6 +137,7 @@ Partial Class Admin_Users2
                 userDataRow("PermissionsIds") = companiesid
                 userDataRow("LoginPassword") = dr("LoginPassword")
                 userDataRow("IsWebAPI") = dr("IsWebAPI")
+                userDataRow("C1") = dr("C1")
             Next
             UserDataTable.Rows.Add(userDataRow)
         Next

@@ -210,8 +210,8 @@ Namespace Manage
 
         ''' <summary>
         ''' The users, a row for each of their companies (CompanyId NULL for a user with none): UserId,
-        ''' LoginName, LoginPassword, Role, IsAdmin, AccessI, IsWebAPI, CompanyId. Invisible companies
-        ''' are left out for a login that may not access invisible items.
+        ''' LoginName, LoginPassword, Role, C1 (e-mail), IsAdmin, AccessI, IsWebAPI, CompanyId. Invisible
+        ''' companies are left out for a login that may not access invisible items.
         ''' </summary>
         Public Shared Sub GetUsersListForWeb1(ByRef dvUsers As DataView, ByVal blnAccessInvisible As Boolean, ByRef objError As ErrorObj)
             Try
@@ -219,7 +219,7 @@ Namespace Manage
                 If Not blnAccessInvisible Then
                     strCompanyJoin &= " AND c.IsVisible<>0"
                 End If
-                dvUsers = DatabaseConnection.GetDataTable("SELECT u.UserId, u.LoginName, u.LoginPassword, u.Role, u.IsAdmin, u.AccessI, u.IsWebAPI, uc.CompanyId FROM Users u LEFT JOIN (" & strCompanyJoin & ") ON uc.UserId=u.UserId ORDER BY u.UserId, uc.CompanyId").DefaultView
+                dvUsers = DatabaseConnection.GetDataTable("SELECT u.UserId, u.LoginName, u.LoginPassword, u.Role, u.C1, u.IsAdmin, u.AccessI, u.IsWebAPI, uc.CompanyId FROM Users u LEFT JOIN (" & strCompanyJoin & ") ON uc.UserId=u.UserId ORDER BY u.UserId, uc.CompanyId").DefaultView
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try

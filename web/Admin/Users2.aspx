@@ -19,6 +19,7 @@
                 <obout:Column DataField="IsWebAPI" HeaderText="Web API" />
                 <obout:Column DataField="CompaniesIds" Visible="false" />
                 <obout:Column DataField="LoginPassword" Visible="false" />
+                <obout:Column DataField="C1" Visible="false" />
                 <obout:Column HeaderText="Edit" TemplateId="tplEditBtn" HeaderTemplateId="tplAddBtn" />
                 <obout:Column HeaderText="Delete" AllowDelete="true" />
             </Columns>
@@ -27,7 +28,7 @@
                     <a id="user_<%# Container.RowIndex %>" data-id="<%# Eval("UserId") %>" data-name="<%# Eval("LoginName") %>"
                         href="../Manage/EditUserPermissions.aspx?Id=<%# Eval("UserId") %>&amp;CompanyIds=<%# Eval("CompaniesIds") %>"
                         data-role="<%# Eval("Role") %>" data-admin="<%# Eval("IsAdmin") %>" data-access="<%# Eval("AccessI") %>"
-                        data-webapi="<%# Eval("IsWebAPI") %>" data-password="<%# Eval("LoginPassword") %>">Edit</a>
+                        data-webapi="<%# Eval("IsWebAPI") %>" data-password="<%# Eval("LoginPassword") %>" data-email="<%# Eval("C1") %>">Edit</a>
                     <a href="#" onclick="return EditUser(<%# Container.RowIndex %>);">Quick Edit</a>
                 </Template></obout:GridTemplate>
                 <obout:GridTemplate ID="tplAddBtn" runat="server"><Template>
@@ -113,7 +114,7 @@
                 var box = document.getElementById(id);
                 if (box) { box.checked = value == '-1'; }
             }
-            // The form edits the row's user (Hdn_UserId its id): its login, role, flags and companies
+            // The form edits the row's user (Hdn_UserId its id): its login, role, e-mail, flags and companies
             // from the row; the permissions ticked anew replace the user's, and its stored password
             // (Hdn_LoginPassword) stays unless a new one is typed.
             function EditUser(row) {
@@ -124,6 +125,7 @@
                 document.getElementById('Hdn_LoginPassword').value = user.getAttribute('data-password');
                 document.getElementById('txt_Login').value = user.getAttribute('data-name');
                 document.getElementById('txt_RoleName').value = user.getAttribute('data-role');
+                document.getElementById('txt_Email').value = user.getAttribute('data-email');
                 CheckBox('chkIsAdmin', user.getAttribute('data-admin'));
                 CheckBox('chkAccessInvisible', user.getAttribute('data-access'));
                 CheckBox('chkIsWebAPI', user.getAttribute('data-webapi'));

@@ -66,12 +66,14 @@ Public Class ManualEntryTests
         AddEntry(objSecond, False)
         Dim objClient As SiteClient = OpenPage()
 
-        ' The window's Save copies the remarks and the approver into the hidden fields it posts.
+        ' The window's Save copies the remarks typed into its box and the approver into the hidden fields it posts.
         objClient.PostBack("", Grid & "$sel", RowIndex(objClient, objFirst).ToString(), "chk_IsApproved_Bulk", "on",
-            "hdn_Remarks", "Seen at the gate", "hdn_ApprovedBy", "Manager", "btn_UpdateSave1", "Save")
+            "hdn_Remarks", objClient.FormFields()("txt_Remarks_Bulk") & "Seen at the gate", "hdn_ApprovedBy", "Manager", "btn_UpdateSave1", "Save")
 
         Assert.Contains("alert('1 Employees Manual Entry Status Updated Successfully')", objClient.Html)
-        Assert.Equal({"Seen at the gate", "Approved(Manager)"}, {Row(objClient, objFirst)(8), Row(objClient, objFirst)(11)})
+        Dim nRow As Integer = RowIndex(objClient, objFirst)
+        Assert.Equal("Seen at the gate", DatabaseConnection.ExecuteScalar("SELECT Remarks FROM " & Hidden(objClient, nRow, "table") & " WHERE DeviceLogId=" & Hidden(objClient, nRow, "id")))
+        Assert.Equal("Approved(Manager)", Row(objClient, objFirst)(11))
         Assert.Equal("Not Approved", Row(objClient, objSecond)(11))
     End Sub
 

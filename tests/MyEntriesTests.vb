@@ -38,7 +38,7 @@ Public Class MyEntriesTests
             Dim objEmployee As Employee = MakeStaff(0, intDepartmentId)
             Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyLeave.aspx")
 
-            PostDates(objClient, "drp_LeaveType", intLeaveTypeId.ToString(), "rbtn_LeaveDays", "HalfDay", "txt_Remarks", "Fever",
+            PostDates(objClient, "drp_LeaveType", intLeaveTypeId.ToString(), "rbtn_LeaveDays", "HalfDay", "txt_Remarks", objClient.FormFields()("txt_Remarks") & "Fever",
                 "drp_FromDateday", "05", "drp_FromDatemonth", "03", "drp_FromDateYear", Today.Year.ToString(), "drp_ToDateday", "09", "drp_ToDatemonth", "03", "drp_ToDateYear", Today.Year.ToString(), "btn_Save", "Apply")
 
             Assert.Equal("Leave Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
@@ -46,6 +46,7 @@ Public Class MyEntriesTests
             Assert.Equal(New Date(Today.Year, 3, 5), CDate(drEntry("ToDate")))
             Assert.Equal("HalfDay", drEntry("LeaveStatus"))
             Assert.Equal(0, CInt(drEntry("IsApproved")))
+            Assert.Equal("Fever", drEntry("Remarks"))
             Dim strMail As String = objSmtp.WaitFor().Single()
             Assert.StartsWith("To: " & objHead.Email & vbLf & "Subject: LT" & intLeaveTypeId & " Leave Applied By Employee '" & objEmployee.EmployeeCode & ":" & objEmployee.EmployeeName & "' from 05-03-", strMail)
             Assert.Contains("/ESS/Default.aspx?Page=DepartmentEntries/LeaveRecords.aspx&LoginName=" & objHead.LoginName & "&LoginPassword=" & objHead.LoginPassword, strMail)

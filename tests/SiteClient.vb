@@ -132,7 +132,8 @@ Public Class SiteClient
                 End If
             Next
         Next
-        For Each objArea As Match In Regex.Matches(Html, "<textarea\b([^>]*)>(.*?)</textarea>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        ' A browser drops the line break that opens a textarea's text.
+        For Each objArea As Match In Regex.Matches(Html, "<textarea\b([^>]*)>\r?\n?(.*?)</textarea>", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
             dictFields(Attribute(objArea.Groups(1).Value, "name")) = WebUtility.HtmlDecode(objArea.Groups(2).Value)
         Next
         Return dictFields

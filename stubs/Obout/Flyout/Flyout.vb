@@ -44,7 +44,8 @@ Namespace OboutInc.Flyout2
                 writer.AddStyleAttribute("border", "1px solid #808080")
             End If
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
-            RenderChildren(writer)
+            ' Without indenting: Mono's multi-line TextBox writes the writer's indent into its text.
+            RenderChildren(New HtmlTextWriter(writer.InnerWriter, ""))
             writer.RenderEndTag()
             If AttachTo <> "" Then
                 writer.Write(ClientScript.Popup(ClientID, ClientScript.FindClientId(Me, AttachTo), False))

@@ -75,7 +75,8 @@ Namespace OboutInc.Window
 
             writer.AddAttribute(HtmlTextWriterAttribute.Class, "ob_windowcontent")
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
-            RenderChildren(writer)
+            ' Without indenting: Mono's multi-line TextBox writes the writer's indent into its text.
+            RenderChildren(New HtmlTextWriter(writer.InnerWriter, ""))
             writer.RenderEndTag()
 
             writer.RenderEndTag()

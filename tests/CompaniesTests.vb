@@ -65,11 +65,11 @@ Public Class CompaniesTests
 #Region "Rules"
 
     <Fact>
-    Public Sub TheFirstCompany_KeepsItsDefaultName()
-        MakeCompany(UniqueName("Any"), True)
+    Public Sub TheDefaultCompany_KeepsItsName()
         Dim objClient As SiteClient = OpenPage()
         Save(objClient, "1", UniqueName("Renamed"), "REN", "")
         Assert.Equal("Cannot alter Default company   ", GridMessage(objClient))
+        Assert.Equal({"Default", "Default"}, GridRow(objClient, "Default").Take(2))
     End Sub
 
     <Fact>

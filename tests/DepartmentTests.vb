@@ -69,6 +69,7 @@ Public Class DepartmentTests
         Dim objClient As SiteClient = OpenPage()
         Save(objClient, "1", "Default", UniqueName("X"), "")
         Assert.Equal("Cannot alter Default department   ", GridMessage(objClient.Html))
+        Assert.Equal({"Default", "Default"}, Row(objClient, "Default").Take(2))
     End Sub
 
     ''' <summary>The page needs ViewDepartments; without DeleteDepartments the grid offers no Delete.</summary>

@@ -13,6 +13,8 @@ CREATE TABLE Companies (
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
 
+INSERT INTO Companies (CompanyId, CompanyFName, CompanySName) VALUES (1, 'Default', 'Default');
+
 CREATE TABLE Departments (
   DepartmentId INT AUTO_INCREMENT PRIMARY KEY,
   DepartmentFName VARCHAR(100) NOT NULL DEFAULT '',
@@ -20,6 +22,8 @@ CREATE TABLE Departments (
   Description VARCHAR(255) NOT NULL DEFAULT '',
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
+
+INSERT INTO Departments (DepartmentId, DepartmentFName, DepartmentSName) VALUES (1, 'Default', 'Default');
 
 CREATE TABLE Users (
   UserId INT AUTO_INCREMENT PRIMARY KEY,

@@ -21,11 +21,13 @@ Public Class MyEntriesTests
     Public Sub ApplyLeave_ShowsTheBalanceOfTheYear()
         Dim intLeaveTypeId As Integer = MakeLeaveType(10)
         Dim objEmployee As Employee = MakeEmployee(UniqueName("emp"), "pass")
+        DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET Gender='Female' WHERE EmployeeId=@Id", "@Id", objEmployee.EmployeeId)
         MakeLeave(objEmployee.EmployeeId, intLeaveTypeId, New Date(Today.Year, 1, 2), New Date(Today.Year, 1, 3), "FullDay", -1)
         MakeLeave(objEmployee.EmployeeId, intLeaveTypeId, New Date(Today.Year, 1, 9), New Date(Today.Year, 1, 9), "HalfDay", -1)
 
         Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyLeave.aspx")
         Assert.Equal({intLeaveTypeId.ToString(), "7.5", "10", "2.5"}, BalanceRow(objClient, intLeaveTypeId))
+        Assert.Equal({"1", "12", "12", "0"}, BalanceRow(objClient, 1))
     End Sub
 
     <Fact>

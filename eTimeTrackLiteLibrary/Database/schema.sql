@@ -780,10 +780,10 @@ CREATE TABLE LeaveTypes (
   Gender VARCHAR(10) NOT NULL DEFAULT ''
 );
 -- CL, SL and PL (ids 1 to 3) are kept: the leave types page may not rename or delete them.
-INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit) VALUES
-  (1, 'Casual Leave', 'CL', 12),
-  (2, 'Sick Leave', 'SL', 12),
-  (3, 'Privilege Leave', 'PL', 15);
+INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit, Gender) VALUES
+  (1, 'Casual Leave', 'CL', 12, 'All'),
+  (2, 'Sick Leave', 'SL', 12, 'All'),
+  (3, 'Privilege Leave', 'PL', 15, 'All');
 
 -- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
 CREATE TABLE CustomOTSettings (

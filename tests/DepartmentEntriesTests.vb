@@ -342,11 +342,11 @@ Public Class DepartmentEntriesTests
         Assert.Empty(GridRows(objClient))
     End Sub
 
+    ''' <summary>The page opens while there is no shift calendar (a fresh install has none).</summary>
     <Fact>
     Public Sub AssignEmployeeShift_ListsTheSubordinates_AndGivesTheSelectedOnesAShift()
         Dim objTeam As Team = MakeTeam()
         Dim intShiftId As Integer = MakeShift()
-        MakeShiftCalendar()
         Dim objClient As SiteClient = OpenPage(objTeam, "AssignEmployeeShift.aspx")
         Assert.Equal(objTeam.Staff.EmployeeCode, GridRows(objClient).Single()(1))
 
@@ -489,10 +489,6 @@ Public Class DepartmentEntriesTests
         DatabaseConnection.ExecuteNonQuery("UPDATE Shifts SET ShiftSName=CONCAT('S', ShiftId) WHERE ShiftId=@Id", "@Id", intShiftId)
         Return intShiftId
     End Function
-
-    Private Sub MakeShiftCalendar()
-        DatabaseConnection.ExecuteInsert("INSERT INTO Shifts (ShiftFName, ShiftSName, ShiftType) VALUES ('Rotation', @Name, 'ShiftCalendar')", "@Name", UniqueName("R"))
-    End Sub
 
     Private Function AssignShift(ByVal intEmployeeId As Integer, ByVal intShiftId As Integer, ByVal dtFromDate As Date, ByVal dtToDate As Date) As Integer
         Dim objShift As New EmployeeShift With {.ShiftId = intShiftId, .ShiftType = "Shift", .FromDate = dtFromDate, .ToDate = dtToDate}

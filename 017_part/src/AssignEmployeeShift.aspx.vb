@@ -84,10 +84,10 @@ Partial Class Manage_AssignEmployeeShift
             hdn_ShifttCalendar.Value = hdn_ShifttCalendar.Value & ShiftCalendar.Name & ","
         Next
 
-        hdn_ShifttsIds.Value = hdn_ShifttsIds.Value.Remove(hdn_ShifttsIds.Value.LastIndexOf(","))
-        hdn_Shiftts.Value = hdn_Shiftts.Value.Remove(hdn_Shiftts.Value.LastIndexOf(","))
-        hdn_ShifttCalendarIds.Value = hdn_ShifttCalendarIds.Value.Remove(hdn_ShifttCalendarIds.Value.LastIndexOf(","))
-        hdn_ShifttCalendar.Value = hdn_ShifttCalendar.Value.Remove(hdn_ShifttCalendar.Value.LastIndexOf(","))
+        If hdn_ShifttsIds.Value.LastIndexOf(",") >= 0 Then hdn_ShifttsIds.Value = hdn_ShifttsIds.Value.Remove(hdn_ShifttsIds.Value.LastIndexOf(","))
+        If hdn_Shiftts.Value.LastIndexOf(",") >= 0 Then hdn_Shiftts.Value = hdn_Shiftts.Value.Remove(hdn_Shiftts.Value.LastIndexOf(","))
+        If hdn_ShifttCalendarIds.Value.LastIndexOf(",") >= 0 Then hdn_ShifttCalendarIds.Value = hdn_ShifttCalendarIds.Value.Remove(hdn_ShifttCalendarIds.Value.LastIndexOf(","))
+        If hdn_ShifttCalendar.Value.LastIndexOf(",") >= 0 Then hdn_ShifttCalendar.Value = hdn_ShifttCalendar.Value.Remove(hdn_ShifttCalendar.Value.LastIndexOf(","))
     End Sub
 
     Protected Sub btn_AssignShift_Click(sender As Object, e As System.EventArgs) Handles btn_AssignShift.Click

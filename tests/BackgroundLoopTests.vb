@@ -121,7 +121,7 @@ Public Class BackgroundLoopTests
         Dim intEmployeeId As Integer = CInt(Scalar("SELECT EmployeeId FROM Employees WHERE EmployeeCodeInDevice=@Id", strPin))
         Assert.Equal("Ann Face 5551", Scalar("SELECT CONCAT(EmployeeName, ' ', EmployeeRFIDNumber) FROM Employees WHERE EmployeeId=@Id", intEmployeeId))
         Assert.Equal(1, Count("DeviceUsers", "EmployeeId", intEmployeeId))
-        Assert.Equal("UEhPVE8=", Encryption64.Decrypt(Scalar("SELECT Bio FROM EmployeesBio WHERE BioType='Face' AND BioId=121 AND EmployeeId=@Id", intEmployeeId).ToString(), "ENCRYPTION_KEY"))
+        Assert.Equal("UEhPVE8=", Encryption64.Decrypt(Scalar("SELECT Bio FROM EmployeesBio WHERE BioType='Face' AND BioId=121 AND EmployeeId=@Id", intEmployeeId).ToString(), "YOUR_ENCRYPTION_KEY"))
         Assert.Contains("ADDUSER:" & CommonFunctions.Base64Encode(strPin) & ";" & CommonFunctions.Base64Encode("Ann Face") & ";5551;0;UEhPVE8=;;" & CommonFunctions.Base64Encode("2000-01-01 00:01:01") & ";" & CommonFunctions.Base64Encode("2035-01-01 00:01:01") & ";;",
                         CommandsFor(CommonFunctions.Base64Encode(strPin)))
     End Sub

@@ -70,18 +70,20 @@ Public Class EmployeeEditMenuTests
         Assert.Equal("Working", Stored(objEmployee.EmployeeId).Status)
     End Sub
 
-    ''' <summary>Each device gets the user and its fingerprints.</summary>
+    ''' <summary>Each device gets the user, its fingerprints and its faces.</summary>
     <Fact>
     Public Sub AddToDevices_QueuesTheUserAndItsTemplatesForEachDevice()
         Dim objEmployee As Employee = NewEmployee()
         DeviceManagement.SaveEmployeeBioSensorFromWeb(objEmployee.EmployeeId, "", "", 0, New ArrayList From {"FPDATA"}, "", "10.0", New ErrorObj, 3)
+        MakeFace(objEmployee.EmployeeId, 50, "FACEDATA")
         Dim strSerial As String = TestDevice().SerialNumber
         Dim objClient As SiteClient = Open(objEmployee)
         objClient.PostBack("", "btn_AddToDevice", "Add To All Devices")
         Assert.Equal("Employee added to all devices.Check status in DeviceCommands", objClient.Text("Lbl_InvalidError"))
         Dim strPin As String = objEmployee.DeviceCode
         Assert.Equal({"Add User " & strPin & ": C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=" & objEmployee.EmployeeName & vbTab & "Pri=" & vbTab & "Passwd=" & vbTab & "Card=" & vbTab & "Grp=" & vbLf,
-            "Add User " & strPin & " Fingerprint 3: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Valid=1" & vbTab & "Size=6" & vbTab & "TMP=FPDATA" & vbLf},
+            "Add User " & strPin & " Fingerprint 3: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=3" & vbTab & "Valid=1" & vbTab & "Size=6" & vbTab & "TMP=FPDATA" & vbLf,
+            "Add User " & strPin & " Face 50: C:UniqueId:DATA UPDATE FACE PIN=" & strPin & vbTab & "FID=50" & vbTab & "SIZE=1648" & vbTab & "Valid=1" & vbTab & "TMP=FACEDATA" & vbLf},
             QueuedCommands(strSerial).Where(Function(s) s.Contains("PIN=" & strPin & vbTab)))
     End Sub
 

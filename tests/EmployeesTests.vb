@@ -95,12 +95,14 @@ Public Class EmployeesTests
         Dim objEmployee As Employee = NewEmployee()
         Dim strPin As String = objEmployee.DeviceCode
         DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@Id, 'Fingerprint', 6, 'FPDATA', '10.0')", "@Id", objEmployee.EmployeeId)
+        MakeFace(objEmployee.EmployeeId, 50, "FACEDATA")
         Dim objClient As SiteClient = OpenPage()
 
         objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "AddToDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
         Assert.Equal("Employee added to all devices.Check status in DeviceCommands", GridMessage(objClient))
         Assert.Equal({"Add User " & strPin & ": C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=" & objEmployee.EmployeeName & vbTab & "Pri=" & vbTab & "Passwd=" & vbTab & "Card=" & vbTab & "Grp=" & vbTab & "Verify=" & vbTab & "Expires=0" & vbLf,
-            "Add User " & strPin & " Fingerprint 6: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=6" & vbTab & "Valid=1" & vbTab & "Size=6" & vbTab & "TMP=FPDATA" & vbLf}, Commands(strSerial, strPin))
+            "Add User " & strPin & " Fingerprint 6: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=6" & vbTab & "Valid=1" & vbTab & "Size=6" & vbTab & "TMP=FPDATA" & vbLf,
+            "Add User " & strPin & " Face 50: C:UniqueId:DATA UPDATE FACE PIN=" & strPin & vbTab & "FID=50" & vbTab & "SIZE=1648" & vbTab & "Valid=1" & vbTab & "TMP=FACEDATA" & vbLf}, Commands(strSerial, strPin))
 
         objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "DeleteFromDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
         Assert.Equal("Employee deleted from all devices.Check status in DeviceCommands", GridMessage(objClient))

@@ -47,7 +47,7 @@ Public Class RecalculateTests
         Dim dictSettings As Dictionary(Of String, String) = DatabaseConnection.ReadSettings(SettingsFile)
         DatabaseConnection.ExecuteNonQuery("REPLACE INTO ParallelAttLogExportDetails (ParallelAttLogExportDetailsId, IsParallelDatabaseDowload, DatabaseType, ServerName, Port, DatabaseName, DatabaseUserName, DatabasePassword, TableName, " &
             "EmployeeCode, AttendanceDate, AttendanceDateFormat, InTime, InTimeFormat, outTime, Status) VALUES (1, 1, 'My Sql', '127.0.0.1', @Port, @Database, @User, @Password, 'AttLogs', 'EmpCode', 'AttDate', 'yyyy-MM-dd', 'InAt', 'HH:mm', 'OutAt', 'DayStatus')",
-            "@Port", dictSettings("Server").Split(","c)(1), "@Database", strDatabase, "@User", dictSettings("UserName"), "@Password", Encryption64.Encrypt(dictSettings("Password"), "ENCRYPTION_KEY_PLACEHOLDER"))
+            "@Port", dictSettings("Server").Split(","c)(1), "@Database", strDatabase, "@User", dictSettings("UserName"), "@Password", Encryption64.Encrypt(dictSettings("Password"), "ENCRYPTION_KEY"))
         Try
             For nRun As Integer = 1 To 2
                 Recalculate(OpenRecalculate(), #3/8/2024#)

@@ -315,6 +315,11 @@ Public Module TestSite
         Return intLeaveTypeId
     End Function
 
+    ''' <summary>A face template of the employee, stored encrypted as the background loop stores a device's upload.</summary>
+    Public Sub MakeFace(ByVal intEmployeeId As Integer, ByVal intFaceId As Integer, ByVal strTemplate As String)
+        DeviceManagement.SaveEmployeeBio(intEmployeeId, "Face", intFaceId, Encryption64.Encrypt(strTemplate, "YOUR_ENCRYPTION_KEY"), "10", "")
+    End Sub
+
     ''' <summary>A leave application of the employee, approved (-1) or pending (0), through the library.</summary>
     Public Function MakeLeave(ByVal intEmployeeId As Integer, ByVal intLeaveTypeId As Integer, ByVal dtFromDate As Date, ByVal dtToDate As Date, ByVal strLeaveStatus As String, ByVal intIsApproved As Integer) As Integer
         Dim objLeaveEntry As New LeaveEntry With {.LeaveTypeId = intLeaveTypeId, .FromDate = dtFromDate, .ToDate = dtToDate, .LeaveStatus = strLeaveStatus, .IsApproved = intIsApproved.ToString(), .Remarks = "Family function"}

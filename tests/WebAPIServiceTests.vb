@@ -129,7 +129,8 @@ Public Class WebAPIServiceTests
 
     ''' <summary>
     ''' A code no employee has becomes an employee of the company of the short name; the user goes to
-    ''' the device in the group given, followed by the employee's fingerprints.
+    ''' the device in the group given, followed by the employee's fingerprints; a face device (MUAI)
+    ''' gets the user with its face.
     ''' </summary>
     <Fact>
     Public Sub AddEmployeeByCompanyShortName_MakesTheEmployee_AndQueuesItWithItsFingerprints()
@@ -150,25 +151,33 @@ Public Class WebAPIServiceTests
         Dim intLast As Integer = CInt(Answer(objResponse, "CommandId"))
         Assert.Equal({"C:UniqueId:DATA FP PIN=" & strCode & vbTab & "FID=6" & vbTab & "Valid=1" & vbTab & "Size=8" & vbTab & "TMP=TEMPLATE" & vbLf}, Queued(intLast.ToString()))
         Assert.StartsWith("C:UniqueId:DATA USER PIN=" & strCode, Queued((intLast - 1).ToString()).Single())
+
+        Dim objFaceDevice As New Device With {.DeviceSName = UniqueName("Face"), .DeviceFName = UniqueName("Face "), .SerialNumber = UniqueName("SN"), .FaceDeviceType = "MUAI"}
+        DeviceManagement.AddDevice(objFaceDevice.DeviceId, objFaceDevice, objError)
+        MakeFace(objEmployee.EmployeeId, 121, "FACEDATA")
+        arrArguments(arrArguments.Length - 1) = objFaceDevice.SerialNumber
+        Assert.Contains(";0;FACEDATA;", Queued(Answer(CallApi("AddEmployeeByCompanyShortName", arrArguments), "CommandId")).Single())
     End Sub
 
     ''' <summary>
-    ''' A known employee goes to the device with its stored details and photo; an unknown code is
+    ''' A known employee goes to the device with its stored details, photo and faces; an unknown code is
     ''' added with the code as its name.
     ''' </summary>
     <Fact>
     Public Sub AddMultipleEmployees_QueuesEachEmployeeWithItsPhoto()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("api"), "pass")
         DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET EmployeeEnrolledDevicePic=@Pic WHERE EmployeeId=@EmployeeId", "@Pic", New Byte() {1, 2, 3}, "@EmployeeId", objEmployee.EmployeeId)
+        MakeFace(objEmployee.EmployeeId, 50, "FACEDATA")
         Dim strUnknown As String = UniqueName("api")
 
         Dim objResponse As XElement = CallApi("AddMultipleEmployees", "EmployeesDataInJsonFormat", "[{""EmployeeCode"":""" & objEmployee.EmployeeCode & """},{""EmployeeCode"":""" & strUnknown & """}]", "SerialNumber", TestDevice().SerialNumber)
         Assert.Equal("success", Answer(objResponse, "AddMultipleEmployeesResult"))
         Dim arrCommands As List(Of String) = Queued(Answer(objResponse, "CommandIds"))
-        Assert.Equal(3, arrCommands.Count)
+        Assert.Equal(4, arrCommands.Count)
         Assert.StartsWith("C:UniqueId:DATA USER PIN=" & objEmployee.DeviceCode & vbTab & "Name=" & objEmployee.EmployeeName & vbTab, arrCommands(0))
         Assert.Equal("C:UniqueId:DATA UPDATE USERPIC PIN=" & objEmployee.DeviceCode & vbTab & "FileName=" & objEmployee.DeviceCode & ".jpg" & vbTab & "Type=9" & vbTab & "SIZE=4" & vbTab & "Size=4" & vbTab & "Content=AQID" & vbLf, arrCommands(1))
-        Assert.StartsWith("C:UniqueId:DATA USER PIN=" & strUnknown & vbTab & "Name=" & strUnknown & vbTab, arrCommands(2))
+        Assert.Equal("C:UniqueId:DATA UPDATE FACE PIN=" & objEmployee.DeviceCode & vbTab & "FID=50" & vbTab & "SIZE=1648" & vbTab & "Valid=1" & vbTab & "TMP=FACEDATA" & vbLf, arrCommands(2))
+        Assert.StartsWith("C:UniqueId:DATA USER PIN=" & strUnknown & vbTab & "Name=" & strUnknown & vbTab, arrCommands(3))
     End Sub
 
     <Fact>

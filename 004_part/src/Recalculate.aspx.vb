@@ -689,7 +689,7 @@ Partial Class Reports_Recalculate
             InsertQuery += ValueString
             DbConnectionString = ""
             SQLProvider = ""
-            DBPassword = Encryption64.Decrypt(objParallelAttLogExportDetails.DatabasePassword, "ENCRYPTION_KEY_PLACEHOLDER")
+            DBPassword = Encryption64.Decrypt(objParallelAttLogExportDetails.DatabasePassword, "ENCRYPTION_KEY")
 
             If objParallelAttLogExportDetails.DatabaseType = "Oracle" Then
                 SQLProvider = "OraOLEDB.Oracle"

@@ -1052,7 +1052,7 @@ Public Class global_asax
                                 ' ExecuteDeviceCommands_AddUserToMAIDevice decrypts it again
                                 ' before it goes to the slaves.
                                 If DeviceUsersList(dev_Lcnt).UserPhotoBase64string.ToString() <> "" Then
-                                    Templatesval = Encryption64.Encrypt(DeviceUsersList(dev_Lcnt).UserPhotoBase64string.ToString(), "ENCRYPTION_KEY")
+                                    Templatesval = Encryption64.Encrypt(DeviceUsersList(dev_Lcnt).UserPhotoBase64string.ToString(), "YOUR_ENCRYPTION_KEY")
 
                                 End If
                                 Dim masterEmpId As Integer = 0
@@ -1810,7 +1810,7 @@ Public Class global_asax
                     End If
                     TemplateValue = str(4).Replace("TMP=", "")
                     Values = TemplateValue
-                    Templatesval = Encryption64.Encrypt(Values, "ENCRYPTION_KEY")
+                    Templatesval = Encryption64.Encrypt(Values, "YOUR_ENCRYPTION_KEY")
 
                     objtemplates.Biotype = "Face"
                     objtemplates.Version = vbpwd
@@ -1854,7 +1854,7 @@ Public Class global_asax
                     End If
                     TemplateValue = str(4).Replace("Content=", "")
                     Values = TemplateValue
-                    Templatesval = Encryption64.Encrypt(Values, "ENCRYPTION_KEY")
+                    Templatesval = Encryption64.Encrypt(Values, "YOUR_ENCRYPTION_KEY")
 
                     objtemplates.Biotype = "Face"
                     objtemplates.Version = vbpwd
@@ -2344,7 +2344,7 @@ Public Class global_asax
             If Face <> "" Then
                 Dim strFace As String
                 Dim strData As String = ""
-                strData = Encryption64.Decrypt(Face, "ENCRYPTION_KEY")
+                strData = Encryption64.Decrypt(Face, "YOUR_ENCRYPTION_KEY")
                 strFace = strData
                 If strFace <> "" Then
                     objdevcommand.DeviceCommand += strFace + ";"

@@ -713,9 +713,9 @@ Public Partial Class Manage_EmployeeEditMenu
 
                                     Dim FacedecString As String
                                     If eTimeTrackLiteLibrary.DatabaseConnection.DBTypeCode = "123" Then
-                                        FacedecString = Encryption64.Decrypt(Face, "<FACE_ENCRYPTION_KEY>")
+                                        FacedecString = Encryption64.Decrypt(Face, "YOUR_ENCRYPTION_KEY")
                                     Else
-                                        FacedecString = Encryption64.Decrypt(drVBio("Bio"), "<FACE_ENCRYPTION_KEY>")
+                                        FacedecString = Encryption64.Decrypt(drVBio("Bio"), "YOUR_ENCRYPTION_KEY")
 
                                     End If
 

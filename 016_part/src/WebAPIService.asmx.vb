@@ -634,9 +634,9 @@ Public Class WebAPIService
 
                                                 End Try
                                                 If DatabaseConnection.DBTypeCode = "123" Then
-                                                    Face = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(strEncrypt, "ENCRYPTION_KEY_PLACEHOLDER")
+                                                    Face = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(strEncrypt, "YOUR_ENCRYPTION_KEY")
                                                 Else
-                                                    Face = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(dr("Bio"), "ENCRYPTION_KEY_PLACEHOLDER")
+                                                    Face = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(dr("Bio"), "YOUR_ENCRYPTION_KEY")
                                                 End If
                                             Else
                                                 Face = dr("Bio")
@@ -1472,11 +1472,11 @@ Public Class WebAPIService
                     ' decrypted.
                     If DatabaseConnection.DBTypeCode = "123" Then
 
-                        strencryptMAIFACE = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(strEncryptFace, "ENCRYPTION_KEY_PLACEHOLDER")
+                        strencryptMAIFACE = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(strEncryptFace, "YOUR_ENCRYPTION_KEY")
 
                     Else
 
-                        strencryptMAIFACE = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(objMAIFACEdatatable.Rows(0)("Bio"), "ENCRYPTION_KEY_PLACEHOLDER")
+                        strencryptMAIFACE = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(objMAIFACEdatatable.Rows(0)("Bio"), "YOUR_ENCRYPTION_KEY")
 
                     End If
 

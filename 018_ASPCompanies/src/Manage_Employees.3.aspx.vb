@@ -117,9 +117,9 @@ Partial Public Class Manage_Employees
                                     End Try
                                     Dim DecBio As String
                                     If DatabaseConnection.DBTypeCode = "123" Then
-                                        DecBio = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(combinedBio, "ENCRYPTION_KEY_PLACEHOLDER")
+                                        DecBio = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(combinedBio, "YOUR_ENCRYPTION_KEY")
                                     Else
-                                        DecBio = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(BioDataRowView("Bio"), "ENCRYPTION_KEY_PLACEHOLDER")
+                                        DecBio = eTimeTrackLiteLibrary.Utilities.Encryption64.Decrypt(BioDataRowView("Bio"), "YOUR_ENCRYPTION_KEY")
                                     End If
 
                                     FaceID = BioDataRowView("BioId")

@@ -666,9 +666,9 @@ Public Class Manage_UploadUsersToDevice
                                         'do nothing to have backward compatibility of dev-812
                                     End Try
                                     If (DatabaseConnection.DBTypeCode = "123") Then
-                                        Face = Encryption64.Decrypt(Face1, "ENCRYPTION_KEY_PLACEHOLDER")
+                                        Face = Encryption64.Decrypt(Face1, "YOUR_ENCRYPTION_KEY")
                                     Else
-                                        Face = Encryption64.Decrypt(objRowTest("Bio"), "ENCRYPTION_KEY_PLACEHOLDER")
+                                        Face = Encryption64.Decrypt(objRowTest("Bio"), "YOUR_ENCRYPTION_KEY")
                                     End If
                                 Else
                                     Face = objRowTest("Bio")
@@ -739,9 +739,9 @@ Public Class Manage_UploadUsersToDevice
                             'do nothing to have backward compatibility of dev-812
                         End Try
                         If (DatabaseConnection.DBTypeCode = "123") Then
-                            myFaceDecrypted = Encryption64.Decrypt(Face1, "ENCRYPTION_KEY_PLACEHOLDER")
+                            myFaceDecrypted = Encryption64.Decrypt(Face1, "YOUR_ENCRYPTION_KEY")
                         Else
-                            myFaceDecrypted = Encryption64.Decrypt(objMAIFACEdatatable.Rows(0).Item("Bio"), "ENCRYPTION_KEY_PLACEHOLDER")
+                            myFaceDecrypted = Encryption64.Decrypt(objMAIFACEdatatable.Rows(0).Item("Bio"), "YOUR_ENCRYPTION_KEY")
                         End If
 
                         Dim faceData As String = myFaceDecrypted

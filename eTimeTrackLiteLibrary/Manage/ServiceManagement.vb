@@ -404,7 +404,7 @@ Namespace Manage
         End Sub
 
         ''' <summary>The key the loop encrypts the face templates it stores with.</summary>
-        Private Const FaceTemplateKey As String = "ENCRYPTION_KEY"
+        Private Const FaceTemplateKey As String = "YOUR_ENCRYPTION_KEY"
 
         ''' <summary>Queues a command for each slave device of a master (none when the view is empty).</summary>
         Private Shared Sub QueueForSlaves(ByVal dvSlaveDevices As DataView, ByVal strType As String, ByVal strTitle As String, ByVal strCommand As String)

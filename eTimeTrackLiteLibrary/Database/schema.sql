@@ -13,6 +13,8 @@ CREATE TABLE Companies (
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
 
+INSERT INTO Companies (CompanyId, CompanyFName, CompanySName) VALUES (1, 'Default', 'Default');
+
 CREATE TABLE Departments (
   DepartmentId INT AUTO_INCREMENT PRIMARY KEY,
   DepartmentFName VARCHAR(100) NOT NULL DEFAULT '',
@@ -20,6 +22,8 @@ CREATE TABLE Departments (
   Description VARCHAR(255) NOT NULL DEFAULT '',
   RecordStatus SMALLINT NOT NULL DEFAULT 1
 );
+
+INSERT INTO Departments (DepartmentId, DepartmentFName, DepartmentSName) VALUES (1, 'Default', 'Default');
 
 CREATE TABLE Users (
   UserId INT AUTO_INCREMENT PRIMARY KEY,
@@ -776,10 +780,10 @@ CREATE TABLE LeaveTypes (
   Gender VARCHAR(10) NOT NULL DEFAULT ''
 );
 -- CL, SL and PL (ids 1 to 3) are kept: the leave types page may not rename or delete them.
-INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit) VALUES
-  (1, 'Casual Leave', 'CL', 12),
-  (2, 'Sick Leave', 'SL', 12),
-  (3, 'Privilege Leave', 'PL', 15);
+INSERT INTO LeaveTypes (LeaveTypeId, LeaveTypeFName, LeaveTypeSName, YearlyLimit, Gender) VALUES
+  (1, 'Casual Leave', 'CL', 12, 'All'),
+  (2, 'Sick Leave', 'SL', 12, 'All'),
+  (3, 'Privilege Leave', 'PL', 15, 'All');
 
 -- The settings of the custom overtime report (Reports/CustomOTReport.aspx): one row once saved.
 CREATE TABLE CustomOTSettings (

@@ -40,19 +40,23 @@ Public Class EmployeesTests
         Assert.Null(GridRow(objClient, objOwn.EmployeeCode))
     End Sub
 
-    ''' <summary>A new employee is saved with the form's details and audited; with the employee code and the device code the same (master settings), the code goes to the devices as it is.</summary>
+    ''' <summary>A new employee is saved with the form's details (the department and geofence chosen, not the lists' first) and audited; with the employee code and the device code the same (master settings), the code goes to the devices as it is.</summary>
     <Fact>
     Public Sub Add_SavesTheFormAsANewEmployee_AndAuditsIt()
         SetMasterSettings(False, True)
+        Dim strDepartment As String = UniqueName("Production")
+        Dim intDepartmentId As Integer = MakeDepartment(strDepartment)
+        Dim intGeofenceId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO Geofences (GeofenceName) VALUES (@Name)", "@Name", UniqueName("Yard"))
         Dim objClient As SiteClient = OpenPage()
         Dim strCode As String = NumericCode()
 
-        Save(objClient, "0", strCode, "New Hire", "Dg_Employee$Designation", "Welder", "txt_DeviceCode", "777")
+        Save(objClient, "0", strCode, "New Hire", "Dg_Employee$Designation", "Welder", "txt_DeviceCode", "777", "drp_department", intDepartmentId.ToString(), "drp_Geofence", intGeofenceId.ToString())
 
         Assert.Equal("Employee Added Successfully.", GridMessage(objClient))
         Dim arrRow As String() = GridRow(objClient, strCode)
         Assert.Equal({strCode, "New Hire", strCode}, arrRow.Take(3).ToArray())
-        Assert.Equal("Welder", arrRow(6))
+        Assert.Equal({strDepartment, "Welder"}, {arrRow(4), arrRow(6)})
+        Assert.Equal(intGeofenceId, CInt(DatabaseConnection.ExecuteScalar("SELECT GeofenceId FROM Employees WHERE EmployeeCode=@Code", "@Code", strCode)))
         Assert.Equal("Success.", AuditDescription("Add Employee " & strCode))
     End Sub
 
@@ -62,14 +66,16 @@ Public Class EmployeesTests
         Dim objEmployee As Employee = NewEmployee()
         Dim intRosterId As Integer = DatabaseConnection.ExecuteInsert("INSERT INTO ShiftRotationMasters (ShiftRotationMasterName) VALUES (@Name)", "@Name", UniqueName("Roster"))
         DatabaseConnection.ExecuteNonQuery("INSERT INTO ShiftRotationMasterShifts (ShiftRotationMasterId, ShiftId, ShiftDay) VALUES (@Id, 7, '2024-05-01'), (@Id, 0, '2024-05-02'), (@Id, 8, '2024-05-03')", "@Id", intRosterId)
+        Dim strDepartment As String = UniqueName("Production")
+        Dim intDepartmentId As Integer = MakeDepartment(strDepartment)
         Dim objClient As SiteClient = OpenPage()
 
         Save(objClient, objEmployee.EmployeeId.ToString(), objEmployee.EmployeeCode, "Renamed", "drp_ShiftRoster", intRosterId.ToString(), "drp_Status", "Resigned",
-             "drp_DORday", "15", "drp_DORmonth", "03", "drp_DORYear", "2024")
+             "drp_DORday", "15", "drp_DORmonth", "03", "drp_DORYear", "2024", "drp_department", intDepartmentId.ToString())
 
         Assert.Equal("Employee Updated Successfully.", GridMessage(objClient))
         Dim arrRow As String() = GridRow(objClient, objEmployee.EmployeeCode)
-        Assert.Equal({"Renamed", "Resigned", "15/03/2024"}, {arrRow(1), arrRow(10), arrRow(13)})
+        Assert.Equal({"Renamed", strDepartment, "Resigned", "15/03/2024"}, {arrRow(1), arrRow(4), arrRow(10), arrRow(13)})
         Assert.Equal("Success.", AuditDescription("Update Employee " & objEmployee.EmployeeCode))
         Dim dtShifts As DataTable = DatabaseConnection.GetDataTable("SELECT ShiftId, FromDate FROM EmployeeShifts WHERE EmployeeId=@Id ORDER BY FromDate", "@Id", objEmployee.EmployeeId)
         Assert.Equal({"7 2024-05-01", "8 2024-05-03"}, dtShifts.Rows.Cast(Of DataRow)().Select(Function(dr) dr("ShiftId").ToString() & " " & CDate(dr("FromDate")).ToString("yyyy-MM-dd")).ToArray())
@@ -80,7 +86,7 @@ Public Class EmployeesTests
         Dim objEmployee As Employee = NewEmployee()
         Dim objClient As SiteClient = OpenPage()
 
-        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "Save", "hdn_WhichDetails", "OtherDetails", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString(),
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hidSourceID", SourceID(objClient), "hdn_TypeOfSaveOperation", "Save", "hdn_WhichDetails", "OtherDetails", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString(),
             "txt_fatherName", "Ravi", "txt_Nationality", "Indian", "drp_DOBDay", "09", "drp_DOBMonth", "08", "drp_DOBYear", "1990")
 
         Assert.Equal("Employee Other Details Updated successfully.", GridMessage(objClient))
@@ -97,12 +103,12 @@ Public Class EmployeesTests
         DatabaseConnection.ExecuteNonQuery("INSERT INTO EmployeesBio (EmployeeId, BioType, BioId, Bio, BioVersion) VALUES (@Id, 'Fingerprint', 6, 'FPDATA', '10.0')", "@Id", objEmployee.EmployeeId)
         Dim objClient As SiteClient = OpenPage()
 
-        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "AddToDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hidSourceID", SourceID(objClient), "hdn_TypeOfSaveOperation", "AddToDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
         Assert.Equal("Employee added to all devices.Check status in DeviceCommands", GridMessage(objClient))
         Assert.Equal({"Add User " & strPin & ": C:UniqueId:DATA USER PIN=" & strPin & vbTab & "Name=" & objEmployee.EmployeeName & vbTab & "Pri=" & vbTab & "Passwd=" & vbTab & "Card=" & vbTab & "Grp=" & vbTab & "Verify=" & vbTab & "Expires=0" & vbLf,
             "Add User " & strPin & " Fingerprint 6: C:UniqueId:DATA FP PIN=" & strPin & vbTab & "FID=6" & vbTab & "Valid=1" & vbTab & "Size=6" & vbTab & "TMP=FPDATA" & vbLf}, Commands(strSerial, strPin))
 
-        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "DeleteFromDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Insert", "hidSourceID", SourceID(objClient), "hdn_TypeOfSaveOperation", "DeleteFromDevice", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
         Assert.Equal("Employee deleted from all devices.Check status in DeviceCommands", GridMessage(objClient))
         Assert.Equal("Delete User " & strPin & ": C:UniqueId:DATA DEL_USER PIN=" & strPin & vbLf, Commands(strSerial, strPin).Last())
         DeleteQueuedCommands(strPin)
@@ -243,16 +249,21 @@ Public Class EmployeesTests
     End Function
 
     ''' <summary>
-    ''' The form's Save, as its script posts it: the grid's Insert with the form's fields (those
-    ''' given over the form's defaults: the company, department and category of these tests).
+    ''' The form's Save, as its script posts it: the grid's Insert with its hidSourceID and the form's
+    ''' fields (those given over the form's defaults: the company, department and category of these tests).
     ''' </summary>
     Private Sub Save(ByVal objClient As SiteClient, ByVal strEmployeeId As String, ByVal strCode As String, ByVal strName As String, ByVal ParamArray arrFields As String())
-        Dim arrAll As New List(Of String) From {"__EVENTARGUMENT", "Insert", "hdn_TypeOfSaveOperation", "Save", "hdn_WhichDetails", "", "Hdn_EmployeeId", strEmployeeId,
+        Dim arrAll As New List(Of String) From {"__EVENTARGUMENT", "Insert", "hidSourceID", SourceID(objClient), "hdn_TypeOfSaveOperation", "Save", "hdn_WhichDetails", "", "Hdn_EmployeeId", strEmployeeId,
             "txt_employeeName", strName, "txt_Employeecode", strCode, "drp_company", objPlace.Value(0).ToString(), "drp_department", objPlace.Value(1).ToString(),
             "drp_category", objPlace.Value(2).ToString(), "Dg_Employee$Gender", "Male"}
         arrAll.AddRange(arrFields)
         objClient.PostBack(Grid, arrAll.ToArray())
     End Sub
+
+    ''' <summary>The hidSourceID the page's script puts in the grid's posts (the form's saves).</summary>
+    Private Function SourceID(ByVal objClient As SiteClient) As String
+        Return Regex.Match(objClient.Html, "\$id\('hidSourceID'\)\.value = '(\w+)'").Groups(1).Value
+    End Function
 
     ''' <summary>An employee of the tests' company, made through the library.</summary>
     Private Function NewEmployee(Optional ByVal intCompanyId As Integer = 0) As Employee

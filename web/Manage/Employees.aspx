@@ -358,8 +358,11 @@
                 Flyout_OtherDetails.Open();
                 return false;
             }
-            // Save (the details or the other details), Add To Devices or Delete From Devices.
+            // Save (the details or the other details), Add To Devices or Delete From Devices: the grid's
+            // post, so it carries hidSourceID (Page_Load then binds no list over the choices); no other post does.
+            $id('hidSourceID').value = '';
             function SaveEmployee(operation, details) {
+                $id('hidSourceID').value = 'Dg_Employee';
                 $id('hdn_TypeOfSaveOperation').value = operation;
                 $id('hdn_WhichDetails').value = details;
                 var fields = ['Designation', 'EmploymentType', 'Location', 'Grade', 'Team', 'SubDepartment', 'Division'];

@@ -218,6 +218,7 @@ Public Class EmployeesTests
         Assert.Null(GridRow(objClient, strCode & "A"))
     End Sub
 
+    ''' <summary>Without DeleteEmployees the grid has no Delete links, also after a save (whose post skips Page_Load).</summary>
     <Fact>
     Public Sub Page_NeedsViewEmployees_AndDeleteLinksNeedDeleteEmployees()
         NewEmployee()
@@ -228,6 +229,9 @@ Public Class EmployeesTests
         objClient = UserMain(39)
         objClient.Get(PagePath)
         Assert.EndsWith(PagePath, objClient.Url.AbsolutePath)
+        Assert.DoesNotContain("'Delete:", objClient.Html)
+        Save(objClient, "0", NumericCode(), "Clerk Hire")
+        Assert.Equal("Employee Added Successfully.", GridMessage(objClient))
         Assert.DoesNotContain("'Delete:", objClient.Html)
 
         objClient = UserMain(39, 42)

@@ -1,7 +1,8 @@
 ' Stand-in for a column of the obout grid (Obout.Grid.Column): a column of the Grid stand-in (see
 ' Grid.vb). It shows DataField (a record carries the DataField of every column, hidden ones too),
 ' or the template TemplateId names, or Edit and Delete links (AllowEdit, AllowDelete). It derives
-' from DataControlField, which gives HeaderText and Visible, because pages also cast it to that.
+' from DataControlField, which gives HeaderText and Visible, because pages also cast it to that. What
+' the page changes in a column (HeaderText, Visible, AllowEdit, AllowDelete) the grid keeps in its ViewState.
 
 Namespace Obout.Grid
 
@@ -12,7 +13,21 @@ Namespace Obout.Grid
         Public Property Width As String = ""
         Public Property [ReadOnly] As Boolean
         Public Property AllowEdit As Boolean
+            Get
+                Return ViewState("AllowEdit") IsNot Nothing AndAlso CBool(ViewState("AllowEdit"))
+            End Get
+            Set(ByVal value As Boolean)
+                ViewState("AllowEdit") = value
+            End Set
+        End Property
         Public Property AllowDelete As Boolean
+            Get
+                Return ViewState("AllowDelete") IsNot Nothing AndAlso CBool(ViewState("AllowDelete"))
+            End Get
+            Set(ByVal value As Boolean)
+                ViewState("AllowDelete") = value
+            End Set
+        End Property
         Public Property TemplateId As String = ""
         Public Property HeaderTemplateId As String = ""
 

@@ -346,8 +346,31 @@ Namespace Obout.Grid
             Return hstText
         End Function
 
+        ''' <summary>
+        ''' The columns' changes are kept with the records, so a post whose Page_Load changes no column
+        ''' (e.g. one that ends early for hidSourceID) shows the columns as the page last set them.
+        ''' </summary>
+        Protected Overrides Sub TrackViewState()
+            MyBase.TrackViewState()
+            For Each objColumn As IStateManager In Columns
+                objColumn.TrackViewState()
+            Next
+        End Sub
+
+        Protected Overrides Function SaveViewState() As Object
+            Dim arrColumns(Columns.Count - 1) As Object
+            For intColumn As Integer = 0 To Columns.Count - 1
+                arrColumns(intColumn) = CType(Columns(intColumn), IStateManager).SaveViewState()
+            Next
+            Return New Pair(MyBase.SaveViewState(), arrColumns)
+        End Function
+
         Protected Overrides Sub LoadViewState(ByVal savedState As Object)
-            MyBase.LoadViewState(savedState)
+            Dim objState As Pair = CType(savedState, Pair)
+            MyBase.LoadViewState(objState.First)
+            For intColumn As Integer = 0 To Columns.Count - 1
+                CType(Columns(intColumn), IStateManager).LoadViewState(CType(objState.Second, Object())(intColumn))
+            Next
             _PostedRecords = Records
         End Sub
 

@@ -150,6 +150,10 @@ Public Class EmployeesTests
         Assert.Equal({strLogin, EncryptPassword.getEncryptedPassword("Secret#1")}, {objSaved.LoginName, objSaved.LoginPassword})
         Assert.Equal(-1, objSaved.IsRecieveNotification)
         Assert.Equal({intDepartmentId}, objSaved.EmployeeDepartmentList.Cast(Of Integer)().ToArray())
+        ' The employee signs in to the self-service site with it.
+        Dim objEss As New SiteClient
+        EssLogin(objEss, strLogin, "Secret#1")
+        Assert.EndsWith("/ESS/Main.aspx", objEss.Url.AbsolutePath)
 
         objClient.PostBack("lnk_EmpDepartmentAndLoginAccessDetails", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
         Assert.Contains(">" & strDepartment & "</option>", Regex.Match(objClient.Html, "<select[^>]*id=""lst_exportToCsv"".*?</select>", RegexOptions.Singleline).Value)

@@ -62,7 +62,7 @@ Public Module TestSite
 
     ''' <summary>An employee with a self-service login, made through the library.</summary>
     Public Function MakeEmployee(ByVal strLoginName As String, ByVal strPassword As String, ByVal ParamArray arrHeadOfDepartmentIds As Integer()) As Employee
-        Dim objEmployee As New Employee With {.EmployeeName = "Employee " & strLoginName, .EmployeeCode = strLoginName, .DeviceCode = strLoginName, .Status = "Working", .MigrateToOtherCryptography = 1}
+        Dim objEmployee As New Employee With {.EmployeeName = "Employee " & strLoginName, .EmployeeCode = strLoginName, .DeviceCode = strLoginName, .Status = "Working"}
         Dim objError As New ErrorObj
         EmployeeManagement.AddEmployee(objEmployee, objError)
         Assert.Equal("", objError.Message)

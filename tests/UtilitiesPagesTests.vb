@@ -66,7 +66,7 @@ Public Class UtilitiesPagesTests
         For Each strPath As String In {"/Utilities/BackUpDatabase.aspx", "/Utilities/DefaultTest.aspx"}
             objClient.Get(strPath)
             Assert.Equal(strPath, objClient.Url.AbsolutePath)
-            Assert.Contains("<form method=""post""", objClient.Html)
+            Assert.Matches("<form [^>]*method=""post""", objClient.Html)
         Next
     End Sub
 

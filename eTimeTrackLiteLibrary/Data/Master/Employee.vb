@@ -49,7 +49,8 @@ Namespace Data.Master
         Public Property LoginNewPassword As String = ""
         Public Property LoginPassword As String = ""
         Public Property MaritalStatus As String = ""
-        Public Property MigrateToOtherCryptography As Integer
+        ' A new employee's password is in the new form (getEncryptedPassword), as the column's default says.
+        Public Property MigrateToOtherCryptography As Integer = 1
         Public Property MotherName As String = ""
         Public Property Nationality As String = ""
         Public Property Nomenee1 As String = ""

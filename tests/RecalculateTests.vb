@@ -66,7 +66,8 @@ Public Class RecalculateTests
         objClient.PostBack("", "Drp_FromDateDD", "31", "Drp_FromDateMM", "2", "btn_Calculate", "Recalculate")
         Assert.Equal("Error:Invalid From Date.", objClient.Text("lblStatus"))
 
-        objClient.PostBack("", "Drp_FromDateDD", "1", "Drp_FromDateMM", "1", "Drp_FromDateYYYY", CStr(Today.Year + 1), "btn_Calculate", "Recalculate")
+        ' As the browser sends it: the button is in the window's update panel.
+        objClient.AsyncPostBack("ScriptManager2", "UpdatePanel1|btn_Calculate", "Drp_FromDateDD", "1", "Drp_FromDateMM", "1", "Drp_FromDateYYYY", CStr(Today.Year + 1), "btn_Calculate", "Recalculate")
         Assert.Equal("Error:To Date  must be Greater than From Date.", objClient.Text("lblStatus"))
     End Sub
 

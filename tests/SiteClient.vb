@@ -51,6 +51,21 @@ Public Class SiteClient
             Encoding.UTF8, "application/x-www-form-urlencoded"))
     End Function
 
+    ''' <summary>
+    ''' PostBack as the page's script manager sends it for a control in an update panel (a partial
+    ''' postback, strPanelAndControl "UpdatePanel1|btn_OK"): the answer holds the panels' new content.
+    ''' </summary>
+    Public Function AsyncPostBack(ByVal strScriptManager As String, ByVal strPanelAndControl As String, ByVal ParamArray arrFields As String()) As String
+        blnAsync = True
+        Try
+            Return PostBack("", arrFields.Concat({strScriptManager, strPanelAndControl, "__ASYNCPOST", "true"}).ToArray())
+        Finally
+            blnAsync = False
+        End Try
+    End Function
+
+    Private blnAsync As Boolean
+
     ''' <summary>PostBack as a form with a file input sends it (multipart), the file in strFileField.</summary>
     Public Function PostBackFile(ByVal strFileField As String, ByVal strFileName As String, ByVal arrFile As Byte(), ByVal strEventTarget As String, ByVal ParamArray arrFields As String()) As String
         Dim objContent As New MultipartFormDataContent
@@ -95,6 +110,9 @@ Public Class SiteClient
     Private Function Send(ByVal objRequest As HttpRequestMessage) As String
         If Url IsNot Nothing Then
             objRequest.Headers.Referrer = Url
+        End If
+        If blnAsync Then
+            objRequest.Headers.Add("X-MicrosoftAjax", "Delta=true")
         End If
         Using objResponse As HttpResponseMessage = objHttp.SendAsync(objRequest).Result
             Content = objResponse.Content.ReadAsByteArrayAsync().Result

@@ -72,7 +72,7 @@ Public Class ManualEntryTests
 
         Assert.Contains("alert('1 Employees Manual Entry Status Updated Successfully')", objClient.Html)
         Dim nRow As Integer = RowIndex(objClient, objFirst)
-        Assert.Equal("Seen at the gate", DatabaseConnection.ExecuteScalar("SELECT Remarks FROM " & Hidden(objClient, nRow, "table") & " WHERE DeviceLogId=" & Hidden(objClient, nRow, "id")))
+        Assert.Equal("Seen at the gate", DatabaseConnection.ExecuteScalar("SELECT Remarks FROM " & Hidden(objClient, nRow, "table") & " WHERE DeviceLogId=@Id", "@Id", Hidden(objClient, nRow, "id")))
         Assert.Equal("Approved(Manager)", Row(objClient, objFirst)(11))
         Assert.Equal("Not Approved", Row(objClient, objSecond)(11))
     End Sub

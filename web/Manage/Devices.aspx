@@ -188,7 +188,7 @@
                 Field('txtCenterId').value = get('c5'); Field('txtUserName').value = get('c6'); Field('txtPassword').value = get('c7');
                 Field('rec_ShiftType').value = get('type');
                 var types = document.getElementsByName('rbtn_DeviceType');
-                for (var i = 0; i < types.length; i++) { types[i].checked = types[i].value == (link == null ? 'Attendance' : get('type')); }
+                for (var i = 0; i < types.length; i++) { types[i].checked = types[i].value == (get('type') || 'Attendance'); }
                 Field('rec_DeviceActivationCode').value = get('activation');
                 Flyout1.Open();
                 return false;

@@ -1,6 +1,6 @@
 ' Stand-in helper (no counterpart of its own): the few lines of client script that the obout
 ' stand-ins of this project share - a client object with Open/Close for a box, and a popup that
-' opens from the element it is attached to.
+' opens from the element it is attached to - and the rendering of a box's content.
 
 Namespace OboutInc
 
@@ -49,6 +49,22 @@ Namespace OboutInc
             End If
             Return objControl.ClientID
         End Function
+
+#End Region
+
+#Region "Rendering"
+
+        ''' <summary>
+        ''' Renders a box's content without indenting (Mono's multi-line TextBox writes the writer's
+        ''' indent into its text), through a writer inside the one given: an update panel in the
+        ''' content checks that it renders through that one.
+        ''' </summary>
+        Friend Sub RenderUnindented(ByVal writer As HtmlTextWriter, ByVal RenderContent As Action(Of HtmlTextWriter))
+            Dim intIndent As Integer = writer.Indent
+            writer.Indent = 0
+            RenderContent(New HtmlTextWriter(writer, ""))
+            writer.Indent = intIndent
+        End Sub
 
 #End Region
 

@@ -44,12 +44,7 @@ Namespace OboutInc.Flyout2
                 writer.AddStyleAttribute("border", "1px solid #808080")
             End If
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
-            ' Without indenting: Mono's multi-line TextBox writes the writer's indent into its text. The
-            ' writer stays inside (an update panel in the content checks that it renders through it).
-            Dim intIndent As Integer = writer.Indent
-            writer.Indent = 0
-            RenderChildren(New HtmlTextWriter(writer, ""))
-            writer.Indent = intIndent
+            ClientScript.RenderUnindented(writer, AddressOf RenderChildren)
             writer.RenderEndTag()
             If AttachTo <> "" Then
                 writer.Write(ClientScript.Popup(ClientID, ClientScript.FindClientId(Me, AttachTo), False))

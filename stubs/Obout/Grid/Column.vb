@@ -14,7 +14,7 @@ Namespace Obout.Grid
         Public Property [ReadOnly] As Boolean
         Public Property AllowEdit As Boolean
             Get
-                Return ViewState("AllowEdit") IsNot Nothing AndAlso CBool(ViewState("AllowEdit"))
+                Return CBool(If(ViewState("AllowEdit"), False))
             End Get
             Set(ByVal value As Boolean)
                 ViewState("AllowEdit") = value
@@ -22,7 +22,7 @@ Namespace Obout.Grid
         End Property
         Public Property AllowDelete As Boolean
             Get
-                Return ViewState("AllowDelete") IsNot Nothing AndAlso CBool(ViewState("AllowDelete"))
+                Return CBool(If(ViewState("AllowDelete"), False))
             End Get
             Set(ByVal value As Boolean)
                 ViewState("AllowDelete") = value

@@ -75,12 +75,7 @@ Namespace OboutInc.Window
 
             writer.AddAttribute(HtmlTextWriterAttribute.Class, "ob_windowcontent")
             writer.RenderBeginTag(HtmlTextWriterTag.Div)
-            ' Without indenting: Mono's multi-line TextBox writes the writer's indent into its text. The
-            ' writer stays inside (an update panel in the content checks that it renders through it).
-            Dim intIndent As Integer = writer.Indent
-            writer.Indent = 0
-            RenderChildren(New HtmlTextWriter(writer, ""))
-            writer.Indent = intIndent
+            ClientScript.RenderUnindented(writer, AddressOf RenderChildren)
             writer.RenderEndTag()
 
             writer.RenderEndTag()

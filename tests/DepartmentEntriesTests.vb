@@ -107,6 +107,8 @@ Public Class DepartmentEntriesTests
         objClient.PostBack("", "drp_SelectMonth", "9", "txt_Year", "2025")
 
         Assert.Equal({objTeam.Staff.EmployeeCode, objTeam.Staff.EmployeeName, "03/09/2025", "18:30", "out", "Left early", "0"}, GridRows(objClient).Single().Skip(1).Take(8).Where(Function(s, i) i <> 2).ToArray())
+        ' With no device the list holds its All, and the page opens.
+        Assert.Equal("0", SelectedOption(WithoutDevices(Function() OpenPage(objTeam, "PunchRecords.aspx")), "drp_FilterDevice"))
     End Sub
 
     <Fact>

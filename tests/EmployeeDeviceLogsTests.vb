@@ -27,6 +27,8 @@ Public Class EmployeeDeviceLogsTests
         Assert.NotNull(Row(objClient, objEmployee))
         objClient.PostBack("", "txt_Year", "", "btn_Go", "Go")
         Assert.Equal("Please enter year", objClient.Text("lblError"))
+        ' With no device the list holds its All, and the page opens.
+        Assert.Equal("0", SelectedOption(WithoutDevices(Function() AdminPage(PagePath)), "drp_FilterDevice"))
     End Sub
 
     <Fact>

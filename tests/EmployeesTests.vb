@@ -165,7 +165,15 @@ Public Class EmployeesTests
     Public Sub UpdateSelected_SetsTheDepartmentOfTheCheckedEmployees()
         Dim objEmployee As Employee = NewEmployee()
         Dim intDepartmentId As Integer = MakeDepartment(UniqueName("Moved"))
+        GeofenceManagement.AddGeofence(New Geofence With {.GeofenceName = UniqueName("Site"), .Locations = "12.9,77.6,150"}, New ErrorObj)
         Dim objClient As SiteClient = OpenPage()
+        ' The bulk lists name each department and geofence once, after any other post too.
+        Dim arrIds As String() = {"hdn_DepartmentsIds", "hdn_Departments", "hdn_GeofencesIds", "hdn_Geofences"}
+        Dim fnLists As Func(Of String()) = Function() arrIds.Select(Function(strId) objClient.InputValue(strId)).ToArray()
+        Dim arrLists As String() = fnLists()
+        Assert.StartsWith("0,", arrLists(2))
+        objClient.PostBack("lnk_EmpDepartmentAndLoginAccessDetails", "Hdn_EmployeeId", objEmployee.EmployeeId.ToString())
+        Assert.Equal(arrLists, fnLists())
 
         objClient.PostBack("", Grid & "$sel", RowIndex(objClient, objEmployee.EmployeeCode).ToString(), "Hdn_Action", "Update Department", "Hdn_ActionValue", intDepartmentId.ToString(), "btn_UpdateSave1", "Update")
 

@@ -30,6 +30,8 @@ Public Class ManualEntryTests
         Assert.Null(Row(objClient, objEmployee))
         objClient.PostBack("drp_ApprovedStatus", "drp_ApprovedStatus", "NotApproved")
         Assert.NotNull(Row(objClient, objEmployee))
+        ' With no device the list holds its All, and the page opens.
+        Assert.Equal("0", SelectedOption(WithoutDevices(Function() OpenPage()), "drp_FilterDevice"))
     End Sub
 
     <Fact>

@@ -92,6 +92,8 @@ Public Class MyEntriesTests
 
         Assert.Equal("Employee Manual Entry Deleted Successfully. ", GridMessage(objClient))
         Assert.Empty(GridRows(objClient))
+        ' With no device the list holds its All, and the page opens.
+        Assert.Equal("0", SelectedOption(WithoutDevices(Function() OpenPage(objEmployee, "MyEntries/EmployeePunchRecords.aspx")), "drp_FilterDevice"))
     End Sub
 
     <Fact>
@@ -201,6 +203,10 @@ Public Class MyEntriesTests
             {"txt_EmployeeCode", "txt_EmployeeName", "txt_Designation", "txt_DOJ", "txt_DOB", "txt_Email", "txt_FatherName"}.Select(Function(strId) objClient.InputValue(strId)).ToArray())
         Assert.Equal("12 Lake Road", objClient.Text("txt_ResidentAddress"))
         Assert.Contains("src=""data:image/jpg;base64,AQID""", objClient.Html)
+        ' With no date of birth saved (as an employee the pages add has none) the box is empty.
+        DatabaseConnection.ExecuteNonQuery("UPDATE Employees SET DOB=NULL WHERE EmployeeId=@Id", "@Id", objEmployee.EmployeeId)
+        objClient = OpenPage(objEmployee, "MyEntries/MyProfile.aspx")
+        Assert.Equal({strLogin, ""}, {objClient.InputValue("txt_EmployeeCode"), objClient.InputValue("txt_DOB")})
     End Sub
 
     <Fact>

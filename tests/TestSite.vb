@@ -225,6 +225,20 @@ Public Module TestSite
         Return objTestDevice.Value
     End Function
 
+    ''' <summary>
+    ''' What fnOpen returns while no device is listed, as on a fresh install: the devices are set
+    ''' aside (RecordStatus -1) and listed again after it.
+    ''' </summary>
+    Public Function WithoutDevices(Of T)(ByVal fnOpen As Func(Of T)) As T
+        TestDevice()
+        DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET RecordStatus=-1 WHERE RecordStatus=1")
+        Try
+            Return fnOpen()
+        Finally
+            DatabaseConnection.ExecuteNonQuery("UPDATE Devices SET RecordStatus=1 WHERE RecordStatus=-1")
+        End Try
+    End Function
+
     ''' <summary>The message the grid shows after a command (the handler's e.Record("Error")).</summary>
     Public Function GridMessage(ByVal objClient As SiteClient) As String
         Return Net.WebUtility.HtmlDecode(Regex.Match(objClient.Html, "<div class=""ob_gridMessage"">(.*?)</div>", RegexOptions.Singleline).Groups(1).Value)

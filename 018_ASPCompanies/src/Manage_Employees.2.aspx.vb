@@ -155,6 +155,8 @@ Partial Public Class Manage_Employees
                 lst_AvailableField.DataBind()
 
                 lst_exportToCsv.Items.Clear()
+                hdn_DepartmentsIds.Value = ""
+                hdn_Departments.Value = ""
                 For Each param As Data.Common.RecordList In arrDepartnmentList
                     ' Ids and names are appended in the same order, so the nth Id pairs with the
                     ' nth name.
@@ -191,6 +193,8 @@ Partial Public Class Manage_Employees
                 drp_Geofence.DataTextField = "Name"
                 drp_Geofence.DataBind()
 
+                hdn_GeofencesIds.Value = ""
+                hdn_Geofences.Value = ""
                 For Each param As Data.Common.RecordList In arrGeofenceList
                     hdn_GeofencesIds.Value = hdn_GeofencesIds.Value + CStr(param.Id) + ","
                     hdn_Geofences.Value = hdn_Geofences.Value + param.Name + ","

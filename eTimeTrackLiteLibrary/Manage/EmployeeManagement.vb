@@ -454,9 +454,16 @@ Namespace Manage
 
         Public Shared Sub GetEmployeeDetailsByLoginEmployeeId(ByRef dsEmployeeDetails As DataSet, ByVal strEmployeeId As String, ByRef objError As ErrorObj)
             ' The signed-in employee's row with the names of the company, department and category.
+            ' Its date of birth is text, '' while none is saved, as the row's other unset columns are.
             Try
                 dsEmployeeDetails = New DataSet
-                dsEmployeeDetails.Tables.Add(DatabaseConnection.GetDataTable(EmployeeSelect & " WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", CInt(strEmployeeId)))
+                Dim dtEmployee As DataTable = DatabaseConnection.GetDataTable(EmployeeSelect & " WHERE e.EmployeeId=@EmployeeId", "@EmployeeId", CInt(strEmployeeId))
+                dtEmployee.Columns("DOB").ColumnName = "DOBDate"
+                dtEmployee.Columns.Add("DOB", GetType(String))
+                For Each drEmployee As DataRow In dtEmployee.Rows
+                    drEmployee("DOB") = drEmployee("DOBDate").ToString()
+                Next
+                dsEmployeeDetails.Tables.Add(dtEmployee)
             Catch ex As Exception
                 objError.Message = ex.Message
             End Try

@@ -45,7 +45,7 @@
                     <asp:ListItem Value="10">October</asp:ListItem><asp:ListItem Value="11">November</asp:ListItem><asp:ListItem Value="12">December</asp:ListItem>
                 </asp:DropDownList></td>
                 <td>Year</td><td><asp:TextBox ID="txt_Year" runat="server" Width="50" AutoPostBack="true" OnTextChanged="RebindGrid" /></td>
-                <td>Device</td><td><asp:DropDownList ID="drp_FilterDevice" runat="server" AutoPostBack="true" /></td>
+                <td>Device</td><td><asp:DropDownList ID="drp_FilterDevice" runat="server" AutoPostBack="true"><asp:ListItem Value="0">All</asp:ListItem></asp:DropDownList></td>
                 <td>Status</td>
                 <td><asp:DropDownList ID="drp_ApprovedStatus" runat="server" AutoPostBack="true" OnSelectedIndexChanged="RebindGrid">
                     <asp:ListItem>All</asp:ListItem><asp:ListItem>Approved</asp:ListItem><asp:ListItem>Not Approved</asp:ListItem>

@@ -11,7 +11,7 @@
         <h3>Employee Punch Logs</h3>
         <table class="form">
             <tr>
-                <td>Device <asp:DropDownList ID="drp_FilterDevice" runat="server" AutoPostBack="true" /></td>
+                <td>Device <asp:DropDownList ID="drp_FilterDevice" runat="server" AutoPostBack="true"><asp:ListItem Value="0">All</asp:ListItem></asp:DropDownList></td>
                 <td>Month <asp:DropDownList ID="drp_SelectMonth" runat="server">
                     <asp:ListItem Value="1">January</asp:ListItem><asp:ListItem Value="2">February</asp:ListItem>
                     <asp:ListItem Value="3">March</asp:ListItem><asp:ListItem Value="4">April</asp:ListItem>

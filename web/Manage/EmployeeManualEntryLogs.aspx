@@ -11,7 +11,7 @@
         <h3>Manual Entry Logs</h3>
         <table class="form">
             <tr>
-                <td>Device <asp:DropDownList ID="drp_FilterDevice" runat="server" AutoPostBack="true" /></td>
+                <td>Device <asp:DropDownList ID="drp_FilterDevice" runat="server" AutoPostBack="true"><asp:ListItem Value="0">All</asp:ListItem></asp:DropDownList></td>
                 <td>Month <asp:DropDownList ID="drp_SelectMonth" runat="server" AutoPostBack="true">
                     <asp:ListItem Value="01">January</asp:ListItem><asp:ListItem Value="02">February</asp:ListItem>
                     <asp:ListItem Value="03">March</asp:ListItem><asp:ListItem Value="04">April</asp:ListItem>

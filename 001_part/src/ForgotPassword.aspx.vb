@@ -46,6 +46,10 @@ Partial Public Class Admin_ForgotPassword
 
                     UniqueCode = Convert.ToString(Guid.NewGuid())
                     eTimeTrackLiteLibrary.Manage.EmployeeManagement.UpdateUniqueCodeToEmployeeValidateForgotPasswordLink(EmpObj, UniqueCode, ErrObj)
+                    If ErrObj.Message <> "" Then
+                        lblError.Text = "Error:-" & ErrObj.Message
+                        Exit Sub
+                    End If
 
                     Dim CurrentPageURL As String = Request.Url.AbsoluteUri.ToString()
                     CurrentPageURL = CurrentPageURL.Substring(0, CurrentPageURL.LastIndexOf("/")).Trim()

@@ -21,7 +21,7 @@ Partial Public Class LeftMenu1
 
         If Not IsPostBack Then
 
-            If CType(Session("LoginEmployee"), Employee).EmployeeDepartmentList.Count > 0 Then
+            If Session("LoginEmployee") IsNot Nothing AndAlso CType(Session("LoginEmployee"), Employee).EmployeeDepartmentList.Count > 0 Then
 
                 outlook.AddParent("Parent1", "Department Entries")
                 outlook.AddChild("id1", "<img src='styles/tree2/icons/c_c.gif' class='SMChildImage'>Attendance Records", "", "LoadMainPageWithQueryString('DepartmentEntries/AttendanceRecords.aspx')")

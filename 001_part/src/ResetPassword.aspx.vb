@@ -32,8 +32,8 @@ Partial Public Class ResetPassword
             Dim UCode As String = ""
             Dim url As String
 
-            url = Request.Url.AbsoluteUri.ToString()
-            url = url.Substring(0, url.LastIndexOf("/ResetPassword.aspx?")).Trim()
+            url = Request.Url.GetLeftPart(System.UriPartial.Path)
+            url = url.Substring(0, url.LastIndexOf("/")).Trim()
             url = url + "/Default.aspx"
 
             Try
@@ -99,8 +99,8 @@ Partial Public Class ResetPassword
                 Lbl_Error.Text = "Password Changed Successfully"
                 hprLink1.Visible = True
                 Dim url As String
-                url = Request.Url.AbsoluteUri.ToString()
-                url = url.Substring(0, url.LastIndexOf("/ResetPassword.aspx?")).Trim()
+                url = Request.Url.GetLeftPart(System.UriPartial.Path)
+                url = url.Substring(0, url.LastIndexOf("/")).Trim()
                 url = url + "/Default.aspx"
                 hprLink1.NavigateUrl = url
             End If

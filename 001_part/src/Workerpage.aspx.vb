@@ -173,7 +173,7 @@ Public Class Workerpage
         Call EmployeeManagement.GetEmployeeDepartmentsListForESS(ds, Employee_Id, ErrObj)
 
         Try
-            ' The "All" item is only inserted when at least one department row comes back.
+            ' The "All" item is inserted after the department rows, or alone when none come back.
             If ds.Tables(0).Rows.Count > 0 Then
                 Me.ddl_department.DataSource = ds
                 Me.ddl_department.DataValueField = "DepartmentId"
@@ -185,6 +185,9 @@ Public Class Workerpage
             End If
         Catch expx As Exception
         End Try
+        If Me.ddl_department.Items.Count = 0 Then
+            Me.ddl_department.Items.Insert(0, New System.Web.UI.WebControls.ListItem("All", "0"))
+        End If
     End Sub
 
     Private Sub LoadSwipes()
@@ -418,7 +421,7 @@ Public Class Workerpage
 
             hours = CInt(Math.Floor(time_minutes / 60))
             minutes = time_minutes Mod 60
-            str = hours.ToString & ":" & minutes.ToString
+            str = hours.ToString & ":" & minutes.ToString("00")
             returnValue = str
 
         Else
@@ -549,9 +552,9 @@ Public Class Workerpage
         ' TimeSpan.Hours drops whole days, so 24 is added back once the duration reaches a day.
         ' For example, 1500 minutes gives 1 day 1 hour, which is written as "25.0".
         If CDbl(DurationInMinutes) >= 1440 Then
-            Return String.Format("{0}.{1}", 24 + str.Hours, str.Minutes)
+            Return (24 + str.Hours + str.Minutes / 60.0).ToString("0.0#")
         Else
-            Return String.Format("{0}.{1}", str.Hours, str.Minutes)
+            Return (str.Hours + str.Minutes / 60.0).ToString("0.0#")
         End If
     End Function
 

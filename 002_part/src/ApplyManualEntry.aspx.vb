@@ -55,6 +55,8 @@ Partial Class MyEntries_ApplyManualEntry
         Dim obj_error As New ErrorObj(), objList As New ArrayList()
         Manage.ManualEntryManagement.GetManualEntriersDeviceList(objList, obj_error, "Add")
         If obj_error.Message <> "" Then
+            Lbl_InvalidError.Text = obj_error.Message
+            btn_Save.Enabled = False
         ElseIf objList.Count > 0 Then
             drp_DeviceName.DataSource = objList
             drp_DeviceName.DataValueField = "Id"
@@ -100,7 +102,7 @@ Partial Class MyEntries_ApplyManualEntry
                 If objItem.Selected Then
                     mailTo = ""
                     mailTo = mailBody
-                    querystring = Request.ServerVariables("HTTP_REFERER").Replace("MyEntries/ApplyManualEntry.aspx", "Default.aspx")
+                    querystring = If(Request.ServerVariables("HTTP_REFERER"), Request.Url.GetLeftPart(UriPartial.Path)).Replace("MyEntries/ApplyManualEntry.aspx", "Default.aspx")
                     querystring &= "?Page=DepartmentEntries/OutDoorEntries.aspx"
                     emp = New Data.Master.Employee()
                     errobj = New Data.Common.ErrorObj()
@@ -108,7 +110,10 @@ Partial Class MyEntries_ApplyManualEntry
                     Manage.EmployeeManagement.GetEmployeeotherDetailsById(emp, errobj)
                     If errobj.Message = "" And emp.Email <> "" Then
                         mailTo += querystring & "&LoginName=" & emp.LoginName & "&LoginPassword=" & emp.LoginPassword & ""
-                        Message = Manage.MailManagement.Sendmail(emp.Email, subject, mailTo, True, False)
+                        Dim sendResult As String = Manage.MailManagement.Sendmail(emp.Email, subject, mailTo, True, False)
+                        If sendResult <> "" Then
+                            Message = sendResult
+                        End If
                     End If
                 End If
             Next

@@ -57,12 +57,18 @@ Partial Public Class ApplyOD
     Dim RecordList As ArrayList = New ArrayList()
     Commessage = " CompanyId=" & CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).CompanyId & " and DepartmentId=" & CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).DepartmentId
     EmployeeManagement.GetDepartmentHeadListByDepartmentId(RecordList, Commessage, errObj)
+    If errObj.Message <> "" Then
+      Lbl_InvalidError.Text = errObj.Message
+      Exit Sub
+    End If
     For Each record As RecordList In RecordList
       ObjEmployee = New eTimeTrackLiteLibrary.Data.Master.Employee
       Dim errObj1 As ErrorObj = New ErrorObj()
       ObjEmployee.EmployeeId = record.Id
       EmployeeManagement.GetEmployeeDetailsById(ObjEmployee, errObj1)
-      If ObjEmployee.IsRecieveNotification = "-1" Then
+      If errObj1.Message <> "" Then
+        Lbl_InvalidError.Text = errObj1.Message
+      ElseIf ObjEmployee.IsRecieveNotification = "-1" Then
         Dim NewItem As ListItem = New ListItem()
         NewItem.Value = record.Id
         NewItem.Text = record.Name
@@ -144,11 +150,13 @@ Partial Public Class ApplyOD
     mailReceiver = ""
     If drp_Departments.SelectedItem IsNot Nothing Then
       Dim tmp As String
+      Dim sendResult As String
+      Try
       For Each li As ListItem In drp_Departments.Items
         If li.Selected Then
           MailBody = ""
           MailBody = MailContent
-          tmp = Request.ServerVariables("HTTP_REFERER").Replace("MyEntries/ApplyOD.aspx", "Default.aspx")
+          tmp = Request.Url.GetLeftPart(System.UriPartial.Authority) & ResolveUrl("~/Default.aspx")
           MailBody = MailBody & tmp & "?Page=DepartmentEntries/OutDoorEntries.aspx"
           Objtmp = New Employee()
           Dim errObj As ErrorObj = New ErrorObj()
@@ -156,13 +164,13 @@ Partial Public Class ApplyOD
           EmployeeManagement.GetEmployeeotherDetailsById(Objtmp, errObj)
           If errObj.Message = "" And Objtmp.Email <> "" Then
             MailBody = MailBody & "&LoginName=" & Objtmp.LoginName & "&LoginPassword=" & Objtmp.LoginPassword
-            mailReceiver = MailManagement.Sendmail(Objtmp.Email, SubjectMessage, MailBody, True, False)
+            sendResult = MailManagement.Sendmail(Objtmp.Email, SubjectMessage, MailBody, True, False)
+            If sendResult <> "" Then mailReceiver = sendResult
           End If
         End If
 
 
       Next
-      Try
       Catch exp As Exception
         mailReceiver = exp.Message()
       End Try

@@ -133,9 +133,9 @@ Partial Class Manage_AttendenceLog
         Dim tspn As New TimeSpan(0, CInt(DurationInMinutes), 0)
         Dim formatedDuration As String
         If (CDbl(DurationInMinutes) >= 1440) Then
-            ' TimeSpan.Hours wraps at 24, so a full day is added back for long values. For
+            ' TimeSpan.Hours wraps at 24, so the whole days are added back for long values. For
             ' example, 1500 minutes is 1 day 1 hour, giving Hours = 1 and the text "25:00".
-            formatedDuration = String.Format("{0}:{1:00}", 24 + tspn.Hours, tspn.Minutes)
+            formatedDuration = String.Format("{0}:{1:00}", tspn.Days * 24 + tspn.Hours, tspn.Minutes)
             Return formatedDuration
         End If
         formatedDuration = String.Format("{0}:{1:00}", tspn.Hours, tspn.Minutes)
@@ -388,8 +388,8 @@ Partial Class Manage_AttendenceLog
             Dim sw As StringWriter = New StringWriter()
             Dim hw As HtmlTextWriter = New HtmlTextWriter(sw)
 
-            GridView1.RenderControl(hw)
             GridView1.Style.Add("font-size", "8px")
+            GridView1.RenderControl(hw)
             Dim sr As StringReader = New StringReader(sw.ToString())
             Dim pdfDoc As Document = New Document(PageSize.A2, 7.0F, 7.0F, 7.0F, 0.0F)
             Dim htmlparser As HTMLWorker = New HTMLWorker(pdfDoc)
@@ -400,7 +400,6 @@ Partial Class Manage_AttendenceLog
             pdfDoc.Open()
             htmlparser.Parse(sr)
             pdfDoc.Close()
-            Response.Write(pdfDoc)
             Response.Flush()
             Response.[End]()
             GridView1.Visible = False

@@ -164,6 +164,17 @@ Partial Class Manage_EmployeeDeviceLogs
             e.Record("Error") = "Invalid Year."
             Exit Sub
         End If
+        Dim ownLogs As New DataView()
+        Dim loginEmployee As Data.Master.Employee = CType(Session("LoginEmployee"), Data.Master.Employee)
+        ManualEntryManagement.GetESSEmployeeLogDetailsWithFilterExperession(ownLogs, loginEmployee.CompanyId, " EmployeeId=" & loginEmployee.EmployeeId & " and DeviceLogId=" & EmployeeManualEntryId.ToString(), Error_Obj, CInt(drp_SelectMonth.SelectedValue).ToString(), intYear.ToString())
+        If (Error_Obj.Message <> "") Then
+            e.Record("Error") = Error_Obj.Message
+            Exit Sub
+        End If
+        If ownLogs.Count = 0 Then
+            e.Record("Error") = "Invalid Entry."
+            Exit Sub
+        End If
         Dim str_LogTablename As String = "DeviceLogs_" & CInt(drp_SelectMonth.SelectedValue).ToString() & "_" & intYear.ToString()
         ManualEntryManagement.DeleteManualEntryById(EmployeeManualEntryId, Error_Obj, str_LogTablename)
 

@@ -47,7 +47,7 @@ Partial Class Manage_EmployeeLeaves
                 ' LoadYear must run before PopulateDatagrid, because the grid reads the selected
                 ' year from drp_Year.
                 LoadYear()
-                lbl_EmpName.Text = EmployeeCode & ":" & EmployeeName
+                lbl_EmpName.Text = DirectCast(Session("LoginEmployee"), Employee).EmployeeCode & ":" & DirectCast(Session("LoginEmployee"), Employee).EmployeeName
                 PopulateDatagrid()
             End If
         End If

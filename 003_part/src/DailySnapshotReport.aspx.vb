@@ -155,6 +155,14 @@ Partial Class Reports_DailySnapshotReport
 
         FromDateForDatabase = Drp_FromDateYYYY.SelectedItem.Value & "-" & Drp_FromDateMM.SelectedItem.Value & "-" & Drp_FromDateDD.SelectedItem.Value
         ToDateForDatabase = Drp_ToDateYYYY.SelectedItem.Value & "-" & Drp_ToDateMM.SelectedItem.Value & "-" & Drp_ToDateDD.SelectedItem.Value
+        If ValidateTime(FromDateForDatabase) = False Then
+            DisplayMessageBox("Invalid From Date.")
+            Exit Sub
+        End If
+        If ValidateTime(ToDateForDatabase) = False Then
+            DisplayMessageBox("Invalid To Date.")
+            Exit Sub
+        End If
         FromDate = CDate(Drp_FromDateYYYY.SelectedItem.Value & "-" & Drp_FromDateMM.SelectedItem.Value & "-" & Drp_FromDateDD.SelectedItem.Value).ToString("yyyy-MM-dd") & " " & _
                    drp_StartHour.SelectedValue & ":" & drp_StartMinuts.SelectedValue
 
@@ -164,15 +172,6 @@ Partial Class Reports_DailySnapshotReport
         ' validation of ToDateForDatabase.
         ToDate = CDate(Drp_FromDateYYYY.SelectedItem.Value & "-" & Drp_FromDateMM.SelectedItem.Value & "-" & Drp_FromDateDD.SelectedItem.Value).ToString("yyyy-MM-dd") & " " & _
                  drp_EndHour.SelectedValue & ":" & drp_EndMinuts.SelectedValue
-
-        If ValidateTime(FromDateForDatabase) = False Then
-            DisplayMessageBox("Invalid From Date.")
-            Exit Sub
-        End If
-        If ValidateTime(ToDateForDatabase) = False Then
-            DisplayMessageBox("Invalid To Date.")
-            Exit Sub
-        End If
 
         ' Because both values share one day, an end time earlier than the start time is rejected.
         ' For example, 18:00 to 09:00 fails here, so the window cannot cross midnight.
@@ -241,7 +240,7 @@ Partial Class Reports_DailySnapshotReport
         If chk_RecalculateAttendance.Checked = True Then
             ' With Recalculate checked, existing attendance in the range is deleted before it is
             ' calculated again.
-            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), User).CompanyIdList, FilterExpression, FromDate, Todate, objError)
+            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), User).CompanyIdList, FilterExpression, FromDate, Todate, LocalError)
 
             If LocalError.Message <> "" Then
                 DisplayMessageBox(LocalError.Message)
@@ -265,8 +264,10 @@ Partial Class Reports_DailySnapshotReport
             End If
         End While
         eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(Oldb)
-        EmployeeIdArrayList.Clear()
-        EmployeeIdArrayList = Nothing
+        If EmployeeIdArrayList IsNot Nothing Then
+            EmployeeIdArrayList.Clear()
+            EmployeeIdArrayList = Nothing
+        End If
         Try
             ' Attendancedataset stays Nothing when no employee was processed. The empty Catch
             ' absorbs the resulting exception.

@@ -134,6 +134,7 @@ Partial Class Reports_ContinuousAbnormality
     Private Sub LoadDepartment()
 
 
+        objError = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim AlDept As New ArrayList
 
 
@@ -159,6 +160,7 @@ Partial Class Reports_ContinuousAbnormality
     Private Sub LoadCompany()
 
 
+        objError = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim AlCompany As New ArrayList
 
 
@@ -292,8 +294,8 @@ Partial Class Reports_ContinuousAbnormality
     Private Sub LoadContinuousDays()
         Dim j As Integer = 0
         Dim Days As String()
-        ' The selected value is used both as the run length and as the number of days the scan
-        ' starts before From Date.
+        ' The selected value is used as the run length, and one less than it as the number of
+        ' days the scan starts before From Date.
         Days = New String() {"1", "2", "3", "4", "5"}
         For j = 0 To Days.Length - 1
             drp_NoOfdays.Items.Add(Days(j))
@@ -478,6 +480,7 @@ Partial Class Reports_ContinuousAbnormality
             SourceRows = ObjSourceDataset.Tables(0).Select(" EmployeeId=" & objEmployee.EmployeeId & " and AttendanceDate=#" & tempDate.ToString("yyyy-MM-dd") & "#")
             If (SourceRows.Length = 1) Then
                 Dim Intime As DateTime = CDate(SourceRows(0).Item("Intime"))
+                Chkin = ""
                 ' An in-time whose year is 1900 is not written as a time in the listed entry.
                 If (Intime.Year <> 1900) Then
                     Chkin = CDate(SourceRows(0).Item("Intime")).ToString("HH:mm")
@@ -538,10 +541,10 @@ Partial Class Reports_ContinuousAbnormality
 
         FromDateStr = CDate(Drp_FromDateYYYY.SelectedItem.Value & "-" & Drp_FromDateMM.SelectedItem.Value & "-" & Drp_FromDateDD.SelectedItem.Value).ToString("yyyy-MM-dd") & " 00:00:00"
         ToDateStr = CDate(Drp_ToDateYYYY.SelectedItem.Value & "-" & Drp_ToDateMM.SelectedItem.Value & "-" & Drp_ToDateDD.SelectedItem.Value).ToString("yyyy-MM-dd") & " 23:59:59"
-        ' From Date is moved back by the chosen number of days, so a streak that began just before
-        ' the range and continues into it is still found. For example, From 10th with 3 days
-        ' starts the scan on the 7th.
-        FromDateStr = DateAdd(DateInterval.Day, -CInt(drp_NoOfdays.SelectedValue), CDate(FromDateStr))
+        ' From Date is moved back by one day fewer than the chosen number of days, so a streak that
+        ' began just before the range and continues into it is still found. For example, From 10th
+        ' with 3 days starts the scan on the 8th.
+        FromDateStr = DateAdd(DateInterval.Day, -(CInt(drp_NoOfdays.SelectedValue) - 1), CDate(FromDateStr))
         Dim cdatetime As DateTime = CDate(ToDateStr)
         ' The range never extends past today.
         If cdatetime > CDate(Now.ToString("yyyy-MM-dd")) Then
@@ -621,30 +624,30 @@ Partial Class Reports_ContinuousAbnormality
         ' One connection is shared by all employee calculations.
         Conn = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.OpenCalculateEmployeeAttendanceConnection()
 
-        While (i < EmployeeList.Count)
-            Dim ErrorMsg As String = ""
+        Try
+            While (i < EmployeeList.Count)
+                Dim ErrorMsg As String = ""
 
 
 
-            If ReportName = "Random Check Report" Then
-                ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, True, True)
-            Else
-                If (chk_RecalculateAttendance.Checked = True) Then
-                    ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, chk_RecalculateAttendance.Checked, False)
+                If ReportName = "Random Check Report" Then
+                    ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, True, True)
+                Else
+                    If (chk_RecalculateAttendance.Checked = True) Then
+                        ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, chk_RecalculateAttendance.Checked, False)
+                    End If
                 End If
-            End If
-            ' The first employee that fails stops the loop, and the remaining employees are not
-            ' recalculated.
-            If (ErrorMsg <> "") Then
-                DisplayMessageBox("Error: " + ErrorMsg)
-                EmployeeList.Clear()
-                EmployeeList = Nothing
-                Exit Sub
-            End If
+                ' An employee that fails is reported, and the remaining employees are still
+                ' recalculated.
+                If (ErrorMsg <> "") Then
+                    DisplayMessageBox("Error: " + ErrorMsg)
+                End If
 
-            i += 1
-        End While
-        eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(Conn)
+                i += 1
+            End While
+        Finally
+            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(Conn)
+        End Try
 
         EmployeeList.Clear()
         EmployeeList = Nothing

@@ -285,7 +285,7 @@ Partial Class Reports_DailyAttendanceReport
         If chk_RecalculateAttendance.Checked = True Then
             ' The deletion covers the whole filter and range and runs before any employee is
             ' recalculated.
-            Call eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), Admin.User).CompanyIdList, FilterExpression, FromDate, Todate, objError)
+            Call eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), Admin.User).CompanyIdList, FilterExpression, FromDate, Todate, objCalcError)
             If objCalcError.Message <> "" Then
                 DisplayMessageBox(objCalcError.Message)
                 Exit Sub
@@ -309,7 +309,7 @@ Partial Class Reports_DailyAttendanceReport
             i = i + 1
         End While
         eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(CalculateConnection)
-        EmployeeIdList.Clear()
+        If EmployeeIdList IsNot Nothing Then EmployeeIdList.Clear()
         EmployeeIdList = Nothing
         ' If AttendanceDataset is still Nothing here, the exception from Clear is swallowed by the
         ' empty Catch.
@@ -612,7 +612,7 @@ Partial Class Reports_DailyAttendanceReport
                     While PunchRecords.Length > i + 1
                         ' The loop exits when Inflag equals 10, which is after Log1 to Log9 have
                         ' been filled in order.
-                        If Inflag = 10 Then
+                        If Inflag >= 10 Then
                             Exit While
                         End If
                         LogOrder = i + 1
@@ -970,6 +970,10 @@ Partial Class Reports_DailyAttendanceReport
                 FilterExpression = FilterExpression + " ( "
                 For Each li As ListItem In Lst_SelectStatus.Items
                     If li.Selected = True Then
+                        If Count > 0 Then
+                            FilterExpression = FilterExpression + " or "
+                        End If
+                        Count = Count + 1
                         If li.Text = "Present" Then
                             FilterExpression = FilterExpression + "Present > 0"
 
@@ -1000,6 +1004,10 @@ Partial Class Reports_DailyAttendanceReport
                         End If
                     End If
                 Next
+                If Count = 0 Then
+                    DisplayMessageBox("Please select Atleast One Status.")
+                    Return False
+                End If
                 FilterExpression = FilterExpression + " ) and "
             Else
                 DisplayMessageBox("Please select Atleast One Status.")

@@ -244,7 +244,7 @@ Partial Class Reports_DailyExitReport
 
 
         If objError.Message <> "" Then
-            DisplayMessageBox(error_.Message)
+            DisplayMessageBox(objError.Message)
         End If
     End Sub
     ''' <summary>
@@ -652,7 +652,7 @@ Partial Class Reports_DailyExitReport
         TempDate = CDate(Fromdate.ToString("yyyy-MM-dd"))
 
 
-        If dv.Table.Rows.Count > 0 Then
+        If dv.Count > 0 Then
 
             Do While TempDate <= CDate(ToDate.ToString("yyyy-MM-dd"))
 

@@ -169,6 +169,7 @@ Partial Class Reports_DepartmentSummary
         ' The companies offered depend on the user's AccessInvisible flag and CompanyIdList.
         Manage.CompanyManagement.GetCompanyNamesList(CompanyList, CType(Session("LoginUser"), Data.Admin.User).AccessInvisible, CType(Session("LoginUser"), Data.Admin.User).CompanyIdList, ErrObj)
         If ErrObj.Message <> "" Then
+            Call DisplayMessageBox(ErrObj.Message)
         Else
             If CompanyList.Count > 0 Then
                 Me.Lst_Company.DataSource = CompanyList

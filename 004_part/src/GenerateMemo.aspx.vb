@@ -342,6 +342,10 @@ Partial Public Class Reports_GenerateMemo
 
         Memorow = TargetDataset.Tables("MemoDetails").NewRow
         AttendanceDate = Drp_DateYYYY.SelectedValue + "-" + Drp_DateMM.SelectedValue + "-" + Drp_DateDD.SelectedValue
+        If eTimeTrackLiteLibrary.Utilities.CommonFunctions.ValidateTime(AttendanceDate) = False Then
+            DisplayMessageBox("Please enter valid date.")
+            Return False
+        End If
         Memorow.Item("MemoSubject") = "Sub: " + txt_Subject.Text
         Memorow.Item("MemoSignatue") = txt_Signature.Text
         Memorow.Item("MemoBody") = txt_MemoText.Text
@@ -372,6 +376,9 @@ Partial Public Class Reports_GenerateMemo
         End If
         CType(Session("MasterSettings"), eTimeTrackLiteLibrary.Data.Admin.MasterSettings).MemoSignature = txt_Signature.Text
         Call eTimeTrackLiteLibrary.Manage.MasterSettingsManagement.UpdateMemoDetails(CType(Session("MasterSettings"), eTimeTrackLiteLibrary.Data.Admin.MasterSettings), objError)
+        If objError.Message <> "" Then
+            DisplayMessageBox(objError.Message)
+        End If
     End Sub
 #End Region
 
@@ -598,7 +605,6 @@ Partial Public Class Reports_GenerateMemo
         MailContent &= "</td></tr>"
         Dim i As Integer
         For i = 0 To TargetDataset.Tables("AttendanceLog").Rows.Count - 1 Step 1
-            MailContent &= "<td>"
             MailContent &= "<tr><td>"
             MailContent += TargetDataset.Tables("AttendanceLog").Rows(i).Item("EmployeeCode")
             MailContent &= "</td><td>"

@@ -18,9 +18,9 @@ Imports System.ComponentModel
 Partial Class Reports_GeneratePaySlip
     Inherits System.Web.UI.Page
     ''' <summary>
-    ''' Shared by the Load methods. LoadLocation and LoadCategory replace it before use, while
-    ''' LoadCompany and LoadDepartment reuse whatever it holds, so changing the call order in
-    ''' Page_Load changes which error state they start from.
+    ''' Shared by the Load methods. LoadLocation, LoadCategory and LoadDepartment replace it before
+    ''' use, while LoadCompany reuses whatever it holds, so changing the call order in
+    ''' Page_Load changes which error state it starts from.
     ''' </summary>
     Dim objError As New ErrorObj
     Dim ReportType As String
@@ -134,6 +134,7 @@ Partial Class Reports_GeneratePaySlip
     End Sub
 
     Private Sub LoadDepartment()
+        objError = New ErrorObj
         Dim DepartmentList As New ArrayList
         DepartmentManagement.GetDepartmentNamesList(DepartmentList, objError)
         If objError.Message <> "" Then
@@ -355,7 +356,9 @@ Partial Class Reports_GeneratePaySlip
             ReportDetailsTable.Columns.Add("UserName")
             ReportDetailsTable.Columns.Add("UserRole")
             ReportDetailsTable.TableName = "AttendanceDetails_ReportDetails"
-            TargetDataset.Tables.Add("ReportDetails")
+            For Each Col As DataColumn In ReportDetailsTable.Columns
+                TargetDataset.Tables("ReportDetails").Columns.Add(Col.ColumnName)
+            Next
         End If
         RowSource = TargetDataset.Tables("ReportDetails").NewRow
         ' This report name uses today's date for both dates. For every other name, FromDate and

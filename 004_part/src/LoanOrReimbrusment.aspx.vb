@@ -535,6 +535,10 @@ Partial Class Reports_LoanOrReimbrusment
                 ' matches, since Tables(0) is read below without a check. This filter covers every
                 ' employee, and the employee filter is applied afterwards, one employee at a time.
                 ReportManagement.GetEmployeeLoanRecordInDatasset(ObjSourceDataset, FilterExpression, ObjErrorObj, " Asc")
+                If (ObjErrorObj.Message <> "") Then
+                    DisplayMessageBox(ObjErrorObj.Message)
+                    Exit Sub
+                End If
 
                 ''  Get Employees
                 If GetFilterExpressionForEmployeeArrayList(FilterExpression) Then
@@ -548,7 +552,12 @@ Partial Class Reports_LoanOrReimbrusment
                                 Exit Sub
                             End If
                         End If
+                    Else
+                        DisplayMessageBox(ObjErrorObj.Message)
+                        Exit Sub
                     End If
+                Else
+                    Exit Sub
                 End If
 
                 '' Get the Employee Loan records
@@ -917,7 +926,7 @@ Partial Class Reports_LoanOrReimbrusment
                     strToDate = CDate(Now.ToString("yyyy-MM-dd"))
                 End If
 
-                FilterExpression = FilterExpression & " and PaySlipDate>= #" & CDate(strFromDate) & "#  and PaySlipDate<= #" & strToDate & "#"
+                FilterExpression = FilterExpression & " and PaySlipDate>= #" & CDate(strFromDate).ToString("yyyy-MM-dd") & "#  and PaySlipDate<= #" & CDate(strToDate).ToString("yyyy-MM-dd") & "#"
 
                 ReportManagement.GetEmployeePaySlipRecordInDatasset(ObjSourceDataset, FilterExpression, ObjErrorObj, " Asc")
 
@@ -1071,7 +1080,7 @@ Partial Class Reports_LoanOrReimbrusment
                 netsalary = Totalactualearnings - TotalactualDeductables
 
                 Dim netsalaryinWords As String
-                If netsalary > i Then
+                If netsalary >= 0 Then
                     netsalaryinWords = CommonFunctions.ConvertNumberInWords(netsalary)
                 Else
                     netsalaryinWords = "Negative " & CommonFunctions.ConvertNumberInWords(Math.Abs(netsalary))
@@ -1082,6 +1091,7 @@ Partial Class Reports_LoanOrReimbrusment
                 objpayslip.HRA = CType(view2.Item(i)("HRA"), Double)
                 objpayslip.DA = CType(view2.Item(i)("DA"), Double)
                 objpayslip.Conveyance = CType(view2.Item(i)("Conveyance"), Double)
+                objpayslip.TDS = CType(view2.Item(i)("TDS"), Double)
                 objpayslip.ESIC = CType(view2.Item(i)("ESIC"), Double)
                 objpayslip.PF = CType(view2.Item(i)("PF"), Double)
                 objpayslip.PT = CType(view2.Item(i)("PT"), Double)

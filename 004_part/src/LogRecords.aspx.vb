@@ -1065,7 +1065,7 @@ Public Class Reports_LogRecords
 
                 End Try
                 If iscovidrepotr Then
-                    If Lst_FilterDevice.Rows = 0 Then
+                    If Lst_FilterDevice.Items.Count = 0 Then
                         DisplayMessageBox("No temperature device found.")
                         Exit Sub
 

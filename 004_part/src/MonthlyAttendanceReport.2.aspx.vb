@@ -251,7 +251,7 @@ Partial Class Reports_MonthlyAttendanceReport
 
             ' An end date later than today is cut back to today's date.
             If CType(strToDate, Date) > CType(Now.ToString("yyyy-MM-dd"), Date) Then
-                strToDate = CType(Now.ToString("yyyy-MM-dd"), Date)
+                strToDate = Now.ToString("yyyy-MM-dd") & " 23:59:59"
             End If
             ' Both bounds are wrapped in # delimiters before being passed on; the Form 13 branch
             ' leaves its dates unwrapped.
@@ -289,11 +289,11 @@ Partial Class Reports_MonthlyAttendanceReport
                         ' Recalculation runs only when the box is ticked, and always before the
                         ' report is generated.
                         If chk_RecalculateAttendance.Checked Then
-                            calculateAttendance(CType(strFromDate, Date), CType(strToDate, Date), strEmployeeIdList)
+                            calculateAttendance(CType(strFromDate.Trim("#"c), Date), CType(strToDate.Trim("#"c), Date), strEmployeeIdList)
                         End If
                     Else
-                        ' An error from the designation lookup stops here without showing a
-                        ' message.
+                        ' An error from the designation lookup is shown and stops here.
+                        DisplayMessageBox(objError.Message)
                         Exit Sub
                     End If
                 End If

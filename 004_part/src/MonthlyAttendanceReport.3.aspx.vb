@@ -139,9 +139,8 @@ Partial Public Class Reports_MonthlyAttendanceReport
             End While
 
             ' This report is built per row of dtDistinctResult, one per company and designation,
-            ' not per employee. Rows with an empty designation are skipped. If an exception is
-            ' raised, the remaining rows are dropped and rendering continues with whatever was
-            ' added.
+            ' not per employee. Rows with an empty designation are skipped. An exception raised
+            ' while computing a row is shown and nothing is rendered.
             If ReportType = "Monthly Sheet Designation" Then
                 Dim companyIcount As Integer
                 Dim strCompanyId As String
@@ -159,7 +158,8 @@ Partial Public Class Reports_MonthlyAttendanceReport
 
                     Next
                 Catch ex As Exception
-
+                    DisplayMessageBox(ex.Message)
+                    Exit Sub
                 End Try
 
             End If

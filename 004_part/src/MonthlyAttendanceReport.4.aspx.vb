@@ -138,6 +138,8 @@ Partial Public Class Reports_MonthlyAttendanceReport
         'logo checkbox is hidden for this report type
         If drp_ReportType.Text = "Monthly Sheet Designation" Then
             chk_ShowCompanyLogo.Visible = False
+        Else
+            chk_ShowCompanyLogo.Visible = True
         End If
         'logo checkbox is hidden for this report type
         If drp_ReportType.Text = "CSV Export" Then
@@ -234,10 +236,9 @@ Partial Public Class Reports_MonthlyAttendanceReport
                     If aDr.Length = 1 Then
                         Dim key As String
                         Dim Keyhours As String
-                        ' Keys are built from the day abbreviation of the current culture plus the
-                        ' week number, e.g. "Wed3"; they only match when that culture gives Sun to
-                        ' Sat.
-                        Dim strWeekDay As String = ldteFromDateWeek.ToString("ddd") & CStr(i + 1)
+                        ' Keys are built from the invariant culture's day abbreviation plus the
+                        ' week number, e.g. "Wed3", so they match whatever the current culture is.
+                        Dim strWeekDay As String = ldteFromDateWeek.ToString("ddd", System.Globalization.CultureInfo.InvariantCulture) & CStr(i + 1)
                         key = dictWeekList(strWeekDay)
                         Keyhours = ""
                         ' In the sixth week every day key contains d9 and its hours go to the d8

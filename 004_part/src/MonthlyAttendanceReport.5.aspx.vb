@@ -119,9 +119,9 @@ Partial Public Class Reports_MonthlyAttendanceReport
                 dreport.Item(CStr(dayCount + 1)) = CStr(shiftrow(0).Item("StatusCode"))
                 TotalPresent = TotalPresent + CDbl(shiftrow(0).Item("Present"))
                 TotalAbsent = TotalAbsent + CDbl(shiftrow(0).Item("Absent"))
-                Weekoff = Weekoff + CInt(shiftrow(0).Item("WeeklyOff"))
+                Weekoff = Weekoff + CDbl(shiftrow(0).Item("WeeklyOff"))
                 LeaveDuration = LeaveDuration + CDbl(shiftrow(0).Item("LeaveDuration"))
-                Holiday = Holiday + CInt(shiftrow(0).Item("Holiday"))
+                Holiday = Holiday + CDbl(shiftrow(0).Item("Holiday"))
                 Dim InTime As DateTime = shiftrow(0).Item("InTime")
                 ' A time of 00:00 is taken to mean no punch, so a punch at exactly midnight is
                 ' also left blank.

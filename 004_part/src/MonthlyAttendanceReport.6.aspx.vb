@@ -175,7 +175,7 @@ Partial Class Reports_MonthlyAttendanceReport
                         Dim strTimeSecond As String = arrTimeSplit(0).ToString & ":" & arrTimeSplit(1).ToString()
                         ' A second punch marked "SE" on a day flagged MissedOutPunch leaves d2
                         ' empty, so it is not shown as an out time.
-                        If arrTimeSplit(2).ToString().Contains("SE") And CBool(arrDRFiltered(0)("MissedOutPunch")) Then
+                        If arrTimeSplit.Length > 2 AndAlso arrTimeSplit(2).ToString().Contains("SE") And CBool(arrDRFiltered(0)("MissedOutPunch")) Then
 
                         Else
 
@@ -375,6 +375,12 @@ Partial Class Reports_MonthlyAttendanceReport
             If arrDRFiltered.Length = 1 Then
                 validLogRecords = True
                 totalLateMin += CInt(arrDRFiltered(0)("LateBy"))
+                If objDateFormat.ConvertMinuteToProperFormat(arrDRFiltered(0)("LateBy")) <> "00:00" Then
+                    intLateDays += 1
+                End If
+                If objDateFormat.ConvertMinuteToProperFormat(arrDRFiltered(0)("EarlyBy")) <> "00:00" Then
+                    intEarlyDays += 1
+                End If
 
                 newDetailRow(CStr(i + 1)) = CStr(arrDRFiltered(0)("StatusCode"))
 
@@ -408,7 +414,9 @@ Partial Class Reports_MonthlyAttendanceReport
                 End If
 
                 Dim overTime As Integer = arrDRFiltered(0)("OverTime")
+                totalTotalWorkingDuration += CInt(arrDRFiltered(0)("Duration")) + overTime
                 If overTime <> 0 Then
+                    totalOverTime += overTime
                     If newDetailRow(i + 1 & "d3") = "" Then
                         ' An empty d3 means no worked minutes, so overtime alone becomes the day's
                         ' figure.

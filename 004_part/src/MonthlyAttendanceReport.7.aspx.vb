@@ -325,6 +325,21 @@ Partial Public Class Reports_MonthlyAttendanceReport
                 dtrDisplyReport(ctr + 1 & "d2") = CStr(dr1(0)("P2Status"))
                 dtrDisplyReport(ctr + 1 & "d3") = CStr(dr1(0)("P3Status"))
 
+                totHrs += CDbl(dr1(0)("Duration"))
+                totOHrs += CDbl(dr1(0)("OverTime"))
+                PresentDays += CDbl(dr1(0)("Present"))
+                AbsentDays += CDbl(dr1(0)("Absent"))
+                WO_H_D += CDbl(dr1(0)("WeeklyOff"))
+                HoliDays += CDbl(dr1(0)("Holiday"))
+                PlDays += CDbl(dr1(0)("LeaveDuration"))
+                If CInt(dr1(0)("LateBy")) > 0 Then
+                    iWHrs += CInt(dr1(0)("LateBy"))
+                    iLateDays += 1
+                End If
+                If CInt(dr1(0)("EarlyBy")) > 0 Then
+                    iEarlyDays += 1
+                End If
+
                 dsSource.Tables(0).Rows.Remove(dr1(0))
             End If
 

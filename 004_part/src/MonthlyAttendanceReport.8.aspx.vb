@@ -369,7 +369,7 @@ Partial Class Reports_MonthlyAttendanceReport
     End Sub
 
     Private Sub LoadMothlyStatusFromAndToDate(ByRef FromDate As DateTime, ByRef Todate As DateTime)
-        ' If a dropdown value does not parse, the exception is swallowed. FromDate and Todate then
+        ' If a dropdown value does not parse, an error message is shown. FromDate and Todate then
         ' keep whatever the caller passed in.
         Try
             FromDate = Drp_FromDateYYYY.SelectedValue + "-" + Drp_FromDateMM.SelectedValue + "-" + DirectCast(Session("MasterSettings"), Data.Admin.MasterSettings).AttendanceYearStartDate
@@ -377,6 +377,7 @@ Partial Class Reports_MonthlyAttendanceReport
             ' minus one day.
             Todate = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, FromDate))
         Catch ex As Exception
+            DisplayMessageBox("Invalid date selected: " & ex.Message)
         End Try
     End Sub
 

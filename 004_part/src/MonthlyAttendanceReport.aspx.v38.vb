@@ -198,7 +198,7 @@ Partial Public Class Reports_MonthlyAttendanceReport
 
         'Present Days is added here
 
-        _FilterExpression = "Designation='" & strDesignation & "' and CompanyId='" & strCompany & "'"
+        _FilterExpression = "Designation='" & strDesignation.Replace("'", "''") & "' and CompanyId='" & strCompany & "'"
         ' Rows are limited to one designation within one company. If nothing matches, no summary
         ' row is produced.
         dvDetails = New DataView(dsSource.Tables(0), _FilterExpression, "", DataViewRowState.CurrentRows)
@@ -545,7 +545,7 @@ Partial Public Class Reports_MonthlyAttendanceReport
         If chk_RecalculateAttendance.Checked Then
             ' Recalculation first deletes the attendance logs in the range for the filtered
             ' employees, then recomputes each one below.
-            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, FromDate, Todate, objError)
+            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, FromDate, Todate, Err)
 
             If Err.Message <> "" Then
                 Call DisplayMessageBox(Err.Message)
@@ -618,7 +618,9 @@ Partial Public Class Reports_MonthlyAttendanceReport
             dt.Columns.Add("UserRole")
             dt.Columns.Add("Month")
             dt.TableName = "AttendanceDetails_ReportDetails"
-            TargetDataset.Tables.Add("ReportDetails")
+            For Each col As DataColumn In dt.Columns
+                TargetDataset.Tables("ReportDetails").Columns.Add(col.ColumnName)
+            Next
         End If
         drRow = TargetDataset.Tables("ReportDetails").NewRow()
         drRow.Item("FromDate") = CDate(FromDate).ToString("MMM dd yyyy")

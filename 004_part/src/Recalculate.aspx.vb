@@ -257,6 +257,8 @@ Partial Class Reports_Recalculate
                 runningThread.Abort()
                 Session("ProcessAttendanceThread") = Nothing
             End If
+            Session("ProcessAttendanceThreadMessage") = Nothing
+            Session("ProcessAttendanceThreadErrors") = Nothing
             Dim sThread As New System.Threading.Thread(AddressOf CalculateProcess)
             sThread.Start()
             Session("ProcessAttendanceThread") = sThread
@@ -308,7 +310,7 @@ Partial Class Reports_Recalculate
             Dim ds As DataSet = Nothing
             Dim objError As New ErrorObj
             'Delete records between selected fromDate and toDate.
-            DeleteAttendanceLogByFilter(CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, CDate(fromDate), CDate(toDate), objErr)
+            DeleteAttendanceLogByFilter(CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, CDate(fromDate), CDate(toDate), objError)
 
             If ThreadStatus = "stop" Then
                 ThreadStatus = ""
@@ -319,6 +321,7 @@ Partial Class Reports_Recalculate
             End If
             If Not objError.Message = "" Then
                 DisplayMessageBox(objError.Message)
+                Session("ProcessAttendanceThreadMessage") = objError.Message
                 ThreadStatus = ""
                 If Not ds Is Nothing Then ds.Dispose()
                 ds = Nothing
@@ -338,10 +341,13 @@ Partial Class Reports_Recalculate
                     ds.Dispose()
                     ds = Nothing
                     Session("ProcessAttendanceThreadStatus") = "End"
-                    Exit While
+                    CloseCalculateEmployeeAttendanceConnection(oleDbcn)
+                    Exit Sub
                 End If
                 If Not tempstr = "" Then
                     DisplayMessageBox(tempstr)
+                    Session("ProcessAttendanceThreadMessage") = tempstr
+                    CloseCalculateEmployeeAttendanceConnection(oleDbcn)
                     ThreadStatus = ""
                     Session("ProcessAttendanceThreadStatus") = "End"
                     Exit Sub
@@ -365,11 +371,14 @@ Partial Class Reports_Recalculate
                 UploadAttendanceLogsToParallelDatabase(objParallelAttLogExportDetails)
                 If Me.ViewState("ErrorMessage") = "" Then
                     DisplayMessageBox("Attendance Calculated Successfully")
+                Else
+                    Session("ProcessAttendanceThreadMessage") = CStr(Me.ViewState("ErrorMessage"))
                 End If
             Else
                 DisplayMessageBox("Attendance Calculated Successfully")
             End If
             ThreadStatus = ""
+            Session("ProcessAttendanceThreadErrors") = msgstr
             Session("ProcessAttendanceThreadStatus") = "End"
             objParallelAttLogExportDetails = Nothing
 
@@ -472,8 +481,8 @@ Partial Class Reports_Recalculate
                     DeleteQuery = DeleteQuery & " and " & objParallelAttLogExportDetails.AttendanceDate & "='" & CDate(objAttendenceLogs.AttendanceDate.ToString()).ToString(AttendanceDateFormat) & "'"
                 Else
                     ValueString = ValueString & "'" & objAttendenceLogs.AttendanceDate.ToString(AttendanceDateFormat) & "',"
-                    CheckRecordExitsQuery = CheckRecordExitsQuery & " and " & objParallelAttLogExportDetails.AttendanceDate & "='" & objAttendenceLogs.AttendanceDate.ToString(objParallelAttLogExportDetails.AttendanceDateFormat) & "'"
-                    DeleteQuery = DeleteQuery & " and " & objParallelAttLogExportDetails.AttendanceDate & "='" & objAttendenceLogs.AttendanceDate.ToString(objParallelAttLogExportDetails.AttendanceDateFormat) & "'"
+                    CheckRecordExitsQuery = CheckRecordExitsQuery & " and " & objParallelAttLogExportDetails.AttendanceDate & "='" & objAttendenceLogs.AttendanceDate.ToString(AttendanceDateFormat) & "'"
+                    DeleteQuery = DeleteQuery & " and " & objParallelAttLogExportDetails.AttendanceDate & "='" & objAttendenceLogs.AttendanceDate.ToString(AttendanceDateFormat) & "'"
                 End If
                 InsertQuery = InsertQuery & objParallelAttLogExportDetails.AttendanceDate & ","
             End If
@@ -743,7 +752,15 @@ Partial Class Reports_Recalculate
                 Session("ProcessAttendanceThreadStatus") = Nothing
                 ProcessTimer.Enabled = False
                 btn_Calculate.Enabled = True
-                DisplayMessageBox("Attendance Calculated Successfully")
+                Dim ThreadMessage As String = CStr(Session("ProcessAttendanceThreadMessage"))
+                msgstr = CStr(Session("ProcessAttendanceThreadErrors"))
+                Session("ProcessAttendanceThreadMessage") = Nothing
+                Session("ProcessAttendanceThreadErrors") = Nothing
+                If ThreadMessage = "" Then
+                    DisplayMessageBox("Attendance Calculated Successfully")
+                Else
+                    DisplayMessageBox(ThreadMessage)
+                End If
                 If msgstr = "" Then
                     Exit Sub
                 Else

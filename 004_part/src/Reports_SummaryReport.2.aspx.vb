@@ -86,6 +86,14 @@ Partial Class Reports_SummaryReport
 
         eTimeTrackLiteLibrary.Manage.ReportManagement.GetEmployeePaySlipRecordInDatasset(ObjSourceDataset, FilterExpression, objeTimeTrackErrorObj, " Asc")
 
+        If objeTimeTrackErrorObj.Message <> "" Then
+
+            DisplayMessageBox(objeTimeTrackErrorObj.Message)
+
+            Exit Sub
+
+        End If
+
         ' With no payslip rows, nothing is built and no report path is set. PayslipDetails then
         ' stays empty and the "no records" message is shown below.
         If ObjSourceDataset.Tables(0).Rows.Count > 0 Then
@@ -322,6 +330,14 @@ Partial Class Reports_SummaryReport
             ObjEmployeePayDetailRow.EmployeeId = ObjEmployee.EmployeeId
             EmployeeManagement.GetEmployeePayDetailsByEmployeeId(ObjEmployeePayDetailRow, objeTimeTrackErrorObj)
 
+            If objeTimeTrackErrorObj.Message <> "" Then
+
+                DisplayMessageBox(objeTimeTrackErrorObj.Message)
+
+                Exit Sub
+
+            End If
+
             ' Fixed earnings total, for example Basic 10000 + HRA 4000 + DA 1000 + Conveyance 500
             ' + TotalOT 250.5 = 15750.5. The extra earnings are added below.
             Dim Monthlytotalearning As Double = Math.Round(CDbl(SourceEmployeePayDetailview.Item(0)("Basic")) + CDbl(SourceEmployeePayDetailview.Item(0)("HRA")) + CDbl(SourceEmployeePayDetailview.Item(0)("DA")) + CDbl(SourceEmployeePayDetailview.Item(0)("Conveyance")) + CDbl(SourceEmployeePayDetailview.Item(0)("TotalOT")), 2)
@@ -344,8 +360,24 @@ Partial Class Reports_SummaryReport
 
             Manage.PayslipManagement.GetPaySlipDeductableListByPaySlipId(ObjPayslipDeductablelistview, PayslipRecordId, objeTimeTrackErrorObj)
 
+            If objeTimeTrackErrorObj.Message <> "" Then
+
+                DisplayMessageBox(objeTimeTrackErrorObj.Message)
+
+                Exit Sub
+
+            End If
+
 
             Manage.PayslipManagement.GetPaySlipEarningListByPaySlipId(ObjPayslipEarninglistview, PayslipRecordId, objeTimeTrackErrorObj)
+
+            If objeTimeTrackErrorObj.Message <> "" Then
+
+                DisplayMessageBox(objeTimeTrackErrorObj.Message)
+
+                Exit Sub
+
+            End If
 
             counter = 0
 
@@ -375,7 +407,7 @@ Partial Class Reports_SummaryReport
 
             Dim NetSalaryinWords As String
 
-            If NetSalary > 0 Then
+            If NetSalary >= 0 Then
 
                 NetSalaryinWords = Utilities.CommonFunctions.ConvertNumberInWords(NetSalary)
 

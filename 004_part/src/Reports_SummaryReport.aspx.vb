@@ -210,9 +210,9 @@ Partial Class Reports_SummaryReport
 
         ' A DOB of 1900-01-01 counts as unset, and Age is left empty.
         If Not objEmployee.DOB.ToString("yyyy-MM-dd") = "1900-01-01" Then
-            ' DateDiff by year counts calendar-year boundaries crossed, not birthdays passed. DOB
-            ' 31 Dec 1990 against 1 Jan 2024 gives 34.
-            rowEmployeeAttendance("Age") = DateDiff(DateInterval.Year, objEmployee.DOB, CType(Now.ToString("yyyy-MM-dd"), DateTime))
+            ' DateDiff by year counts calendar-year boundaries crossed, so one is taken off when the
+            ' birthday has not yet come this year. DOB 31 Dec 1990 against 1 Jan 2024 gives 33.
+            rowEmployeeAttendance("Age") = DateDiff(DateInterval.Year, objEmployee.DOB, CType(Now.ToString("yyyy-MM-dd"), DateTime)) - If(objEmployee.DOB.Date.AddYears(CInt(DateDiff(DateInterval.Year, objEmployee.DOB, Now.Date))) > Now.Date, 1, 0)
         End If
 
         rowEmployeeAttendance("Designation") = objEmployee.Designation
@@ -256,14 +256,14 @@ Partial Class Reports_SummaryReport
 
                     rowEmployeeAttendance("ShiftBeginTime") = CType(dtResult(0)("BeginTime"), String)
                     rowEmployeeAttendance("ShiftEndTime") = CType(dtResult(0)("EndTime"), String)
-                    If Not IsDBNull(CType(dtResult(0)("Break1BeginTime"), String)) Then
+                    If Not IsDBNull(dtResult(0)("Break1BeginTime")) Then
                         rowEmployeeAttendance("BreakBeginTime") = CType(dtResult(0)("Break1BeginTime"), String)
                     End If
-                    If Not IsDBNull(CType(dtResult(0)("Break1EndTime"), String)) Then
+                    If Not IsDBNull(dtResult(0)("Break1EndTime")) Then
                         rowEmployeeAttendance("BreakEndTime") = CType(dtResult(0)("Break1EndTime"), String)
                     End If
 
-                    If Not Trim(CType(rowEmployeeAttendance("BreakBeginTime"), String)) = "" And Not Trim(CType(rowEmployeeAttendance("BreakEndTime"), String)) = "" Then
+                    If Not Trim(rowEmployeeAttendance("BreakBeginTime").ToString()) = "" And Not Trim(rowEmployeeAttendance("BreakEndTime").ToString()) = "" Then
                         ' Break duration is in minutes and is written only when both break times
                         ' are present.
                         rowEmployeeAttendance("BreakDuration") = DateDiff(DateInterval.Minute, CType(rowEmployeeAttendance("BreakBeginTime"), Date), CType(rowEmployeeAttendance("BreakEndTime"), Date))
@@ -369,7 +369,7 @@ Partial Class Reports_SummaryReport
         End If
 
         If Not objEmployee.DOB.ToString("yyyy-MM-dd") = "1900-01-01" Then
-            rowEmployeeAttendance("Age") = DateDiff(DateInterval.Year, objEmployee.DOB, CType(Now.ToString("yyyy-MM-dd"), DateTime))
+            rowEmployeeAttendance("Age") = DateDiff(DateInterval.Year, objEmployee.DOB, CType(Now.ToString("yyyy-MM-dd"), DateTime)) - If(objEmployee.DOB.Date.AddYears(CInt(DateDiff(DateInterval.Year, objEmployee.DOB, Now.Date))) > Now.Date, 1, 0)
         End If
 
         rowEmployeeAttendance("Designation") = objEmployee.Designation
@@ -404,10 +404,10 @@ Partial Class Reports_SummaryReport
 
                     rowEmployeeAttendance("ShiftBeginTime") = CType(dtResult(0)("BeginTime"), String)
                     rowEmployeeAttendance("ShiftEndTime") = CType(dtResult(0)("EndTime"), String)
-                    If Not IsDBNull(CType(dtResult(0)("Break1BeginTime"), String)) Then
+                    If Not IsDBNull(dtResult(0)("Break1BeginTime")) Then
                         rowEmployeeAttendance("BreakBeginTime") = CType(dtResult(0)("Break1BeginTime"), String)
                     End If
-                    If Not IsDBNull(CType(dtResult(0)("Break1EndTime"), String)) Then
+                    If Not IsDBNull(dtResult(0)("Break1EndTime")) Then
                         rowEmployeeAttendance("BreakEndTime") = CType(dtResult(0)("Break1EndTime"), String)
                     End If
                     IsShiftDetailSet = True

@@ -119,7 +119,7 @@ Partial Class Reports_SAPExport
         ToDate = CDate(Drp_ToDateYYYY.SelectedItem.Value & "-" & Drp_ToDateMM.SelectedItem.Value & "-" & Drp_ToDateDD.SelectedItem.Value).ToString("yyyy-MM-dd") & " 23:59:59"
         'calculate attendance before the export
         calculateAttendance(CDate(FromDate), CDate(ToDate), "EmployeeId>0")
-        FilterExpression = "AttDirection<>'' or Direction<>''"
+        FilterExpression = "(AttDirection<>'' or Direction<>'')"
         DateWiseFilterExpression(FromDate, ToDate, FilterExpression)
         Manage.ManualEntryManagement.GetEmployeeLogsForCustomExport(DeviceLogs, DirectCast(Session("LoginUser"), Data.Admin.User).CompanyIdList, _
                                                               FilterExpression, ErrorDescription, FromDate, ToDate)
@@ -138,6 +138,7 @@ Partial Class Reports_SAPExport
                         Dim i As Integer = 0
                         Dim fileName As String = txtPath.Text & "/" & FromDateCount.ToString(Trim(drp_FileFormat.Text))
                         Dim sw As IO.StreamWriter = IO.File.CreateText(fileName & "." & txt_FileExtn.Text)
+                        Try
                         While dvEmployees.Count > i
                             Dim DeviceSName As String = dvEmployees.Item(i)("DeviceSName").ToString
                             Dim EmployeeCodeInDevice As String = dvEmployees.Item(i)("EmployeeCodeInDevice").ToString
@@ -195,7 +196,9 @@ Partial Class Reports_SAPExport
                             sw.WriteLine(Direction)
                             i = i + 1
                         End While
+                        Finally
                         sw.Close()
+                        End Try
                     End If
                     dvEmployees.Dispose()
                     dvEmployees = Nothing
@@ -260,7 +263,7 @@ Partial Class Reports_SAPExport
         FilterExpression &= "LogDate <= #" & CDate(ToDate).ToString("yyyy-MM-dd") & " 23:59:59#  and IsApproved=-1 "
     End Sub
     Sub ShowMessage(ByVal Msg As String)
-        Dim ScriptString As String = "<script language=JavaScript> alert('" & Msg & "'); <" & "/" & "script>"
+        Dim ScriptString As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); <" & "/" & "script>"
         Page.RegisterStartupScript("regJSval", ScriptString)
     End Sub
     Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload

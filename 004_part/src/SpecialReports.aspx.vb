@@ -633,7 +633,7 @@ Partial Class Reports_SpecialReports
             Next
 
         Catch ex As Exception
-
+            DisplayMessageBox(ex.Message)
         End Try
         GetReportDetails(ObjEmployeeDetails, FromDate, ToDate, "Daily Sheet Designation")
 
@@ -688,7 +688,7 @@ Partial Class Reports_SpecialReports
         Dim tempdate As Date = Fromdate
         Dim rptdate As DataRow
         Dim TotalEmp As Integer = 0
-        Dim dvAttendanceLogDetails As New DataView(dsSource.Tables(0), "Designation='" & DesignationName & "' and CompanyId= " & CompanyId, "", DataViewRowState.CurrentRows)
+        Dim dvAttendanceLogDetails As New DataView(dsSource.Tables(0), "Designation='" & DesignationName.Replace("'", "''") & "' and CompanyId= " & CompanyId, "", DataViewRowState.CurrentRows)
         If dvAttendanceLogDetails.Count > 0 Then
 
 
@@ -895,8 +895,10 @@ Partial Class Reports_SpecialReports
                     ' outdur is the span from InTime to OutTime less worked and overtime minutes,
                     ' and indur is the rest of that span. For example, 09:00 to 18:00 is 540
                     ' minutes; with Duration 480 and Overtime 0, outdur is 60 and indur is 480.
-                    outdur = Math.Abs(DateDiff(DateInterval.Minute, CDate(dtFilteredTable(0)("OutTime")), CDate(dtFilteredTable(0)("InTime")))) - dtFilteredTable(0)("Duration") - dtFilteredTable(0)("Overtime")
-                    indur = Math.Abs(DateDiff(DateInterval.Minute, CDate(dtFilteredTable(0)("OutTime")), CDate(dtFilteredTable(0)("InTime")))) - outdur
+                    If CDate(dtFilteredTable(0)("InTime")).ToString("yyyy-MM-dd HH:mm") <> "1900-01-01 00:00" AndAlso CDate(dtFilteredTable(0)("OutTime")).ToString("yyyy-MM-dd HH:mm") <> "1900-01-01 00:00" Then
+                        outdur = Math.Abs(DateDiff(DateInterval.Minute, CDate(dtFilteredTable(0)("OutTime")), CDate(dtFilteredTable(0)("InTime")))) - dtFilteredTable(0)("Duration") - dtFilteredTable(0)("Overtime")
+                        indur = Math.Abs(DateDiff(DateInterval.Minute, CDate(dtFilteredTable(0)("OutTime")), CDate(dtFilteredTable(0)("InTime")))) - outdur
+                    End If
                     rptdt("OutDuration") = objdateformat.ConvertMinuteToProperFormat(outdur)
                     rptdt("InDuration") = objdateformat.ConvertMinuteToProperFormat(indur)
                     ' This writes into dtFilteredTable, a view over a ToTable copy, so the DBNull
@@ -1119,15 +1121,15 @@ Partial Class Reports_SpecialReports
                     drow("Department") = dv(c)("DepartmentSName")
                     drow("EmployementType") = dv(c)("EmployementType")
                     drow("CompanyLogo") = ""
-                    If Not IsDBNull(dv(0)("Logo")) Then
+                    If Not IsDBNull(dv(c)("Logo")) Then
                         Dim bp() As Byte
                         'Seting byte value in BLOb Column to Bytearray
                         bp = Nothing
-                        bp = dv(0)("Logo")
+                        bp = dv(c)("Logo")
                         If bp Is Nothing Then
                             drow("CompanyLogo") = ""
                         Else
-                            drow("CompanyLogo") = System.Convert.ToBase64String(dv(0)("Logo"))
+                            drow("CompanyLogo") = System.Convert.ToBase64String(dv(c)("Logo"))
                         End If
                     End If
 

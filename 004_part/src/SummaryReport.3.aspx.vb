@@ -283,6 +283,10 @@ Partial Class Reports_SummaryReport
         End If
         Dim dv As New DataView
         eTimeTrackLiteLibrary.Manage.LeaveTypeManagement.GetLeaveTypeDetails(dv, ObjError)
+        If ObjError.Message <> "" Then
+            DisplayMessageBox(ObjError.Message)
+            Exit Sub
+        End If
 
         While CountEmployee < objEmployeeList.Count
             ' Each call adds one employee's leave rows to the LeaveSummary table.

@@ -28,8 +28,16 @@ Partial Class Reports_SummaryReport
         ' Both lookups use only the calendar year of FromDate. ToDate plays no part in the leave
         ' figures.
         EmployeeLeaveManagement.GetEmployeeLeaveSummary(objemployee.EmployeeId, CDate(FromDate).Year.ToString(), ObjEmployeeLeaveSummary, ObjLeaveError, "")
+        If ObjLeaveError.Message <> "" Then
+            DisplayMessageBox(ObjLeaveError.Message)
+            Exit Sub
+        End If
         Dim ObjLeaveTakenSummary As New DataView
         EmployeeLeaveManagement.GetLeaveSummary(objemployee.EmployeeId, CDate(FromDate).Year.ToString(), ObjLeaveTakenSummary, ObjLeaveError)
+        If ObjLeaveError.Message <> "" Then
+            DisplayMessageBox(ObjLeaveError.Message)
+            Exit Sub
+        End If
         Dim objsummarydetails As DataRow
         Dim LeaveTakenIndex As Integer
         Dim TotalLeaveTaken As Double
@@ -176,7 +184,7 @@ Partial Class Reports_SummaryReport
         ' When recalculation is requested, stored logs for the filter and date range are deleted
         ' before anything is recomputed.
         If chk_RecalculateAttendance.Checked Then
-            CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, FromDate, Todate, objError)
+            CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, FromDate, Todate, ObjAttendanceError)
             If ObjAttendanceError.Message <> "" Then
                 DisplayMessageBox(ObjAttendanceError.Message)
                 Exit Sub

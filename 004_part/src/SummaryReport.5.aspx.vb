@@ -47,9 +47,9 @@ Partial Public Class Reports_SummaryReport
             Next
 
             netsalary = Math.Round(TotalEarning - TotalDeduction, 2)
-            ' Only a strictly positive amount avoids the "Negative " prefix, so zero also takes
-            ' the Else branch. Abs passes the magnitude to the word conversion.
-            If netsalary > 0 Then
+            ' Only a negative amount takes the "Negative " prefix, so zero takes the first
+            ' branch. Abs passes the magnitude to the word conversion.
+            If netsalary >= 0 Then
                 NetsalaryinWords = Utilities.CommonFunctions.ConvertNumberInWords(netsalary)
             Else
                 NetsalaryinWords = "Negative " & Utilities.CommonFunctions.ConvertNumberInWords(System.Math.Abs(netsalary))

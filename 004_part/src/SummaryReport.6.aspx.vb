@@ -179,16 +179,16 @@ Partial Public Class Reports_SummaryReport
             ' for both consumed and sancationed values
             Dim AppliedLeaveListView As New DataView
 
-            Dim FromDate As Date = Now.Year & "-" & Now.Month & "-" & Now.Day()
+            Dim FromDate As Date = CDate(SelectedMonthFirstDate)
             Dim filterString As String = ""
 
             ' YearEnd_Date holds the first day of the leave window, built from the attendance-year
             ' start month and day in the selected month's year.
             Dim YearEnd_Date As Date = CDate(CDate(SelectedMonthFirstDate).Year & "-" & CType(Session("MasterSettings"), eTimeTrackLiteLibrary.Data.Admin.MasterSettings).AttendanceYearStartMonth & "-" & CType(Session("MasterSettings"), eTimeTrackLiteLibrary.Data.Admin.MasterSettings).AttendanceYearStartDate)
             Dim YearStart_Date As String = ""
-            ' This compares today's date, not the selected month, with the year start. If today is
-            ' earlier, the window moves back one year. Example: start month 4, day 1, selected
-            ' month 2024-05, today 2024-03-15 gives a window of 2023-04-01 to 2024-03-31.
+            ' This compares the selected month's first day with the year start. If it is earlier,
+            ' the window moves back one year. Example: start month 4, day 1, selected month
+            ' 2024-03 gives a window of 2023-04-01 to 2024-03-31.
             If (FromDate < YearEnd_Date) Then
                 YearEnd_Date = CDate((CDate(SelectedMonthFirstDate).Year - 1) & "-" & CType(Session("MasterSettings"), eTimeTrackLiteLibrary.Data.Admin.MasterSettings).AttendanceYearStartMonth & "-" & CType(Session("MasterSettings"), eTimeTrackLiteLibrary.Data.Admin.MasterSettings).AttendanceYearStartDate)
             End If
@@ -375,9 +375,16 @@ Partial Public Class Reports_SummaryReport
         Dim DaysInBetween As Integer = DateDiff(DateInterval.Day, CDate(FromDate), CDate(ToDate))
         ReportManagement.GetEmployeeShiftSchedulerDetails(FilterExpression, FromDate, ToDate, ObjErrorObj, ObjSourceDataset)
 
-        ' When the fetch reports an error, nothing is rendered or shown, and the datasets are not
-        ' cleared.
+        ' When the fetch reports an error, nothing is rendered, the datasets are cleared and the
+        ' message is shown.
         If ObjErrorObj.Message <> "" Then
+            ObjSourceDataset.Tables.Clear()
+            ObjSourceDataset.Dispose()
+            ObjSourceDataset = Nothing
+            ObjAttendanceDetails.Tables.Clear()
+            ObjAttendanceDetails.Dispose()
+            ObjAttendanceDetails = Nothing
+            DisplayMessageBox(ObjErrorObj.Message)
         Else
             If ObjSourceDataset.Tables(0).Rows.Count > 0 Then
                 Dim Count As Integer

@@ -78,7 +78,7 @@ Public Class Manage_AddEditDepartmentHeads
         Dim errObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Manage.DepartmentManagement.GetDepartmentHeadsWeb(hdn_DepartmentId.Value, dvDg, errObj)
         If String.Compare(errObj.Message, "", False) <> 0 Then
-
+            Lbl_InvalidError.Text = Server.HtmlEncode(errObj.Message)
         Else
 
             dvDg.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"

@@ -61,7 +61,7 @@ Public Partial Class Manage_AssignEmployeeOutDoor
             Dg_Employees.DataSource = dv
             Dg_Employees.DataBind()
         Else
-
+            lbl_Error.Text = oErrorObj.Message
         End If
 
     End Sub

@@ -57,12 +57,13 @@ Partial Class Manage_AssignEmployeeShift
         Dim objErr As New Data.Common.ErrorObj
         Dim dv As New DataView
         Manage.EmployeeManagement.GetEmployeeDetailsWithFilterExperession(dv, CType(Session("LoginUser"), Data.Admin.User).CompanyIdList, CType(Session("LoginUser"), Data.Admin.User).AccessInvisible, " EmployeeId>0 ", objErr, " asc")
+        If objErr.Message <> "" Then
+            lbl_Message.Text = objErr.Message
+            Exit Sub
+        End If
         ' The click handler reads selected rows by the key "EmployeeId", so the column is renamed
         ' from "EMPLOYEEID" to match that key.
         dv.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
-        If objErr.Message <> "" Then
-            Exit Sub
-        End If
         Dg_Employees.DataSource = dv
         Dg_Employees.DataBind()
     End Sub
@@ -81,6 +82,10 @@ Partial Class Manage_AssignEmployeeShift
         hdn_ShifttCalendar.Value = ""
         objErr = New Data.Common.ErrorObj()
         eTimeTrackLiteLibrary.Manage.ShiftManagement.GetShiftNamesListByShiftType(ShiftType, ShiftList, objErr)
+        If objErr.Message <> "" Then
+            lbl_Message.Text = objErr.Message
+            Exit Sub
+        End If
         drp_Shift.DataSource = ShiftList
         drp_Shift.DataValueField = "Id"
         drp_Shift.DataTextField = "Name"

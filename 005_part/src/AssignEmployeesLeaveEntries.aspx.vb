@@ -60,12 +60,12 @@ Partial Class Manage_AssignEmployeesLeaveEntries
         Dim objErrorObj As New ErrorObj
         Dim objdata As New DataView
         EmployeeManagement.GetEmployeeDetailsWithFilterExperession(objdata, CType(Session("LoginUser"), User).CompanyIdList, CType(Session("LoginUser"), User).AccessInvisible, " EmployeeId>0 ", objErrorObj, " asc")
-        ' Rename the column before binding, because AssignLeave reads each selected record by the
-        ' key "EmployeeId".
-        objdata.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
         If (Not objErrorObj.Message = "") Then
             Exit Sub
         End If
+        ' Rename the column before binding, because AssignLeave reads each selected record by the
+        ' key "EmployeeId".
+        objdata.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
         Dg_Employees.DataSource = objdata
         Dg_Employees.DataBind()
     End Sub

@@ -113,15 +113,20 @@ Partial Class Manage_BlacklistedLogList
         Dim strQuery As String
         Dim ToDate, FromDate As Date
         strQuery = ""
-        FromDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString() & "-" & ddlFromDate.SelectedValue.ToString())
-        ToDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString() & "-" & ddlToDate.SelectedValue.ToString())
+        Try
+            FromDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString() & "-" & ddlFromDate.SelectedValue.ToString())
+            ToDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString() & "-" & ddlToDate.SelectedValue.ToString())
+        Catch ex As Exception
+            lblError.Text = "Invalid Dates"
+            Return
+        End Try
         strQuery = strQuery + " dl.LogDate >= #" & FromDate.ToString("yyyy-MM-dd") & " 00:00 # And "
         strQuery = strQuery + " dl.LogDate <= #" & ToDate.ToString("yyyy-MM-dd") & " 23:59:59 #  "
         Dim dvLogRec As New DataView
         Dim objError As New Data.Common.ErrorObj
         Manage.DeviceManagement.GetBlacklistedLogList(dvLogRec, ddlMonth.SelectedValue.ToString(), ddlYear.SelectedValue, drp_Devices.SelectedValue.ToString(), objError, strQuery, ddlSortBy.SelectedValue.ToString(), ddlSortOrder.SelectedValue.ToString())
         If (objError.Message <> "") Then
-
+            lblError.Text = objError.Message
             Return
         End If
 

@@ -73,6 +73,7 @@ Partial Class Manage_EmployeeAttendanceLogs
 
         Next
         If objError.Message <> "" Then
+            ShowMessage(objError.Message)
         Else
             dg_EmployeeAttendeanceLogs.DataSource = EmployeeAttendanceLogs
             dg_EmployeeAttendeanceLogs.DataBind()
@@ -111,6 +112,17 @@ Partial Class Manage_EmployeeAttendanceLogs
         Dim objError As New Common.ErrorObj()
         Dim OverTime As Boolean = chk_PreservedOverTime.Checked
         Dim AttendanceLogList As New ArrayList
+        Dim LogId As Integer
+        Integer.TryParse(hdn_AttendanceLogId.Value, LogId)
+        Dim OwnLogs As New DataView
+        Dim objLookupError As New Common.ErrorObj()
+        If LogId > 0 Then
+            eTimeTrackLiteLibrary.Manage.AttendenceManagement.GetEmployeeAttendenceDetails(#1/1/1900#, Date.MaxValue, OwnLogs, CStr(CType(Session("LoginEmployee"), Employee).CompanyId), " AttendanceLogId=" & CStr(LogId) & " and EmployeeId=" & CStr(CType(Session("LoginEmployee"), Employee).EmployeeId), True, objLookupError)
+        End If
+        If LogId <= 0 OrElse OwnLogs.Count = 0 Then
+            e.Record("Error") = "Invalid attendance log."
+            Return
+        End If
         AttendanceLogList.Add(hdn_AttendanceLogId.Value)
         eTimeTrackLiteLibrary.Manage.AttendenceManagement.UpdateOverTime(AttendanceLogList, txt_OverTime.Text, OverTime, objError)
 

@@ -77,6 +77,13 @@ Public Class Manage_EmployeeShiftSchedule
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Request.Form(hidSourceID.UniqueID) <> "" Then
+            If Session("AuthToken") Is Nothing OrElse Request.Cookies("AuthToken") Is Nothing OrElse Not Session("AuthToken").ToString().Equals(Request.Cookies("AuthToken").Value) Then
+                Response.Redirect("~/LogOut.aspx")
+            End If
+            If Session("LoginUser") Is Nothing Then
+                Response.Redirect("~/LogOut.aspx")
+            End If
+            CheckPermission()
         Else
             Session("ShiftEdit") = "Edit"
             If Not Request.FilePath.Contains("Default") Then ' Not called from Default.aspx.
@@ -110,7 +117,7 @@ Public Class Manage_EmployeeShiftSchedule
                     loadDefaults()
 
                     drpStatus.SelectedValue = "Working"
-                    If Not Request.QueryString("Company") Is Nothing Then
+                    If Not Request.QueryString("Company") Is Nothing AndAlso Not drpCompny.Items.FindByValue(Request.QueryString("Company")) Is Nothing Then
 
                         drpCompny.SelectedValue = Request.QueryString("Company")
 
@@ -282,7 +289,7 @@ Public Class Manage_EmployeeShiftSchedule
         Dim empty As New Common.RecordList
         empty.Id = CInt("0")
         empty.Name = "All"
-        allDepartments.Add(empty)
+        allDepartments.Insert(0, empty)
         If objError.Message <> "" Then
             Exit Sub
         End If
@@ -397,6 +404,15 @@ Public Class Manage_EmployeeShiftSchedule
     End Sub
 
     Protected Sub UpdateShift_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UpdateShift.Click
+        If Not CType(Session("LoginUser"), Admin.User).PermissionNameList.Contains("AddEmployeeShifts") Then
+            Response.Redirect("~/UserPermissions.aspx")
+        End If
+        Dim ds As New DataSet()
+        Dim objError As New ErrorObj()
+        EmployeeShiftManagement.GetEmployeeShiftsSchedule(ds, CType(Session("LoginUser"), Admin.User).CompanyIdList, CType(Session("LoginUser"), Admin.User).AccessInvisible, " Employees.EmployeeId = " & CInt(ipEditId.Value) & " ", objError, New Date(CInt(lblYear.Text), CInt(lblMonth.Text), 1, 0, 0, 0))
+        If ds.Tables.Count = 0 OrElse ds.Tables(0).Rows.Count = 0 Then
+            Response.Redirect("~/UserPermissions.aspx")
+        End If
         AssignShift()
         PopulateDatagrid()
 
@@ -418,7 +434,7 @@ Public Class Manage_EmployeeShiftSchedule
             Dim shftId As Integer = 0
 
 
-            shift = Shiftnames.Tables(0).Select("ShiftSName = '" & theBox.SelectedValue & "'")
+            shift = Shiftnames.Tables(0).Select("ShiftSName = '" & Replace(theBox.SelectedValue, "'", "''") & "'")
             If shift.Length > 0 Then
                 shftId = CInt(shift(0).Item("ShiftId"))
             End If
@@ -493,6 +509,6 @@ Public Class Manage_EmployeeShiftSchedule
 
 
     Protected Sub btnUpdate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
-        Response.Redirect("EmployeeShiftSchedule.aspx?Company=" & drpCompny.SelectedValue & "&Department=" & drpDepartment.SelectedValue & "&Month=" & drpMonth.SelectedValue & "&Year=" & drpYear.SelectedValue & "&Code=" & txtCode.Text & "&Name=" & txtName.Text & "&Designation=" & drpDesignation.SelectedValue & "&Status=" & drpStatus.SelectedValue & "&Type=" & drpEmployment.SelectedValue)
+        Response.Redirect("EmployeeShiftSchedule.aspx?Company=" & Server.UrlEncode(drpCompny.SelectedValue) & "&Department=" & Server.UrlEncode(drpDepartment.SelectedValue) & "&Month=" & Server.UrlEncode(drpMonth.SelectedValue) & "&Year=" & Server.UrlEncode(drpYear.SelectedValue) & "&Code=" & Server.UrlEncode(txtCode.Text) & "&Name=" & Server.UrlEncode(txtName.Text) & "&Designation=" & Server.UrlEncode(drpDesignation.SelectedValue) & "&Status=" & Server.UrlEncode(drpStatus.SelectedValue) & "&Type=" & Server.UrlEncode(drpEmployment.SelectedValue))
     End Sub
 End Class

@@ -91,7 +91,7 @@ Public Class DepartmentHeadTests
 
         Assert.Equal("Employee Name:-" & objEmployee.EmployeeName & ":" & objEmployee.EmployeeCode, objClient.Text("lbl_EmployeeDetails"))
         Assert.Equal(objEmployee.LoginName, objClient.InputValue("txt_LoginName"))
-        Assert.Equal(objEmployee.LoginPassword, objClient.InputValue("hdn_EmployeePasword"))
+        Assert.Equal("", objClient.InputValue("hdn_EmployeePasword"))
         Assert.Contains("document.forms[0]['chk_grid_" & intDepartmentId & "'].click();", objClient.Html)
     End Sub
 

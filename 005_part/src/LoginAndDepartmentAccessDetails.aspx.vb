@@ -68,7 +68,15 @@ Public Class Manage_LoginAndDepartmentAccessDetails
         If txt_Password.Text <> "" Then
             employeeObj.LoginPassword = eTimeTrackLiteLibrary.Utilities.EncryptPassword.getEncryptedPassword(txt_Password.Text)
         Else
-            employeeObj.LoginPassword = hdn_EmployeePasword.Value
+            Dim existingObj As New Data.Master.Employee
+            Dim loadErrObj As New Data.Common.ErrorObj
+            existingObj.EmployeeId = EmployeeId
+            Manage.EmployeeManagement.GetEmployeeDetailsById(existingObj, loadErrObj)
+            If loadErrObj.Message <> "" Then
+                lbl_Error.Text = loadErrObj.Message
+                Exit Sub
+            End If
+            employeeObj.LoginPassword = existingObj.LoginPassword
         End If
 
         If Dg_Department.SelectedRecords IsNot Nothing Then
@@ -93,6 +101,8 @@ Public Class Manage_LoginAndDepartmentAccessDetails
         Manage.DepartmentManagement.GetDepartmentList(DtView, objErrorObj)
 
         If objErrorObj.Message <> "" Then
+            lbl_Error.Text = objErrorObj.Message
+            btn_Update.Enabled = False
             Exit Sub
         End If
         Dg_Department.DataSource = DtView
@@ -106,8 +116,13 @@ Public Class Manage_LoginAndDepartmentAccessDetails
         Dim ErrObj As New Data.Common.ErrorObj
         employeeObj.EmployeeId = CInt(Request.QueryString("EmployeeId"))
         Manage.EmployeeManagement.GetEmployeeDetailsById(employeeObj, ErrObj)
+        If ErrObj.Message <> "" Then
+            lbl_Error.Text = ErrObj.Message
+            btn_Update.Enabled = False
+            Exit Sub
+        End If
         txt_LoginName.Text = employeeObj.LoginName
-        hdn_EmployeePasword.Value = employeeObj.LoginPassword
+        hdn_EmployeePasword.Value = String.Empty
         ErrObj = New Data.Common.ErrorObj
         Manage.EmployeeManagement.GetEmployeeDepartmentsList(employeeObj, ErrObj)
         Dim sScript As New StringBuilder

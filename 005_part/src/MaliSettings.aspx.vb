@@ -65,6 +65,8 @@ Partial Class Manage_MaliSettings
         Dim ObjMaildet As New eTimeTrackLiteLibrary.Data.Master.MailDetails, Err As New ErrorObj
         MailManagement.GetMailDetails(ObjMaildet, Err)
         If Err.Message <> "" Then
+            Lbl_Error.Text = Err.Message
+            Btn_Save.Enabled = False
             Exit Sub
         Else
             Txt_SMTPServer.Text = ObjMaildet.SMTPHost

@@ -119,6 +119,11 @@ Partial Class Manage_EmployeesShifts
         Return
     End Sub
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
+        Dim LoginUser As eTimeTrackLiteLibrary.Data.Admin.User = Session("LoginUser")
+        If LoginUser Is Nothing OrElse LoginUser.PermissionNameList.Contains("DeleteEmployeeShifts") = False Then
+            e.Record("Error") = "You do not have permission to delete employee shifts."
+            Exit Sub
+        End If
         Dim ErrorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim arrayId As New ArrayList
         Dim Id As Integer
@@ -140,6 +145,7 @@ Partial Class Manage_EmployeesShifts
         eTimeTrackLiteLibrary.Manage.EmployeeShiftManagement.GetEmployeeShiftDetailsWithFilterExperession(DataView1, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).AccessInvisible, " EmployeeShiftId>0", ErrorObj, " ASC")
 
         If ErrorObj.Message <> "" Then
+            ShowError(ErrorObj.Message)
             Return
         End If
 
@@ -164,6 +170,9 @@ Partial Class Manage_EmployeesShifts
 
         Dim ErrorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj()
         eTimeTrackLiteLibrary.Manage.ShiftManagement.GetShiftNamesListByShiftType("Shift", ArrayShift, ErrorObj)
+        If ErrorObj.Message <> "" Then
+            ShowError(ErrorObj.Message)
+        End If
         For Each ShiftRecord As eTimeTrackLiteLibrary.Data.Common.RecordList In ArrayShift
 
             hdn_ShifttsIds.Value += ShiftRecord.Id & ","
@@ -172,6 +181,9 @@ Partial Class Manage_EmployeesShifts
         Next
 
         eTimeTrackLiteLibrary.Manage.ShiftManagement.GetShiftNamesListByShiftType("ShiftCalendar", ArrayShiftCalendar, ErrorObj)
+        If ErrorObj.Message <> "" Then
+            ShowError(ErrorObj.Message)
+        End If
 
         For Each CalendarRecord As eTimeTrackLiteLibrary.Data.Common.RecordList In ArrayShiftCalendar
 
@@ -192,6 +204,10 @@ Partial Class Manage_EmployeesShifts
             hdn_ShifttCalendar.Value = hdn_ShifttCalendar.Value.Remove(hdn_ShifttCalendar.Value.LastIndexOf(","))
         End If
 
+    End Sub
+
+    Private Sub ShowError(ByVal Message As String)
+        ClientScript.RegisterStartupScript(Me.GetType(), "LoadError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Message) & "');", True)
     End Sub
 
 End Class

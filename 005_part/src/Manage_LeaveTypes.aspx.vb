@@ -146,7 +146,7 @@ Partial Class Manage_LeaveTypes
         Dim objError As eTimeTrackLiteLibrary.Data.Common.ErrorObj = New eTimeTrackLiteLibrary.Data.Common.ErrorObj()
         eTimeTrackLiteLibrary.Manage.LeaveTypeManagement.GetLeaveTypeDetails(objDv, objError)
         If objError.Message <> "" Then
-            System.Windows.Forms.MessageBox.Show(objError.Message, "Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            ClientScript.RegisterStartupScript(Me.GetType(), "LoadError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(objError.Message) & "');", True)
         Else
             Dg_Leave.DataSource = objDv
             Dg_Leave.DataBind()
@@ -159,6 +159,12 @@ Partial Class Manage_LeaveTypes
 
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
         Dim intLeaveId As Integer
+
+        Dim objLoginUser As eTimeTrackLiteLibrary.Data.Admin.User = CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)
+        If objLoginUser Is Nothing OrElse Not objLoginUser.PermissionNameList.Contains("DeleteLeaveTypes") Then
+            e.Record.Item("Error") = "You do not have permission to delete Leave Types."
+            Exit Sub
+        End If
 
         Dim objAuditLog As New eTimeTrackLiteLibrary.Data.Master.AuditLogs
         objAuditLog.AuditLogType = "AdminAuditLogs"

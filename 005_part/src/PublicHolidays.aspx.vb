@@ -12,9 +12,6 @@ Public Class Manage_PublicHolidays
     Dim FilterExpression As String = ""
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If Not Request.Form(hidSourceID.UniqueID) = "" Then 'Check for OBOUT Grid Postback. In that case we are skipping Page_load
-            Exit Sub
-        End If
 
         If Not Request.FilePath.Contains("Default") Then
             Dim strReferrerPage As String = ""
@@ -39,10 +36,14 @@ Public Class Manage_PublicHolidays
         Else
             CheckPermission()
 
+            If Not Request.Form(hidSourceID.UniqueID) = "" Then 'Check for OBOUT Grid Postback. In that case we are skipping the rest of Page_load
+                Exit Sub
+            End If
+
             If Not Page.IsPostBack Then
                 LoadDateInHolidayDrp()
                 LoadCompany()
-                If Not Request.QueryString("Company") Is Nothing Then
+                If Not Request.QueryString("Company") Is Nothing AndAlso drp_FilterCompany.Items.FindByValue(Request.QueryString("Company")) IsNot Nothing Then
                     drp_FilterCompany.SelectedValue = Request.QueryString("Company")
                 End If
                 PopulateDatagrid()
@@ -190,6 +191,12 @@ Public Class Manage_PublicHolidays
 
         Dim intHoliId As Integer
         Dim Errobj As ErrorObj = New ErrorObj()
+
+        Dim objUser As User = CType(Session("LoginUser"), User)
+        If objUser Is Nothing OrElse Not objUser.PermissionNameList.Contains("DeleteHolidays") Then
+            e.Record("Error") = "You do not have permission to delete holidays. "
+            Exit Sub
+        End If
 
         intHoliId = Hdn_HolidayId.Value
         HolidayManagement.DeleteHoliday(intHoliId, Errobj)

@@ -102,6 +102,10 @@ Partial Class Manage_RegisterEmployeeFinger
         strFilter = ""
         strFilter = " EmployeeId" & "=" & intEmployeeId.ToString() & "  and BioType='" & "Fingerprint" & "' "
         eTimeTrackLiteLibrary.Manage.DeviceManagement.DeleteEmployeeFingerBioFromWeb(strFilter, objError)
+        If Not objError.Message = "" Then
+            lblResult.Text = objError.Message
+            Exit Sub
+        End If
         'Save only newly coming templates
         If Not (fingerTemplate10Info = "") And Not (fingerTemplate10Info = " ") Then
             objError = New Common.ErrorObj

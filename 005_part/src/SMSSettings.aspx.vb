@@ -102,6 +102,7 @@ Partial Class Manage_SMSSettings
                 Lbl_Error.Text = "SMS Settings Updated Successfully."
             End If
         Catch ex As Exception
+            Lbl_Error.Text = ex.Message
         End Try
     End Sub
 
@@ -148,7 +149,7 @@ Partial Class Manage_SMSSettings
 
             If flgmobnum = True And flgmsg = True Then
                 Smsurl = Smsurl.Replace("1717171717", txt_SMSMobNo.Text)
-                Smsurl = Smsurl.Replace("$$SMSTextMessage$$", SMSMsg)
+                Smsurl = Smsurl.Replace("$$SMSTextMessage$$", Uri.EscapeDataString(SMSMsg))
             End If
 
             Dim sURL As String = txt_URLName.Text
@@ -161,8 +162,8 @@ Partial Class Manage_SMSSettings
                     If UrlParasKeyValue(index).Contains("send_to") Then
                         Smsurl = Smsurl.Replace("&send_to", "&send_toold")
                         Smsurl = Smsurl & "&send_to=" & txt_SMSMobNo.Text
-                    ElseIf UrlParasKeyValue(index).Contains("to") Then
-                        Smsurl = Smsurl.Replace("&to", "&toold")
+                    ElseIf UrlParasKeyValue(index).StartsWith("to=") Then
+                        Smsurl = Smsurl.Replace("&to=", "&toold=")
                         Smsurl = Smsurl & "&to=" & txt_SMSMobNo.Text
                     ElseIf UrlParasKeyValue(index).Contains("receipientno") Then
                         Smsurl = Smsurl.Replace("&receipientno", "&receipientnoold")
@@ -221,8 +222,8 @@ Partial Class Manage_SMSSettings
                     ElseIf UrlParasKeyValue(index).Contains("Message") Then
                         Smsurl = Smsurl.Replace("&Message", "&Messageold")
                         Smsurl = Smsurl & "&Message=" & SMSMsg
-                    ElseIf UrlParasKeyValue(index).Contains("msg") Then
-                        Smsurl = Smsurl.Replace("&msg", "&msgold")
+                    ElseIf UrlParasKeyValue(index).Contains("msg=") Then
+                        Smsurl = Smsurl.Replace("&msg=", "&msgold=")
                         Smsurl = Smsurl & "&msg=" & SMSMsg
                     ElseIf UrlParasKeyValue(index).Contains("msgtxt") Then
                         Smsurl = Smsurl.Replace("&msgtxt", "&msgtxtold")
@@ -241,12 +242,15 @@ Partial Class Manage_SMSSettings
 
             smsRequest = WebRequest.Create(Smsurl)
             smsResponse = smsRequest.GetResponse()
-            receiveStream = smsResponse.GetResponseStream()
-            reader = New StreamReader(receiveStream)
-            responseData = reader.ReadToEnd()
-            smsResponse.Close()
-            receiveStream.Close()
-            reader.Close()
+            Try
+                receiveStream = smsResponse.GetResponseStream()
+                reader = New StreamReader(receiveStream)
+                responseData = reader.ReadToEnd()
+            Finally
+                smsResponse.Close()
+                If receiveStream IsNot Nothing Then receiveStream.Close()
+                If reader IsNot Nothing Then reader.Close()
+            End Try
 
             Lbl_Error.Text = "Sms sent."
         Catch ex As Exception
@@ -259,6 +263,8 @@ Partial Class Manage_SMSSettings
         Dim Err As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         eTimeTrackLiteLibrary.Manage.SMSManagement.GetSMSDetails(Sms, Err)
         If Err.Message <> "" Then
+            Lbl_Error.Text = Err.Message
+            btn_Save.Enabled = False
         Else
             txt_URLName.Text = Sms.SMSURL
             txt_SMSTextFormat.Text = Sms.SMSTextFormat

@@ -37,7 +37,7 @@ Partial Class Manage_ShiftCalendarShedular
             If Not Page.IsPostBack Then
                 LoadValueInDropDown()
                 LoadShift()
-                lbl_shiftCalendarName.Text = CType(Request.QueryString("EmployeeName"), String)
+                lbl_shiftCalendarName.Text = Server.HtmlEncode(CType(Request.QueryString("EmployeeName"), String))
                 LoadEmployeeSchedular()
             End If
         End If
@@ -56,6 +56,7 @@ Partial Class Manage_ShiftCalendarShedular
         ShiftType = "Shift"
         ShiftManagement.GetShiftNamesListByShiftTypewithoutWeeklyOff(ShiftType, EmpShiftList, Err)
         If Err.Message <> "" Then
+            ShowMessage(Err.Message)
             Exit Sub
         End If
         If EmpShiftList.Count > 0 Then
@@ -217,6 +218,9 @@ Partial Class Manage_ShiftCalendarShedular
                             Dim Errobj As New ErrorObj
 
                             ShiftCalendarManagement.GetShiftCalendarshiftsWithFilterExpression(ShiftId, ShiftCalendarFilterExpression, Errobj)
+                            If Errobj.Message <> "" Then
+                                ShowMessage(Errobj.Message)
+                            End If
 
                             Errobj = New ErrorObj
                             Dim _Shift As New Shift
@@ -345,6 +349,9 @@ Partial Class Manage_ShiftCalendarShedular
 
     Public Sub UpdateEmployeeShiftCalenderDetails()
         Dim ShiftList As String = Hdn_ShiftIds.Value
+        If ShiftList.LastIndexOf(",") < 0 OrElse Hdn_ShiftIdWithDate.Value.LastIndexOf(",") < 0 Then
+            Exit Sub
+        End If
         Dim ShiftList_New As String = ShiftList.Remove(ShiftList.LastIndexOf(","))
         Dim ShiftDateWithId_New As String = Hdn_ShiftIdWithDate.Value
         Dim ShiftDateWithId As String = ShiftDateWithId_New.Remove(ShiftDateWithId_New.LastIndexOf(","))

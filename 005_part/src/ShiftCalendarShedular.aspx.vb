@@ -3,9 +3,30 @@ Imports System.Web.UI.WebControls
 
 Partial Class ShiftCalendarShedular
     Inherits System.Web.UI.Page
-    Public Shared ShiftCalenderId As Integer
-    Public Shared ShiftCalenderSName As String
-    Public Shared ShiftCalenderFName As String
+    Public Property ShiftCalenderId() As Integer
+        Get
+            Return CInt(ViewState("ShiftCalenderId"))
+        End Get
+        Set(ByVal value As Integer)
+            ViewState("ShiftCalenderId") = value
+        End Set
+    End Property
+    Public Property ShiftCalenderSName() As String
+        Get
+            Return CStr(ViewState("ShiftCalenderSName"))
+        End Get
+        Set(ByVal value As String)
+            ViewState("ShiftCalenderSName") = value
+        End Set
+    End Property
+    Public Property ShiftCalenderFName() As String
+        Get
+            Return CStr(ViewState("ShiftCalenderFName"))
+        End Get
+        Set(ByVal value As String)
+            ViewState("ShiftCalenderFName") = value
+        End Set
+    End Property
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not Request.FilePath.Contains("Default") Then
             Dim PrevPageName As String = ""
@@ -50,6 +71,7 @@ Partial Class ShiftCalendarShedular
         Dim ShiftType As String = "Shift"
         eTimeTrackLiteLibrary.Manage.ShiftManagement.GetShiftNamesListByShiftTypewithoutWeeklyOff(ShiftType, ArrShiftNamelist, objErr)
         If objErr.Message <> "" Then
+            ShowMessage(objErr.Message)
         Else
             If ArrShiftNamelist.Count > 0 Then
                 drp_Shift.DataSource = ArrShiftNamelist
@@ -278,7 +300,7 @@ Partial Class ShiftCalendarShedular
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim vScriptLoad As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
-        Page.RegisterStartupScript("regJSval", vScriptLoad)
+        Dim vScriptLoad As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
+        Page.RegisterStartupScript("regJSval" & Msg, vScriptLoad)
     End Sub
 End Class

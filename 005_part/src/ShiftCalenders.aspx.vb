@@ -127,6 +127,10 @@ Partial Class Admin_ShiftCalenders
         Call PopulateDatagrid()
     End Sub
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
+        If Session("LoginUser") Is Nothing OrElse Not CType(Session("LoginUser"), Admin.User).PermissionNameList.Contains("DeleteShiftCalendars") Then
+            e.Record("Error") = "You do not have permission to delete Shift Calendar. "
+            Exit Sub
+        End If
         Dim objError As New Common.ErrorObj
         Dim ShiftCalendarId As Integer
         ShiftCalendarId = CInt(Hdn_ShiftCalenderId.Value)

@@ -14,7 +14,7 @@ Imports System.Web.UI.WebControls
 
 Partial Class Manage_UploadUsersToMultipleDevice
     Inherits System.Web.UI.Page
-    Private Shared dtUsers As DataTable
+    Private dtUsers As DataTable
     Protected ReadOnly Property Profile() As System.Web.Profile.DefaultProfile
         Get
             Return CType(Context.Profile, System.Web.Profile.DefaultProfile)

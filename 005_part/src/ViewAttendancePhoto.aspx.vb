@@ -41,6 +41,7 @@ Partial Class Manage_ViewAttendancePhoto
                     img_Photo.ImageUrl = "data:image;base64," & Convert.ToBase64String(Photobyte)
 
                 Catch ex As Exception
+                    System.Diagnostics.Trace.TraceError(ex.ToString())
                 End Try
 
             End If

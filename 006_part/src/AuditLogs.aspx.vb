@@ -119,9 +119,14 @@ Partial Class Manage_AuditLogs
                 tmpDateFrom = CDate(txtYear.Text & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlFromDate.SelectedValue.ToString)
                 tmpDateTo = CDate(txtYear.Text & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlToDate.SelectedValue.ToString)
             Catch ex As Exception
-                AddDates(CInt(txtYear.Text), CInt(ddlMonth.SelectedValue.ToString))
-                tmpDateFrom = CDate(txtYear.Text & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlFromDate.SelectedValue.ToString)
-                tmpDateTo = CDate(txtYear.Text & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlToDate.SelectedValue.ToString)
+                Try
+                    AddDates(CInt(txtYear.Text), CInt(ddlMonth.SelectedValue.ToString))
+                    tmpDateFrom = CDate(txtYear.Text & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlFromDate.SelectedValue.ToString)
+                    tmpDateTo = CDate(txtYear.Text & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlToDate.SelectedValue.ToString)
+                Catch ex2 As Exception
+                    lblError.Text = "Please enter valid year"
+                    Exit Sub
+                End Try
             End Try
 
             ' Whole days are included, from 00:00 on the first day to 23:59:59 on the last.
@@ -146,7 +151,7 @@ Partial Class Manage_AuditLogs
             AuditLogManagement.GetAuditLogList(dvLogs, ddlMonth.SelectedValue.ToString, txtYear.Text, strModule, errorObject, Session("DataLimit").ToString, SqlSearch)
 
             If errorObject.Message <> "" Then
-
+                lblError.Text = errorObject.Message
             Else
 
                 Try

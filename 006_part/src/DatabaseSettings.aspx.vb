@@ -69,7 +69,7 @@ Partial Public Class DatabaseSettings
         If err.Message <> "" And DBProvider = "MS SQL Server" Then
             Lbl_Error.Visible = True
             Lbl_Error.Text = err.Message
-        ElseIf err.Message <> "" And DBProvider = "Oracle" Then
+        ElseIf err.Message <> "" Then
             lbl_OracleError.Visible = True
             lbl_OracleError.Text = err.Message
         ElseIf DBProvider = "Oracle" Then
@@ -164,7 +164,7 @@ Partial Public Class DatabaseSettings
             Oracle_DatabaseSettingsDialog.VisibleOnLoad = False
             DatabaseSettingsDialog.Visible = True
             DatabaseSettingsDialog.VisibleOnLoad = True
-            Drp_SqlDatabaseType.SelectedValue = "Oracle"
+            Drp_SqlDatabaseType.SelectedValue = "MS SQL Server"
         End If
     End Sub
 

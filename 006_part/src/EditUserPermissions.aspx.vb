@@ -45,8 +45,8 @@ Partial Class Manage_EditUserPermissions
                     chkEditIsAdmin.Enabled = False
                 End If
 
-                Hdn_EditUserId.Value = Request.QueryString("Id").ToString()
-                Hdn_EditCompaniesId.Value = Request.QueryString("CompanyIds").ToString()
+                Hdn_EditUserId.Value = Request.QueryString("Id") & ""
+                Hdn_EditCompaniesId.Value = Request.QueryString("CompanyIds") & ""
                 LoadCompany()
                 LoadPermission()
                 CheckUserCompanies()
@@ -76,12 +76,13 @@ Partial Class Manage_EditUserPermissions
         UserManagement.GetUsersPermissionsForWeb(permutable, obj, Hdn_EditUserId.Value)
         Dim dr As DataRow
         If obj.Message <> "" Then
+            Label1.Text = obj.Message
 
         Else
             For Each dr In permutable.Table.Rows
                 txt_EditLogin.Text = dr("LoginName").ToString()
                 txt_EditPassword.Text = ""
-                Hdn_EditLoginPassword.Value = dr("LoginPassword").ToString()
+                Session("EditLoginPassword_" & Hdn_EditUserId.Value) = dr("LoginPassword").ToString()
                 txt_EditRoleName.Text = dr("Role").ToString()
                 txt_Email.Text = dr("C1").ToString()
                 If (dr("AccessI") = "-1") Then
@@ -120,6 +121,7 @@ Partial Class Manage_EditUserPermissions
         CType(Session("LoginUser"), Data.Admin.User).CompanyList = listofCompany
 
         If obj.Message <> "" Then
+            Label1.Text = obj.Message
 
         Else
 
@@ -446,7 +448,7 @@ Partial Class Manage_EditUserPermissions
         Dim obj As Data.Common.ErrorObj = New Data.Common.ErrorObj()
         Dim User As Data.Admin.User = New Data.Admin.User()
         User.UserId = Hdn_EditUserId.Value
-        If Hdn_EditLoginUserId.Value = User.UserId Then
+        If CType(Session("LoginUser"), Data.Admin.User).UserId = User.UserId Then
             Label1.Text = "You can't edit yourself."
             GoTo Last
         End If
@@ -492,7 +494,7 @@ Partial Class Manage_EditUserPermissions
         Next
 
         User.Login = Trim(txt_EditLogin.Text.Replace("'", ""))
-        User.Password = Hdn_EditLoginPassword.Value
+        User.Password = Convert.ToString(Session("EditLoginPassword_" & Hdn_EditUserId.Value))
         If Trim(txt_EditPassword.Text) <> "" Then
             User.Password = eTimeTrackLiteLibrary.Utilities.EncryptPassword.getEncryptedPassword(Trim(txt_EditPassword.Text))
         End If

@@ -409,6 +409,13 @@ Partial Class Admin_Users2
         Dim Companies() As String
         Dim Permissions() As String
         currUser.UserId = CInt(Hdn_UserId.Value)
+        If currUser.UserId = 0 AndAlso Not CType(Session("LoginUser"), User).PermissionNameList.Contains("AddUsers") Then
+            e.Record("Error") = "You don't have permission to add users."
+            Exit Sub
+        ElseIf currUser.UserId <> 0 AndAlso Not CType(Session("LoginUser"), User).PermissionNameList.Contains("EditUsers") Then
+            e.Record("Error") = "You don't have permission to edit users."
+            Exit Sub
+        End If
         If Hdn_LoginUserId.Value = currUser.UserId Then
             e.Record("Error") = "You can't edit yourself."
             Exit Sub
@@ -504,6 +511,8 @@ Partial Class Admin_Users2
                 UserManagement.UpdateUserWithoutPassword(currUser, CType(Session("LoginUser"), User), objerror)
             End If
             objAuditLog.OperationType = "Update User " & currUser.Login
+            objAuditLog.UserName = CType(Session("LoginUser"), User).Login
+            GenerateAuditLog(objAuditLog)
             If Not objerror.Message = "" Then
                 objAuditLog.Description = "Failure."
                 AuditLogManagement.AddAuditLogDetails(objAuditLog)
@@ -522,6 +531,10 @@ Partial Class Admin_Users2
         Dim objAuditLog As New AuditLogs With {.AuditLogType = "AdminAuditLogs"}
         Dim objerror As New ErrorObj
         Dim UserId As Integer = CInt(Hdn_UserId.Value)
+        If Not CType(Session("LoginUser"), User).PermissionNameList.Contains("DeleteUsers") Then
+            e.Record("Error") = "You don't have permission to delete users."
+            Exit Sub
+        End If
         If CType(Session("LoginUser"), User).UserId = UserId = True Then
             e.Record("Error") = "You can't Delete yourself."
             Exit Sub

@@ -88,6 +88,7 @@ Partial Class Utilities_ExportEmployeesLeaveSummary
             Dim EmployeeId As Integer = dr("EmployeeId")
             Dim EmployeeCode As String = dr("EmployeeCode")
             Dim EmployeeName As String = dr("EmployeeName")
+            If EmployeeName.Contains(delimeter) Or EmployeeName.Contains("""") Then EmployeeName = """" & EmployeeName.Replace("""", """""") & """"
             contents += EmployeeCode & delimeter & EmployeeName & delimeter
 
             Dim EmployeeLeavesDV As New DataView

@@ -107,6 +107,11 @@ Partial Class Utilities_ExportLogs
                         strLogs = objDeviceLogs.DeviceEmpCode & vbTab & objDeviceLogs.LogDate & vbTab & objDeviceLogs.DeviceDirection & vbTab
                         strdata += strLogs & vbCrLf
                     Next
+                    Response.Clear()
+                    Response.ContentType = "text/plain"
+                    Response.AddHeader("Content-Disposition", "attachment; filename=AttLogs.txt")
+                    Response.Write(strdata)
+                    Response.End()
                 Else
                     Lbl_Error.Text = "No Logs exists."
                 End If

@@ -181,7 +181,7 @@ Partial Class Utilities_ImportEmployeeBioPhoto
         myImageCodecInfo = GetEncoder(Imaging.ImageFormat.Jpeg)
         Using inStream = New IO.MemoryStream(data)
             Using outStream = New IO.MemoryStream()
-                Dim img As Image = Image.FromStream(inStream)
+                Using img As Image = Image.FromStream(inStream)
                 If myImageCodecInfo Is Nothing Then
                     img.Save(outStream, Imaging.ImageFormat.Jpeg)
                 Else
@@ -201,6 +201,7 @@ Partial Class Utilities_ImportEmployeeBioPhoto
                     myEncoderParameters.Param(0) = myEncoderParameter
                     img.Save(outStream, myImageCodecInfo, myEncoderParameters)
                 End If
+                End Using
                 Return outStream.ToArray()
             End Using
         End Using

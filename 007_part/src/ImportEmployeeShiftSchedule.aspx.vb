@@ -38,11 +38,11 @@ Partial Class Utilities_ImportEmployeeShiftSchedule
         If IsPostBack = False Then
 
             Try
-                Me.lblMonth.Text = Request.QueryString("Month")
+                Me.lblMonth.Text = Server.HtmlEncode(Request.QueryString("Month"))
             Catch ex As Exception
             End Try
             Try
-                Me.lblYear.Text = Request.QueryString("Year")
+                Me.lblYear.Text = Server.HtmlEncode(Request.QueryString("Year"))
             Catch ex As Exception
 
             End Try
@@ -113,7 +113,7 @@ Partial Class Utilities_ImportEmployeeShiftSchedule
             filename = ""
             Dim tempArray() As String
             tempArray = fleup_Employee.PostedFile.FileName.Split("\"c)
-            filename = Path.GetFileNameWithoutExtension(Path.GetFileName(tempArray(tempArray.Length - 1))) & ".xls"
+            filename = Path.GetFileNameWithoutExtension(Path.GetFileName(tempArray(tempArray.Length - 1))).Replace("'", "_").Replace(";", "_").Replace("""", "_") & ".xls"
             strPath = Path.Combine(dir, filename)
             Dim FileInfo As New IO.FileInfo(strPath)
             If FileInfo.Exists = True Then
@@ -170,19 +170,22 @@ Partial Class Utilities_ImportEmployeeShiftSchedule
                         And _Row.IsNull(7) And _Row.IsNull(8) And _Row.IsNull(9) And _Row.IsNull(10) And _Row.IsNull(11) And _Row.IsNull(12) And _Row.IsNull(13) And _Row.IsNull(14) And _
                         _Row.IsNull(15) And _Row.IsNull(16) And _Row.IsNull(17) And _Row.IsNull(18) And _Row.IsNull(19) And _Row.IsNull(20) And _Row.IsNull(21) And _Row.IsNull(22) And _
                         _Row.IsNull(23) And _Row.IsNull(24) And _Row.IsNull(25) And _Row.IsNull(26) And _Row.IsNull(27) And _Row.IsNull(28) And _Row.IsNull(29) And _
-                        _Row.IsNull(30) And _Row.IsNull(32) Then
+                        _Row.IsNull(30) And _Row.IsNull(31) And _Row.IsNull(32) Then
                     Else
-                        TotalEmpCount = RowNumber + 1
                         IsValid = True
                         Dim Iemp As New eTimeTrackLiteLibrary.Data.Master.Employee
                         Dim EmpID As Integer = 0
+                        Dim LookupError As String = Nothing
                         Try
                             Iemp.EmployeeCode = Convert.ChangeType(dt.Rows(RowIndex).Item(0), TypeCode.String)
                             eTimeTrackLiteLibrary.Manage.EmployeeManagement.getEmployeeIdbyEmployeeCode(Iemp, ObjErr)
                         Catch ex As Exception
-
+                            LookupError = ex.Message
                         End Try
-                        If Iemp.EmployeeCode <> "" Then
+                        If LookupError IsNot Nothing Then
+                            ErrorRows += "Row Number: " & RowIndex.ToString & vbCrLf
+                            dtResult.Rows.Add(Iemp.EmployeeCode, RowNumber + 1, "", "", LookupError)
+                        ElseIf Iemp.EmployeeCode <> "" Then
                             EmpID = Iemp.EmployeeId
                             If EmpID <> 0 Then
                                 Iemp.EmployeeId = EmpID
@@ -208,7 +211,7 @@ Partial Class Utilities_ImportEmployeeShiftSchedule
                                                             AryList.Add(shiftId & "'" & ShiftdateTemp.ToString("yyyy-MM-dd"))
                                                         Else
                                                             ErrorRows += "Row Number: " & RowNumber.ToString & vbCrLf
-                                                            dtResult.Rows.Add(Iemp.EmployeeId, RowNumber + 1, shiftdate.ToString("yyyy-MM-dd"), dt.Rows(RowIndex).Item(i2).ToString, "Shiftcode not found")
+                                                            dtResult.Rows.Add(Iemp.EmployeeCode, RowNumber + 1, shiftdate.ToString("yyyy-MM-dd"), dt.Rows(RowIndex).Item(i2).ToString, "Shiftcode not found")
                                                         End If
                                                     End If
                                                 Catch ex As Exception
@@ -221,12 +224,14 @@ Partial Class Utilities_ImportEmployeeShiftSchedule
                                         i2 = i2 + 1
                                     Next
                                     eTimeTrackLiteLibrary.Manage.EmployeeShiftManagement.UpdateEmployeeShiftScheduleShifts(Iemp.EmployeeId, AryList)
+                                    TotalEmpCount = TotalEmpCount + 1
                                 Catch ex As Exception
-
+                                    ErrorRows += "Row Number: " & RowIndex.ToString & vbCrLf
+                                    dtResult.Rows.Add(Iemp.EmployeeCode, RowNumber + 1, "", "", ex.Message)
                                 End Try
                             Else
                                 ErrorRows += "Row Number: " & RowIndex.ToString & vbCrLf
-                                dtResult.Rows.Add(Iemp.EmployeeId, RowNumber + 1, "", "", "EmployeeCode not found in database")
+                                dtResult.Rows.Add(Iemp.EmployeeCode, RowNumber + 1, "", "", "EmployeeCode not found in database")
                             End If
                         Else
                             ErrorRows += "Row Number: " & RowIndex.ToString & vbCrLf

@@ -163,7 +163,7 @@ Partial Class Utilities_ImportEmployeesOtherDetails
             lbl_Error.Text = "Please check file format."
             Exit Sub
         End If
-        fullPath = folderPath & "\" & fileName
+        fullPath = folderPath & "\" & Guid.NewGuid().ToString("N") & "_" & fileName
         Dim saveFileInfo As New FileInfo(fullPath)
 
         ' A previous upload with the same name is deleted so that SaveAs can replace it.
@@ -227,13 +227,19 @@ Partial Class Utilities_ImportEmployeesOtherDetails
                     dt1 = New DataTable
 
                     Dim firstRow As Boolean = True
+                    Dim headerFirstCol As Integer = 1
 
                     ' In this fallback the first row becomes the column names. Each later row is
-                    ' copied from its own first used cell to its last used cell into columns 0, 1,
-                    ' 2 and on, so values land by position within that range, not by sheet column.
+                    ' read over the same sheet columns as the header, so values land under the
+                    ' header cell of their own sheet column.
                     For Each row As IXLRow In ws1.Rows
 
+                        If row.FirstCellUsed() Is Nothing Then
+                            Continue For
+                        End If
+
                         If firstRow Then
+                            headerFirstCol = row.FirstCellUsed().Address.ColumnNumber
                             For Each cell As IXLCell In row.Cells(row.FirstCellUsed().Address.ColumnNumber, row.LastCellUsed().Address.ColumnNumber)
                                 dt1.Columns.Add(cell.Value.ToString())
                             Next
@@ -241,7 +247,7 @@ Partial Class Utilities_ImportEmployeesOtherDetails
                         Else
                             dt1.Rows.Add()
                             Dim CellIndex As Integer = 0
-                            For Each cell As IXLCell In row.Cells(row.FirstCellUsed().Address.ColumnNumber, row.LastCellUsed().Address.ColumnNumber)
+                            For Each cell As IXLCell In row.Cells(headerFirstCol, headerFirstCol + dt1.Columns.Count - 1)
                                 dt1.Rows(dt1.Rows.Count - 1)(CellIndex) = cell.Value.ToString()
                                 CellIndex = CellIndex + 1
                             Next

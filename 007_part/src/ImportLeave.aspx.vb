@@ -132,6 +132,10 @@ Partial Class Utilities_ImportLeave
         If stFilename <> "" Then
             stFilename = Path.GetFileNameWithoutExtension(stFilename) & ".csv"
         End If
+        If stFilename = "" Then
+            ShowMessage("Please select a file to import.")
+            Exit Sub
+        End If
         stFilepath = stFolderPath + "\" + stFilename
         file = New IO.FileInfo(stFilepath)
         If file.Exists Then
@@ -163,6 +167,8 @@ Partial Class Utilities_ImportLeave
                         GetEmployeeLeaveBalancevalueFromCSVFile(aryImportData, aryHeaderColumn, objEmployee, objLeaveTypeListView, objError)
                         If objError.Message <> "" Then
                             strErrors += "Error occured at Rownumber " & CStr(CDbl(iRowNo.ToString()) + 1) & "  " & objError.Message.ToString() & vbCrLf
+                        Else
+                            RowsMoved += 1
                         End If
                     End If
                 End If
@@ -170,7 +176,7 @@ Partial Class Utilities_ImportLeave
             iRowNo += 1
         Next
         If strErrors = "" Then
-            ShowMessage("Total " & iRowNo - 1 & " Employee Leave Balance Imported Successfully.")
+            ShowMessage("Total " & RowsMoved & " Employee Leave Balance Imported Successfully.")
         Else
             ShowMessage("Some Error Occured while import the employees as below." & vbCrLf & strErrors)
         End If
@@ -241,7 +247,13 @@ Partial Class Utilities_ImportLeave
             While objLeaveTypeListView.Count > iLeaveTypeCount
 
                 If header.GetValue(k) = objLeaveTypeListView(iLeaveTypeCount).Item("LeaveTypeSName") Then
-                    If Str.GetValue(k).ToString().Replace("""", "") = 0 Then
+                    Dim strValue As String = Str.GetValue(k).ToString().Replace("""", "")
+                    Dim dblValue As Double = 0
+                    If strValue.Trim() <> "" AndAlso Not Double.TryParse(strValue, dblValue) Then
+                        ObjError.Message = "Invalid leave balance value."
+                        Exit Sub
+                    End If
+                    If dblValue = 0 Then
                     Else
                         Manage.EmployeeManagement.getEmployeeIdbyEmployeeCode(objemployee, ObjError)
                         If objemployee.EmployeeId <> 0 Then
@@ -250,7 +262,7 @@ Partial Class Utilities_ImportLeave
                             If EmployeeLeaveUpdatedCount = -1 Then
                                 EmployeeLeaveUpdatedCount = objLeaveTypeListView(iLeaveTypeCount).Item("YearlyLimit")
                             End If
-                            EmployeeLeaveUpdatedCount = EmployeeLeaveUpdatedCount + Str.GetValue(k).ToString().Replace("""", "")
+                            EmployeeLeaveUpdatedCount = EmployeeLeaveUpdatedCount + dblValue
                             Manage.EmployeeLeaveManagement.UpdateActualLeavesByEmployeeIdAndYear(objemployee.EmployeeId, CInt(objLeaveTypeListView(iLeaveTypeCount).Item("LeaveTypeId")), YearNum, EmployeeLeaveUpdatedCount, ObjError)
                             If ObjError.Message <> "" Then
                                 Exit Sub

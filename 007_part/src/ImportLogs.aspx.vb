@@ -107,7 +107,7 @@ Public Class Utilities_ImportLogs
 
             Dim FileName As String = ""
             Dim arr() As String = fleup_Employee.PostedFile.FileName.Split("\"c)
-            FileName = Path.GetFileName(arr(arr.Length - 1))
+            FileName = Guid.NewGuid().ToString("N") & ".dat"
             FilePath = ServerMapPath & "\" & FileName
             If Not String.Equals(Path.GetDirectoryName(Path.GetFullPath(FilePath)), Path.GetFullPath(ServerMapPath).TrimEnd(Path.DirectorySeparatorChar), StringComparison.OrdinalIgnoreCase) Then
                 Exit Sub
@@ -191,6 +191,8 @@ Public Class Utilities_ImportLogs
                         End SyncLock
 
                     Catch ex As Exception
+                        ErrorString = ErrorString & "Error occured at Rownumber " & CDbl(intCnt.ToString) + 1 & "  " & ex.Message & vbCrLf
+                        intCnt = intCnt + 1
                     End Try
                 Next
             Else
@@ -212,17 +214,20 @@ Public Class Utilities_ImportLogs
 
                 Dim enc0 As Encoding = Encoding.GetEncoding("utf-8")
 
-                While ffsrc.Read(Src, 0, BUFMAXSIZE) > 0
-                    ca = Decrypt(Src)
-                    If ca >= 30 OrElse ca >= 1 Then
-                        ffdst.Write(Src, 0, ca)
-                        Src = New Byte((BUFMAXSIZE) - 1) {}
-                    End If
-                End While
-                ffdst.Flush()
-                ffdst.Close()
-                ffsrc.Flush()
-                ffsrc.Close()
+                Try
+                    While ffsrc.Read(Src, 0, BUFMAXSIZE) > 0
+                        ca = Decrypt(Src)
+                        If ca >= 30 OrElse ca >= 1 Then
+                            ffdst.Write(Src, 0, ca)
+                            Src = New Byte((BUFMAXSIZE) - 1) {}
+                        End If
+                    End While
+                    ffdst.Flush()
+                Finally
+                    ffdst.Close()
+                    ffsrc.Flush()
+                    ffsrc.Close()
+                End Try
 
                 Dim DecrFile As String() = IO.File.ReadAllLines(DecryptFilePath)
                 Dim intCntUnEncrytedFile As Integer = 0
@@ -277,6 +282,8 @@ Public Class Utilities_ImportLogs
                         End SyncLock
 
                     Catch ex As Exception
+                        ErrorString = ErrorString & "Error occured at Rownumber " & CDbl(intCntUnEncrytedFile.ToString) + 1 & "  " & ex.Message & vbCrLf
+                        intCntUnEncrytedFile = intCntUnEncrytedFile + 1
                     End Try
                 Next
 

@@ -208,20 +208,22 @@ Public Class Utilities_ManuallyExportToParallelDB
                 eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = "stop"
             End If
             ' The previous worker is asked to stop through the shared ThreadStatus flag. This
-            ' request then polls once a second until the worker clears the flag to "", and only
-            ' then aborts it. ThreadStatus is reached through the type name, so one value is
-            ' shared by every session in the application.
-            Do Until eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = ""
+            ' request then polls once a second until the worker clears the flag to "" or has
+            ' ended, and only then aborts it. ThreadStatus is reached through the type name, so
+            ' one value is shared by every session in the application.
+            Do Until eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = "" OrElse Not oThread.IsAlive
                 Thread.Sleep(1000)
             Loop
+            eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = ""
             oThread.Abort()
             Session("ProcessExportThread") = Nothing
         End If
         Dim o1Thread = New Thread(AddressOf ExportProcess)
+        Session("ProcessExportThreadStatus") = "Process started.."
+        Session("ProcessExportThreadMessage") = ""
         o1Thread.Start()
         ' The timer tick uses the stored thread to end the worker once it reports "End".
         Session("ProcessExportThread") = o1Thread
-        Session("ProcessExportThreadStatus") = "Process started.."
         btn_Export.Enabled = False
     End Sub
     Private Sub Process()
@@ -270,7 +272,7 @@ Public Class Utilities_ManuallyExportToParallelDB
                 If oParallelDeviceLogExportDetails.IsParallelDatabaseDowload <> 0 Then
                     Dim count As Integer = 0
                     Dim data As Integer = 0
-                    ' A stop request is checked once, before the loop starts. It clears
+                    ' A stop request is checked before the loop starts and before each row. It clears
                     ' ThreadStatus so the waiting click can continue, and it sets "End" so the
                     ' timer stops polling.
                     If eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = "stop" Then
@@ -281,11 +283,17 @@ Public Class Utilities_ManuallyExportToParallelDB
 
                     If (ObjError.Message <> "") Then
                         DisplayMessageBox(ObjError.Message)
+                        Session("ProcessExportThreadMessage") = ObjError.Message
                         eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = ""
                         Session("ProcessExportThreadStatus") = "End"
                         Return
                     End If
                     While count < oDeviceLogsList.Tables(0).Rows.Count
+                        If eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = "stop" Then
+                            eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = ""
+                            Session("ProcessExportThreadStatus") = "End"
+                            Return
+                        End If
                         ' Once ViewState("ErrorMessage") is non-empty, the remaining rows are
                         ' skipped but still advance count, so the progress still runs to the end.
                         If ViewState("ErrorMessage") = "" Then
@@ -355,10 +363,13 @@ Public Class Utilities_ManuallyExportToParallelDB
                                         eTimeTrackLiteLibrary.Manage.DeviceManagement.UpdateDeviceLogC6(LogId, TableName)
                                     End If
                                 End If
+                                If errormsg <> "" Then
+                                    ViewState("ErrorMessage") = errormsg
+                                End If
 
 
                             Catch ex As Exception
-
+                                ViewState("ErrorMessage") = ex.Message
                             End Try
                         End If
 
@@ -372,10 +383,14 @@ Public Class Utilities_ManuallyExportToParallelDB
                     End While
                     If ViewState("ErrorMessage") = "" Then
                         DisplayMessageBox("Exported Successfully")
+                        Session("ProcessExportThreadMessage") = "Exported Successfully"
+                    Else
+                        Session("ProcessExportThreadMessage") = ViewState("ErrorMessage")
                     End If
                 Else
                     msgstr = "Parallel database export not set"
                     DisplayMessageBox("Parallel database export not set")
+                    Session("ProcessExportThreadMessage") = msgstr
                 End If
                 ' The timer stops polling only when it reads "End", so each branch that finishes
                 ' after the fetch clears ThreadStatus and sets "End" together.
@@ -383,11 +398,13 @@ Public Class Utilities_ManuallyExportToParallelDB
                 Session("ProcessExportThreadStatus") = "End"
             Else
                 msgstr = "No Logs Found"
+                Session("ProcessExportThreadMessage") = msgstr
                 eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = ""
                 Session("ProcessExportThreadStatus") = "End"
             End If
         Catch ex As Exception
             DisplayMessageBox(ex.ToString())
+            Session("ProcessExportThreadMessage") = ex.ToString()
             eTimeTrackLiteLibrary.Manage.DeviceManagement.ThreadStatus = ""
             Session("ProcessExportThreadStatus") = "End"
         End Try
@@ -671,7 +688,8 @@ Public Class Utilities_ManuallyExportToParallelDB
 
                 ProcessTimer.Enabled = False
                 btn_Export.Enabled = True
-                DisplayMessageBox("Exported Successfully")
+                DisplayMessageBox(Convert.ToString(Session("ProcessExportThreadMessage")))
+                Session("ProcessExportThreadMessage") = Nothing
 
             End If
         Else

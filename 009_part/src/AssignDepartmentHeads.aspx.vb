@@ -45,10 +45,10 @@ Partial Class Manage_AssignDepartmentHeads
         Dim Err As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim MyView As New DataView
         eTimeTrackLiteLibrary.Manage.EmployeeManagement.GetEmployeeDetailsWithFilterExperession(MyView, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).AccessInvisible, " EmployeeId>0 ", Err, " asc")
-        MyView.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
         If Err.Message <> "" Then
             Exit Sub
         End If
+        MyView.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
         Dg_Employees.DataSource = MyView
         Dg_Employees.DataBind()
     End Sub

@@ -110,10 +110,9 @@ Public Class Manage_AssignEmployeeDeviceLogs
 
         ' The grid's key and the "EmployeeId" lookup in AssignManualEntry depend on this exact
         ' casing.
-        objEmployeeDataView.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
-
         If objErrorObj.Message <> "" Then
         Else
+            objEmployeeDataView.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
             Dg_Employees.DataSource = objEmployeeDataView
             Dg_Employees.DataBind()
         End If
@@ -201,9 +200,9 @@ Public Class Manage_AssignEmployeeDeviceLogs
                         calculateAttendance(Date_Request, Date_Request, arrId)
 
                         ShowMessage("Manual Entry Added Successfully.")
-                        ' SyncLock releases the lock even though the redirect ends the request at
-                        ' this point.
-                        Response.Redirect("AttendenceLog.aspx" + "?" + "Date=" + Date_Request)
+                        ' The return to the attendance log runs in the browser after the alerts
+                        ' registered above have been shown.
+                        Me.Page.RegisterStartupScript("regJSredirect", "<script language=JavaScript> window.location.href='AttendenceLog.aspx" + "?" + "Date=" + System.Web.HttpUtility.JavaScriptStringEncode(Date_Request) + "'; </script>")
                     End If
                     lbl_Message.ForeColor = Drawing.Color.Blue
                     ' Clearing the selection keeps the next save from repeating for the same
@@ -246,7 +245,7 @@ Public Class Manage_AssignEmployeeDeviceLogs
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim strScript As String = "<script language=JavaScript> alert('" + Msg + "'); </script>"
+        Dim strScript As String = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Msg) + "'); </script>"
         ' A script with this key is registered once per page; a later call with the same key is
         ' ignored, so the first message wins.
         Me.Page.RegisterStartupScript("regJSval", strScript)

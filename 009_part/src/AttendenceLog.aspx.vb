@@ -60,12 +60,6 @@ Public Class Manage_AttendenceLog
     Dim FilterExpression As String = ""
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        ' Any post carrying a non-empty hidSourceID ends the load here, before the referrer, token
-        ' and permission checks and before any grid binding.
-        If Request.Form(hidSourceID.UniqueID) <> "" Then
-            Exit Sub
-        End If
-
         ' Except for paths containing "Default", a request with no referrer is sent to logout.
         ' Only the last segment of the referring URL is kept, and it just has to be non-empty.
         If Not Request.FilePath.Contains("Default") Then
@@ -95,6 +89,11 @@ Public Class Manage_AttendenceLog
         Else
             If Not CType(Session("LoginUser"), User).PermissionNameList.Contains("AttendanceLogs") Then
                 Response.Redirect("~/UserPermissions.aspx")
+            End If
+            ' Any post carrying a non-empty hidSourceID ends the load here, after the referrer, token
+            ' and permission checks and before any grid binding.
+            If Request.Form(hidSourceID.UniqueID) <> "" Then
+                Exit Sub
             End If
             If Me.Page.IsPostBack = False Then
 
@@ -262,7 +261,7 @@ Public Class Manage_AttendenceLog
     ''' </summary>
     Public Sub ShowMessage(ByVal Msg As String)
         'Message box format statement
-        Dim strScript As String = "<script language=JavaScript> alert('" + Msg + "'); </script>"
+        Dim strScript As String = "<script language=JavaScript> alert('" + Msg.Replace("\", "\\").Replace("'", "\'") + "'); </script>"
         'register that javascript 
         ClientScript.RegisterClientScriptBlock(Me.GetType(), "regJSval", strScript)
     End Sub

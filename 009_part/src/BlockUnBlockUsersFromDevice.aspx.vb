@@ -215,7 +215,7 @@ Partial Class Manage_BlockUnBlockUsersFromDevice
     Public Sub ShowMessage(ByVal Msg As String)
 
         Dim jsString As String
-        jsString = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        jsString = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", jsString)
 
     End Sub

@@ -134,6 +134,7 @@ Partial Class Manage_CanteenItems
         eTimeTrackLiteLibrary.Manage.CanteenItemManagement.GetCanteenItemDetails(DvCanteenItem, objError)
 
         If objError.Message <> "" Then
+            Page.ClientScript.RegisterStartupScript(Me.GetType(), "PopulateError", "alert('" & objError.Message.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, " ").Replace(vbLf, " ").Replace("<", "\x3C") & "');", True)
             Return
         End If
         DvCanteenItem.Table.Columns("CANTEENITEMID").ColumnName = "CanteenItemId"

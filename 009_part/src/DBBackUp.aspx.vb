@@ -99,7 +99,12 @@ Partial Public Class Manage_MasterSettings_DBBackUp
             objMasterSettings.AttendanceYearStartDate = drp_Date.SelectedValue
             objMasterSettings.AttendanceYearStartMonth = drp_Month.SelectedValue
         End If
-        objMasterSettings.PunchBeginDuration = txt_PunchbeginDuration.Text
+        If Not eTimeTrackLiteLibrary.Utilities.CommonFunctions.ValidateInteger(txt_PunchbeginDuration.Text) Then
+            Lbl_Error.Text = "Please enter punch begin duration as a numeric value."
+            Exit Sub
+        Else
+            objMasterSettings.PunchBeginDuration = txt_PunchbeginDuration.Text
+        End If
         ' Validated before CInt, which would throw on non-numeric text. The same text is converted
         ' again for the session copy.
         If Not eTimeTrackLiteLibrary.Utilities.CommonFunctions.ValidateInteger(txt_DiffBetweenTwoPunch.Text) Then

@@ -188,6 +188,9 @@ Partial Public Class Manage_DepartmentsShifts
 
     End Sub
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
+        If Session("LoginUser") Is Nothing OrElse Not CType(Session("LoginUser"), User).PermissionNameList.Contains("DeleteDepartmentShifts") Then
+            Exit Sub
+        End If
         Dim _ErrorObj As New ErrorObj
         Dim _CompanyDepartmentShift As Integer
         _CompanyDepartmentShift = Hdn_CompanyDepartmentShiftId.Value

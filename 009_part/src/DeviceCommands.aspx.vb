@@ -100,6 +100,7 @@ Partial Class Manage_DeviceCommands
                 Exit Sub
             End If
         Catch ex As Exception
+            ShowMessage("Invalid Date. ")
             Exit Sub
         End Try
 
@@ -108,7 +109,7 @@ Partial Class Manage_DeviceCommands
         If Me.drp_Devices.SelectedValue <> "" AndAlso CType(Me.drp_Devices.SelectedValue, Double) = 0 Then
             WhereClause = " DeviceId>0"
         Else
-            Dim DeviceIdText As String = ""
+            Dim DeviceIdText As String = "0"
             If Me.drp_Devices.SelectedValue <> "" Then
                 DeviceIdText = CLng(CType(Me.drp_Devices.SelectedValue, Double)).ToString(System.Globalization.CultureInfo.InvariantCulture)
             End If
@@ -120,7 +121,7 @@ Partial Class Manage_DeviceCommands
         GetDeviceCommands(DK_DataView, WhereClause, DK_ObjErr)
 
         If Not DK_ObjErr.Message = "" Then
-            'do nothing 
+            ShowMessage(DK_ObjErr.Message.Replace("'", "\'"))
         Else
             Me.Dg_DeviceCommands.DataSource = DK_DataView
             Me.Dg_DeviceCommands.DataBind()
@@ -163,15 +164,23 @@ Partial Class Manage_DeviceCommands
     Protected Sub btn_SelectedRecord_Click(sender As Object, e As EventArgs) Handles btn_SelectedRecord.Click
 
         If Not Me.Dg_DeviceCommands.SelectedRecords Is Nothing Then
+            Dim DeleteErrMsg As String = ""
             For Each SelectedRecord As Hashtable In Me.Dg_DeviceCommands.SelectedRecords
                 Dim DeviceCmdId As Integer = SelectedRecord("DeviceCommandId")
                 Dim DK_ObjErr As ErrorObj = New ErrorObj()
                 DeleteDeviceCommandById(DeviceCmdId, DK_ObjErr)
+                If Not DK_ObjErr.Message = "" Then
+                    DeleteErrMsg = DK_ObjErr.Message
+                End If
             Next
             Me.Dg_DeviceCommands.SelectedRecords.Clear()
             Me.Dg_DeviceCommands.SelectedRecords = Nothing
 
-            ShowMessage("Device Command Deleted Successfully. ")
+            If DeleteErrMsg = "" Then
+                ShowMessage("Device Command Deleted Successfully. ")
+            Else
+                ShowMessage(DeleteErrMsg.Replace("'", "\'"))
+            End If
             PopulateDatagrid()
         Else
 

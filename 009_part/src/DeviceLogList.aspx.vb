@@ -96,9 +96,10 @@ Partial Class Manage_DeviceLogList
         Dim VerifyModeList As New ArrayList
         ' The dictionary is Shared and filled only on first loads; later postbacks render codes
         ' from whichever instance was set last.
-        dictVerifyMode = New System.Collections.Generic.Dictionary(Of String, String)
+        Dim dictNewVerifyMode As New System.Collections.Generic.Dictionary(Of String, String)
 
-        Manage.DeviceManagement.GetVerificationMode(dictVerifyMode, VerifyModeList)
+        Manage.DeviceManagement.GetVerificationMode(dictNewVerifyMode, VerifyModeList)
+        dictVerifyMode = dictNewVerifyMode
         If VerifyModeList.Count > 0 Then
             Dim recList As New Data.Common.RecordList
             recList.Id = 0
@@ -140,8 +141,13 @@ Partial Class Manage_DeviceLogList
         Dim ToDate As Date
         Dim WhereClause As String = ""
 
-        FromDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlFromDate.SelectedValue.ToString)
-        ToDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlToDate.SelectedValue.ToString)
+        Try
+            FromDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlFromDate.SelectedValue.ToString)
+            ToDate = CDate(ddlYear.SelectedValue & "-" & ddlMonth.SelectedValue.ToString & "-" & ddlToDate.SelectedValue.ToString)
+        Catch ex As Exception
+            lblError.Text = "Invalid Dates"
+            Exit Sub
+        End Try
 
         ' Covers whole days, for example From 05 and To 07 of March 2024 gives LogDate >=
         ' 2024-03-05 00:00 and <= 2024-03-07 23:59:59. A From day after the To day gives an empty

@@ -6,9 +6,6 @@ Imports eTimeTrackLiteLibrary.Data.Common
 Partial Class Manage_DeviceOperationLogs
     Inherits System.Web.UI.Page
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If Request.Form(hidSourceID.UniqueID) <> "" Then
-            Exit Sub
-        End If
         If Not Request.FilePath.Contains("Default") Then
             Dim url As String = ""
             If Request.UrlReferrer IsNot Nothing Then
@@ -28,10 +25,13 @@ Partial Class Manage_DeviceOperationLogs
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
+            If Request.Form(hidSourceID.UniqueID) <> "" Then
+                Exit Sub
+            End If
             If Not IsPostBack Then
                 CheckPermission()
                 LoadDevice()
-                If Request.QueryString("Device") IsNot Nothing Then
+                If Request.QueryString("Device") IsNot Nothing AndAlso drp_Devices.Items.FindByValue(Request.QueryString("Device")) IsNot Nothing Then
                     drp_Devices.SelectedValue = Request.QueryString("Device")
                 End If
                 populatedatagrid()
@@ -61,6 +61,9 @@ Partial Class Manage_DeviceOperationLogs
 
         Manage.DeviceManagement.GetDeviceOperationLogs(DvDeviceOperationLogs, FilterExpression, Err)
         If Err.Message <> "" Then
+            Dg_DeviceOperationLogs.DataSource = Nothing
+            Dg_DeviceOperationLogs.DataBind()
+            ClientScript.RegisterStartupScript(Me.GetType(), "DeviceOperationLogsError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Err.Message) & "');", True)
             Exit Sub
         End If
 

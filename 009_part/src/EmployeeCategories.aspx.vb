@@ -339,6 +339,10 @@ Public Class Manage_EmployeeCategories
 
         Dim ObjError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim CategoryId As Integer
+        If Not CType(Session("LoginUser"), Admin.User).PermissionNameList.Contains("DeleteEmpCategories") Then
+            e.Record("Error") = "You do not have permission to delete categories. "
+            Exit Sub
+        End If
         CategoryId = Hdn_CategoryId.Value
 
         eTimeTrackLiteLibrary.Manage.CategoryManagement.DeleteCategoryById(CategoryId, ObjError)
@@ -370,6 +374,7 @@ Public Class Manage_EmployeeCategories
         objError = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         eTimeTrackLiteLibrary.Manage.CategoryManagement.GetCategoryDetails(dv, objError)
         If objError.Message <> "" Then
+            Lbl_InvalidError.Text = objError.Message
         Else
             Dg_Category.DataSource = dv
             Dg_Category.DataBind()

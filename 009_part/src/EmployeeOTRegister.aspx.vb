@@ -313,12 +313,13 @@ Partial Public Class Manage_EmployeeOTRegister
         Dim EmployeeCode As String = dg_AttendanceLogsForOT.Rows(e.RowIndex).Cells(0).Text
         Dim selectedDate As DateTime = New DateTime(drpYear.SelectedValue, drpMonth.SelectedValue, 1, 0, 0, 0)
         Dim i As Integer
+        Dim saveFailed As Boolean = False
         Dim attDate As DateTime = selectedDate
         Dim firstDayOfMonth As DateTime = CDate(selectedDate.ToString("yyyy-MM-01"))
 
-        ' The last day of the selected month, for example 31 for March, sets how many days are
-        ' saved.
-        attDate = firstDayOfMonth.AddMonths(1).AddDays(-1)
+        ' The last day of the month the grid was built for, for example 31 for March, sets how
+        ' many days are saved.
+        attDate = LastDayOfMonth(New DateTime(CInt(lblYear.Text), CInt(lblMonth.Text), 1))
 
         For i = 0 To attDate.Day - 1
             ' Dates come from the labels, which hold the month the grid was built for.
@@ -347,11 +348,19 @@ Partial Public Class Manage_EmployeeOTRegister
                         IsAutoOT = OTChkCtl.Checked
                         ErrDesc = New ErrorObj
                         AttendenceManagement.UpdateOverTime(AttendanceLogList, OTTxtCtl.Text, IsAutoOT, ErrDesc)
+                        If ErrDesc.Message <> "" Then
+                            saveFailed = True
+                        End If
                     End If
                 End If
             End If
 
         Next
+        If saveFailed Then
+            e.Cancel = True
+            ClientScript.RegisterStartupScript(Me.GetType(), "OTSaveError", "alert('Overtime could not be saved.');", True)
+            Exit Sub
+        End If
         lbl_Note.Visible = False
         chk_Note.Visible = False
         ' Leaves edit mode and rebinds to show the saved values.

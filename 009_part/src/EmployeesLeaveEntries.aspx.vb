@@ -52,6 +52,11 @@ Partial Public Class Manage_EmployeesLeaveEntries
                     hdn_LoginEmpName.Value = (CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)).Login
                 End If
             End If
+        Else
+            If Session("AuthToken") Is Nothing OrElse Request.Cookies("AuthToken") Is Nothing OrElse Session("LoginUser") Is Nothing OrElse Not Session("AuthToken").ToString().Equals(Request.Cookies("AuthToken").Value) Then
+                Response.Redirect("~/LogOut.aspx")
+            End If
+            CheckPermission()
         End If
     End Sub
 
@@ -97,6 +102,7 @@ Partial Public Class Manage_EmployeesLeaveEntries
         arrDetails.Add(objRecordList)
         eTimeTrackLiteLibrary.Manage.LeaveTypeManagement.GetLeaveTypeNamesList(arrDetails, objError)
         If objError.Message <> "" Then
+            ShowMessage(objError.Message)
         Else
             If arrDetails.Count > 0 Then
                 drp_LeaveType.DataSource = arrDetails
@@ -132,6 +138,7 @@ Partial Public Class Manage_EmployeesLeaveEntries
         eTimeTrackLiteLibrary.Manage.LeaveEntryManagement.GetLeaveEntryDetailsWithFilterExperession(dvListView, (CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)).CompanyIdList, (CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)).AccessInvisible, strFilter, objErrorObj, " asc")
 
         If objErrorObj.Message <> "" Then
+            ShowMessage(objErrorObj.Message)
         Else
 
 
@@ -207,6 +214,11 @@ Partial Public Class Manage_EmployeesLeaveEntries
 
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
 
+        If Not (CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)).PermissionNameList.Contains("DeleteLeaveEntries") Then
+            e.Record.Item("Error") = "You do not have permission to delete leave entries."
+            Exit Sub
+        End If
+
         Dim objError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim searchId As Integer
         Dim arr As New ArrayList
@@ -275,13 +287,15 @@ Partial Public Class Manage_EmployeesLeaveEntries
         If objErrorObj.Message = Nothing Then
             PopulateDatagrid()
             ShowMessage(arrEmployeeIdList.Count & " Employees Leave Entry Status Updated Successfully")
+        Else
+            ShowMessage(objErrorObj.Message)
         End If
         Wnd_UpdateWhcichEmpDetails.VisibleOnLoad = False
 
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim strScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim strScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", strScript)
     End Sub
 

@@ -596,7 +596,7 @@ Partial Class Manage_FTPCustomFormat
         ftpClient.Credentials = New System.Net.NetworkCredential(username, password)
         If chk_Proxy.Checked Then
             Dim proxyURL, proxyPassword, proxyusername As String
-            proxyURL = txt_Proxyaddress.Text
+            proxyURL = "http://" & txt_Proxyaddress.Text
             proxyusername = txt_ProxyUserName.Text
             proxyPassword = txt_ProxyPassword.Text
             Dim myproxyuri As New System.Uri(proxyURL)
@@ -729,6 +729,7 @@ Partial Class Manage_FTPCustomFormat
         End If
         If txt_Directory.Text = "" Then
             ShowMessage("Enter directory name.")
+            Exit Sub
         End If
 
         Dim CSVFILEPATH As String = System.AppDomain.CurrentDomain.BaseDirectory + "\Settings.txt"
@@ -756,7 +757,7 @@ Partial Class Manage_FTPCustomFormat
             End If
 
             Manage.ServiceManagement.GetEmployeeLogsForCustomExport(objDsLogs, "", Condition, objSrvErr, fromDate, enddate, CSVFILEPATH, System.Web.HttpContext.Current.Request.Url.ToString)
-            If objErr.Message = "" Then
+            If objSrvErr.Message = "" Then
 
                 If objDsLogs.Count > 0 Then
 
@@ -863,7 +864,7 @@ Partial Class Manage_FTPCustomFormat
                                     chkDup = CheckDuplicateValue(LogFormat, drp_FileFormat.Text)
 
                                     If chkDup = False Then
-                                        If intPunchRecordCount = 0 Then
+                                        If sb.Length = 0 Then
                                             sb.Append(LogFormat)
                                         Else
                                             sb.AppendLine()
@@ -964,7 +965,7 @@ Partial Class Manage_FTPCustomFormat
             End If
 
         Catch ex As Exception
-
+            ShowMessage(ex.Message)
         End Try
 
 

@@ -44,6 +44,7 @@ Partial Class Manage_CanteenTimings
         Manage.CanteenItemManagement.GetCanteenItemNamesList(arrlstItemIds, objError)
 
         If objError.Message <> "" Then
+            ClientScript.RegisterStartupScript(Me.GetType(), "LoadItemsError", "alert('Unable to load canteen items.');", True)
         ElseIf arrlstItemIds.Count > 0 Then
             Me.drp_CanteenItem.DataSource = arrlstItemIds
             Me.drp_CanteenItem.DataValueField = "Id"
@@ -155,6 +156,7 @@ Partial Class Manage_CanteenTimings
 
         '----error handling
         If Not objError.Message = "" Then
+            ClientScript.RegisterStartupScript(Me.GetType(), "LoadTimingsError", "alert('Unable to load canteen timings.');", True)
         Else
             dv.Table.Columns("CANTEENTIMINGID").ColumnName = "CanteenTimingId"
             dv.Table.Columns("CANTEENTIMINGNAME").ColumnName = "CanteenTimingName"

@@ -57,12 +57,14 @@ Partial Class Manage_EmployeeDeviceLogs
 
     End Sub
     Private Sub LoadVerificationMode()
-        dictVerifyMode = New Dictionary(Of String, String)
-        Manage.DeviceManagement.GetVerificationMode(dictVerifyMode, Nothing)
+        Dim verifyModes As New Dictionary(Of String, String)
+        Manage.DeviceManagement.GetVerificationMode(verifyModes, Nothing)
+        dictVerifyMode = verifyModes
     End Sub
     Private Sub LoadAttendanceStates()
-        dictAttendanceState = New Dictionary(Of String, String)
-        Manage.DeviceManagement.GetAttendanceStates(dictAttendanceState)
+        Dim attendanceStates As New Dictionary(Of String, String)
+        Manage.DeviceManagement.GetAttendanceStates(attendanceStates)
+        dictAttendanceState = attendanceStates
     End Sub
     Sub CheckPermission()
 
@@ -139,6 +141,12 @@ Partial Class Manage_EmployeeDeviceLogs
 
         Dim ErrObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
 
+        Dim loginUser As eTimeTrackLiteLibrary.Data.Admin.User = CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)
+        If loginUser Is Nothing OrElse Not loginUser.PermissionNameList.Contains("DeleteLogRecords") Then
+            e.Record("Error") = "You do not have permission to delete log records."
+            Exit Sub
+        End If
+
         Dim entryId As Integer = CInt(hdn_EmployeeManulEntryId.Value)
         Dim logTableName As String = hdn_LogTableName.Value
         Manage.ManualEntryManagement.DeleteManualEntryById(entryId, ErrObj, logTableName)
@@ -160,6 +168,7 @@ Partial Class Manage_EmployeeDeviceLogs
             eTimeTrackLiteLibrary.Manage.ManualEntryManagement.GetEmployeeLogDetailsWithFilterExperession(DataView, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, ErrObj, Me.drp_SelectMonth.SelectedValue.ToString, Me.txt_Year.Text)
 
             If ErrObj.Message <> "" Then
+                Me.lblError.Text = ErrObj.Message
             Else
                 DataView.Table.Columns("LOGDATE").ColumnName = "LogDate"
                 DataView.Table.Columns("DEVICEID").ColumnName = "DeviceId"
@@ -234,6 +243,7 @@ Partial Class Manage_EmployeeDeviceLogs
         Manage.ManualEntryManagement.GetDeviceList(lstDevice, objError, "")
 
         If objError.Message <> "" Then
+            Me.lblError.Text = objError.Message
         Else
             If (lstDevice.Count > 0) Then
                 Dim obj As New eTimeTrackLiteLibrary.Data.Common.RecordList
@@ -252,7 +262,7 @@ Partial Class Manage_EmployeeDeviceLogs
 
         Dim strFilterExpression As String = ""
 
-        If (CDbl(Me.drp_FilterDevice.SelectedValue) <> 0) Then
+        If (Me.drp_FilterDevice.SelectedValue <> "" AndAlso CDbl(Me.drp_FilterDevice.SelectedValue) <> 0) Then
             strFilterExpression += " DeviceId = " & Me.drp_FilterDevice.SelectedValue & " and "
         End If
 
@@ -269,12 +279,17 @@ Partial Class Manage_EmployeeDeviceLogs
     Protected Sub Dg_EmployeeLogRecords_RowDataBound(sender As Object, e As GridRowEventArgs) Handles Dg_EmployeeLogRecords.RowDataBound
 
 
+        Dim mappedText As String = Nothing
         If Not String.IsNullOrEmpty(e.Row.Cells(21).Text) Then
-            e.Row.Cells(21).Text = dictVerifyMode.Item(e.Row.Cells(21).Text)
+            If dictVerifyMode.TryGetValue(e.Row.Cells(21).Text, mappedText) Then
+                e.Row.Cells(21).Text = mappedText
+            End If
         End If
 
         If Not String.IsNullOrEmpty(e.Row.Cells(20).Text) Then
-            e.Row.Cells(20).Text = dictAttendanceState.Item(e.Row.Cells(20).Text)
+            If dictAttendanceState.TryGetValue(e.Row.Cells(20).Text, mappedText) Then
+                e.Row.Cells(20).Text = mappedText
+            End If
         End If
 
     End Sub

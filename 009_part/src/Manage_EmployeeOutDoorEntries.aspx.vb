@@ -14,10 +14,6 @@ Partial Class Manage_EmployeeOutDoorEntries
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        If Request.Form(hidSourceID.UniqueID) <> "" Then
-            Exit Sub
-        End If
-
         If (Not Request.FilePath.Contains("Default")) Then
             Dim strReferer As String = ""
 
@@ -58,6 +54,10 @@ Partial Class Manage_EmployeeOutDoorEntries
 
 
             CheckPermission()
+
+            If Request.Form(hidSourceID.UniqueID) <> "" Then
+                Exit Sub
+            End If
 
             If Not (IsPostBack) Then
 
@@ -137,6 +137,7 @@ Partial Class Manage_EmployeeOutDoorEntries
         eTimeTrackLiteLibrary.Manage.SpecialEntryManagement.GetSpecialEntryDetailsWithFilterExperession(dvEmployeeOutDoorEntries, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).AccessInvisible, ErrorMessage, objError, " asc")
 
         If objError.Message <> "" Then
+            ShowMessage(objError.Message)
         Else
 
 
@@ -261,6 +262,7 @@ Partial Class Manage_EmployeeOutDoorEntries
 
         eTimeTrackLiteLibrary.Manage.SpecialEntryManagement.DeleteSpecialEntryById(SpecialEntryIdList, objError)
         If objError.Message <> "" Then
+            ShowMessage(objError.Message)
         End If
 
     End Sub
@@ -344,6 +346,8 @@ Partial Class Manage_EmployeeOutDoorEntries
         If objError.Message = Nothing Then
             PopulateDatagrid()
             ShowMessage(RecordIdList.Count & " Employees Out Door Entry Status Updated Successfully")
+        Else
+            ShowMessage(objError.Message)
         End If
 
         Wnd_UpdateWhcichEmpDetails.VisibleOnLoad = False
@@ -351,7 +355,7 @@ Partial Class Manage_EmployeeOutDoorEntries
     End Sub
 
     Sub ShowMessage(ByVal Msg As String)
-        Dim ErrorMsg As String = "<script language=JavaScript> alert('" + Msg + "'); </script>"
+        Dim ErrorMsg As String = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Msg) + "'); </script>"
         Me.Page.RegisterStartupScript("regJSval", ErrorMsg)
     End Sub
 

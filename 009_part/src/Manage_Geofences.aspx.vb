@@ -109,6 +109,7 @@ Public Class Manage_Geofences
         Dim objError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         eTimeTrackLiteLibrary.Manage.GeofenceManagement.GetGeofenceList(dvGeofenceList, objError)
         If (objError.Message <> "") Then
+            Lbl_InvalidError.Text = objError.Message
             Exit Sub
         Else
             dvGeofenceList.Table.Columns("GEOFENCEID").ColumnName = "GeofenceId"
@@ -182,6 +183,10 @@ Public Class Manage_Geofences
         eTimeTrackLiteLibrary.Manage.AuditLogManagement.AddAuditLogDetails(objAuditLog)
     End Sub
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
+        If Not (CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).PermissionNameList.Contains("DeleteGeofences")) Then
+            e.Record("Error") = "You do not have permission to delete geofences. "
+            Exit Sub
+        End If
         Dim objAuditLog As New eTimeTrackLiteLibrary.Data.Master.AuditLogs
         objAuditLog.AuditLogType = "AdminAuditLogs"
         Dim objError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj

@@ -151,7 +151,9 @@ Partial Public Class Manage_ShiftDetails
             Dim objShiftBefore As New Data.Master.Shift
             objShiftBefore.ShiftId = objShift.ShiftId
             Manage.ShiftManagement.GetShiftDetailsById(objShiftBefore, objErr)
-            If (objShiftBefore.ShiftFullName = "General" And objShiftBefore.ShiftShortName = "GS") AndAlso (objShift.ShiftFullName.ToLower().Trim <> "general" Or objShift.ShiftShortName.ToLower().Trim <> "gs") Then
+            If objErr.Message <> "" Then
+                e.Record("Error") = objErr.Message
+            ElseIf (objShiftBefore.ShiftFullName = "General" And objShiftBefore.ShiftShortName = "GS") AndAlso (objShift.ShiftFullName.ToLower().Trim <> "general" Or objShift.ShiftShortName.ToLower().Trim <> "gs") Then
                 e.Record("Error") = "Cannot alter General shift   "
             Else
                 objErr = New Data.Common.ErrorObj
@@ -176,6 +178,7 @@ Partial Public Class Manage_ShiftDetails
         Dim objErr As New Data.Common.ErrorObj
         Manage.ShiftManagement.GetShiftDetails(dv, objErr)
         If objErr.Message <> "" Then
+            ClientScript.RegisterStartupScript(Me.GetType(), "ShiftLoadError", "alert('Unable to load shift details.');", True)
         Else
             Me.Dg_Shift.DataSource = dv
             Dg_Shift.DataBind()
@@ -202,6 +205,11 @@ Partial Public Class Manage_ShiftDetails
     ''' <remarks></remarks>
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
         Dim objErr As New Data.Common.ErrorObj
+        Dim objUser As Data.Admin.User = CType(Session("LoginUser"), Data.Admin.User)
+        If objUser Is Nothing OrElse Not objUser.PermissionNameList.Contains("DeleteShifts") Then
+            e.Record("Error") = "You do not have permission to delete shifts. "
+            Exit Sub
+        End If
         Dim id As Integer = Hdn_ShiftId.Value
         Manage.ShiftManagement.DeleteShift(id, objErr)
         If objErr.Message <> "" Then

@@ -42,6 +42,7 @@ Partial Class Manage_ShiftGroups
         Dim odvShiftGroup As New Data.DataView
         eTimeTrackLiteLibrary.Manage.ShiftGroupManagement.GetShiftGroupList(odvShiftGroup, oErrorObj)
         If oErrorObj.Message <> "" Then
+            ShowMessage(oErrorObj.Message)
             Exit Sub
         End If
         Dg_ShiftGroup.DataSource = odvShiftGroup
@@ -93,6 +94,12 @@ Partial Class Manage_ShiftGroups
             End If
             Dim oErrorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
             eTimeTrackLiteLibrary.Manage.ShiftGroupManagement.GetShiftGroupDetailsById(oShiftGroup, oErrorObj)
+            If oErrorObj.Message <> "" Then
+                ShowMessage(oErrorObj.Message)
+                wnd_ShiftGroupDeatils.Visible = False
+                Me.Dg_ShiftGroup.SelectedRecords = Nothing
+                Exit Sub
+            End If
             txt_ShiftGroupName.Text = oShiftGroup.ShiftGroupFName
             txt_Shortname.Text = oShiftGroup.ShiftGroupSName
 

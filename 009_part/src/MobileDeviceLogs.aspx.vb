@@ -77,7 +77,7 @@ Partial Class Manage_MobileDeviceLogs
             ' without a leading zero.
             ddlToDate.SelectedValue = dtLastDay.ToString("dd")
         Catch ex As Exception
-
+            lblError.Text = "Please enter valid year"
         End Try
     End Sub
 
@@ -110,7 +110,10 @@ Partial Class Manage_MobileDeviceLogs
             drp_Devices.DataValueField = "Id"
             drp_Devices.DataTextField = "Name"
             drp_Devices.DataBind()
-            drp_Devices.SelectedValue = Request.QueryString("DeviceId").ToString
+            Dim strDeviceId As String = Request.QueryString("DeviceId")
+            If strDeviceId IsNot Nothing AndAlso drp_Devices.Items.FindByValue(strDeviceId) IsNot Nothing Then
+                drp_Devices.SelectedValue = strDeviceId
+            End If
         End If
     End Sub
 
@@ -118,7 +121,7 @@ Partial Class Manage_MobileDeviceLogs
         Dim intYear As Integer
         ' The year needs at least four characters, all digits; NumberStyles.None rejects signs and
         ' spaces.
-        If txtYear.Text <> "" And txtYear.Text.Length > 3 And Integer.TryParse(txtYear.Text, System.Globalization.NumberStyles.None, System.Globalization.CultureInfo.InvariantCulture, intYear) Then
+        If txtYear.Text <> "" And txtYear.Text.Length > 3 And Integer.TryParse(txtYear.Text, System.Globalization.NumberStyles.None, System.Globalization.CultureInfo.InvariantCulture, intYear) AndAlso intYear <= Date.MaxValue.Year Then
             lblError.Text = ""
             Dim strWhere As String = ""
             Dim FromDate, ToDate As Date

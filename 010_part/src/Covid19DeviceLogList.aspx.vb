@@ -54,12 +54,14 @@ Partial Class Manage_Covid19DeviceLogList
         End If
     End Sub
     Private Sub LoadVerificationMode()
-        dictVerifyMode = New Dictionary(Of String, String)
-        DeviceManagement.GetVerificationMode(dictVerifyMode, Nothing)
+        Dim verifyMode As New Dictionary(Of String, String)
+        DeviceManagement.GetVerificationMode(verifyMode, Nothing)
+        dictVerifyMode = verifyMode
     End Sub
     Private Sub LoadAttendanceStates()
-        dictAttendanceState = New Dictionary(Of String, String)
-        DeviceManagement.GetAttendanceStates(dictAttendanceState)
+        Dim attendanceState As New Dictionary(Of String, String)
+        DeviceManagement.GetAttendanceStates(attendanceState)
+        dictAttendanceState = attendanceState
     End Sub
     Private Sub LoadDevice()
         Dim Result As New eTimeTrackLiteLibrary.Data.Common.ErrorObj

@@ -12,9 +12,28 @@ Imports eTimeTrackLiteLibrary.Utilities
 Partial Class Manage_DeviceLogList1
     Inherits System.Web.UI.Page
 
-    Private Shared intPageIndx As Integer = 0
-    Private Shared intTotalRecords As Int64 = 0
-    Shared strPageSize As String
+    Private intTotalRecords As Int64 = 0
+
+    Private Property intPageIndx() As Integer
+        Get
+            If ViewState("PageIndx") Is Nothing Then
+                Return 0
+            End If
+            Return CInt(ViewState("PageIndx"))
+        End Get
+        Set(ByVal value As Integer)
+            ViewState("PageIndx") = value
+        End Set
+    End Property
+
+    Private Property strPageSize() As String
+        Get
+            Return CStr(ViewState("PageSizeValue"))
+        End Get
+        Set(ByVal value As String)
+            ViewState("PageSizeValue") = value
+        End Set
+    End Property
 
 #Region "Events"
 
@@ -101,6 +120,7 @@ Partial Class Manage_DeviceLogList1
         If objErr.Message <> "" Then
             Dg_DeviceLogs.DataSource = Nothing
             Dg_DeviceLogs.DataBind()
+            ClientScript.RegisterStartupScript(Me.GetType(), "LogListError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(objErr.Message) & "');", True)
             Exit Sub
         End If
         Dg_DeviceLogs.DataSource = dv

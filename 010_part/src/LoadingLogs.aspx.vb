@@ -3,6 +3,7 @@ Partial Class Manage_LoadingLogs
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim Page As String = Request.QueryString("Page")
+        If Page Is Nothing Then Page = ResolveUrl("~/")
         ' Example: "List.aspx{id[5}x[2" becomes "List.aspx?id=5&x=2".
         Page = Page.Replace("{", "?")
         Page = Page.Replace("}", "&")

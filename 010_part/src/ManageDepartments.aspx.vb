@@ -134,6 +134,11 @@ Partial Class Manage_Departments
         Dim objErr As New ErrorObj
         Dim DepartmentId As Integer
 
+        If CType(Session("LoginUser"), Admin.User).PermissionNameList.Contains("DeleteDepartments") = False Then
+            e.Record.Item("Error") = ("You do not have permission to delete departments. ")
+            Exit Sub
+        End If
+
         DepartmentId = CInt(Hdn_DepartmentId.Value)
         Manage.DepartmentManagement.DeleteDepartment(DepartmentId, objErr)
         If objErr.Message <> "" Then

@@ -22,9 +22,6 @@ Partial Public Class Manage_DeviceList
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim sID As String = Request.Form(hidSourceID.UniqueID)
-        ' A non-empty hidSourceID in the posted form ends the load here, before the session
-        ' checks, the list reloads and the grid binding below.
-        If sID <> "" Then Exit Sub
         ' Pages other than Default need a referrer. A request with no referrer, or one whose last
         ' path segment is empty, is sent to LogOut.
         If Not Request.FilePath.Contains("Default") Then
@@ -54,13 +51,16 @@ Partial Public Class Manage_DeviceList
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
             CheckPermission()
+            ' A non-empty hidSourceID in the posted form ends the load here, after the session
+            ' checks and before the list reloads and the grid binding below.
+            If sID <> "" Then Exit Sub
 
             ' This runs on every load, including postbacks. LoadLocation clears the combobox
             ' first, so entries are not doubled.
             LoadLocation()
             If Not IsPostBack Then
                 LoadFilterLocation()
-                If Request.QueryString("Location") IsNot Nothing Then
+                If Request.QueryString("Location") IsNot Nothing AndAlso drp_FilterLocation.Items.FindByValue(Request.QueryString("Location")) IsNot Nothing Then
                     drp_FilterLocation.SelectedValue = Request.QueryString("Location")
                 End If
                 If Request.QueryString("Type") IsNot Nothing Then

@@ -218,6 +218,11 @@ Public Class Manage_EmployeeManualEntryLogs
 
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
         Dim objErrorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
+        Dim LoginUser As eTimeTrackLiteLibrary.Data.Admin.User = CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)
+        If LoginUser Is Nothing OrElse LoginUser.PermissionNameList.Contains("DeleteLogRecords") = False Then
+            e.Record("Error") = "You do not have permission to delete log records"
+            Exit Sub
+        End If
         Dim ManualEntryId As Integer = CInt(hdn_EmployeeManulEntryId.Value)
         Dim LogTableName As String = hdn_LogTableName.Value
 
@@ -241,6 +246,7 @@ Public Class Manage_EmployeeManualEntryLogs
         Dim FilterExpression As String = GenerateFilterExpression()
         eTimeTrackLiteLibrary.Manage.ManualEntryManagement.GetManualLogDetailsWithFilterExperession(objEmployeeLogView, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, FilterExpression, objErrorObj, CInt(drp_SelectMonth.SelectedValue.ToString), ddlYear.SelectedValue)
         If objErrorObj.Message <> "" Then
+            lblError.Text = objErrorObj.Message
             Exit Sub
         End If
         'changed for Compatibility
@@ -341,7 +347,7 @@ Public Class Manage_EmployeeManualEntryLogs
 
 
         'Added for Device Selection
-        If CDbl(drp_FilterDevice.SelectedValue) <> 0 Then
+        If drp_FilterDevice.SelectedValue <> "" AndAlso CDbl(drp_FilterDevice.SelectedValue) <> 0 Then
             FilterExpression = FilterExpression & " DeviceId = " & drp_FilterDevice.SelectedValue & " and "
         Else
             Dim i As Integer = 0
@@ -421,6 +427,8 @@ Public Class Manage_EmployeeManualEntryLogs
 
             ShowMessage(CStr(DeviceLogIdList.Count) & " Employees Manual Entry Status Updated Successfully")
 
+        Else
+            lblError.Text = objErrorObj.Message
         End If
         Wnd_UpdateWhcichEmpDetails.VisibleOnLoad = False
 

@@ -255,6 +255,10 @@ Partial Public Class Admin_ShiftRoster
         End If
         ErrObj = New Common.ErrorObj
         Manage.ShiftRotationMasterManagement.DeleteShiftRotationMasterShiftByShiftRotationMasterId(objShiftRotationMaster.ShiftRotationMasterId, ErrObj)
+        If ErrObj.Message <> "" Then
+            Lbl_InvalidError.Text = ErrObj.Message
+            Exit Sub
+        End If
         Dim BeginDay, EndDay, CurrentDay As Date
         BeginDay = CDate(FromDateString)
         EndDay = CDate(ToDateString)
@@ -268,7 +272,7 @@ Partial Public Class Admin_ShiftRoster
 
             If Rbtn_Daily.Checked Then
 
-                Dim Day As Integer = CurrentDay.Day Mod 7
+                Dim Day As Integer = CInt((DateDiff(DateInterval.Day, BeginDay, CurrentDay) + 1) Mod 7)
 
                 Select Case (Day)
                     Case 1
@@ -438,6 +442,10 @@ Partial Public Class Admin_ShiftRoster
             ErrObj = New Common.ErrorObj
             ShiftDay = CurrentDay.ToString("yyyy-MM-dd")
             Manage.ShiftRotationMasterManagement.AddShiftRotationMasterShift(ShiftRotationMasterId, ShiftId, ShiftDay, ErrObj)
+            If ErrObj.Message <> "" Then
+                Lbl_InvalidError.Text = ErrObj.Message
+                Exit Sub
+            End If
 
             CurrentDay = DateAdd(DateInterval.Day, 1, CurrentDay)
         End While
@@ -781,6 +789,9 @@ Partial Public Class Admin_ShiftRoster
 
             End If
         Catch ex As Exception
+            wnd_ShiftRotationDeatils.Visible = False
+            wnd_ShiftRotationDeatils.VisibleOnLoad = False
+            ClientScript.RegisterStartupScript(Me.GetType(), "LoadError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(ex.Message) & "');", True)
         End Try
     End Sub
     Sub LoadDefaultValues()

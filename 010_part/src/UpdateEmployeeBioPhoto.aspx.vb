@@ -39,7 +39,7 @@ Partial Class Manage_UpdateEmployeeBioPhoto
                 btnClearLogo.Visible = False
                 EmployeeId.Value = 0
                 Try
-                    lbl_EmployeeName.Text = Request.QueryString("EmployeeCode").ToString() + ":" + Request.QueryString("EmployeeName").ToString()
+                    lbl_EmployeeName.Text = Server.HtmlEncode(Request.QueryString("EmployeeCode").ToString() + ":" + Request.QueryString("EmployeeName").ToString())
                     EmployeeId.Value = (Request.QueryString("EmployeeId")).ToString()
                 Catch ex As Exception
                 End Try
@@ -72,6 +72,7 @@ Partial Class Manage_UpdateEmployeeBioPhoto
                 Dim img As Drawing.Image = Drawing.Image.FromStream(fileUploadImg.PostedFile.InputStream)
                 Dim dblImageHeight As Integer = img.Height
                 Dim dblImageWidth As Integer = img.Width
+                img.Dispose()
                 Dim fileSize As Decimal = Math.Round(fileUploadImg.PostedFile.ContentLength / 1024D, 2) 'fileSize KB
                 If (fileSize >= (1000)) Then 'Greate than 1 MB
                     lblError.Text = "File size must be less than 1000KB(1MB)."
@@ -80,9 +81,10 @@ Partial Class Manage_UpdateEmployeeBioPhoto
                     pic = fileUploadImg.FileBytes
                     Dim fileStream As MemoryStream = New MemoryStream(pic, 0, pic.Length)
                     fileStream.Write(pic, 0, pic.Length)
-                    Dim _imagesrc As Drawing.Image = Drawing.Image.FromStream(fileStream)
-                    fileStream = New MemoryStream
-                    _imagesrc.Save(fileStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Using _imagesrc As Drawing.Image = Drawing.Image.FromStream(fileStream)
+                        fileStream = New MemoryStream
+                        _imagesrc.Save(fileStream, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    End Using
                     pic = New Byte((fileStream.Length - 1)) {}
                     fileStream.Position = 0
                     fileStream.Read(pic, 0, fileStream.Length)
@@ -126,16 +128,17 @@ Partial Class Manage_UpdateEmployeeBioPhoto
 
         Using inMS As MemoryStream = New MemoryStream(data)
             Using outMs As MemoryStream = New MemoryStream()
-                Dim img = Drawing.Image.FromStream(inMS)
-                If imgCodecInfo Is Nothing Then
-                    img.Save(outMs, ImageFormat.Jpeg)
-                Else
-                    Dim encParams As EncoderParameters
-                    Dim qualityEncoder As System.Drawing.Imaging.Encoder = System.Drawing.Imaging.Encoder.Quality
-                    encParams = New EncoderParameters(1)
-                    encParams.Param(0) = New EncoderParameter(qualityEncoder, quality)
-                    img.Save(outMs, imgCodecInfo, encParams)
-                End If
+                Using img As Drawing.Image = Drawing.Image.FromStream(inMS)
+                    If imgCodecInfo Is Nothing Then
+                        img.Save(outMs, ImageFormat.Jpeg)
+                    Else
+                        Dim encParams As EncoderParameters
+                        Dim qualityEncoder As System.Drawing.Imaging.Encoder = System.Drawing.Imaging.Encoder.Quality
+                        encParams = New EncoderParameters(1)
+                        encParams.Param(0) = New EncoderParameter(qualityEncoder, quality)
+                        img.Save(outMs, imgCodecInfo, encParams)
+                    End If
+                End Using
                 Return outMs.ToArray()
             End Using
         End Using

@@ -32,7 +32,7 @@ Partial Class Manage_UpdateEmployeeAadhaar
             ClearLogo.Value = "no"
             EmployeeId.Value = 0
             Try
-                lbl_EmployeeName.Text = Request.QueryString("EmployeeCode").ToString() + ":" + Request.QueryString("EmployeeName").ToString()
+                lbl_EmployeeName.Text = Server.HtmlEncode(Request.QueryString("EmployeeCode").ToString() + ":" + Request.QueryString("EmployeeName").ToString())
                 EmployeeId.Value = Request.QueryString("EmployeeId").ToString()
             Catch ex As Exception
             End Try
@@ -70,6 +70,7 @@ Partial Class Manage_UpdateEmployeeAadhaar
                 img = Bitmap.FromStream(fileUploadImg.PostedFile.InputStream)
                 thumbnailHeight = img.Height
                 thumbnailWidth = img.Width
+                img.Dispose()
                 fileSize = Math.Round(CDec(fileUploadImg.PostedFile.ContentLength) / 1024, 2)
                 If fileSize > 900 Then
                     lblError.Text = "File size must not exceed 1000 KB."
@@ -83,11 +84,15 @@ Partial Class Manage_UpdateEmployeeAadhaar
                 st = New MemoryStream(pic, 0, pic.Length)
                 st.Write(pic, 0, pic.Length)
                 img1 = Bitmap.FromStream(st)
+                Dim srcSt As MemoryStream = st
                 st = New MemoryStream()
                 img1.Save(st, Drawing.Imaging.ImageFormat.Jpeg)
+                img1.Dispose()
+                srcSt.Dispose()
                 ReDim pic(st.Length - 1)
                 st.Position = 0
                 st.Read(pic, 0, st.Length)
+                st.Dispose()
                 EmployeePhoto.ImageUrl = "data:image/jpg;base64," + Convert.ToBase64String(pic)
                 obj.EmployeePic = pic
             Catch ex As Exception

@@ -32,7 +32,7 @@ Partial Class Manage_UpdateEmployeeID
             ClearLogo.Value = "no"
             EmployeeId.Value = 0
             Try
-                lbl_EmployeeName.Text = Request.QueryString("EmployeeCode").ToString() + ":" + Request.QueryString("EmployeeName").ToString()
+                lbl_EmployeeName.Text = Server.HtmlEncode(Request.QueryString("EmployeeCode").ToString() + ":" + Request.QueryString("EmployeeName").ToString())
                 EmployeeId.Value = Request.QueryString("EmployeeId").ToString()
             Catch ex As Exception
             End Try
@@ -60,13 +60,14 @@ Partial Class Manage_UpdateEmployeeID
         obj.EmployeeId = EmployeeId.Value
         pic = Nothing
         If fileUploadImg.HasFile = True Then
+            Dim img As Image = Nothing
+            Dim img1 As Image = Nothing
+            Dim st As MemoryStream = Nothing
+            Dim srcSt As MemoryStream = Nothing
             Try
                 Dim thumbnailHeight As Integer
-                Dim img As Image
                 Dim fileSize As Decimal
                 Dim thumbnailWidth As Integer
-                Dim img1 As Image
-                Dim st As MemoryStream
                 img = Bitmap.FromStream(fileUploadImg.PostedFile.InputStream)
                 thumbnailHeight = img.Height
                 thumbnailWidth = img.Width
@@ -83,6 +84,7 @@ Partial Class Manage_UpdateEmployeeID
                 st = New MemoryStream(pic, 0, pic.Length)
                 st.Write(pic, 0, pic.Length)
                 img1 = Bitmap.FromStream(st)
+                srcSt = st
                 st = New MemoryStream()
                 img1.Save(st, Drawing.Imaging.ImageFormat.Jpeg)
                 ReDim pic(st.Length - 1)
@@ -93,6 +95,11 @@ Partial Class Manage_UpdateEmployeeID
             Catch ex As Exception
                 lblError.Text = "Error occured while uploading employee photo"
                 Exit Sub
+            Finally
+                If img1 IsNot Nothing Then img1.Dispose()
+                If srcSt IsNot Nothing Then srcSt.Dispose()
+                If st IsNot Nothing Then st.Dispose()
+                If img IsNot Nothing Then img.Dispose()
             End Try
             eTimeTrackLiteLibrary.Manage.EmployeeManagement.UpdateEmployeeIDCardPhoto(obj, err)
             ClearLogo.Value = "no"

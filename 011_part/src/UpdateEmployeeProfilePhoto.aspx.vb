@@ -68,10 +68,12 @@ Public Class Manage_UpdateEmployeeProfilePhoto
         pic = Nothing
         If fileUploadImg.HasFile Then
             Try
-                Dim img As Image
-                img = Image.FromStream(fileUploadImg.PostedFile.InputStream)
-                Dim height As Integer = img.Height
-                Dim width As Integer = img.Width
+                Dim height As Integer
+                Dim width As Integer
+                Using img As Image = Image.FromStream(fileUploadImg.PostedFile.InputStream)
+                    height = img.Height
+                    width = img.Width
+                End Using
                 Dim kbSize = Math.Round(CDec(fileUploadImg.PostedFile.ContentLength) / CDec(1024), 2)
                 If kbSize > 900 Then
                     lblError.Text = "File size must not exceed 1000 KB."
@@ -84,10 +86,10 @@ Public Class Manage_UpdateEmployeeProfilePhoto
                 pic = fileUploadImg.FileBytes
                 Dim ms As New MemoryStream(pic, 0, pic.Length)
                 ms.Write(pic, 0, pic.Length)
-                Dim img2 As Image
-                img2 = Image.FromStream(ms)
-                ms = New MemoryStream
-                img2.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Using img2 As Image = Image.FromStream(ms)
+                    ms = New MemoryStream
+                    img2.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
                 pic = New Byte((ms.Length) - 1) {}
                 ms.Position = 0
                 ms.Read(pic, 0, CType(ms.Length, Integer))

@@ -22,6 +22,7 @@ Partial Class Manage_UpdateEmployeeRegDetails
                     Response.Redirect("~/LogOut.aspx")
                 End If
             End If
+        End If
 
             If Session("AuthToken") IsNot Nothing AndAlso Request.Cookies("AuthToken") IsNot Nothing Then
                 If Not Session("AuthToken").ToString.Equals(Request.Cookies("AuthToken").Value) Then
@@ -31,6 +32,7 @@ Partial Class Manage_UpdateEmployeeRegDetails
                 Response.Redirect("~/LogOut.aspx")
             End If
 
+        If (IsPostBack = False) Then
             If Session("LoginUser") Is Nothing Then
                 Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
             Else
@@ -53,6 +55,10 @@ Partial Class Manage_UpdateEmployeeRegDetails
             Dim oEmployee As New Data.Master.Employee
             oEmployee.EmployeeId = EmployeeId
             Manage.EmployeeManagement.GetEmployeeRegistrationDetailsById(oEmployee, oErrorObj)
+            If Not oErrorObj.Message = "" Then
+                lblError.Text = oErrorObj.Message
+                Exit Sub
+            End If
 
             txtRegAadhaar.Text = oEmployee.RegAadhaar
             txtRegCategory.Text = oEmployee.RegCategory

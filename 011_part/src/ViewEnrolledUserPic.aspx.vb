@@ -37,7 +37,7 @@ Public Class Manage_ViewEnrolledUserPic
                     EmployeeId.Value = Me.Request.QueryString("EmployeeId").ToString
                     LoadEmployeeDetails(EmployeeId.Value)
                 Catch ex As Exception
-
+                    lblError.Text = "Unable to load employee details."
                 End Try
             End If
         End If

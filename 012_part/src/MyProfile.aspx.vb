@@ -52,41 +52,41 @@ Public Partial Class MyProfile
                     txt_EmployeeName.Text = .Item("EmployeeName").ToString()
                     ' Optional columns are copied only when they hold text, so an empty value
                     ' keeps the box's markup default.
-                    If (Not String.IsNullOrEmpty(.Item("CompanySName"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("CompanySName").ToString())) Then
                         txt_Company.Text = .Item("CompanySName").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("DepartmentSName"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("DepartmentSName").ToString())) Then
                         txt_Department.Text = .Item("DepartmentSName").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("Designation"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("Designation").ToString())) Then
                         txt_Designation.Text = .Item("Designation").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("EmployeeCodeInDevice"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("EmployeeCodeInDevice").ToString())) Then
                         txt_DeviceCode.Text = .Item("EmployeeCodeInDevice").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("DOJ"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("DOJ").ToString())) Then
                         ' The date is parsed from its string form and shown as yyyy-MM-dd.
                         txt_DOJ.Text = CDate(.Item("DOJ").ToString()).ToString("yyyy-MM-dd")
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("Email"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("Email").ToString())) Then
                         txt_Email.Text = .Item("Email").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("ContactNo"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("ContactNo").ToString())) Then
                         txt_ContactNo.Text = .Item("ContactNo").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("DOB"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("DOB").ToString())) Then
                         txt_DOB.Text = CDate(.Item("DOB").ToString()).ToString("yyyy-MM-dd")
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("FatherName"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("FatherName").ToString())) Then
                         txt_FatherName.Text = .Item("FatherName").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("MotherName"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("MotherName").ToString())) Then
                         txt_MotherName.Text = .Item("MotherName").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("PermanentAddress"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("PermanentAddress").ToString())) Then
                         txt_PermanentAddress.Text = .Item("PermanentAddress").ToString()
                     End If
-                    If (Not String.IsNullOrEmpty(.Item("ResidentialAddress"))) Then
+                    If (Not String.IsNullOrEmpty(.Item("ResidentialAddress").ToString())) Then
                         txt_ResidentAddress.Text = .Item("ResidentialAddress").ToString()
                     End If
                     Dim EmployeePhotoAry() As Byte = Nothing

@@ -56,13 +56,14 @@ Public Partial Class Covid19Dashboard
     Protected Sub btn_Refresh_Click(sender As Object, e As EventArgs) Handles btn_Refresh.Click
         lblError.Text = ""
         Try
-            Dim temp As Integer
-            temp = Convert.ToInt16(txt_NormalTemp.Text)
-            LoadCounts()
+            Dim temp As Double
+            temp = Convert.ToDouble(txt_NormalTemp.Text)
         Catch ex As Exception
             lblError.Text = "Please enter valid temperature value as input."
             txt_NormalTemp.Text = "38"
+            Exit Sub
         End Try
+        LoadCounts()
     End Sub
 
 End Class

@@ -20,6 +20,8 @@ Public Class DashboardTests
         Assert.Equal(Today.ToString("yyyy-MM-dd"), objClient.InputValue("txtFromDate"))
         Assert.Equal("0:--Select--", DeviceOptions(objClient)(0))
         Assert.Contains(objDevice.Value.DeviceId & ":" & objDevice.Value.DeviceFName, DeviceOptions(objClient))
+        ' With no device the list holds its --Select--, and the page opens without an error.
+        Assert.Equal("", WithoutDevices(Function() OpenDashboard()).Text("lblError"))
 
         MakeEmployee(UniqueName("reg"), "pass")
         Ping(Now)

@@ -20,7 +20,7 @@
         <table class="form">
             <tr>
                 <td>Device</td>
-                <td><asp:DropDownList ID="ddlDevice" runat="server" /></td>
+                <td><asp:DropDownList ID="ddlDevice" runat="server"><asp:ListItem Value="0">--Select--</asp:ListItem></asp:DropDownList></td>
                 <td>Date</td>
                 <td>
                     <asp:TextBox ID="txtFromDate" runat="server" Width="90" />

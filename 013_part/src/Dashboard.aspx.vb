@@ -161,6 +161,8 @@ Partial Public Class Dashboard
             ' at the same moment shows once.
             dtLogFull = dvLogFull.ToTable(True, "UserId", "LogDate")
             If (err.Message <> "") Then
+                Me.lblError.Text = err.Message
+                Return
             End If
 
             dt = dvTT.ToTable
@@ -191,6 +193,7 @@ Partial Public Class Dashboard
 
         Catch ex As Exception
             'User Messages
+            Me.lblError.Text = "Unable to load device logs"
         End Try
     End Sub
     Protected Sub Page_Unload(sender As Object, e As EventArgs) Handles Me.Unload

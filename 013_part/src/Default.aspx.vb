@@ -73,7 +73,15 @@ Partial Public Class _Default
             lbl_InValidError.Text = "Error:-Please Enter Login Name."
             Exit Sub
         End If
-        Txt_Password.Text = Decrypt(Txt_Password.Text)
+        Try
+            Txt_Password.Text = Decrypt(Txt_Password.Text)
+        Catch ex As FormatException
+            lbl_InValidError.Text = "Error:-Please Enter Password."
+            Exit Sub
+        Catch ex As CryptographicException
+            lbl_InValidError.Text = "Error:-Please Enter Password."
+            Exit Sub
+        End Try
         If Txt_Password.Text = "" Then
             lbl_InValidError.Text = "Error:-Please Enter Password."
             Exit Sub
@@ -102,6 +110,8 @@ Partial Public Class _Default
                     objUser.NewPassword = Utilities.EncryptPassword.getEncryptedPassword(Txt_Password.Text)
                 End If
             Catch ex As Exception
+                lbl_InValidError.Text = "Error:-Unable to verify password at this time. Please try again."
+                Exit Sub
             End Try
         Else
             If Not Txt_Password.Text = "" Then

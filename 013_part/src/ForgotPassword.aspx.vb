@@ -24,6 +24,10 @@ Partial Public Class Admin_ForgotPassword
                 Else
                     uniqueCode = Convert.ToString(Guid.NewGuid())
                     UserManagement.UpdateUniqueCodeToValidateForgotPasswordLink(usr, uniqueCode, err)
+                    If Not err.Message = "" Then
+                        lblError.Text = "Error:-" & err.Message
+                        Exit Sub
+                    End If
                     Dim mailbody As String
                     Dim subject As String
                     Dim curUrl As String = HttpContext.Current.Request.Url.AbsoluteUri.ToString()

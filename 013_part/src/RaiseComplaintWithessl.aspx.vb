@@ -253,8 +253,14 @@ Partial Class RaiseComplaintWithessl
             httpRequest.ContentLength = postBytes.Length
 
             requestStream = httpRequest.GetRequestStream()
-            requestStream.Write(postBytes, 0, postBytes.Length)
-            requestStream.Close()
+            Try
+                requestStream.Write(postBytes, 0, postBytes.Length)
+            Finally
+                requestStream.Close()
+            End Try
+
+            Using httpResponse As HttpWebResponse = DirectCast(httpRequest.GetResponse(), HttpWebResponse)
+            End Using
 
             lblError.Text = "Thank you for raising the request. torraNia will get back to you."
 

@@ -25,7 +25,7 @@ Public Partial Class TESTCloud
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
             Exit Sub
-        Else
+        ElseIf Not IsPostBack Then
             lbl_Captcha.Text = GenerateRandomCode()
         End If
 

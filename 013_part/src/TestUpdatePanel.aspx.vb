@@ -45,7 +45,7 @@ Partial Class TestUpdatePanel
         Dim cMessageLen As Integer = processCompleteMsg.Length
         ' Completion is accepted only once the label shows the finish message, then the timer
         ' stops and the button is re-enabled.
-        If (processComplete AndAlso lable1.Text.Substring(lable1.Text.Length - processCompleteMsg.Length) = processCompleteMsg) Then
+        If (processComplete AndAlso lable1.Text.EndsWith(processCompleteMsg, StringComparison.Ordinal)) Then
             inProcess = False
 
             Timer1.Enabled = False

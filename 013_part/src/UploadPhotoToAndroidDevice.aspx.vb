@@ -52,7 +52,7 @@ Partial Public Class UploadPhotoToAndroidDevice
             Dim files As String() = Directory.GetFiles(txt_Path.Text, "*.*", SearchOption.AllDirectories)
             Dim id As Integer = 1
             For Each file As String In files
-                If (Regex.IsMatch(file, ".jpeg|.jpg|.png|.gif$")) Then
+                If (Regex.IsMatch(file, "\.(jpeg|jpg|png|gif)$")) Then
                     Dim path As String = file
                     Dim fileName As String = System.IO.Path.GetFileName(file)
                     Dim afterSplit() As String = fileName.Split("."c)

@@ -43,10 +43,10 @@ Partial Public Class WorkerPage
             ElseIf (Not (IsPostBack)) Then
                 UpdateCountDetails()
                 LoadFilterLocation()
-                If Not Request.QueryString("Location") Is Nothing Then
+                If Not Request.QueryString("Location") Is Nothing AndAlso Not drp_Location.Items.FindByValue(Request.QueryString("Location")) Is Nothing Then
                     drp_Location.SelectedValue = Request.QueryString("Location")
                 End If
-                If Not Request.QueryString("Status") Is Nothing Then
+                If Not Request.QueryString("Status") Is Nothing AndAlso Not drp_Status.Items.FindByValue(Request.QueryString("Status")) Is Nothing Then
                     drp_Status.SelectedValue = Request.QueryString("Status")
                 End If
                 If Not Request.QueryString("Interval") Is Nothing Then

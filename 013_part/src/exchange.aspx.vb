@@ -35,11 +35,15 @@ Partial Public Class exchange
                     strInputData = System.Text.Encoding.ASCII.GetString(byData)
 
 
+                Catch ex As System.Threading.ThreadAbortException
+                    Throw
                 Catch ex As Exception
                     Response.Redirect("aaaaaaaaaaa.aspx")
                 End Try
 
             End If
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch ex As Exception
             Response.Redirect("aaaaaaaaaaa.aspx")
         End Try

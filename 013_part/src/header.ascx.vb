@@ -6,6 +6,7 @@ Class header
         ' A script moves the parent window to Main when no one is signed in.
         If (Session("LoginUser") Is Nothing) Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Main.aspx'</script>")
+            Response.End()
         End If
 
     End Sub

@@ -9,16 +9,20 @@ Partial Class testgoogleapi
     ''' </summary>
     Public Sub GetAddressFromLatLon(ByVal Latitude As Decimal, ByVal Longitude As Decimal)
 
-        Dim webAddress As String = "https://maps.googleapis.com/maps/api/geocode/xml?latlng=" & Latitude & "," & Longitude & "&sensor=false"
+        Dim webAddress As String = "https://maps.googleapis.com/maps/api/geocode/xml?latlng=" & Latitude.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & Longitude.ToString(System.Globalization.CultureInfo.InvariantCulture) & "&sensor=false"
         Dim postData As String = ""
         Dim webClient As New WebClient
         Dim resultXML As String = Nothing
         Dim salientXmlManipulation As XmlDocument
         Dim xNodeName, xNodeStreetNumber, xNodePlaceName, xNodeTownName, xNodeSubDivision As XmlNode
+        Try
         webClient.Headers.Add("content-type", "application/x-www-form-urlencoded")
         ' UploadString sends a POST with an empty body and blocks until the whole reply arrives; a
         ' failing request throws a WebException that is not caught here.
         resultXML = webClient.UploadString(webAddress, postData)
+        Finally
+            webClient.Dispose()
+        End Try
         salientXmlManipulation = New XmlDocument()
         salientXmlManipulation.LoadXml(resultXML)
         Dim shortcode As String = String.Empty

@@ -336,7 +336,7 @@ Partial Public Class PayRoll_AddOrUpdateEmployeePaySlip
     End Sub
     Sub CalculateNetPay()
 
-        Dim totalDeduction As Integer = 0
+        Dim totalDeduction As Double = 0
 
 
         totalDeduction = CDbl(txt_TDS.Text) + CDbl(txt_ESIC.Text) + CDbl(txt_PF.Text) + CDbl(txt_PT.Text) + CDbl(txt_TotalLOP.Text)
@@ -346,7 +346,7 @@ Partial Public Class PayRoll_AddOrUpdateEmployeePaySlip
         Next
         txt_TotalDeductions.Text = totalDeduction
 
-        Dim totalEarning As Integer = 0
+        Dim totalEarning As Double = 0
 
         totalEarning = CDbl(txt_Basic.Text) + CDbl(txt_HRA.Text) + CDbl(txt_DA.Text) + CDbl(txt_Conveyance.Text) + CDbl(txt_totalOT.Text)
         For Each earningRow As GridRow In Dg_Earnings.Rows

@@ -108,7 +108,7 @@ Partial Class Manage_EmployeePayDetails
 
         If Not dg_EmployeeSalary.SelectedRecords Is Nothing Then
             Dim SalaryStructureId As String = CType(dg_EmployeeSalary.SelectedRecords(0), Hashtable)("SalaryStructureId")
-            Dim url As String = "EmployeeSalaryStructure.aspx?" & "EmployeeId=" & Request.QueryString("EmployeeId") & "&EmployeeCode=" & Request.QueryString("EmployeeCode") & "&EmployeeName=" & Request.QueryString("EmployeeName") & "&SalaryStructureId=" & SalaryStructureId & "&Action=EmployeePayDetails"
+            Dim url As String = "EmployeeSalaryStructure.aspx?" & "EmployeeId=" & System.Web.HttpUtility.UrlEncode(Request.QueryString("EmployeeId")) & "&EmployeeCode=" & System.Web.HttpUtility.UrlEncode(Request.QueryString("EmployeeCode")) & "&EmployeeName=" & System.Web.HttpUtility.UrlEncode(Request.QueryString("EmployeeName")) & "&SalaryStructureId=" & System.Web.HttpUtility.UrlEncode(SalaryStructureId) & "&Action=EmployeePayDetails"
             Response.Redirect(url)
         End If
 
@@ -179,6 +179,8 @@ Partial Class Manage_EmployeePayDetails
             rbtn_PaymentType.Items(0).Selected = True
         ElseIf objEmployeePayDetails.PaymentType = "Cheque/DD" Then
             rbtn_PaymentType.Items(1).Selected = True
+        ElseIf objEmployeePayDetails.PaymentType = "Cash" Then
+            rbtn_PaymentType.Items(2).Selected = True
         Else
             rbtn_PaymentType.Items(0).Selected = True
         End If
@@ -197,11 +199,11 @@ Partial Class Manage_EmployeePayDetails
         Dim dvSalaryStructure As New DataView
         Dim objError As New ErrorObj
         eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.GetSalaryStructureListByEmployeeId(dvSalaryStructure, EmployeeId, objError)
-        dvSalaryStructure.Table.Columns("SALARYSTRUCTUREID").ColumnName = "SalaryStructureId"
         If Not objError.Message = "" Then
             ShowMessage(objError.Message)
             Exit Sub
         End If
+        dvSalaryStructure.Table.Columns("SALARYSTRUCTUREID").ColumnName = "SalaryStructureId"
         dg_EmployeeSalary.DataSource = dvSalaryStructure
         dg_EmployeeSalary.DataBind()
 

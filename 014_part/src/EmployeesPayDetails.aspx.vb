@@ -33,8 +33,8 @@ Partial Class PayRoll_EmployeesPayDetails
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
+            CheckPermission()
             If IsPostBack = False Then
-                CheckPermission()
                 PopulateDatagrid()
             End If
         End If
@@ -69,7 +69,14 @@ Partial Class PayRoll_EmployeesPayDetails
         Dim ObjErr As New ErrorObj
         Dim intSalaryStructureID As Integer
         intSalaryStructureID = Hdn_SalaryStructureId.Value
-        DeleteSalaryStructure(intSalaryStructureID, ObjErr)
+        Dim dvOwnSalaryStructure As New DataView
+        GetSalaryStructureListwithFilterExpression(dvOwnSalaryStructure, " EmployeeId>0 AND SalaryStructureId=" & intSalaryStructureID.ToString, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, ObjErr)
+        If ObjErr.Message = "" AndAlso dvOwnSalaryStructure.Count = 0 Then
+            ObjErr.Message = "Salary Structure not found."
+        End If
+        If ObjErr.Message = "" Then
+            DeleteSalaryStructure(intSalaryStructureID, ObjErr)
+        End If
         If ObjErr.Message <> "" Then
             e.Record("Error") = ObjErr.Message
         Else
@@ -230,66 +237,79 @@ Partial Class PayRoll_EmployeesPayDetails
             objSalaryStructure.EffectiveDate = CDate(AdjustValue(CDate(Str.GetValue(1)), "1900-01-01", "Date")).ToString("yyyy-MM-01")
         Catch ex As Exception
             objSalaryStructure.EffectiveDate = "1900-01-01"
+            ReportBadValue(Str, 1, "EffectiveDate", ObjError)
         End Try
         Try
             objSalaryStructure.Basic = Str.GetValue(2)
         Catch ex As Exception
             objSalaryStructure.Basic = 0
+            ReportBadValue(Str, 2, "Basic", ObjError)
         End Try
         Try
             objSalaryStructure.HRA = Str.GetValue(3)
         Catch ex As Exception
             objSalaryStructure.HRA = 0
+            ReportBadValue(Str, 3, "HRA", ObjError)
         End Try
         Try
             objSalaryStructure.DA = Str.GetValue(4)
         Catch ex As Exception
             objSalaryStructure.DA = 0
+            ReportBadValue(Str, 4, "DA", ObjError)
         End Try
         Try
             objSalaryStructure.Conveyance = Str.GetValue(5)
         Catch ex As Exception
             objSalaryStructure.Conveyance = 0
+            ReportBadValue(Str, 5, "Conveyance", ObjError)
         End Try
         Try
             objSalaryStructure.TDS = Str.GetValue(6)
         Catch ex As Exception
             objSalaryStructure.TDS = 0
+            ReportBadValue(Str, 6, "TDS", ObjError)
         End Try
         Try
             objSalaryStructure.PF = Str.GetValue(7)
         Catch ex As Exception
             objSalaryStructure.PF = 0
+            ReportBadValue(Str, 7, "PF", ObjError)
         End Try
         Try
             objSalaryStructure.PFEmployerContribution = Str.GetValue(8)
         Catch ex As Exception
             objSalaryStructure.PFEmployerContribution = 0
+            ReportBadValue(Str, 8, "PFEmployerContribution", ObjError)
         End Try
         Try
             objSalaryStructure.ESIC = Str.GetValue(9)
         Catch ex As Exception
             objSalaryStructure.ESIC = 0
+            ReportBadValue(Str, 9, "ESIC", ObjError)
         End Try
         Try
             objSalaryStructure.ESICEmployerContribution = Str.GetValue(10)
         Catch ex As Exception
             objSalaryStructure.ESICEmployerContribution = 0
+            ReportBadValue(Str, 10, "ESICEmployerContribution", ObjError)
         End Try
         Try
             objSalaryStructure.PT = Str.GetValue(11)
         Catch ex As Exception
             objSalaryStructure.PT = 0
+            ReportBadValue(Str, 11, "PT", ObjError)
         End Try
         Try
             objSalaryStructure.OTPerHour = Str.GetValue(12)
         Catch ex As Exception
             objSalaryStructure.OTPerHour = 0
+            ReportBadValue(Str, 12, "OTPerHour", ObjError)
         End Try
         Try
             objSalaryStructure.LOPPerHour = Str.GetValue(13)
         Catch ex As Exception
             objSalaryStructure.LOPPerHour = 0
+            ReportBadValue(Str, 13, "LOP", ObjError)
         End Try
 
         If objSalaryStructure.TDS <> 0 Then
@@ -322,6 +342,12 @@ Partial Class PayRoll_EmployeesPayDetails
             objSalaryStructure.LOPApplicable = True
         Else
             objSalaryStructure.LOPApplicable = False
+        End If
+    End Sub
+
+    Private Sub ReportBadValue(ByVal Str() As String, ByVal Index As Integer, ByVal ColumnName As String, ByRef ObjError As ErrorObj)
+        If Index < Str.Length AndAlso Trim(Str(Index)) <> "" Then
+            ObjError.Message = "Invalid " & ColumnName & " value."
         End If
     End Sub
 

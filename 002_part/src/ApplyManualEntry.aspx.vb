@@ -69,12 +69,18 @@ Partial Class MyEntries_ApplyManualEntry
         Dim obj_EmployeeNew As Data.Master.Employee, obj_ErrorNew As Data.Common.ErrorObj, objRecordList As RecordList
         strCondition = " CompanyId=" & CType(Session("LoginEmployee"), Data.Master.Employee).CompanyId & " and DepartmentId=" & CType(Session("LoginEmployee"), Data.Master.Employee).DepartmentId
         Manage.EmployeeManagement.GetDepartmentHeadListByDepartmentId(objList, strCondition, obj_error)
+        If obj_error.Message <> "" Then
+            Lbl_InvalidError.Text = obj_error.Message
+            Exit Sub
+        End If
         For Each objRecordList In objList
             obj_EmployeeNew = New Data.Master.Employee()
             obj_ErrorNew = New Data.Common.ErrorObj()
             obj_EmployeeNew.EmployeeId = objRecordList.Id
             Manage.EmployeeManagement.GetEmployeeDetailsById(obj_EmployeeNew, obj_ErrorNew)
-            If obj_EmployeeNew.IsRecieveNotification = "-1" Then
+            If obj_ErrorNew.Message <> "" Then
+                Lbl_InvalidError.Text = obj_ErrorNew.Message
+            ElseIf obj_EmployeeNew.IsRecieveNotification = "-1" Then
                 objItem = New ListItem()
                 objItem.Value = objRecordList.Id
                 objItem.Text = objRecordList.Name
@@ -98,11 +104,12 @@ Partial Class MyEntries_ApplyManualEntry
         mailTo = ""
         Message = ""
         If Not drp_Departments.SelectedItem Is Nothing Then
+            Try
             For Each objItem In drp_Departments.Items
                 If objItem.Selected Then
                     mailTo = ""
                     mailTo = mailBody
-                    querystring = If(Request.ServerVariables("HTTP_REFERER"), Request.Url.GetLeftPart(UriPartial.Path)).Replace("MyEntries/ApplyManualEntry.aspx", "Default.aspx")
+                    querystring = New Uri(Request.Url, ResolveUrl("~/Default.aspx")).AbsoluteUri
                     querystring &= "?Page=DepartmentEntries/OutDoorEntries.aspx"
                     emp = New Data.Master.Employee()
                     errobj = New Data.Common.ErrorObj()
@@ -117,7 +124,6 @@ Partial Class MyEntries_ApplyManualEntry
                     End If
                 End If
             Next
-            Try
             Catch ex As Exception
                 Message = ex.Message
             End Try

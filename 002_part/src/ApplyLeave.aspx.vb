@@ -255,6 +255,10 @@ Partial Public Class ApplyLeave
 
 
         EmployeeManagement.GetDepartmentHeadListByDepartmentId(objListOfEmployee, Condition, objError)
+        If objError.Message <> "" Then
+            Lbl_InvalidError.Text = objError.Message
+            Exit Sub
+        End If
 
 
         For Each objRecordList As RecordList In objListOfEmployee
@@ -263,7 +267,9 @@ Partial Public Class ApplyLeave
             comp.EmployeeId = objRecordList.Id
 
             EmployeeManagement.GetEmployeeDetailsById(comp, error1)
-            If comp.IsRecieveNotification = "-1" Then
+            If error1.Message <> "" Then
+                Lbl_InvalidError.Text = error1.Message
+            ElseIf comp.IsRecieveNotification = "-1" Then
                 Dim objListItem As New ListItem
                 objListItem.Value = objRecordList.Id
                 objListItem.Text = objRecordList.Name
@@ -307,6 +313,7 @@ Partial Public Class ApplyLeave
         Dim Subject As String
         Dim liDepartment As ListItem
         Dim etimeTracklitelink As String
+        Dim sendResult As String
         FromDate = drp_FromDateday.Value() + "-" + drp_FromDatemonth.Items(drp_FromDatemonth.SelectedIndex).Text + "-" + drp_FromDateYear.Value()
 
         ToDate = drp_ToDateday.Value() + "-" + drp_ToDatemonth.Items(drp_ToDatemonth.SelectedIndex).Text + "-" + drp_ToDateYear.Value()
@@ -320,7 +327,7 @@ Partial Public Class ApplyLeave
         Returnstr = ""
         If drp_Departments.SelectedItem IsNot Nothing Then
 
-
+            Try
             For Each liDepartment In drp_Departments.Items
                 If liDepartment.Selected = True Then
                     etimeTracklitelink = ""
@@ -334,12 +341,12 @@ Partial Public Class ApplyLeave
                     If objError.Message = "" And objEmployee.Email <> "" Then
 
                         etimeTracklitelink = etimeTracklitelink + "&LoginName=" + objEmployee.LoginName + "&LoginPassword=" + objEmployee.LoginPassword
-                        Returnstr = MailManagement.Sendmail(objEmployee.Email, Subject, etimeTracklitelink, True, False)
+                        sendResult = MailManagement.Sendmail(objEmployee.Email, Subject, etimeTracklitelink, True, False)
+                        If sendResult <> "" Then Returnstr = sendResult
                     End If
                 End If
 
             Next
-            Try
 
             Catch ex As Exception
                 Returnstr = ex.Message

@@ -549,10 +549,10 @@ Public Class Workerpage
     Public Function ConvertMinutesToHour(ByVal DurationInMinutes As String) As String
         Dim str As TimeSpan
         str = New TimeSpan(0, CInt(DurationInMinutes), 0)
-        ' TimeSpan.Hours drops whole days, so 24 is added back once the duration reaches a day.
+        ' TimeSpan.Hours drops whole days, so 24 a day is added back once the duration reaches a day.
         ' For example, 1500 minutes gives 1 day 1 hour, which is written as "25.0".
         If CDbl(DurationInMinutes) >= 1440 Then
-            Return (24 + str.Hours + str.Minutes / 60.0).ToString("0.0#")
+            Return (str.Days * 24 + str.Hours + str.Minutes / 60.0).ToString("0.0#")
         Else
             Return (str.Hours + str.Minutes / 60.0).ToString("0.0#")
         End If

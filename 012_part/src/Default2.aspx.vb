@@ -112,19 +112,18 @@ Public Partial Class Default2
     End Sub
 
     ''' <summary>
-    ''' Returns hours.minutes, not decimal hours. For example, 90 minutes gives "1.30", which plots
-    ''' as 1.3. A non-numeric input throws.
+    ''' Returns decimal hours. For example, 90 minutes gives "1.5". A non-numeric input throws.
     ''' </summary>
     Public Function ConvertMinutesToHour(DurationInMinutes As String) As String
         Dim ts As TimeSpan
         Dim DurationInHour As String
         ts = New TimeSpan(0, DurationInMinutes, 0)
-        ' From 1440 minutes the whole day is held in Days, not Hours, so 24 is added back. For
-        ' example, 1500 minutes gives "25.00".
+        ' From 1440 minutes the whole days are held in Days, not Hours, so 24 a day is added back.
+        ' For example, 1500 minutes gives "25.0".
         If CDbl(DurationInMinutes) >= 1440 Then
-            DurationInHour = String.Format("{0}.{1:00}", 24 + ts.Hours, ts.Minutes)
+            DurationInHour = (ts.Days * 24 + ts.Hours + ts.Minutes / 60.0).ToString("0.0#")
         Else
-            DurationInHour = String.Format("{0}.{1:00}", ts.Hours, ts.Minutes)
+            DurationInHour = (ts.Hours + ts.Minutes / 60.0).ToString("0.0#")
         End If
         Return DurationInHour
     End Function

@@ -40,6 +40,9 @@ Public Class DailySnapshotReportTests
         objClient.PostBack("", Fields(Today, "drp_StartHour", "18", "drp_EndHour", "09"))
         Assert.Equal("Error:To Date  must be Greater than From Date.", objClient.Text("lblStatus"))
 
+        objClient.PostBack("", Fields(Today, "Drp_FromDateDD", "30", "Drp_FromDateMM", "2"))
+        Assert.Equal("Error:Invalid From Date.", objClient.Text("lblStatus"))
+
         objClient.PostBack("", Fields(Today, "chk_FilterEmployee", "on", "chk_Exact", "on", "txt_EmployeeCode", UniqueName("nobody")))
         Assert.Equal("Error:No Record Found", objClient.Text("lblStatus"))
 

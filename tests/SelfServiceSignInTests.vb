@@ -98,6 +98,11 @@ Public Class SelfServiceSignInTests
         Dim strChart As String = objClient.Html.Substring(objClient.Html.IndexOf("id=""Chart1"""))
         Assert.Equal(CInt((Today - Today.AddMonths(-1)).TotalDays) + 1, Regex.Matches(strChart.Substring(0, strChart.IndexOf("</table>")), "<div title=").Count)
         Assert.Matches("<div title=""8"" style=""[^""]*background-color:MediumAquamarine;[^""]*"">P</div>", strChart)
+
+        ' A day of an hour and a half is charted as 1.5 hours.
+        MakeAttendanceLog(objEmployee.EmployeeId, Today.AddDays(If(Today.DayOfWeek = DayOfWeek.Monday, -9, -8)), "09:00", "10:30")
+        objClient.Get("/ESS/Workerpage.aspx")
+        Assert.Contains("<div title=""1.5""", objClient.Html.Substring(objClient.Html.IndexOf("id=""Chart1""")))
     End Sub
 
     <Fact>

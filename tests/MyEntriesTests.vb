@@ -137,6 +137,7 @@ Public Class MyEntriesTests
         objClient.PostBack("", "btnExportToPDf", "Export to PDF")
         Assert.Equal("application/pdf", objClient.ContentType)
         Assert.StartsWith("%PDF", Encoding.ASCII.GetString(objClient.Content, 0, 4))
+        Assert.EndsWith("%%EOF", Encoding.ASCII.GetString(objClient.Content).TrimEnd())
     End Sub
 
     <Fact>

@@ -152,6 +152,10 @@ Public Class SelfServiceAccountTests
         objClient.Get("/ESS/ResetPassword.aspx?EmployeeId=abc&Email=def&UCode=ghi")
         Assert.Equal("Invalid Link. Please contact admin for further detail or click below.", objClient.Text("lblError"))
         Assert.Contains("href=""http://127.0.0.1", objClient.Html.Substring(objClient.Html.IndexOf("id=""hprLink""") - 60))
+
+        ' A link that lost its query is refused the same way.
+        objClient.Get("/ESS/ResetPassword.aspx")
+        Assert.Equal("Invalid Link. Please contact admin for further detail or click below.", objClient.Text("lblError"))
     End Sub
 
     <Fact>

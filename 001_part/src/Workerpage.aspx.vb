@@ -46,6 +46,10 @@ Public Class Workerpage
 
 #Region "|Page Load Event|"
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        If Session("LoginEmployee") Is Nothing Then
+            Response.Write("<script type='text/javascript'>window.parent.location.href='./Default.aspx'</script>")
+            Exit Sub
+        End If
         If Not IsPostBack Then
             'set property for popup navigation
             lbl_ViewMore.Attributes.Add("onclick", "LoadMainPageWithQueryString('MyEntries/EmployeePunchRecords.aspx')")

@@ -692,7 +692,7 @@ Partial Class Reports_DailyExitReport
 
                         ' LogCount counts columns used, not punches read. Skipped columns also use
                         ' up the limit.
-                        If LogCount = 10 Then
+                        If LogCount >= 10 Then
                             Exit While
                         End If
 

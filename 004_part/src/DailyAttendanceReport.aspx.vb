@@ -297,13 +297,9 @@ Partial Class Reports_DailyAttendanceReport
             Dim PercentCompleted As Integer
             Dim CalculateResult As String = ""
             CalculateResult = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeIdList(i)), FromDate, Todate, AttendanceDataset, FilterExpression, CalculateConnection, chk_RecalculateAttendance.Checked, False)
-            ' The first non-empty result stops the loop, so the employees after it are not
-            ' recalculated.
+            ' A non-empty result is shown, and the employees after it are still recalculated.
             If CalculateResult <> "" Then
                 DisplayMessageBox(CalculateResult)
-                EmployeeIdList.Clear()
-                EmployeeIdList = Nothing
-                Exit While
             End If
             PercentCompleted = CInt(i / EmployeeIdList.Count * 100)
             i = i + 1

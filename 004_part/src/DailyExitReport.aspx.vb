@@ -249,8 +249,8 @@ Partial Class Reports_DailyExitReport
     End Sub
     ''' <summary>
     ''' When recalculation is checked, existing attendance logs in the range are deleted first. One
-    ''' connection is then shared across all employees, and the loop stops at the first error
-    ''' message.
+    ''' connection is then shared across all employees, and an error message does not stop the
+    ''' loop.
     ''' </summary>
     Private Sub calculateAttendance(ByVal FromDate As Date, ByVal Todate As Date, ByVal FilterExpression As String)
         Dim EmployeeList As New ArrayList
@@ -279,8 +279,6 @@ Partial Class Reports_DailyExitReport
             ErrMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(EmployeeList.Item(EmployeeCount), FromDate, Todate, SourceDataset, FilterExpression, ObjSharedOleDbConnection, chk_RecalculateAttendance.Checked, False)
             If ErrMsg <> "" Then
                 DisplayMessageBox(ErrMsg)
-                EmployeeList.Clear() : EmployeeList = Nothing
-                Exit Sub
             End If
             EmployeeCount += 1
         End While

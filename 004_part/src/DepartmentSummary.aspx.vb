@@ -368,8 +368,8 @@ Partial Class Reports_DepartmentSummary
                 Dim rowCount As Integer = 0
                 Dim PresentCount As Double = 0.0
                 Dim AbsentCount As Double = 0.0
-                Dim WeeklyOffCount As Integer = 0
-                Dim HolidayCount As Integer = 0
+                Dim WeeklyOffCount As Double = 0.0
+                Dim HolidayCount As Double = 0.0
                 Dim IsonLeaveCount As Double = 0.0
                 Dim WeeklyOffPresent As Double = 0.0
                 Dim HolidayPresent As Double = 0.0
@@ -385,9 +385,9 @@ Partial Class Reports_DepartmentSummary
                 While dvAttendance.Count > rowCount
                     PresentCount = PresentCount + CDbl(dvAttendance.Item(rowCount)("Present"))
                     AbsentCount = AbsentCount + CDbl(dvAttendance.Item(rowCount)("Absent"))
-                    WeeklyOffCount = WeeklyOffCount + CInt(dvAttendance.Item(rowCount)("WeeklyOff"))
+                    WeeklyOffCount = WeeklyOffCount + CDbl(dvAttendance.Item(rowCount)("WeeklyOff"))
                     IsonLeaveCount = IsonLeaveCount + CDbl(dvAttendance.Item(rowCount)("LeaveDuration"))
-                    HolidayCount = HolidayCount + CInt(dvAttendance.Item(rowCount)("Holiday"))
+                    HolidayCount = HolidayCount + CDbl(dvAttendance.Item(rowCount)("Holiday"))
                     ' Present counts toward WeeklyOffPresent only when the same row also has
                     ' WeeklyOff above zero.
                     If CDbl(dvAttendance.Item(rowCount)("Present")) > 0 And CInt(dvAttendance.Item(rowCount)("WeeklyOff")) > 0 Then

@@ -666,8 +666,12 @@ Partial Class Reports_LoanOrReimbrusment
 
                 End If
 
-                FilterExpression = FilterExpression & " and ReimbursementDate>= #" & strFromDate & "# and ReimbursementDate <= #" & strToDate & "#"
+                FilterExpression = FilterExpression & " and ReimbursementDate>= #" & CDate(strFromDate).ToString("yyyy-MM-dd") & "# and ReimbursementDate <= #" & CDate(strToDate).ToString("yyyy-MM-dd") & "#"
                 ReportManagement.GetEmployeeReimbursementRecordInDatasset(ObjSourceDataset, FilterExpression, ObjErrorObj, " Asc")
+                If (ObjErrorObj.Message <> "") Then
+                    DisplayMessageBox(ObjErrorObj.Message)
+                    Exit Sub
+                End If
 
                 ''  Get Employees
                 If GetFilterExpressionForEmployeeArrayList(FilterExpression) Then
@@ -681,7 +685,12 @@ Partial Class Reports_LoanOrReimbrusment
                                 Exit Sub
                             End If
                         End If
+                    Else
+                        DisplayMessageBox(ObjErrorObj.Message)
+                        Exit Sub
                     End If
+                Else
+                    Exit Sub
                 End If
 
                 '' Get the Employee Reimbursement records
@@ -929,6 +938,10 @@ Partial Class Reports_LoanOrReimbrusment
                 FilterExpression = FilterExpression & " and PaySlipDate>= #" & CDate(strFromDate).ToString("yyyy-MM-dd") & "#  and PaySlipDate<= #" & CDate(strToDate).ToString("yyyy-MM-dd") & "#"
 
                 ReportManagement.GetEmployeePaySlipRecordInDatasset(ObjSourceDataset, FilterExpression, ObjErrorObj, " Asc")
+                If (ObjErrorObj.Message <> "") Then
+                    DisplayMessageBox(ObjErrorObj.Message)
+                    Exit Sub
+                End If
 
                 ''  Get Employees
                 If GetFilterExpressionForEmployeeArrayList(FilterExpression) Then
@@ -943,10 +956,11 @@ Partial Class Reports_LoanOrReimbrusment
                             End If
                         End If
                     Else
-                        ' Only this report shows the error message from the employee lookup.
                         DisplayMessageBox(ObjErrorObj.Message)
                         Exit Sub
                     End If
+                Else
+                    Exit Sub
                 End If
 
                 ''  Get the Employee Payslip records

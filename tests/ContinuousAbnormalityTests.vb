@@ -54,6 +54,20 @@ Public Class ContinuousAbnormalityTests
         Assert.Equal("Error:No Record exists .", objClient.Text("lblStatus"))
     End Sub
 
+    ''' <summary>A run that ends the day before the range (absent 4th to 6th, the 7th asked for) lies outside it and is not listed.</summary>
+    <Fact>
+    Public Sub Generate_WithTheRunBeforeTheRange_ListsNobody()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("ca"), "pass")
+        For Each dtDay As Date In {#3/4/2024#, #3/5/2024#, #3/6/2024#}
+            MakeAttendanceLog(objEmployee.EmployeeId, dtDay, "", "")
+        Next
+        Dim objClient As SiteClient = OpenReport()
+
+        objClient.PostBack("", Fields(objEmployee.EmployeeCode, "Drp_FromDateDD", "7", "Drp_ToDateDD", "7"))
+
+        Assert.Equal("Error:No Record exists .", objClient.Text("lblStatus"))
+    End Sub
+
     <Fact>
     Public Sub Generate_WithRecalculation_CalculatesThePunchesFirst()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("ca"), "pass")

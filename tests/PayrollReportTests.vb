@@ -73,6 +73,7 @@ Public Class PayrollReportTests
         Dim arrRows As List(Of Dictionary(Of String, String)) = ReportRows(objClient.Html, "PayrollDetails_PayslipDetails")
         Assert.Equal({"01-Jun-2023", "10000", "13500", "1300", "12200", "Bonus", "500", "Canteen", "100", "1"}, {"PayslipMonthYear", "Basic", "TotalEarnings", "TotalDeductions", "NetSalary", "EarningType", "EarningAmount", "DeductionType", "DeductionAmount", "LOPDays"}.Select(Function(k) arrRows(0)(k)).ToArray())
         Assert.Equal({"Twelve Thousand Two Hundred Only", "SBI"}, {arrRows(0)("NetSalaryInWords"), arrRows(0)("BankName")})
+        Assert.Equal("200", arrRows(0)("TDS"))
         ' With as many extra earnings as deductions, the code adds a row without lines after them.
         Assert.Equal({"", ""}, {arrRows(1)("EarningType"), arrRows(1)("DeductionType")})
     End Sub

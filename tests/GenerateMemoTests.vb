@@ -73,6 +73,9 @@ Public Class GenerateMemoTests
 
         objClient.PostBack("", "rbtn_FileFormat", "Summary", "Dg_Employees$sel", strRow, "btn_GenerateReport", "Generate Report")
         Assert.Contains("<h3>Memo Summary</h3>", objClient.Html)
+
+        objClient.PostBack("", "Drp_DateDD", "30", "Drp_DateMM", "2", "Dg_Employees$sel", strRow, "btn_GenerateReport", "Generate Report")
+        Assert.Equal("Error:Please enter valid date.", objClient.Text("lblStatus"))
     End Sub
 
     ''' <summary>A chosen employee with a mail address gets the memo; one without is counted as failed and listed.</summary>

@@ -574,18 +574,14 @@ Public Class Reports_CustomOTReport
         Dim conEmpAtt As OleDbConnection = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.OpenCalculateEmployeeAttendanceConnection
         While cnt < arrayemp.Count
             Dim errmsg As String = ""
-            ' The first error message stops the loop, and the remaining employees are not
-            ' calculated.
+            ' An error message is shown, and the remaining employees are still calculated.
             errmsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(arrayemp(cnt)), FromDate, Todate, dsCalculateAttendance, FilterExpression, conEmpAtt, chk_RecalculateAttendance.Checked, False)
             If errmsg <> "" Then
                 DisplayMessageBox(errmsg)
-                arrayemp.Clear()
-                arrayemp = Nothing
-                Exit While
             End If
             cnt = cnt + 1
         End While
-        ' Reached after the loop, whether it finished or stopped on an error message.
+        ' Reached after the loop has gone through every employee.
         eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(conEmpAtt)
         If Not arrayemp Is Nothing Then
             arrayemp.Clear()

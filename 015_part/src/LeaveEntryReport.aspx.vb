@@ -952,8 +952,8 @@ Public Class Reports_LeaveEntryReport
 
     ''' <summary>
     ''' Deletes the stored attendance log for the filtered employees and range, then recalculates
-    ''' each employee on one shared connection. The first error message stops the loop, and the
-    ''' connection is closed after it.
+    ''' each employee on one shared connection. An error message is shown and the loop goes on, and
+    ''' the connection is closed after it.
     ''' </summary>
     Private Sub calculateAttendance(ByVal FromDate As Date, ByVal Todate As Date, ByVal FilterExpression As String)
         Dim al As New ArrayList
@@ -979,7 +979,6 @@ Public Class Reports_LeaveEntryReport
             End If
             If msg <> "" Then
                 DisplayMessageBox("Error: " & msg)
-                Exit While
             End If
             Index = Index + 1
         End While

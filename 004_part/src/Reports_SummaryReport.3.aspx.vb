@@ -261,8 +261,7 @@ Partial Public Class Reports_SummaryReport
             Dim dblNetsalary As Double = Math.Round(dblTotalEarnings - dblTotalDeductions, 2)
             Dim NetSalaryInwords As String
 
-            ' A net of exactly zero also takes the Else branch and gets the Negative prefix.
-            If dblNetsalary > 0 Then
+            If dblNetsalary >= 0 Then
                 NetSalaryInwords = CommonFunctions.ConvertNumberInWords(dblNetsalary)
 
             Else

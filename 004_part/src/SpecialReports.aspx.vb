@@ -699,7 +699,7 @@ Partial Class Reports_SpecialReports
                     ' Total is the number of employees in this company and designation whose DOR
                     ' is on or after the day. For example, 10 in the group with 2 DOR dates before
                     ' the day gives 8.
-                    dv1 = New DataView(dtEmployeesList, "CompanyId= " & CompanyId & " and Designation='" & DesignationName & "' and DOR >= #" & CDate(tempdate).ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
+                    dv1 = New DataView(dtEmployeesList, "CompanyId= " & CompanyId & " and Designation='" & DesignationName.Replace("'", "''") & "' and DOR >= #" & CDate(tempdate).ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
                     TotalEmp = dv1.Count
 
                 Catch ex As Exception

@@ -85,6 +85,8 @@ Public Class MonthlyAttendanceReportTests
         Dim drRow As Dictionary(Of String, String) = Row(Generate("Basic Work Duration"))
 
         Assert.Equal({"09:30", "18:00", "8:30", "10:00", "00:00"}, {drRow("2d1"), drRow("2d2"), drRow("2d3"), drRow("3d3"), drRow("5d3")})
+        Assert.StartsWith(" Total Duration: 35:30 Hrs. Total OT: 2:00 Hrs. Present: 4", drRow("LogRecords"))
+        Assert.EndsWith("Late By Days: 1 Early going By Days: 1", drRow("LogRecords"))
     End Sub
 
     <Fact>
@@ -109,6 +111,8 @@ Public Class MonthlyAttendanceReportTests
         Dim drRow As Dictionary(Of String, String) = Row(Generate("Periodwise Report"))
 
         Assert.Equal({"P", "A", "", "", ""}, {drRow("1"), drRow("6"), drRow("1d1"), drRow("1d2"), drRow("1d3")})
+        Assert.StartsWith(" Total Duration: 33:30 Hrs. Total OT: 2:00 Hrs. Present: 4", drRow("LogRecords"))
+        Assert.EndsWith("Late By Hrs: 00:30 Late By Days: 1 Early going By Days: 1", drRow("LogRecords"))
     End Sub
 
     <Fact>

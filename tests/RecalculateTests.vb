@@ -35,9 +35,11 @@ Public Class RecalculateTests
         Assert.Equal("Present", DatabaseConnection.ExecuteScalar("SELECT Status FROM AttendanceLogs WHERE EmployeeId=@Id AND AttendanceDate='2024-03-07'", "@Id", objEmployee.EmployeeId))
     End Sub
 
-    ''' <summary>Each day calculated goes to the parallel database's table in the columns and formats set, in place of the one it had.</summary>
-    <Fact>
-    Public Sub Calculate_CopiesTheDaysIntoTheParallelDatabase_OnceEach()
+    ''' <summary>Each day calculated goes to the parallel database's table in the columns and formats set (the date as yyyy-MM-dd when no format is), in place of the one it had.</summary>
+    <Theory>
+    <InlineData("yyyy-MM-dd")>
+    <InlineData("")>
+    Public Sub Calculate_CopiesTheDaysIntoTheParallelDatabase_OnceEach(ByVal strDateFormat As String)
         Dim objEmployee As Employee = MakeEmployee(UniqueName("rc"), "pass")
         Punch(objEmployee.DeviceCode, #3/8/2024 9:00:00 AM#)
         Punch(objEmployee.DeviceCode, #3/8/2024 5:30:00 PM#)
@@ -46,8 +48,8 @@ Public Class RecalculateTests
         DatabaseConnection.ExecuteNonQuery("CREATE TABLE IF NOT EXISTS " & strDatabase & ".AttLogs (EmpCode VARCHAR(50), AttDate DATE, InAt VARCHAR(10), OutAt VARCHAR(10), DayStatus VARCHAR(50))")
         Dim dictSettings As Dictionary(Of String, String) = DatabaseConnection.ReadSettings(SettingsFile)
         DatabaseConnection.ExecuteNonQuery("REPLACE INTO ParallelAttLogExportDetails (ParallelAttLogExportDetailsId, IsParallelDatabaseDowload, DatabaseType, ServerName, Port, DatabaseName, DatabaseUserName, DatabasePassword, TableName, " &
-            "EmployeeCode, AttendanceDate, AttendanceDateFormat, InTime, InTimeFormat, outTime, Status) VALUES (1, 1, 'My Sql', '127.0.0.1', @Port, @Database, @User, @Password, 'AttLogs', 'EmpCode', 'AttDate', 'yyyy-MM-dd', 'InAt', 'HH:mm', 'OutAt', 'DayStatus')",
-            "@Port", dictSettings("Server").Split(","c)(1), "@Database", strDatabase, "@User", dictSettings("UserName"), "@Password", Encryption64.Encrypt(dictSettings("Password"), "ENCRYPTION_KEY"))
+            "EmployeeCode, AttendanceDate, AttendanceDateFormat, InTime, InTimeFormat, outTime, Status) VALUES (1, 1, 'My Sql', '127.0.0.1', @Port, @Database, @User, @Password, 'AttLogs', 'EmpCode', 'AttDate', @Format, 'InAt', 'HH:mm', 'OutAt', 'DayStatus')",
+            "@Format", strDateFormat, "@Port", dictSettings("Server").Split(","c)(1), "@Database", strDatabase, "@User", dictSettings("UserName"), "@Password", Encryption64.Encrypt(dictSettings("Password"), "ENCRYPTION_KEY"))
         Try
             For nRun As Integer = 1 To 2
                 Recalculate(OpenRecalculate(), #3/8/2024#)

@@ -1,3 +1,4 @@
+Imports eTimeTrackLiteLibrary
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
@@ -198,6 +199,30 @@ Public Class PayrollReportTests
         Dim drRow As Dictionary(Of String, String) = ReportRows(objClient.Html, "PayrollDetails_PayslipDetails")(0)
         Assert.Equal({"1", "0", "5:30", "PL : 0  CL : 0  SL : 0  Other : 0", "4000", "1000", "12200"}, {"DaysWorked", "WeeklyOff", "OTHours", "LeaveRecords", "LoanBalance", "AdvanceBalance", "NetSalary"}.Select(Function(k) drRow(k)).ToArray())
         Assert.Contains("<h3>Employee Payslip with Attendance Details</h3>", objClient.Html)
+    End Sub
+
+    ''' <summary>
+    ''' The leave taken counts over the attendance year of the payslip's month, whatever today is: with
+    ''' the year starting on 1 April, a day of CL in February 2023 counts on the payslip of March 2023.
+    ''' </summary>
+    <Fact>
+    Public Sub PayslipWithAttendanceDetails_CountsTheLeaveTakenInTheMonthsAttendanceYear()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("py"), "pass")
+        MakePaySlip(objEmployee, #3/1/2023#)
+        Dim objError As New ErrorObj
+        LeaveEntryManagement.AddLeaveEntry(New LeaveEntry With {.EmployeeId = objEmployee.EmployeeId, .LeaveTypeId = 1, .FromDate = #2/10/2023#, .ToDate = #2/10/2023#, .LeaveStatus = "FullDay", .IsApproved = "-1"}, Nothing, objError, False)
+        Assert.Equal("", objError.Message)
+        Dim strStartMonth As String = DatabaseConnection.ExecuteScalar("SELECT AttendanceYearStartMonth FROM MasterSettings").ToString()
+        DatabaseConnection.ExecuteNonQuery("UPDATE MasterSettings SET AttendanceYearStartMonth='4'")
+        Try
+            Dim objClient As SiteClient = OpenReport("/Reports/SummaryReport.aspx?Id=15")
+
+            objClient.PostBack("", Month(#3/1/2023#, objEmployee.EmployeeCode))
+
+            Assert.Equal("1", ReportRows(objClient.Html, "PayrollDetails_PayslipDetails")(0)("CLConsumedCount"))
+        Finally
+            DatabaseConnection.ExecuteNonQuery("UPDATE MasterSettings SET AttendanceYearStartMonth=@Month", "@Month", strStartMonth)
+        End Try
     End Sub
 
     ''' <summary>Form 2A writes each employee's details, components and days as lines of one row.</summary>

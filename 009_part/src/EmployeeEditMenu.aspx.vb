@@ -437,7 +437,7 @@ Public Partial Class Manage_EmployeeEditMenu
 
         End Try
 
-        hdn_EmployeePasword.Value = objEmployee.LoginPassword
+        hdn_EmployeePasword.Value = String.Empty
         ErrorObj = New Common.ErrorObj
         Manage.EmployeeManagement.GetEmployeeDepartmentsList(objEmployee, ErrorObj)
         Dim iDepartment As Integer
@@ -912,7 +912,10 @@ Public Partial Class Manage_EmployeeEditMenu
         If txt_Password.Text <> "" Then
             objEmployee.LoginPassword = EncryptPassword.getEncryptedPassword(txt_Password.Text)
         Else
-            objEmployee.LoginPassword = hdn_EmployeePasword.Value
+            Dim objStoredEmployee As New Employee
+            objStoredEmployee.EmployeeId = EmployeeId
+            Manage.EmployeeManagement.GetEmployeeDetailsById(objStoredEmployee, New Common.ErrorObj)
+            objEmployee.LoginPassword = objStoredEmployee.LoginPassword
         End If
 
 

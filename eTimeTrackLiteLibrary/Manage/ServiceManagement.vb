@@ -453,7 +453,7 @@ Namespace Manage
                     "WHERE a.AttendanceDate BETWEEN @FromDate AND @ToDate AND a.Absent>0 AND e.ContactNo<>'' AND e.RecordStatus=1 ORDER BY a.AttendanceDate, e.EmployeeCode", "@FromDate", CDate(strFromDate), "@ToDate", CDate(strToDate))
                 For Each drAbsentee As DataRow In dtAbsentees.Rows
                     Dim strText As String = objSMSDetails.AbsentTextFormat.Replace("<<<EmployeeCode>>>", drAbsentee("EmployeeCode").ToString()).Replace("<<<EmployeeName>>>", drAbsentee("EmployeeName").ToString()).Replace("<<<LogDate>>>", CDate(drAbsentee("AttendanceDate")).ToString("yyyy-MM-dd"))
-                    Dim strUrl As String = objSMSDetails.SMSURL.Replace("1717171717", drAbsentee("ContactNo").ToString()).Replace("$$SMSTextMessage$$", strText)
+                    Dim strUrl As String = objSMSDetails.SMSURL.Replace("1717171717", drAbsentee("ContactNo").ToString()).Replace("$$SMSTextMessage$$", Uri.EscapeDataString(strText))
                     Using objResponse As Net.WebResponse = Net.WebRequest.Create(strUrl).GetResponse()
                     End Using
                 Next

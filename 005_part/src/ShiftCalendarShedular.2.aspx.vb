@@ -464,8 +464,8 @@ Partial Class Manage_ShiftCalendarShedular
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim MsgJsString As String = "<script language=JavaScript> alert('" + Msg + "'); </script>"
-        Page.RegisterStartupScript("regJSval", MsgJsString)
+        Dim MsgJsString As String = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Msg) + "'); </script>"
+        Page.RegisterStartupScript("regJSval" + Msg, MsgJsString)
     End Sub
 
 End Class

@@ -51,6 +51,15 @@ Public Class BlacklistedLogTests
         Assert.Equal("Invalid Page Size", objClient.Text("lblError"))
     End Sub
 
+    <Fact>
+    Public Sub Go_RefusesADayTheMonthLacks()
+        Dim objClient As SiteClient = AdminPage(PagePath)
+
+        objClient.PostBack("", "ddlMonth", "02", "ddlFromDate", "30", "ddlToDate", "30", "btnGo", "Go")
+
+        Assert.Equal("Invalid Dates", objClient.Text("lblError"))
+    End Sub
+
     ''' <summary>A punch of the device user at a time of the day no other test uses.</summary>
     Private Shared Function AddPunch(ByVal strUserId As String, ByVal dtDay As Date) As Date
         Dim objRandom As New Random

@@ -136,6 +136,22 @@ Public Class ShiftCalendarTests
         Assert.Equal(New Dictionary(Of String, String) From {{strMonth & "9", objShift.ShiftShortName}}, DayShifts(objClient))
     End Sub
 
+    ''' <summary>Two users with two calendars open: each update goes to the user's own calendar.</summary>
+    <Fact>
+    Public Sub Schedule_UpdatesTheCalendarItWasOpenedFor_WhileAnotherIsOpen()
+        Dim objCalendar As ShiftCalendar = MakeShiftCalendar()
+        Dim objOther As ShiftCalendar = MakeShiftCalendar()
+        Dim objShift As Shift = MakeShift()
+        Dim objClient As SiteClient = OpenSchedule(objCalendar)
+        OpenSchedule(objOther)
+        Dim strMonth As String = Today.ToString("yyyy-M-")
+
+        Update(objClient, objShift.ShiftId, strMonth & "5")
+
+        Assert.Equal(New Dictionary(Of String, String) From {{strMonth & "5", objShift.ShiftShortName}}, DayShifts(OpenSchedule(objCalendar)))
+        Assert.Empty(DayShifts(OpenSchedule(objOther)))
+    End Sub
+
 #End Region
 
 #Region "Helpers"

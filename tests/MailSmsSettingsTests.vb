@@ -124,6 +124,19 @@ Public Class MailSmsSettingsTests
     End Sub
 
     <Fact>
+    Public Sub Sms_SendsATextWithAnAmpersandWhole()
+        Using objGateway As Listener = Listener.Http()
+            Dim objClient As SiteClient = AdminPage(SmsPage)
+
+            objClient.PostBack("", "txt_URLName", "http://127.0.0.1:" & objGateway.Port & "/sms?to=1717171717&text=$$SMSTextMessage$$", "txt_SMSTextFormat", "<<<EmployeeCode>>> & <<<EmployeeName>>>",
+                "txt_SMSMobNo", "9876543210", "btn_TestSMS", "Send Test SMS")
+
+            Assert.Equal("Sms sent.", objClient.Text("Lbl_Error"))
+            Assert.StartsWith("GET /sms?to=9876543210&text=TESTID%20%26%20TESTNAME" & vbLf, objGateway.WaitFor(1)(0))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Sms_AbsenteeInputs_AreEnabledOnlyWhileAbsenteeSmsIsChecked()
         Dim objClient As SiteClient = AdminPage(SmsPage)
         objClient.PostBack("chk_IsAbsentSMS", "chk_IsAbsentSMS", "on")

@@ -121,6 +121,24 @@ Public Class EmployeeShiftTests
     End Sub
 
     <Fact>
+    Public Sub Schedule_EditTakesAShiftWhoseShortNameHasAnApostrophe()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("sap"), "p")
+        Dim objShift As New Shift With {.ShiftFullName = UniqueName("Night "), .ShiftShortName = UniqueName("O'"), .ShiftType = "Shift", .ShiftBeginTime = "21:00", .ShiftEndTime = "23:00"}
+        Dim objError As New ErrorObj
+        ShiftManagement.AddShift(objShift, objError)
+        Assert.Equal("", objError.Message)
+        Dim objClient As SiteClient = OpenSchedule(objEmployee, "06", "2031")
+
+        Dim arrFields As New List(Of String) From {"ipEditId", objEmployee.EmployeeId.ToString(), "UpdateShift", "Update"}
+        For intDay As Integer = 1 To 30
+            arrFields.AddRange({"DropDownList" & intDay, If(intDay = 2, objShift.ShiftShortName, "-")})
+        Next
+        objClient.PostBack("", arrFields.ToArray())
+
+        Assert.Equal({"-", objShift.ShiftShortName, "-"}, GridRows(objClient).Single().Skip(2).Take(3))
+    End Sub
+
+    <Fact>
     Public Sub Schedule_ImportOpensTheImportPageForTheMonth()
         Dim objClient As SiteClient = OpenSchedule(MakeEmployee(UniqueName("sim"), "p"), "03", "2031")
 

@@ -135,7 +135,6 @@ Partial Class Admin_Users2
                 userDataRow("AccessI") = dr("AccessI")
                 userDataRow("CompaniesIds") = companiesList
                 userDataRow("PermissionsIds") = companiesid
-                userDataRow("LoginPassword") = dr("LoginPassword")
                 userDataRow("IsWebAPI") = dr("IsWebAPI")
                 userDataRow("C1") = dr("C1")
             Next

@@ -452,6 +452,10 @@ Partial Class Manage_EditUserPermissions
             Label1.Text = "You can't edit yourself."
             GoTo Last
         End If
+        If Not CType(Session("LoginUser"), Data.Admin.User).PermissionNameList.Contains("EditUsers") Then
+            Label1.Text = "You don't have permission to edit users."
+            GoTo Last
+        End If
         Dim strPwdError As String = ""
         If (txt_EditPassword.Text <> "") Then
             Utilities.CommonFunctions.ValidateStrongPassword(txt_EditPassword.Text, strPwdError)

@@ -57,6 +57,8 @@ Public Class AuditLogsTests
         objClient.Get("/Manage/AuditLogs.aspx")
         objClient.PostBack("", "txtYear", "20", "btnGo", "Go")
         Assert.Equal("Please enter valid year", objClient.Text("lblError"))
+        objClient.PostBack("", "txtYear", "abcd", "btnGo", "Go")
+        Assert.Equal("Please enter valid year", objClient.Text("lblError"))
 
         Dim objUser As SiteClient = UserMain(2)
         objUser.Get("/Manage/AuditLogs.aspx")

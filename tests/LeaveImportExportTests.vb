@@ -58,6 +58,18 @@ Public Class LeaveImportExportTests
         Assert.Equal({12.0, 4.5}, {objPlain, objAllowed}.Select(Function(objEmployee) EmployeeLeaveManagement.GetEmployeeLeaveLimitByLeaveTypeID(objEmployee.EmployeeId, objTypes.Value(0).LeaveTypeId, CStr(Today.Year), New ErrorObj)).ToArray())
     End Sub
 
+    ''' <summary>A blank cell adds nothing, and a blank line is no employee.</summary>
+    <Fact>
+    Public Sub Import_SkipsABlankCellAndABlankLine()
+        Dim objPlain As Employee = MakeEmployee(UniqueName("li"), "leave-pass")
+        Dim objClient As SiteClient = OpenPage("/Utilities/ImportLeave.aspx")
+
+        Import(objClient, "EmployeeCode,EmployeeName," & objTypes.Value(0).LeaveTypeSName & "," & objTypes.Value(1).LeaveTypeSName, objPlain.EmployeeCode & ",Plain,2,", "")
+
+        Assert.Contains("alert('Total 1 Employee Leave Balance Imported Successfully.')", objClient.Html)
+        Assert.Equal(12.0, EmployeeLeaveManagement.GetEmployeeLeaveLimitByLeaveTypeID(objPlain.EmployeeId, objTypes.Value(0).LeaveTypeId, CStr(Today.Year), New ErrorObj))
+    End Sub
+
     ''' <summary>The file must start with the employee code, and its other columns be the employee's name, company, department or leave types.</summary>
     <Fact>
     Public Sub Import_RefusesAnotherHeader()

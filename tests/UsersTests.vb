@@ -119,6 +119,7 @@ Public Class UsersTests
         objAdmin.Get(New Uri(objAdmin.Url, strEdit).ToString())
         Assert.Equal(strLogin, objAdmin.InputValue("txt_EditLogin"))
         Assert.Equal(strLogin & "@example.com", objAdmin.InputValue("txt_Email"))
+        Assert.Equal("", objAdmin.InputValue("Hdn_EditLoginPassword"))
         Assert.Contains("<option selected=""selected"" value=""" & intCompanyId & """>", objAdmin.Html)
         Assert.Equal(PermissionId(objAdmin.Html, "View Users"), objAdmin.InputValue("Hdn_EditPermissionsId"))
         Assert.Contains("SelectPermissions();", objAdmin.Html)
@@ -145,6 +146,7 @@ Public Class UsersTests
         OpenUsers(objAdmin)
         AddUser(objAdmin, strLogin, StrongPassword, strLogin & "@example.com", {intCompanyId}, {"View Users"})
         Dim strReports As String = PermissionId(objAdmin.Html, "Generate Reports")
+        Assert.Equal("", RowData(objAdmin.Html, strLogin, "password"))
 
         ' The row's Quick Edit fills the form from the row (EditUser), and Save posts the grid's Update.
         Dim arrForm As String() = {"txt_Password", "", "txt_RoleName", "Supervisor", "txt_Email", RowData(objAdmin.Html, strLogin, "email"), "Hdn_PermissionsId", strReports, strReports, "on",

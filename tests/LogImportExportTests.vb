@@ -76,6 +76,20 @@ Public Class LogImportExportTests
         Assert.Equal("1", DatabaseConnection.ExecuteScalar("SELECT C6 FROM " & DeviceManagement.DeviceLogTable(dtPunch) & " WHERE UserId=@Pin", "@Pin", strPin))
     End Sub
 
+    ''' <summary>Days without punches end the export with that message, not with a success.</summary>
+    <Fact>
+    Public Sub ExportToParallelDatabase_OfDaysWithoutPunches_SaysSo()
+        Dim dtDay As Date = Today.AddDays(-200)
+        Dim objClient As SiteClient = OpenPage("/Utilities/ManuallyExportToParallelDB.aspx")
+        Export(objClient, dtDay, dtDay)
+        For nTick As Integer = 1 To 10
+            If objClient.Text("lblStatus") = "Error:No Logs Found" Then Exit For
+            Threading.Thread.Sleep(1000)
+            objClient.PostBack("ProcessTimer")
+        Next
+        Assert.Equal("Error:No Logs Found", objClient.Text("lblStatus"))
+    End Sub
+
     ''' <summary>The days must run forwards, 31 of them at most.</summary>
     <Fact>
     Public Sub ExportToParallelDatabase_RefusesARangeBackwardsOrOfMoreThan31Days()

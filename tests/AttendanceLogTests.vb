@@ -126,14 +126,15 @@ Public Class AttendanceLogTests
         Assert.Contains("<option value=""" & objDevice.DeviceId & """>", objClient.Html)
     End Sub
 
-    ''' <summary>From the log, the punch is added, the day calculated again and the log shown again.</summary>
+    ''' <summary>From the log, the punch is added, the day calculated again and, after the message, the log shown again.</summary>
     <Fact>
     Public Sub ManualPunch_IsAddedForTheSelectedEmployees_AndTheDayRecalculated()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("al"), "pass")
         MakeAttendanceLog(objEmployee.EmployeeId, dtDay, "09:00", "")
         Dim objClient As SiteClient = AdminPage(AssignPath & "?EmployeesIds=" & objEmployee.EmployeeId & ",&Date=" & dtDay.ToString("yyyy-MM-dd"))
         AddPunch(objClient, objEmployee, "20", "15")
-        Assert.Equal(PagePath & "?Date=" & dtDay.ToString("yyyy-MM-dd"), objClient.Url.PathAndQuery)
+        Assert.Contains("alert('Manual Entry Added Successfully.')", objClient.Html)
+        Assert.Contains("window.location.href='AttendenceLog.aspx?Date=" & dtDay.ToString("yyyy-MM-dd") & "'", objClient.Html)
 
         objClient = OpenDay()
         Assert.Equal({"09:00", "20:15"}, Cells(RowWith(objClient, objEmployee.EmployeeCode)).Skip(3).Take(2))

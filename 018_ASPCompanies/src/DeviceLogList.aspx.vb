@@ -54,12 +54,6 @@ Public Class Manage_DeviceLogList
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        ' When this hidden field is posted with any value, the rest of Page_Load is skipped,
-        ' including the token checks and the grid reload.
-        If Request.Form(hidSourceID.UniqueID) <> "" Then
-            Exit Sub
-        End If
-
         If Not Request.FilePath.Contains("Default") Then
             'check how this page was loaded now
             Dim strUrlReferer As String = ""
@@ -88,6 +82,12 @@ Public Class Manage_DeviceLogList
             ' Sets the location of the parent window, so the login page replaces the whole parent
             ' page; Exit Sub stops any grid loading.
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
+            Exit Sub
+        End If
+
+        ' When this hidden field is posted with any value, the rest of Page_Load is skipped,
+        ' after the token checks, including the grid reload.
+        If Request.Form(hidSourceID.UniqueID) <> "" Then
             Exit Sub
         End If
 
@@ -147,8 +147,9 @@ Public Class Manage_DeviceLogList
     Private Sub LoadVerificationMode()
         Dim objArrayList As ArrayList
         objArrayList = New ArrayList()
-        dictVerifyMode = New Dictionary(Of String, String)
-        DeviceManagement.GetVerificationMode(dictVerifyMode, objArrayList)
+        Dim dictNewVerifyMode As New Dictionary(Of String, String)
+        DeviceManagement.GetVerificationMode(dictNewVerifyMode, objArrayList)
+        dictVerifyMode = dictNewVerifyMode
         If objArrayList.Count > 0 Then
             Dim objRecordList As New eTimeTrackLiteLibrary.Data.Common.RecordList()
             ' Id 0 is the "All" entry; LoadLogs adds no verify mode filter when "0" is selected.
@@ -164,8 +165,9 @@ Public Class Manage_DeviceLogList
 
     Private Sub LoadAttendanceStates()
 
-        dictAttendanceState = New Dictionary(Of String, String)
-        DeviceManagement.GetAttendanceStates(dictAttendanceState)
+        Dim dictNewAttendanceState As New Dictionary(Of String, String)
+        DeviceManagement.GetAttendanceStates(dictNewAttendanceState)
+        dictAttendanceState = dictNewAttendanceState
 
     End Sub
 

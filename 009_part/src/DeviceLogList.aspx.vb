@@ -9,11 +9,6 @@ Partial Class Manage_DeviceLogList
     Shared dictAttendanceState As New System.Collections.Generic.Dictionary(Of String, String)
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If Not Request.Form(hidSourceID.UniqueID) = "" Then
-            Exit Sub
-            ' it was a postback from a grid callback
-            ' stop page execution here
-        End If
         ' A request with no referrer is treated as direct navigation and sent to LogOut.
         If Not Request.FilePath.Contains("Default") Then
             Dim PrevPage As String = ""
@@ -39,6 +34,11 @@ Partial Class Manage_DeviceLogList
             ' frame.
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
             Exit Sub
+        End If
+        If Not Request.Form(hidSourceID.UniqueID) = "" Then
+            Exit Sub
+            ' it was a postback from a grid callback
+            ' stop page execution here
         End If
         If Not IsPostBack Then
             ' Only the current and previous year are offered, so a Year value in the query string
@@ -113,9 +113,10 @@ Partial Class Manage_DeviceLogList
         End If
     End Sub
     Private Sub LoadAttendanceStates()
-        dictAttendanceState = New System.Collections.Generic.Dictionary(Of String, String)
+        Dim dictNewAttendanceState As New System.Collections.Generic.Dictionary(Of String, String)
 
-        Manage.DeviceManagement.GetAttendanceStates(dictAttendanceState)
+        Manage.DeviceManagement.GetAttendanceStates(dictNewAttendanceState)
+        dictAttendanceState = dictNewAttendanceState
     End Sub
     Private Sub LoadDevice()
         Dim objError As New Data.Common.ErrorObj

@@ -43,10 +43,10 @@ Public Class Manage_AssignDepartmentHeads
     Private Sub PopulateDatagrid()
         Dim Err As New ErrorObj, Ds As DataView = New DataView
         EmployeeManagement.GetEmployeeDetailsWithFilterExperession(Ds, CType(Session("LoginUser"), User).CompanyIdList, CType(Session("LoginUser"), User).AccessInvisible, " EmployeeId>0 ", Err, " asc")
-        Ds.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
         If Err.Message <> "" Then
             Exit Sub
         Else
+            Ds.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
             Dg_Employees.DataSource = Ds
             Dg_Employees.DataBind()
         End If

@@ -28,10 +28,10 @@ Partial Class Manage_AssignEmployeeShift
         Dim filterExpr As String
         filterExpr = GetFilterExpression()
         Manage.EmployeeManagement.GetEmployeeDetailsWithFilterExperession(Ds, CStr(CType(Session("LoginEmployee"), Data.Master.Employee).CompanyId), True, filterExpr, ObjError, " asc")
-        Ds.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
         If ObjError.Message <> "" Then
             Return
         Else
+            Ds.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
             Dg_Employees.DataSource = Ds
             Dg_Employees.DataBind()
         End If

@@ -60,11 +60,11 @@ Partial Class Manage_EmployeeLeaves
         Dim dv As New DataView
         Dim strFilter As String = GetFilterExpression()
         Manage.EmployeeManagement.GetEmployeeDetailsWithFilterExperession(dv, CType(Session("LoginEmployee"), Data.Master.Employee).CompanyId, True, strFilter, errObj, " asc")
-        ' The grid's DataValueField and the filter both use "EmployeeId", so the column is renamed
-        ' before binding.
-        dv.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
         If errObj.Message <> "" Then
         Else
+            ' The grid's DataValueField and the filter both use "EmployeeId", so the column is
+            ' renamed before binding.
+            dv.Table.Columns("EMPLOYEEID").ColumnName = "EmployeeId"
             ddlEmployee.DataSource = dv
             ddlEmployee.DataTextField = "EmployeeName"
             ddlEmployee.DataValueField = "EmployeeId"

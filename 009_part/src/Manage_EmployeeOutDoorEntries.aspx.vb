@@ -234,6 +234,10 @@ Partial Class Manage_EmployeeOutDoorEntries
     End Sub
 
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As GridRecordEventArgs)
+        If Not DirectCast(Session("LoginUser"), Admin.User).PermissionNameList.Contains("DeleteOutDoorEntries") Then
+            e.Record("Error") = "You do not have permission to delete out door entries."
+            Exit Sub
+        End If
         Dim objError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
 
         Dim SpecialEntryIdList As New System.Collections.ArrayList

@@ -112,6 +112,10 @@ Partial Public Class Manage_Companies
 
     End Sub
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
+        If Not DirectCast(Session("LoginUser"), Admin.User).PermissionNameList.Contains("DeleteCompanies") Then
+            e.Record("Error") = "You do not have permission to delete companies. "
+            Exit Sub
+        End If
 
         Dim companyId As Integer
         Dim errorObj As New Common.ErrorObj

@@ -305,6 +305,10 @@ Partial Public Class Manage_Employees
     End Sub
 
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As GridRecordEventArgs)
+        If Not CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).PermissionNameList.Contains("DeleteEmployees") Then
+            e.Record("Error") = "You do not have permission to delete employees. "
+            Exit Sub
+        End If
 
         Dim objAuditLogNew As New eTimeTrackLiteLibrary.Data.Master.AuditLogs
         objAuditLogNew.AuditLogType = "AdminAuditLogs"

@@ -56,6 +56,24 @@ Public Class EmployeeOTRegisterTests
         Assert.Null(objClient.InputValue(strBox))
     End Sub
 
+    ''' <summary>Update saves the days of the month the grid shows, when the month list was changed to a longer month without Go.</summary>
+    <Fact>
+    Public Sub Edit_SavesTheShownMonth_AfterTheMonthListChanged()
+        Dim dtNovember As New Date(Today.Year - 1, 11, 4)
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("ot"), "pass")
+        MakeAttendanceLog(objEmployee.EmployeeId, dtNovember, "09:00", "18:00")
+        Dim objClient As SiteClient = AdminPage(PagePath)
+        objClient.PostBack("", "txtCode", objEmployee.EmployeeCode, "drpMonth", "11", "drpYear", dtNovember.Year.ToString(), "btnGo", "Go")
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Edit$0")
+        Dim strBox As String = Regex.Match(objClient.Html, "name=""([^""]*\$txt_4)""").Groups(1).Value
+        objClient.PostBack(Regex.Match(objClient.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)"">Update<").Groups(1).Value, strBox, "40", "drpMonth", "12")
+        Assert.Equal(objEmployee.EmployeeCode, RowCells(objClient)(0))
+
+        Dim objLog As New AttendenceLogs
+        AttendenceManagement.GetEmployeeAttendanceLogDetailsByAttDate(objEmployee.EmployeeCode, dtNovember.ToString("yyyy-MM-dd"), objLog, New ErrorObj)
+        Assert.Equal({"yes", "40"}, {objLog.Status, objLog.OverTime.ToString()})
+    End Sub
+
     <Fact>
     Public Sub Register_NeedsTheAttendanceLogsPermission()
         Dim objClient As SiteClient = UserMain(74)

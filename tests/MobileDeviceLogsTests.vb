@@ -23,6 +23,18 @@ Public Class MobileDeviceLogsTests
         Assert.Null(RowWith(objClient, objEmployee.EmployeeName))
     End Sub
 
+    ''' <summary>Opened without a device, or for one no longer listed, the page shows all devices' punches.</summary>
+    <Fact>
+    Public Sub Logs_WithoutAListedDevice_ShowAllDevices()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("mb"), "pass")
+        Punch(objEmployee.DeviceCode, Today.AddDays(1 - Today.Day).AddHours(7).AddMinutes(New Random().Next(300)), TestDevice().DeviceId)
+        For Each strQuery As String In {"", "?DeviceId=999999"}
+            Dim objClient As SiteClient = AdminPage(PagePath & strQuery)
+            Assert.Equal("0", SelectedOption(objClient, "drp_Devices"))
+            Assert.NotNull(RowWith(objClient, objEmployee.EmployeeName))
+        Next
+    End Sub
+
     ''' <summary>The day lists follow the month and year chosen; a year of other than four digits is refused.</summary>
     <Fact>
     Public Sub MonthAndYear_SetTheDays_AndTheYearIsChecked()

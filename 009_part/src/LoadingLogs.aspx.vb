@@ -3,9 +3,8 @@ Partial Public Class Manage_LoadingLogs
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim strPage As String
-        ' A missing Page parameter leaves Nothing, and the Replace below then throws
-        ' NullReferenceException.
         strPage = Request.QueryString("Page")
+        If strPage Is Nothing Then strPage = ResolveUrl("~/Default.aspx")
         ' Placeholders carry the target's own query string, e.g. "R.aspx{id[5}x[2" becomes
         ' "R.aspx?id=5&x=2".
         strPage = strPage.Replace("{", "?")

@@ -72,7 +72,7 @@ Public Class DepartmentTests
         Assert.Equal({"Default", "Default"}, Row(objClient, "Default").Take(2))
     End Sub
 
-    ''' <summary>The page needs ViewDepartments; without DeleteDepartments the grid offers no Delete.</summary>
+    ''' <summary>The page needs ViewDepartments; without DeleteDepartments the grid offers no Delete and deletes nothing.</summary>
     <Fact>
     Public Sub Page_NeedsViewDepartments_AndDeleteNeedsDeleteDepartments()
         Dim objClient As SiteClient = UserMain(17)
@@ -80,10 +80,15 @@ Public Class DepartmentTests
         Assert.EndsWith("/UserPermissions.aspx", objClient.Url.AbsolutePath)
 
         Dim strName As String = UniqueName("D")
-        MakeDepartment(strName)
+        Dim intId As Integer = MakeDepartment(strName)
         objClient = UserMain(14)
         objClient.Get(PagePath)
         Assert.Equal("", Row(objClient, strName)(5))
+        ' The grid's Delete posted without DeleteDepartments deletes nothing.
+        Dim nRow As Integer = GridRows(objClient.Html, Grid).FindIndex(Function(arrCells) arrCells.Length > 1 AndAlso arrCells(1) = strName)
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Delete:" & nRow, "Hdn_DepartmentId", intId.ToString(), "Hdn_DepartmentName", strName)
+        objClient.Get(PagePath)
+        Assert.NotNull(Row(objClient, strName))
         objClient = UserMain(14, 17)
         objClient.Get(PagePath)
         Assert.Equal("Delete", Row(objClient, strName)(5))

@@ -108,6 +108,11 @@ Public Class ManualEntryTests
         objClient = UserMain(69)
         objClient.Get(PagePath)
         Assert.Equal("", Row(objClient, objEmployee)(15))
+        ' The grid's Delete posted without DeleteLogRecords deletes nothing.
+        Dim nRow As Integer = RowIndex(objClient, objEmployee)
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Delete:" & nRow, "hdn_EmployeeManulEntryId", Hidden(objClient, nRow, "id"), "hdn_LogTableName", Hidden(objClient, nRow, "table"))
+        objClient.Get(PagePath)
+        Assert.NotNull(Row(objClient, objEmployee))
         objClient = UserMain(69, 72)
         objClient.Get(PagePath)
         Assert.Equal("Delete", Row(objClient, objEmployee)(15))

@@ -93,8 +93,8 @@ Public Class ShiftRosterTests
 #Region "Rules"
 
     ''' <summary>
-    ''' The daily cycle takes the day of the month modulo 7 (day 1 the 1st, 8th, 15th...; an unticked
-    ''' day has no shift); the second weekly off Alt(2,4) gives shift 1 on that weekday of the 2nd and
+    ''' The daily cycle counts from the begin date (day 1 the begin date, the 8th day, the 15th..., on across
+    ''' the month's end; an unticked day has no shift); the second weekly off Alt(2,4) gives shift 1 on that weekday of the 2nd and
     ''' 4th weeks of the month only.
     ''' </summary>
     <Fact>
@@ -108,6 +108,12 @@ Public Class ShiftRosterTests
 
         Dim arrShifts As String() = DayShifts(strName)
         Assert.Equal({Id(0), "0", Id(1), "0", "0", "0", "0", Id(0), "0", "1", "0", "0", "0", "0", Id(0), "0", Id(1)}, arrShifts)
+
+        ' From 29 January: 4 February is day 7 and 5 February day 1 again.
+        Dim strAcross As String = UniqueName("Across ")
+        objClient.PostBack(LinkTarget(objClient, "lnk_Add", 0))
+        Save(objClient, strAcross, #2024-01-29#, #2024-02-05#, "Rbtn_Daily", "chk_DailyShift1", "on", "drp_1stDayShift", Id(0), "chk_DailyShift3", "on", "drp_3rdDayShift", Id(1))
+        Assert.Equal({Id(0), "0", Id(1), "0", "0", "0", "0", Id(0)}, DayShifts(strAcross))
     End Sub
 
     <Fact>

@@ -85,8 +85,15 @@ Public Class DeviceLogPagesTests
         Assert.Equal(arrTimes.Skip(20).Select(Function(d) d.ToString("yyyy-MM-dd HH:mm:ss")), LogTimes(objClient))
         objClient.PostBack(PageLink(objClient, "Prev"))
         Assert.Equal(arrTimes.Skip(10).Take(10).Select(Function(d) d.ToString("yyyy-MM-dd HH:mm:ss")), LogTimes(objClient))
+        Dim objOther As New SiteClient
+        AdminMain(objOther)
+        objOther.Get("/Manage/DeviceLogList1.aspx")
+        objOther.PostBack("", "ddlMonth", "7", "txtYear", "2009", "ddlPageSize", "10", "btnGo", "Go")
         objClient.PostBack("ddlPageSize", "ddlPageSize", "25")
         Assert.Equal(23, LogTimes(objClient).Count)
+        ' Another session's list keeps its own page size.
+        objOther.PostBack(PageLink(objOther, "2"))
+        Assert.Equal(arrTimes.Skip(10).Take(10).Select(Function(d) d.ToString("yyyy-MM-dd HH:mm:ss")), LogTimes(objOther))
     End Sub
 
 #End Region

@@ -46,9 +46,17 @@ Public Class Covid19DashboardTests
     End Sub
 
     <Fact>
-    Public Sub Refresh_WithAThresholdThatIsNoWholeNumber_SaysSo_AndPutsBack38()
+    Public Sub Refresh_WithAThresholdThatIsNoNumber_SaysSo_AndPutsBack38_ButTakesADecimalOne()
+        Dim dtDay As New Date(2023, 3, 14)
+        Reading(UniqueName("cov"), dtDay.AddHours(8), 37.2, True)
+        Reading(UniqueName("cov"), dtDay.AddHours(8), 37.8, True)
         Dim objClient As SiteClient = OpenCovid19Dashboard()
-        objClient.PostBack("", "txt_NormalTemp", "37.5", "btn_Refresh", "Refresh")
+        objClient.PostBack("", "Drp_DateYYYY", "2023", "Drp_DateMM", "3", "Drp_DateDD", "14", "txt_NormalTemp", "37.5", "btn_Refresh", "Refresh")
+        Assert.Equal("", objClient.Text("lblError"))
+        Assert.Equal({1, 1, 0}, Counts(objClient))
+        Assert.Equal("37.5", objClient.InputValue("txt_NormalTemp"))
+
+        objClient.PostBack("", "txt_NormalTemp", "warm", "btn_Refresh", "Refresh")
         Assert.Equal("Please enter valid temperature value as input.", objClient.Text("lblError"))
         Assert.Equal("38", objClient.InputValue("txt_NormalTemp"))
     End Sub

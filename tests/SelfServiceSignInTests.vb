@@ -36,7 +36,7 @@ Public Class SelfServiceSignInTests
 
         Dim objClient As New SiteClient
         EssLogin(objClient, strLogin, "pass7")
-        Assert.Equal("Can't Login, Invalid UserName or Password.", objClient.Text("lbl_InValidError"))
+        Assert.Equal("Error:-Unable to verify password at this time. Please try again.", objClient.Text("lbl_InValidError"))
     End Sub
 
     <Fact>

@@ -88,7 +88,8 @@ Partial Public Class _Default
                 End If
 
             Catch ex As Exception
-
+                lbl_InValidError.Text = "Error:-Unable to verify password at this time. Please try again."
+                Exit Sub
             End Try
         Else
             If Request.QueryString("LoginPassword") IsNot Nothing Then

@@ -24,6 +24,11 @@ Public Class AdministratorSignInTests
 
         AdminLogin(objClient, "admin", "")
         Assert.Equal("Error:-Please Enter Password.", objClient.Text("lbl_InValidError"))
+
+        ' A browser without script posts the password as typed, not encrypted.
+        objClient.Get("/Default.aspx")
+        objClient.PostBack("", "txt_LoginName", "admin", "Txt_Password", "admin", "Btn_Ok", "Sign In")
+        Assert.Equal("Error:-Please Enter Password.", objClient.Text("lbl_InValidError"))
     End Sub
 
     <Fact>

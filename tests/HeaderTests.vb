@@ -3,7 +3,8 @@ Public Class HeaderTests
 
     ''' <summary>
     ''' An employee signed in on the employee login holds the sign-in token but is no administrator:
-    ''' a page with the header then also sends its frame's parent to Main, which signs in.
+    ''' a page with the header then also sends its frame's parent to Main, which signs in, and none
+    ''' of the page itself.
     ''' </summary>
     <Fact>
     Public Sub Header_WithoutAnAdministratorSignedIn_SendsTheParentWindowToMain()
@@ -14,6 +15,7 @@ Public Class HeaderTests
 
         objClient.Get("/Manage/WorkCode.aspx")
         Assert.Contains("<script type='text/javascript'>window.parent.location.href='../Main.aspx'</script>", objClient.Html)
+        Assert.DoesNotContain("<form", objClient.Html)
 
         Dim objAdmin As New SiteClient
         AdminMain(objAdmin)

@@ -117,7 +117,14 @@ Partial Class Manage_EmployeePayDetails
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
 
         Dim objError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
-        SalaryStructureManagement.DeleteSalaryStructure(CInt(Hdn_SalaryStructureId.Value), objError)
+        Dim dvOwnSalaryStructure As New DataView
+        SalaryStructureManagement.GetSalaryStructureListwithFilterExpression(dvOwnSalaryStructure, " EmployeeId>0 AND SalaryStructureId=" & CInt(Hdn_SalaryStructureId.Value).ToString, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, objError)
+        If objError.Message = "" AndAlso dvOwnSalaryStructure.Count = 0 Then
+            objError.Message = "Salary Structure not found."
+        End If
+        If objError.Message = "" Then
+            SalaryStructureManagement.DeleteSalaryStructure(CInt(Hdn_SalaryStructureId.Value), objError)
+        End If
 
         If Not objError.Message = "" Then
             e.Record("Error") = objError.Message

@@ -171,8 +171,8 @@ Public Class PayrollPayslipTests
         Assert.Equal({"6", "2025", "02", "45"}, {SelectedOption(objClient, "drp_EffectiveDateMonth"), SelectedOption(objClient, "drp_EffectiveDateYear"), SelectedOption(objClient, "drp_Hour"), SelectedOption(objClient, "drp_Minuts")})
         Assert.Equal({"10000", "4000", "300"}, {objClient.InputValue("txt_Basic"), objClient.InputValue("txt_HRA"), objClient.InputValue("txt_TDS")})
         Assert.Equal({"Arrears|700"}, Lines(objClient, "Dg_Earnings"))
-        ' The page sums in whole numbers: 10000+4000+250.5+700 and 300.
-        Assert.Equal({"14950", "300", "14650"}, {objClient.InputValue("txt_TotalEarning"), objClient.InputValue("txt_TotalDeductions"), objClient.InputValue("txt_NetPay")})
+        ' The page sums 10000+4000+250.5+700 and 300, keeping the fraction.
+        Assert.Equal({"14950.5", "300", "14650.5"}, {objClient.InputValue("txt_TotalEarning"), objClient.InputValue("txt_TotalDeductions"), objClient.InputValue("txt_NetPay")})
     End Sub
 
     <Fact>

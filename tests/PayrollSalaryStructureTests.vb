@@ -124,6 +124,7 @@ Public Class PayrollSalaryStructureTests
         Assert.Equal("Employee Pay Details Updated Successfully", objClient.Text("lbl_Error"))
 
         objClient = OpenPayDetails(objNewEmployee)
+        Assert.Matches("<input[^>]*value=""Cash""[^>]*checked", objClient.Html)
         objClient.PostBack("", "txt_bankAccountNo", "777", "rbtn_PaymentType", "Bank Transfer", "btn_Update", "Save")
 
         Dim objPayDetails As New EmployeePayDetails With {.EmployeeId = objNewEmployee.EmployeeId}

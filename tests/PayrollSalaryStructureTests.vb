@@ -80,7 +80,7 @@ Public Class PayrollSalaryStructureTests
         Assert.Equal(FileFormat, objClient.Html.Trim())
     End Sub
 
-    ''' <summary>A file whose header is not the format's is refused; a row of an unknown code is reported, the others imported.</summary>
+    ''' <summary>A file whose header is not the format's is refused; a row of an unknown code or an amount that is no number is reported, the others imported.</summary>
     <Fact>
     Public Sub Import_OfAnotherFormatOrAnUnknownCode_IsRefused()
         Dim objClient As SiteClient = OpenPage("/PayRoll/EmployeesPayDetails.aspx")
@@ -92,6 +92,10 @@ Public Class PayrollSalaryStructureTests
         Import(objClient, FileFormat & vbCrLf & strUnknown & ",2024-01-01,1000,0,0,0,0,0,0,0,0,0,0,0" & vbCrLf)
         Assert.StartsWith("Total 0 Employee Imported Successfully.", objClient.Text("lbl_Error"))
         Assert.Equal("Error occured at Rownumber 2  Employee Code " & strUnknown & " does not exist.", objClient.Text("lbl_DisplayError"))
+
+        Import(objClient, FileFormat & vbCrLf & objEmployee.Value.EmployeeCode & ",2024-09-01,16000/-,0,0,0,0,0,0,0,0,0,0,0" & vbCrLf)
+        Assert.StartsWith("Total 0 Employee Imported Successfully.", objClient.Text("lbl_Error"))
+        Assert.Equal("Error occured at Rownumber 2  Invalid Basic value.", objClient.Text("lbl_DisplayError"))
     End Sub
 
 #End Region

@@ -20,6 +20,7 @@ Public Class UploadPhotoToAndroidDeviceTests
             File.WriteAllBytes(Path.Combine(strFolder, strKnown & ".jpg"), {1, 2, 3, 4})
             File.WriteAllBytes(Path.Combine(strFolder, "more", strNew & ".png"), {5, 6, 7})
             File.WriteAllText(Path.Combine(strFolder, "readme.txt"), "not a photo")
+            File.WriteAllText(Path.Combine(strFolder, "readme.png.txt"), "not a photo either")
 
             Dim objClient As New SiteClient
             AdminMain(objClient)

@@ -557,7 +557,7 @@ Public Class Reports_ExportLogsInCustomFormat
         Return False
     End Function
     Sub ShowMessage(ByVal Msg As String)
-        Dim str As String = "<script language=JavaScript> alert('" + Msg + "'); </script>"
+        Dim str As String = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Msg) + "'); </script>"
         Me.Page.RegisterStartupScript("regJSval", str)
     End Sub
     Protected Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Unload

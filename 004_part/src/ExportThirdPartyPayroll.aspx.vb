@@ -347,7 +347,7 @@ Partial Class Reports_ExportThirdPartyPayroll
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim strScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim strScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", strScript)
     End Sub
 

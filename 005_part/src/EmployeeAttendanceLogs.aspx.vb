@@ -136,7 +136,7 @@ Partial Class Manage_EmployeeAttendanceLogs
         PopulateDataGrid()
     End Sub
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim str As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim str As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", str)
     End Sub
     Protected Sub drp_FromddDate_ServerChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles drp_FromddDate.SelectedIndexChanged

@@ -405,7 +405,7 @@ Partial Class Manage_UploadUsersToMultipleDevice
     End Sub
     Public Sub ShowMessage(ByVal Msg As String)
         Dim srvScriptStrToShowMsg As String
-        srvScriptStrToShowMsg = "<script language=JavaScript> alert('" + Msg + "'); </script>"
+        srvScriptStrToShowMsg = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Msg) + "'); </script>"
         Me.Page.RegisterStartupScript("regJSval", srvScriptStrToShowMsg)
     End Sub
     Public Sub ExecuteDeviceCommands_AddUserPic(ByVal UserPin As String, ByVal BioPhotoContent As String, ByVal SerialNumber As String, ByVal MasterId As String, ByVal DeviceId As String)

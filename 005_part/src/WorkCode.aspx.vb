@@ -176,7 +176,7 @@ Public Class Manage_WorkCode
     Public Sub ShowMessage(ByVal Msg As String)
 
         Msg = Msg.Replace("'", "")
-        Dim strScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim strScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Me.Page.RegisterStartupScript("regJSval", strScript)
 
     End Sub

@@ -207,7 +207,7 @@ Partial Public Class Manage_MasterSettings_DBBackUp
 #Region "Show Messsage"
     Sub ShowMessage(Msg)
         Dim strScript As String
-        strScript = "<script language=JavaScript> alert('" & Msg & "'); <" & "/script>"
+        strScript = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); <" & "/script>"
         Page.RegisterStartupScript("regJSval", strScript)
     End Sub
 

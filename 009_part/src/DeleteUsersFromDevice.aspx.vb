@@ -160,7 +160,7 @@ Partial Class Manage_DeleteUsersFromDevice
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim msgstr As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim msgstr As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", msgstr)
     End Sub
 

@@ -121,7 +121,7 @@ Partial Class Manage_DeviceCommands
         GetDeviceCommands(DK_DataView, WhereClause, DK_ObjErr)
 
         If Not DK_ObjErr.Message = "" Then
-            ShowMessage(DK_ObjErr.Message.Replace("'", "\'"))
+            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(DK_ObjErr.Message))
         Else
             Me.Dg_DeviceCommands.DataSource = DK_DataView
             Me.Dg_DeviceCommands.DataBind()
@@ -179,7 +179,7 @@ Partial Class Manage_DeviceCommands
             If DeleteErrMsg = "" Then
                 ShowMessage("Device Command Deleted Successfully. ")
             Else
-                ShowMessage(DeleteErrMsg.Replace("'", "\'"))
+                ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(DeleteErrMsg))
             End If
             PopulateDatagrid()
         Else

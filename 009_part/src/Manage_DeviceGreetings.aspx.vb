@@ -187,7 +187,7 @@ Partial Class Manage_DeviceGreetings
         ' Single quotes are stripped so the message cannot end the JavaScript string early.
         Msg = Msg.Replace("'", "")
         Dim ScriptStr As String
-        ScriptStr = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        ScriptStr = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         ' With one key, only the first message registered in a request is shown.
         MyBase.Page.RegisterStartupScript("regJSval", ScriptStr)
     End Sub

@@ -74,7 +74,7 @@ Partial Public Class Manage_DeviceList
             strmsg = objErrorObj.Message
         End If
 
-        Dim cscript_script As String = "<script language=JavaScript> alert('" + strmsg + "'); </script>"
+        Dim cscript_script As String = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(strmsg) + "'); </script>"
         ' A startup script is registered only once per key, so a second ShowMessage call in the
         ' same request adds no second alert.
         Me.Page.RegisterStartupScript("regJSval", cscript_script)

@@ -61,7 +61,7 @@ Partial Class PayRoll_EmployeesPayDetails
         dg_EmployeeSalary.DataBind()
     End Sub
     Sub ShowMessage(ByVal Msg As String)
-        Dim regScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim regScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Me.Page.RegisterStartupScript("regJSval", regScript)
     End Sub
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)

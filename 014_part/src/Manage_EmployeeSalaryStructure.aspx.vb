@@ -470,7 +470,7 @@ Partial Class Manage_EmployeeSalaryStructure
     End Sub
 #End Region
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim popupScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim popupScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", popupScript)
     End Sub
 #Region "button code"

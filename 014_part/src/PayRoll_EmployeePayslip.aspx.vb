@@ -525,7 +525,7 @@ Partial Public Class PayRoll_EmployeePayslip
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim sScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim sScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", sScript)
     End Sub
 

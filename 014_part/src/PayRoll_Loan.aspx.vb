@@ -198,7 +198,7 @@ Partial Class PayRoll_Loan
     End Sub
     Sub ShowMessage(ByVal Msg As String)
         Dim msgstr As String
-        msgstr = "<script language=JavaScript> alert('" + Msg + "'); </script>"
+        msgstr = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Msg) + "'); </script>"
 
         Page.RegisterStartupScript("regJSval", msgstr)
     End Sub

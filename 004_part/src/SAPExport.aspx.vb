@@ -233,9 +233,6 @@ Partial Class Reports_SAPExport
                                 (arEmployees(countEmployees), FromDate, Todate, ds, FilterExpression, connectionAttendance, True, True)
             If Not strAttendanceCalculationError = "" Then
                 ShowMessage("Error: " & strAttendanceCalculationError)
-                arEmployees.Clear()
-                arEmployees = Nothing
-                Exit While
             End If
             countEmployees = countEmployees + 1
         End While

@@ -756,11 +756,10 @@ Partial Class Reports_SpecialReports
             Dim percentCompleted As Integer
             Dim msg As String = ""
             msg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(arrEmployeeIdList(ctr), FromDate, Todate, dsAttendanceLogDetails, FilterExpression, OleDbconnection, True, False)
-            ' The first non-empty message stops the loop. Employees after the failing one are not
-            ' recalculated, while those before it stay recalculated.
+            ' A non-empty message is shown, and the employees after the failing one are still
+            ' recalculated.
             If (msg <> "") Then
                 DisplayMessageBox(msg)
-                Exit While
             End If
             ' ctr / Count is floating-point division in VB. For example, 1 of 4 gives 25.
             percentCompleted = CInt((ctr / arrEmployeeIdList.Count) * 100)

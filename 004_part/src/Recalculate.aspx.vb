@@ -347,10 +347,6 @@ Partial Class Reports_Recalculate
                 If Not tempstr = "" Then
                     DisplayMessageBox(tempstr)
                     Session("ProcessAttendanceThreadMessage") = tempstr
-                    CloseCalculateEmployeeAttendanceConnection(oleDbcn)
-                    ThreadStatus = ""
-                    Session("ProcessAttendanceThreadStatus") = "End"
-                    Exit Sub
                 End If
                 Msg += vbCrLf + "CalculateAttendenceManagement End: " + Now.ToString("HH:mm:ss.fff")
                 Dim Percentage As Integer = CInt((index / arrEmployeeList.Count) * 100)

@@ -319,11 +319,9 @@ Public Class Manage_AttendenceLog
 
                     Dim strError As String = ""
                     strError = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(arrEmployees(lCount), FromDate, Todate, dsProcessedEmployeeList, " EmployeeId>0 ", oleConnection, True, False)
-                    ' The first error stops the loop, and the employees after it are not
-                    ' recalculated. The connection is still closed below.
+                    ' An error is shown, and the employees after it are still recalculated.
                     If strError <> "" Then
                         ShowMessage("Error: " & strError)
-                        Exit For
                     End If
 
                 Next

@@ -192,8 +192,7 @@ Partial Class Reports_SummaryReport
         End If
 
         Dim Connection As OleDbConnection
-        ' One connection serves every employee. It is closed after the loop, including when the
-        ' loop stops early.
+        ' One connection serves every employee. It is closed after the loop.
         Connection = CalculateAttendenceManagement.OpenCalculateEmployeeAttendanceConnection()
         While i < EmployeeIdObjList.Count
 
@@ -202,9 +201,6 @@ Partial Class Reports_SummaryReport
             CalculateEmployeeAttendanceError = CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeIdObjList(i)), CDate(FromDate), CDate(Todate), TblCalculateAttendance, FilterExpression, Connection, chk_RecalculateAttendance.Checked, False)
             If CalculateEmployeeAttendanceError <> "" Then
                 DisplayMessageBox(CalculateEmployeeAttendanceError)
-                ' The first failing employee stops the run, so later employees are left
-                ' uncalculated.
-                Exit While
             End If
 
             i += 1
@@ -314,8 +310,8 @@ Partial Class Reports_SummaryReport
 
             Dim NoOfLeave As Double = 0
             Dim NoOfPresent As Double = 0
-            Dim NoOfHoliday As Integer = 0
-            Dim NoOfWeeklyOff As Integer = 0
+            Dim NoOfHoliday As Double = 0
+            Dim NoOfWeeklyOff As Double = 0
             Dim tempdate As DateTime
             Dim dataviewAttendance As DataView
             Dim CLleave As Double = 0
@@ -361,9 +357,9 @@ Partial Class Reports_SummaryReport
                     DrNewRow(CStr(MonthlyAttendanceCount + 1)) = CStr(filteredview(0)("StatusCode"))
                     NoOfPresent = NoOfPresent + CDbl(filteredview(0)("Present"))
                     NoOfAbsent = NoOfAbsent + CDbl(filteredview(0)("Absent"))
-                    NoOfWeeklyOff = NoOfWeeklyOff + CInt(filteredview(0)("WeeklyOff"))
+                    NoOfWeeklyOff = NoOfWeeklyOff + CDbl(filteredview(0)("WeeklyOff"))
                     NoOfLeave = NoOfLeave + CDbl(filteredview(0)("LeaveDuration"))
-                    NoOfHoliday = NoOfHoliday + CInt(filteredview(0)("Holiday"))
+                    NoOfHoliday = NoOfHoliday + CDbl(filteredview(0)("Holiday"))
 
                     ' Present days that fall on a weekly off or a holiday are also counted
                     ' separately here.

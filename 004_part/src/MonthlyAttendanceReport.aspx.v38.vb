@@ -107,9 +107,9 @@ Partial Public Class Reports_MonthlyAttendanceReport
                 j = j + 1
                 PresentDays = PresentDays + CDbl(results(0).Item("Present"))
                 AbsentDays = AbsentDays + CDbl(results(0).Item("Absent"))
-                WeeklyOff = WeeklyOff + CInt(results(0).Item("WeeklyOff"))
+                WeeklyOff = WeeklyOff + CDbl(results(0).Item("WeeklyOff"))
                 LeaveDays = LeaveDays + CDbl(results(0).Item("LeaveDuration"))
-                Holiday = Holiday + CInt(results(0).Item("Holiday"))
+                Holiday = Holiday + CDbl(results(0).Item("Holiday"))
 
                 ' A time of 00:00 is taken to mean no punch, so a real punch at midnight is also
                 ' left blank.
@@ -282,9 +282,9 @@ Partial Public Class Reports_MonthlyAttendanceReport
 
         Dim PresentDays As Double = 0
         Dim AbsentDays As Double = 0
-        Dim WeeklyOff As Integer = 0
+        Dim WeeklyOff As Double = 0
         Dim LeaveDays As Double = 0
-        Dim Holiday As Integer = 0
+        Dim Holiday As Double = 0
         Dim WeeklyOffPresentDays As Double = 0
         Dim HolidayPresentDays As Double = 0
         Dim LateByCount As String = ""
@@ -334,9 +334,9 @@ Partial Public Class Reports_MonthlyAttendanceReport
                 drRow.Item(CStr(i + 1)) = CStr(results(0).Item("StatusCode"))
                 PresentDays = PresentDays + CDbl(results(0).Item("Present"))
                 AbsentDays = AbsentDays + CDbl(results(0).Item("Absent"))
-                WeeklyOff = WeeklyOff + CInt(results(0).Item("WeeklyOff"))
+                WeeklyOff = WeeklyOff + CDbl(results(0).Item("WeeklyOff"))
                 LeaveDays = LeaveDays + CDbl(results(0).Item("LeaveDuration"))
-                Holiday = Holiday + CInt(results(0).Item("Holiday"))
+                Holiday = Holiday + CDbl(results(0).Item("Holiday"))
 
                 ' This adds the Present value, not 1, so a half day worked on a weekly off adds
                 ' 0.5.
@@ -558,12 +558,10 @@ Partial Public Class Reports_MonthlyAttendanceReport
 
         While j < _EmployeeIdList.Count
             EmployeeAttendanceStatus = ""
-            ' The loop stops at the first employee that returns a non-empty status. The remaining
-            ' employees are not calculated, and the connection is still closed.
+            ' A non-empty status is shown, and the remaining employees are still calculated.
             EmployeeAttendanceStatus = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(_EmployeeIdList(j), FromDate, Todate, ds, FilterExpression, connCalculteAtte, chk_RecalculateAttendance.Checked, False)
             If EmployeeAttendanceStatus <> "" Then
                 Call DisplayMessageBox(EmployeeAttendanceStatus)
-                Exit While
             End If
             j = j + 1
         End While

@@ -186,13 +186,13 @@ Partial Public Class Reports_MonthlyAttendanceReport
         drReportRow("EmployementType") = objEmployee.EmployementType
         drReportRow("Designation") = objEmployee.Designation
         drReportRow("CompanyLogo") = objEmployee.CompanyLogo
-        Dim lintHoliday As Integer      'this is the actual holiday
+        Dim lintHoliday As Double      'this is the actual holiday
         Dim lintCounter As Integer = 0
         Dim ldblLeaveDuration As Double = 0            'leave
         Dim ldblAbsent As Double = 0                   'absent
         Dim ldblPresent As Double = 0
         Dim ldateFromdate As Date = Fromdate           'Create a Date Variable
-        Dim lintWeeklyOff As Integer = 0
+        Dim lintWeeklyOff As Double = 0
         Dim ldblLeaveHoliday As Double = 0              'As per the instruction from manager, do not count leaves fallen on the holidays
         Dim ldblLeaveWeeklyOff As Double = 0            'Do not count leaves fallen on the weekly off day
         lintHoliday = 0
@@ -279,13 +279,13 @@ Partial Public Class Reports_MonthlyAttendanceReport
                         ldblAbsent += CDbl(aDr(0)("Absent"))
 
                         'weeklyholiday calculation
-                        lintWeeklyOff += CInt(aDr(0)("WeeklyOff"))
+                        lintWeeklyOff += CDbl(aDr(0)("WeeklyOff"))
 
                         'Leave calculation
                         ldblLeaveDuration += CDbl(aDr(0)("LeaveDuration"))
 
                         'holiday calculation
-                        lintHoliday = lintHoliday + CInt(aDr(0)("Holiday"))
+                        lintHoliday = lintHoliday + CDbl(aDr(0)("Holiday"))
 
                         'add the total duration for each week
                         totalWorkedHourinWeek += CDbl(aDr(0)("Duration"))
@@ -357,13 +357,13 @@ Partial Public Class Reports_MonthlyAttendanceReport
         drReportRow("EmployementType") = objEmployee.EmployementType
         drReportRow("Designation") = objEmployee.Designation
         drReportRow("CompanyLogo") = objEmployee.CompanyLogo
-        Dim lintHoliday As Integer      'this is the actual holiday
+        Dim lintHoliday As Double      'this is the actual holiday
         Dim lintCounter As Integer = 0
         Dim ldblLeaveDuration As Double = 0            'leave
         Dim ldblAbsent As Double = 0                   'absent
         Dim ldblPresent As Double = 0
         Dim ldateFromdate As Date = Fromdate           'Create a Date Variable
-        Dim lintWeeklyOff As Integer = 0
+        Dim lintWeeklyOff As Double = 0
         Dim ldblLeaveHoliday As Double = 0              'As per the instruction from manager, do not count leaves fallen on the holidays
         Dim ldblLeaveWeeklyOff As Double = 0            'Do not count leaves fallen on the weekly off day
         lintHoliday = 0
@@ -388,13 +388,13 @@ Partial Public Class Reports_MonthlyAttendanceReport
 
 
                 'weeklyholiday calculation
-                lintWeeklyOff += CInt(adr(0)("WeeklyOff"))
+                lintWeeklyOff += CDbl(adr(0)("WeeklyOff"))
                 'Leave calculation
                 ldblLeaveDuration += CDbl(adr(0)("LeaveDuration"))
 
 
                 'holiday calculation
-                lintHoliday = lintHoliday + CInt(adr(0)("Holiday"))
+                lintHoliday = lintHoliday + CDbl(adr(0)("Holiday"))
                 If CDbl(adr(0)("Present")) > 0 And CInt(adr(0)("WeeklyOff")) > 0 Then
                     ldblLeaveWeeklyOff += CDbl(adr(0)("Present"))
                 End If

@@ -127,9 +127,9 @@ Partial Class Reports_MonthlyAttendanceReport
                 dblPresent += CDbl(arrDRFiltered(0)("Present"))
                 dblAbsent += CDbl(arrDRFiltered(0)("Absent"))
                 ' _duration counts weekly-off days. It is printed as "WeeklyOff" in the summary.
-                _duration += CInt(arrDRFiltered(0)("WeeklyOff"))
+                _duration += CDbl(arrDRFiltered(0)("WeeklyOff"))
                 _leaves += CDbl(arrDRFiltered(0)("LeaveDuration"))
-                _holidays += CInt(arrDRFiltered(0)("Holiday"))
+                _holidays += CDbl(arrDRFiltered(0)("Holiday"))
                 'Log Records
                 newDetailRow(i + 1 & "d1") = ""
                 newDetailRow(i + 1 & "d2") = ""
@@ -386,9 +386,9 @@ Partial Class Reports_MonthlyAttendanceReport
 
                 dblPresent += CDbl(arrDRFiltered(0)("Present"))
                 dblAbsent += CDbl(arrDRFiltered(0)("Absent"))
-                _duration += CInt(arrDRFiltered(0)("WeeklyOff"))
+                _duration += CDbl(arrDRFiltered(0)("WeeklyOff"))
                 _leaves += CDbl(arrDRFiltered(0)("LeaveDuration"))
-                _holidays += CInt(arrDRFiltered(0)("Holiday"))
+                _holidays += CDbl(arrDRFiltered(0)("Holiday"))
 
                 ' An in time of midnight is treated as no punch, and d1 is left unset.
                 If CType(arrDRFiltered(0)("InTime"), Date).ToString("HH:mm") <> "00:00" Then

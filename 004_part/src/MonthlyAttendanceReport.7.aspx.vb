@@ -136,8 +136,8 @@ Partial Public Class Reports_MonthlyAttendanceReport
         Dim PresentDays As Double = 0.0
         Dim AbsentDays As Double = 0.0
         Dim LeaveDays As Double = 0
-        Dim WeeklyOff As Integer = 0
-        Dim Holidays As Integer = 0
+        Dim WeeklyOff As Double = 0.0
+        Dim Holidays As Double = 0.0
         Dim WeeklyOffPresent As Double = 0.0
         Dim HolidayPresent As Double = 0.0
         Dim PL As Double = 0.0
@@ -171,9 +171,9 @@ Partial Public Class Reports_MonthlyAttendanceReport
                     dtrDisplyReport(CStr(ctr + 1)) = CStr(dr(0)("StatusCode"))
                     PresentDays += CDbl(dr(0)("Present"))
                     AbsentDays += CDbl(dr(0)("Absent"))
-                    WeeklyOff += CInt(dr(0)("WeeklyOff"))
+                    WeeklyOff += CDbl(dr(0)("WeeklyOff"))
                     LeaveDays += CDbl(dr(0)("LeaveDuration"))
-                    Holidays += CInt(dr(0)("Holiday"))
+                    Holidays += CDbl(dr(0)("Holiday"))
                     WOH += CDbl(dr(0)("OverTime"))
 
                     If CDbl(dr(0)("Present")) > 0 And CInt(dr(0)("WeeklyOff")) > 0 Then
@@ -472,8 +472,8 @@ Partial Public Class Reports_MonthlyAttendanceReport
             Dim Present As Double = 0
             Dim Absent As Double = 0
             Dim LeaveDays As Integer = 0
-            Dim WeeklyOff As Integer = 0
-            Dim Holidays As Integer = 0
+            Dim WeeklyOff As Double = 0
+            Dim Holidays As Double = 0
             Dim WeeklyOffPresent As Double = 0
             Dim HolidayPresent As Double = 0
             Dim dtDate As Date
@@ -489,8 +489,8 @@ Partial Public Class Reports_MonthlyAttendanceReport
 
                     Present += CDbl(dr(0)("Present"))
                     Absent += CDbl(dr(0)("Absent"))
-                    WeeklyOff += CInt(dr(0)("WeeklyOff"))
-                    Holidays += CInt(dr(0)("Holiday"))
+                    WeeklyOff += CDbl(dr(0)("WeeklyOff"))
+                    Holidays += CDbl(dr(0)("Holiday"))
 
                     If CDbl(dr(0)("Present")) > 0 And CInt(dr(0)("WeeklyOff")) > 0 Then
                         WeeklyOffPresent += CDbl(dr(0)("Present"))

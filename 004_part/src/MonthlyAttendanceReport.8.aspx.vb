@@ -48,8 +48,8 @@ Partial Class Reports_MonthlyAttendanceReport
             Dim EarlyDepartureDays As Integer = 0
             Dim LateArrivalHours As Integer = 0
             Dim EarlyDepartureHours As Integer = 0
-            Dim HolidayDays As Integer = 0
-            Dim WeeklyOffDays As Integer = 0
+            Dim HolidayDays As Double = 0
+            Dim WeeklyOffDays As Double = 0
             Dim TotalLeave As Double = 0
             Dim LateArrivalDaysWO As Double = 0
             Dim EarlyDepartureDaysHO As Double = 0
@@ -74,9 +74,9 @@ Partial Class Reports_MonthlyAttendanceReport
                     ' Days are summed as Double, so fractional values such as 0.5 are kept.
                     PresentDays = PresentDays + CDbl(DateWiseFilterStatus(0)("Present"))
                     AbsentDays = AbsentDays + CDbl(DateWiseFilterStatus(0)("Absent"))
-                    WeeklyOffDays = WeeklyOffDays + CInt(DateWiseFilterStatus(0)("WeeklyOff"))
+                    WeeklyOffDays = WeeklyOffDays + CDbl(DateWiseFilterStatus(0)("WeeklyOff"))
                     LeaveDays = LeaveDays + CDbl(DateWiseFilterStatus(0)("LeaveDuration"))
-                    HolidayDays = HolidayDays + CInt(DateWiseFilterStatus(0)("Holiday"))
+                    HolidayDays = HolidayDays + CDbl(DateWiseFilterStatus(0)("Holiday"))
                     ' LateArrivalDaysWO sums Present on days that are also weekly offs. It is
                     ' written under the Weekly Off Present header.
                     If (CDbl(DateWiseFilterStatus(0)("Present")) > 0 And CInt(DateWiseFilterStatus(0)("WeeklyOff")) > 0) Then

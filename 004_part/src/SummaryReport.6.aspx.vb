@@ -28,8 +28,8 @@ Partial Public Class Reports_SummaryReport
         Dim PresentCount As Double = 0.0
         Dim AbsentCount As Double = 0.0
         Dim LeaveDuration As Double = 0.0
-        Dim WeeklyOff As Integer = 0
-        Dim Holiday As Integer = 0
+        Dim WeeklyOff As Double = 0
+        Dim Holiday As Double = 0
         Dim PaidLeaveCount As Double = 0.0
         Dim unPaidLeaveCount As Double = 0.0
         Dim PrivilegeLeaveCount As Double = 0.0
@@ -57,10 +57,10 @@ Partial Public Class Reports_SummaryReport
                 ' absent count
                 AbsentCount += CDbl(RowArray(0)("Absent"))
                 'weeklyoff count
-                WeeklyOff += CInt(RowArray(0)("WeeklyOff"))
+                WeeklyOff += CDbl(RowArray(0)("WeeklyOff"))
                 LeaveDuration += CDbl(RowArray(0)("LeaveDuration"))
                 ' holiday count
-                Holiday += CInt(RowArray(0)("Holiday"))
+                Holiday += CDbl(RowArray(0)("Holiday"))
                 'leave counts for printing
 
 

@@ -76,12 +76,12 @@ Public Class Utilities_ManuallyExportToParallelDB
     End Sub
 
     Private Sub LoadVerificationMode()
-        ' The dictionary is replaced rather than cleared, so a reader holding the old instance
-        ' keeps a complete copy.
-        dictVerifyMode = New Dictionary(Of String, String)
+        ' A new dictionary is filled first and only then shared, so no reader sees it half filled.
+        Dim dictNewVerifyMode As New Dictionary(Of String, String)
         Dim AllVerifyMode As ArrayList = Nothing
 
-        eTimeTrackLiteLibrary.Manage.DeviceManagement.GetVerificationMode(dictVerifyMode, AllVerifyMode)
+        eTimeTrackLiteLibrary.Manage.DeviceManagement.GetVerificationMode(dictNewVerifyMode, AllVerifyMode)
+        dictVerifyMode = dictNewVerifyMode
     End Sub
     ''''''''''''''''''''''''''Check License Key Violation''''''''''''''''''''''''''''''''''''''
     Public Sub CheckLicenseKeyLimit()

@@ -11,11 +11,11 @@ Partial Public Class Reports_MonthlyAttendanceReport
     'stored in comma separated values
 
     ''' <summary>
-    ''' Fills the shared map from a day and week key to a column name in the EmployeeAttendance
+    ''' Fills the given map from a day and week key to a column name in the EmployeeAttendance
     ''' table. Add throws on a key already present, so it needs a new, empty dictionary before each
     ''' call.
     ''' </summary>
-    Public Sub LoadDictionaryValuesForReport()
+    Public Sub LoadDictionaryValuesForReport(ByVal dictWeekList As Dictionary(Of String, String))
         dictWeekList.Add("Sun1", "1")
         dictWeekList.Add("Mon1", "2")
         dictWeekList.Add("Tue1", "3")
@@ -169,10 +169,11 @@ Partial Public Class Reports_MonthlyAttendanceReport
         ' L            0.75            0               0
         ' L            0.75            0               1
         'No need to check present hours for now
-        dictWeekList = New Dictionary(Of String, String) 'week number, week days
-        ' The dictionary was just replaced by a new one, so the Add calls in the loader cannot
-        ' meet duplicate keys.
-        LoadDictionaryValuesForReport()
+        Dim dictNewWeekList As New Dictionary(Of String, String) 'week number, week days
+        ' A new dictionary is filled, so the Add calls in the loader cannot meet duplicate keys, and
+        ' it is shared only once it is full.
+        LoadDictionaryValuesForReport(dictNewWeekList)
+        dictWeekList = dictNewWeekList
         Dim drReportRow As DataRow = dsTarget.Tables("EmployeeAttendance").NewRow()
         drReportRow("EmployeeId") = objEmployee.EmployeeId
         drReportRow("EmployeeCode") = objEmployee.EmployeeCode

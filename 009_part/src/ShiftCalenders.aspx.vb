@@ -153,6 +153,10 @@ Public Class Admin_ShiftCalenders
     End Sub
 
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
+        If Session("LoginUser") Is Nothing OrElse Not DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).PermissionNameList.Contains("DeleteShiftCalendars") Then
+            e.Record("Error") = "You do not have permission to delete Shift Calendar. "
+            Exit Sub
+        End If
 
         Dim objError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim ShiftCalendarId As Integer = CInt(Me.Hdn_ShiftCalenderId.Value)

@@ -328,12 +328,17 @@ Partial Public Class Manage_DeviceList
     Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
 
     ''' <summary>
-    ''' Being Shared, this table is one value per application domain, not per page or per user.
-    ''' Every request and session that runs this page reads and writes the same reference, and a
-    ''' value set during one request is still there for the next, whoever sends it. It holds Nothing
-    ''' until some code assigns it.
+    ''' The table travels with the page in ViewState between requests, so each user exports the
+    ''' list their own page loaded. It holds Nothing until some code assigns it.
     ''' </summary>
-    Private Shared dtResult As DataTable
+    Private Property dtResult() As DataTable
+        Get
+            Return TryCast(ViewState("dtResult"), DataTable)
+        End Get
+        Set(ByVal value As DataTable)
+            ViewState("dtResult") = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' ASP.NET creates the page through this parameterless constructor, so it must stay public and

@@ -21,50 +21,50 @@ Partial Public Class WorkerPage
         End Set
     End Property
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If Request.Form(hidSourceID.UniqueID) = "" Then
-            If (Not Request.FilePath.Contains("Default")) Then
-                Dim strPrevUrl As String = ""
-                If (Not Request.UrlReferrer Is Nothing) Then
-                    strPrevUrl = Request.UrlReferrer.Segments(Request.UrlReferrer.Segments.Length - 1)
-                End If
-                If (strPrevUrl = "") Then
-                    Response.Redirect("~/LogOut.aspx")
-                End If
+        If (Not Request.FilePath.Contains("Default")) Then
+            Dim strPrevUrl As String = ""
+            If (Not Request.UrlReferrer Is Nothing) Then
+                strPrevUrl = Request.UrlReferrer.Segments(Request.UrlReferrer.Segments.Length - 1)
             End If
-            If (Not Session("AuthToken") Is Nothing AndAlso (Not Request.Cookies("AuthToken") Is Nothing)) Then
-                If (Not Session("AuthToken").ToString().Equals(Request.Cookies("AuthToken").Value)) Then
-                    Response.Redirect("~/LogOut.aspx")
-                End If
-            Else
+            If (strPrevUrl = "") Then
                 Response.Redirect("~/LogOut.aspx")
             End If
-            If Session("LoginUser") Is Nothing Then
-                Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
-            ElseIf (Not (IsPostBack)) Then
-                UpdateCountDetails()
-                LoadFilterLocation()
-                If Not Request.QueryString("Location") Is Nothing AndAlso Not drp_Location.Items.FindByValue(Request.QueryString("Location")) Is Nothing Then
-                    drp_Location.SelectedValue = Request.QueryString("Location")
-                End If
-                If Not Request.QueryString("Status") Is Nothing AndAlso Not drp_Status.Items.FindByValue(Request.QueryString("Status")) Is Nothing Then
-                    drp_Status.SelectedValue = Request.QueryString("Status")
-                End If
-                If Not Request.QueryString("Interval") Is Nothing Then
-                    Try
-                        Dim num As Integer = CInt(Request.QueryString("Interval"))
-                        If num < 10 Then
-                            num = 10
-                        End If
-                        txt_Interval.Text = num
-                    Catch ex As Exception
-                        txt_Interval.Text = "30"
-                    End Try
-                End If
-
-                btnUpdate.Enabled = True
-
-                PopulateDataGrid()
+        End If
+        If (Not Session("AuthToken") Is Nothing AndAlso (Not Request.Cookies("AuthToken") Is Nothing)) Then
+            If (Not Session("AuthToken").ToString().Equals(Request.Cookies("AuthToken").Value)) Then
+                Response.Redirect("~/LogOut.aspx")
             End If
+        Else
+            Response.Redirect("~/LogOut.aspx")
+        End If
+        If Session("LoginUser") Is Nothing Then
+            Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
+        ElseIf Request.Form(hidSourceID.UniqueID) <> "" Then
+            ' A grid callback: the rest of the load is skipped, after the checks above.
+        ElseIf (Not (IsPostBack)) Then
+            UpdateCountDetails()
+            LoadFilterLocation()
+            If Not Request.QueryString("Location") Is Nothing AndAlso Not drp_Location.Items.FindByValue(Request.QueryString("Location")) Is Nothing Then
+                drp_Location.SelectedValue = Request.QueryString("Location")
+            End If
+            If Not Request.QueryString("Status") Is Nothing AndAlso Not drp_Status.Items.FindByValue(Request.QueryString("Status")) Is Nothing Then
+                drp_Status.SelectedValue = Request.QueryString("Status")
+            End If
+            If Not Request.QueryString("Interval") Is Nothing Then
+                Try
+                    Dim num As Integer = CInt(Request.QueryString("Interval"))
+                    If num < 10 Then
+                        num = 10
+                    End If
+                    txt_Interval.Text = num
+                Catch ex As Exception
+                    txt_Interval.Text = "30"
+                End Try
+            End If
+
+            btnUpdate.Enabled = True
+
+            PopulateDataGrid()
         End If
     End Sub
     Sub LoadFilterLocation()

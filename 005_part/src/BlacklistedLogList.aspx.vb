@@ -10,77 +10,77 @@ Partial Class Manage_BlacklistedLogList
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
 
-        If (Request.Form(hidSourceID.UniqueID) <> "") Then
-
-
-        Else
-            If (Not Request.FilePath.Contains("Default")) Then
-                Dim strPreviousPage As String = ""
-                If (Not Request.UrlReferrer Is Nothing) Then
-                    strPreviousPage = Request.UrlReferrer.Segments(Request.UrlReferrer.Segments.Length - 1)
-                End If
-
-                If (strPreviousPage = "") Then
-                    Response.Redirect("~/LogOut.aspx")
-                End If
-
+        If (Not Request.FilePath.Contains("Default")) Then
+            Dim strPreviousPage As String = ""
+            If (Not Request.UrlReferrer Is Nothing) Then
+                strPreviousPage = Request.UrlReferrer.Segments(Request.UrlReferrer.Segments.Length - 1)
             End If
 
-            'check for auth token
-            If (Not Session("AuthToken") Is Nothing AndAlso Not Request.Cookies("AuthToken") Is Nothing) Then
-                If (Not Session("AuthToken").ToString().Equals(Request.Cookies("AuthToken").Value)) Then
-                    Response.Redirect("~/LogOut.aspx")
-                End If
-            Else
+            If (strPreviousPage = "") Then
                 Response.Redirect("~/LogOut.aspx")
             End If
 
+        End If
 
-            If Session("LoginUser") Is Nothing Then
-                Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
-            Else
+        'check for auth token
+        If (Not Session("AuthToken") Is Nothing AndAlso Not Request.Cookies("AuthToken") Is Nothing) Then
+            If (Not Session("AuthToken").ToString().Equals(Request.Cookies("AuthToken").Value)) Then
+                Response.Redirect("~/LogOut.aspx")
+            End If
+        Else
+            Response.Redirect("~/LogOut.aspx")
+        End If
 
-                If (Not IsPostBack) Then
 
-                    ddlYear.Items.Add(New ListItem(Now.Year, Now.Year))
-                    ddlYear.Items.Add(New ListItem(Now.Year - 1, Now.Year - 1))
-                    ddlYear.SelectedValue = Now.Year.ToString()
-                    ddlMonth.SelectedValue = Now.ToString("MM")
-                    ddlFromDate.SelectedValue = Now.ToString("dd")
-                    ddlToDate.SelectedValue = Now.ToString("dd")
+        If Session("LoginUser") Is Nothing Then
+            Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
+        Else
 
-                    LoadDevice()
+            If (Request.Form(hidSourceID.UniqueID) <> "") Then
+                ' A grid callback: the rest of the load is skipped, after the checks above.
+                Exit Sub
+            End If
 
-                    If (Not Request.QueryString("Device") Is Nothing) Then
-                        drp_Devices.SelectedValue = Request.QueryString("Device")
-                    End If
-                    If (Not Request.QueryString("FromDay") Is Nothing) Then
-                        ddlFromDate.SelectedValue = Request.QueryString("FromDay")
-                    End If
-                    If (Not Request.QueryString("ToDay") Is Nothing) Then
-                        ddlToDate.SelectedValue = Request.QueryString("ToDay")
-                    End If
-                    If (Not Request.QueryString("Month") Is Nothing) Then
-                        ddlMonth.SelectedValue = Request.QueryString("Month")
-                    End If
-                    If (Not Request.QueryString("Year") Is Nothing) Then
-                        ddlYear.SelectedValue = Request.QueryString("Year")
-                    End If
-                    If (Not Request.QueryString("SortBy") Is Nothing) Then
-                        ddlSortBy.SelectedValue = Request.QueryString("SortBy")
-                    End If
-                    If (Not Request.QueryString("SortOrder") Is Nothing) Then
-                        ddlSortOrder.SelectedValue = Request.QueryString("SortOrder")
-                    End If
-                    If (Not Request.QueryString("PageSize") Is Nothing) Then
-                        txtPageSize.Text = Request.QueryString("PageSize")
-                    End If
+            If (Not IsPostBack) Then
 
+                ddlYear.Items.Add(New ListItem(Now.Year, Now.Year))
+                ddlYear.Items.Add(New ListItem(Now.Year - 1, Now.Year - 1))
+                ddlYear.SelectedValue = Now.Year.ToString()
+                ddlMonth.SelectedValue = Now.ToString("MM")
+                ddlFromDate.SelectedValue = Now.ToString("dd")
+                ddlToDate.SelectedValue = Now.ToString("dd")
+
+                LoadDevice()
+
+                If (Not Request.QueryString("Device") Is Nothing) Then
+                    drp_Devices.SelectedValue = Request.QueryString("Device")
+                End If
+                If (Not Request.QueryString("FromDay") Is Nothing) Then
+                    ddlFromDate.SelectedValue = Request.QueryString("FromDay")
+                End If
+                If (Not Request.QueryString("ToDay") Is Nothing) Then
+                    ddlToDate.SelectedValue = Request.QueryString("ToDay")
+                End If
+                If (Not Request.QueryString("Month") Is Nothing) Then
+                    ddlMonth.SelectedValue = Request.QueryString("Month")
+                End If
+                If (Not Request.QueryString("Year") Is Nothing) Then
+                    ddlYear.SelectedValue = Request.QueryString("Year")
+                End If
+                If (Not Request.QueryString("SortBy") Is Nothing) Then
+                    ddlSortBy.SelectedValue = Request.QueryString("SortBy")
+                End If
+                If (Not Request.QueryString("SortOrder") Is Nothing) Then
+                    ddlSortOrder.SelectedValue = Request.QueryString("SortOrder")
+                End If
+                If (Not Request.QueryString("PageSize") Is Nothing) Then
+                    txtPageSize.Text = Request.QueryString("PageSize")
                 End If
 
-                LoadLogs()
-
             End If
+
+            LoadLogs()
+
         End If
 
 

@@ -243,6 +243,16 @@ Public Class Manage_EmployeeDeviceLogs
         Dim ManualEntryId As Integer = CInt(hdn_EmployeeManualEntryId.Value)
         Dim strTableName As String = "DeviceLogs_" + drp_SelectMonth.SelectedValue.ToString() + "_" + txt_Year.Text
         ListOfIds.Add(ManualEntryId)
+        Dim objOwnLogs As New DataView
+        eTimeTrackLiteLibrary.Manage.ManualEntryManagement.GetESSEmployeeLogDetailsWithFilterExperession(objOwnLogs, CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).CompanyId, GetFilterExpression() + " and DeviceLogId=" + CStr(ManualEntryId), objErrorObj, drp_SelectMonth.SelectedValue.ToString(), txt_Year.Text)
+        If objErrorObj.Message <> "" Then
+            e.Record("Error") = objErrorObj.Message
+            Exit Sub
+        End If
+        If objOwnLogs.Count = 0 Then
+            e.Record("Error") = "Invalid Entry."
+            Exit Sub
+        End If
         eTimeTrackLiteLibrary.Manage.ManualEntryManagement.DeleteManualEntryById(ManualEntryId, objErrorObj, strTableName)
         If objErrorObj.Message <> "" Then
             UserAuditLog.UserName = CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).LoginName

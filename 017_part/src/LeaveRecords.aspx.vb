@@ -337,6 +337,16 @@ Partial Class LeaveRecords
         Dim lint_EmployeeAdvancePaymentId As Integer
         lint_EmployeeAdvancePaymentId = CInt(hdn_EmployeeLeaveEntryId.Value)
         lal_EmployeeLeaveEntry.Add(lint_EmployeeAdvancePaymentId)
+        Dim ldv_OwnEntries As New DataView
+        Manage.LeaveEntryManagement.GetLeaveEntryDetailsWithFilterExperession(ldv_OwnEntries, CType(Session("LoginEmployee"), Employee).CompanyId, True, GetFilterExpression() & " and LeaveEntryId=" & lint_EmployeeAdvancePaymentId, lobj_Error, " asc")
+        If (lobj_Error.Message <> "") Then
+            e.Record("Error") = lobj_Error.Message
+            Exit Sub
+        End If
+        If (ldv_OwnEntries.Count = 0) Then
+            e.Record("Error") = "Leave Entry Not Found. "
+            Exit Sub
+        End If
         Manage.LeaveEntryManagement.DeleteLeaveEntryById(lal_EmployeeLeaveEntry, lobj_Error)
         If (lobj_Error.Message <> "") Then
             lobj_AuditLog.UserName = CType(Session("LoginEmployee"), Employee).LoginName

@@ -196,6 +196,16 @@ Partial Class Manage_EmployeeOutDoorEntries
         Dim templist As New ArrayList()
         Dim id As Integer = hdn_EmployeeOutDoorEntryId.Value
         templist.Add(id)
+        Dim ownEntries As New DataView()
+        Manage.SpecialEntryManagement.GetSpecialEntryDetailsWithFilterExperession(ownEntries, CType(Session("LoginEmployee"), Data.Master.Employee).CompanyId, True, GetFilterExpression() & " and SpecialEntryId=" & id, objErr, " asc")
+        If objErr.Message <> "" Then
+            e.Record("Error") = objErr.Message
+            Exit Sub
+        End If
+        If ownEntries.Count = 0 Then
+            e.Record("Error") = "Invalid Entry."
+            Exit Sub
+        End If
 
         Manage.SpecialEntryManagement.DeleteSpecialEntryById(templist, objErr)
         If objErr.Message <> "" Then

@@ -124,15 +124,15 @@
                     <a href="#" onclick="return OpenBioDetails('<%# Eval("EmployeeCode") %>', '<%# Eval("EmployeeName") %>', '<%# Eval("EmployeeRFIDNumber") %>');">Bio</a>
                 </Template></obout:GridTemplate>
                 <obout:GridTemplate ID="tplFPRegisterBtn" runat="server"><Template>
-                    <a href="RegisterEmployeeFinger.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeName=<%# Eval("EmployeeName") %>">Register Finger</a>
+                    <a href="RegisterEmployeeFinger.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeName=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeName"))) %>">Register Finger</a>
                 </Template></obout:GridTemplate>
                 <obout:GridTemplate ID="tplEmployeePhoto" runat="server"><Template>
-                    <a href="UpdateEmployeeProfilePhoto.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# Eval("EmployeeCode") %>&amp;EmployeeName=<%# Eval("EmployeeName") %>">Photo</a>
+                    <a href="UpdateEmployeeProfilePhoto.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeCode"))) %>&amp;EmployeeName=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeName"))) %>">Photo</a>
                 </Template></obout:GridTemplate>
                 <obout:GridTemplate ID="tplShiftDetailsBtn" runat="server"><Template><a href="EmployeesShifts.aspx">Shifts</a></Template></obout:GridTemplate>
                 <obout:GridTemplate ID="tplLeaveSummaryBtn" runat="server"><Template><a href="EmployeesLeaveSummary.aspx">Leave Summary</a></Template></obout:GridTemplate>
                 <obout:GridTemplate ID="tplPayDetailsBtn" runat="server"><Template>
-                    <a href="EmployeePayDetails.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# Eval("EmployeeCode") %>&amp;EmployeeName=<%# Eval("EmployeeName") %>">Pay Details</a>
+                    <a href="EmployeePayDetails.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeCode"))) %>&amp;EmployeeName=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeName"))) %>">Pay Details</a>
                 </Template></obout:GridTemplate>
             </Templates>
         </obout:Grid>

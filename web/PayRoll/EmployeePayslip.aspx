@@ -73,7 +73,7 @@
                     <Template><label><input type="checkbox" onclick="SelectAllPayslips(this);" /> All</label></Template>
                 </obout:GridTemplate>
                 <obout:GridTemplate ID="tplEditBtn" runat="server">
-                    <Template><a href="AddOrUpdateEmployeePaySlip.aspx?PaySlipRecordId=<%# Eval("PaySlipRecordId") %>&amp;EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# Eval("EmployeeCode") %>&amp;EmployeeName=<%# Eval("EmployeeName") %>">Edit</a></Template>
+                    <Template><a href="AddOrUpdateEmployeePaySlip.aspx?PaySlipRecordId=<%# Eval("PaySlipRecordId") %>&amp;EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeCode"))) %>&amp;EmployeeName=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeName"))) %>">Edit</a></Template>
                 </obout:GridTemplate>
                 <obout:GridTemplate ID="tplDeleteBtn" runat="server">
                     <Template><a href="#" onclick="if (confirm('Delete this payslip?')) { __doPostBack('<%# Container.Grid.UniqueID %>', 'Delete:<%# Container.RowIndex %>'); } return false;">Delete</a></Template>

@@ -36,7 +36,7 @@
                 </obout:GridTemplate>
                 <obout:GridTemplate ID="tplEditBtn" runat="server">
                     <Template>
-                        <a href="../Manage/EmployeeSalaryStructure.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# Eval("EmployeeCode") %>&amp;EmployeeName=<%# Eval("EmployeeName") %>&amp;SalaryStructureId=<%# Eval("SalaryStructureId") %>">Edit</a>
+                        <a href="../Manage/EmployeeSalaryStructure.aspx?EmployeeId=<%# Eval("EmployeeId") %>&amp;EmployeeCode=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeCode"))) %>&amp;EmployeeName=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeName"))) %>&amp;SalaryStructureId=<%# Eval("SalaryStructureId") %>">Edit</a>
                         <a href="#" onclick="if (confirm('Delete this salary structure?')) { document.getElementById('Hdn_SalaryStructureId').value = '<%# Eval("SalaryStructureId") %>'; __doPostBack('<%# Container.Grid.UniqueID %>', 'Delete:<%# Container.RowIndex %>'); } return false;">Delete</a>
                     </Template>
                 </obout:GridTemplate>

@@ -31,7 +31,7 @@
                     <Template><%# Eval("LoanDate", "{0:dd/MM/yyyy}") %></Template>
                 </obout:GridTemplate>
                 <obout:GridTemplate ID="tplLoanRepaymentBtn" runat="server">
-                    <Template><a href="LoanRepayment.aspx?LoanId=<%# Eval("LoanId") %>&amp;EmployeeCode=<%# Eval("EmployeeCode") %>&amp;EmployeeName=<%# Eval("EmployeeName") %>"><%# Eval("LoanRepaymentCount") %></a></Template>
+                    <Template><a href="LoanRepayment.aspx?LoanId=<%# Eval("LoanId") %>&amp;EmployeeCode=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeCode"))) %>&amp;EmployeeName=<%# HttpUtility.UrlEncode(Convert.ToString(Eval("EmployeeName"))) %>"><%# Eval("LoanRepaymentCount") %></a></Template>
                 </obout:GridTemplate>
                 <obout:GridTemplate ID="tplAddBtn" runat="server">
                     <Template><a href="#" onclick="return ShowLoan(null);">Add Loan</a></Template>

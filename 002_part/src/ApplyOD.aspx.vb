@@ -156,7 +156,7 @@ Partial Public Class ApplyOD
         If li.Selected Then
           MailBody = ""
           MailBody = MailContent
-          tmp = Request.Url.GetLeftPart(System.UriPartial.Authority) & ResolveUrl("~/Default.aspx")
+          tmp = New Uri(Request.Url, ResolveUrl("~/Default.aspx")).AbsoluteUri
           MailBody = MailBody & tmp & "?Page=DepartmentEntries/OutDoorEntries.aspx"
           Objtmp = New Employee()
           Dim errObj As ErrorObj = New ErrorObj()

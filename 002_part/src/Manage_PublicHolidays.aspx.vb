@@ -51,7 +51,7 @@ Partial Class Manage_PublicHolidays
         objError = New ErrorObj
         HolidayManagement.GetHolidayDetailsWithFilterExperession(Holiday, True, CStr((DirectCast(Session("LoginEmployee"), Employee)).CompanyId), FilterExpression, objError)
         If objError.Message <> "" Then
-            ClientScript.RegisterStartupScript(Me.GetType(), "HolidayError", "alert('" & objError.Message.Replace("\", "\\").Replace("'", "\'").Replace("<", "\u003c").Replace(vbCr, " ").Replace(vbLf, " ") & "');", True)
+            ClientScript.RegisterStartupScript(Me.GetType(), "HolidayError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(objError.Message) & "');", True)
         Else
             Dim HolidayView As DataView
             Dim Empgroup As String = ""

@@ -305,7 +305,7 @@ Partial Class Reports_DailyAttendanceReport
             i = i + 1
         End While
         eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(CalculateConnection)
-        If EmployeeIdList IsNot Nothing Then EmployeeIdList.Clear()
+        EmployeeIdList.Clear()
         EmployeeIdList = Nothing
         ' If AttendanceDataset is still Nothing here, the exception from Clear is swallowed by the
         ' empty Catch.

@@ -261,7 +261,7 @@ Public Class Manage_AttendenceLog
     ''' </summary>
     Public Sub ShowMessage(ByVal Msg As String)
         'Message box format statement
-        Dim strScript As String = "<script language=JavaScript> alert('" + Msg.Replace("\", "\\").Replace("'", "\'") + "'); </script>"
+        Dim strScript As String = "<script language=JavaScript> alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Msg) + "'); </script>"
         'register that javascript 
         ClientScript.RegisterClientScriptBlock(Me.GetType(), "regJSval", strScript)
     End Sub

@@ -134,7 +134,7 @@ Partial Class Manage_CanteenItems
         eTimeTrackLiteLibrary.Manage.CanteenItemManagement.GetCanteenItemDetails(DvCanteenItem, objError)
 
         If objError.Message <> "" Then
-            Page.ClientScript.RegisterStartupScript(Me.GetType(), "PopulateError", "alert('" & objError.Message.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, " ").Replace(vbLf, " ").Replace("<", "\x3C") & "');", True)
+            Page.ClientScript.RegisterStartupScript(Me.GetType(), "PopulateError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(objError.Message) & "');", True)
             Return
         End If
         DvCanteenItem.Table.Columns("CANTEENITEMID").ColumnName = "CanteenItemId"

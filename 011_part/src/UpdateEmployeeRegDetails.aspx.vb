@@ -24,13 +24,13 @@ Partial Class Manage_UpdateEmployeeRegDetails
             End If
         End If
 
-            If Session("AuthToken") IsNot Nothing AndAlso Request.Cookies("AuthToken") IsNot Nothing Then
-                If Not Session("AuthToken").ToString.Equals(Request.Cookies("AuthToken").Value) Then
-                    Response.Redirect("~/LogOut.aspx")
-                End If
-            Else
+        If Session("AuthToken") IsNot Nothing AndAlso Request.Cookies("AuthToken") IsNot Nothing Then
+            If Not Session("AuthToken").ToString.Equals(Request.Cookies("AuthToken").Value) Then
                 Response.Redirect("~/LogOut.aspx")
             End If
+        Else
+            Response.Redirect("~/LogOut.aspx")
+        End If
 
         If (IsPostBack = False) Then
             If Session("LoginUser") Is Nothing Then

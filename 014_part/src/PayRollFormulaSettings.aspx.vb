@@ -224,7 +224,7 @@ Partial Public Class PayRoll_PayRollFormulaSettings
     ''' An existing formula name is updated in place; a new name is added, so each name has at most
     ''' one stored row.
     ''' </summary>
-    Private Sub SaveFormula(ByVal objPayrollFormula As PayrollFormula, ByVal ObjError As ErrorObj)
+    Private Sub SaveFormula(ByVal objPayrollFormula As PayrollFormula, ByRef ObjError As ErrorObj)
         ObjError = New ErrorObj
         If (CheckFormulaExistsOrNot(objPayrollFormula.FormulaName) = True) Then
             Call eTimeTrackLiteLibrary.Manage.PayrollFormulaManagement.UpdatePayrollFormula(objPayrollFormula, ObjError)
@@ -235,7 +235,7 @@ Partial Public Class PayRoll_PayRollFormulaSettings
     ''' <summary>
     ''' Only the formula name is passed to the delete call; the formula value plays no part.
     ''' </summary>
-    Private Sub DeleteFormula(ByVal objPayrollFormula As PayrollFormula, ByVal ObjError As ErrorObj)
+    Private Sub DeleteFormula(ByVal objPayrollFormula As PayrollFormula, ByRef ObjError As ErrorObj)
         ObjError = New ErrorObj
         Call eTimeTrackLiteLibrary.Manage.PayrollFormulaManagement.DeletePayrollFormula(objPayrollFormula.FormulaName, ObjError)
     End Sub

@@ -98,6 +98,10 @@ Partial Class PayRoll_Loan
         Dim objEmployee As New eTimeTrackLiteLibrary.Data.Master.Employee
         objEmployee.EmployeeCode = e.Record("EmployeeCode").ToString().Split(":"c)(0)
         eTimeTrackLiteLibrary.Manage.EmployeeManagement.getEmployeeIdbyEmployeeCode(objEmployee, errorObj)
+        If errorObj.Message <> "" Then
+            e.Record("Error") = errorObj.Message
+            Exit Sub
+        End If
         ObjLoan.EmployeeId = objEmployee.EmployeeId
 
         errorObj = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
@@ -130,6 +134,10 @@ Partial Class PayRoll_Loan
                     Hdn_AddedLoanId.Value = ObjLoan.LoanId
                 End If
             Else
+                If Not LoanBelongsToUser(ObjLoan.LoanId) Then
+                    e.Record("Error") = "Loan not found."
+                    Exit Sub
+                End If
                 eTimeTrackLiteLibrary.Manage.LoanManagement.UpdateLoan(ObjLoan, errorObj)
                 If errorObj.Message <> "" Then
                     e.Record("Error") = errorObj.Message
@@ -148,6 +156,10 @@ Partial Class PayRoll_Loan
         Dim errorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim LoanId As Integer
         LoanId = CInt(Hdn_LoanId.Value)
+        If Not LoanBelongsToUser(LoanId) Then
+            e.Record("Error") = "Loan not found."
+            Exit Sub
+        End If
         eTimeTrackLiteLibrary.Manage.LoanManagement.DeleteLoan(LoanId, errorObj)
         If errorObj.Message <> "" Then
             e.Record("Error") = errorObj.Message
@@ -157,12 +169,23 @@ Partial Class PayRoll_Loan
 
     End Sub
 
+    Private Function LoanBelongsToUser(ByVal LoanId As Integer) As Boolean
+        Dim errorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
+        Dim dv_data As New DataView
+        eTimeTrackLiteLibrary.Manage.LoanManagement.GetLoanListwithFilterExpression(dv_data, "LoanId=" & LoanId, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, errorObj)
+        Return errorObj.Message = "" AndAlso dv_data.Count > 0
+    End Function
+
     Private Sub PopulateDatagrid()
         Dim errorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim dv_data As New DataView
         Dim StrExpression As String
         StrExpression = "LoanId>0"
         eTimeTrackLiteLibrary.Manage.LoanManagement.GetLoanListwithFilterExpression(dv_data, StrExpression, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, errorObj)
+        If errorObj.Message <> "" Then
+            ShowMessage(errorObj.Message)
+            Exit Sub
+        End If
         dv_data.Table.Columns.Add("LoanRepaymentCount")
         dv_data.Table.Columns.Add("BalanceAmount")
         For Each obj As DataRow In dv_data.Table.Rows
@@ -171,13 +194,16 @@ Partial Class PayRoll_Loan
             Dim LoanId As Integer = obj("LoanId")
 
             eTimeTrackLiteLibrary.Manage.LoanRepaymentManagement.GetLoanRepaymentsByLoanId(LoanId, dv_RepaymentData, errorObj)
+            If errorObj.Message <> "" Then
+                Exit For
+            End If
             obj("LoanRepaymentCount") = dv_RepaymentData.Count
             Dim RunningAmount As Double = 0
             Dim TotalAmount As Double = CDbl(obj("TotalAmount"))
             RunningAmount = TotalAmount
             For Each objRepayment As DataRow In dv_RepaymentData.Table.Rows
                 If objRepayment("RepaymentYear") < Now.Year Or (objRepayment("RepaymentYear") = Now.Year And objRepayment("RepaymentMonth") < Now.Month) Then
-                    RunningAmount = RunningAmount - CInt(objRepayment("TotalAmount"))
+                    RunningAmount = RunningAmount - CDbl(objRepayment("TotalAmount"))
                 End If
             Next
             obj("BalanceAmount") = Math.Round(RunningAmount, 2)

@@ -35,8 +35,8 @@ Partial Public Class PayRoll_LoanRepayment
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
+            CheckPermission()
             If Not IsPostBack Then
-                CheckPermission()
                 lbl_LoanDetails.Text = "Employee Name:- " + System.Web.HttpUtility.HtmlEncode(Request.QueryString("EmployeeCode")) + ":" + System.Web.HttpUtility.HtmlEncode(Request.QueryString("EmployeeName"))
                 LoadLoanMonthAndYear()
                 PopulateDatagrid()

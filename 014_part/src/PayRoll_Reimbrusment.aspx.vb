@@ -35,8 +35,8 @@ Partial Public Class PayRoll_Reimbrusment
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
+            CheckPermission()
             If Not IsPostBack Then
-                CheckPermission()
 
                 LoadValueInDropDownForDate()
                 LoadEmployeeCode()
@@ -137,6 +137,10 @@ Partial Public Class PayRoll_Reimbrusment
         Dim objEmployee As New eTimeTrackLiteLibrary.Data.Master.Employee
         objEmployee.EmployeeCode = e.Record("EmployeeCode").ToString.Split(":")(0)
         eTimeTrackLiteLibrary.Manage.EmployeeManagement.getEmployeeIdbyEmployeeCode(objEmployee, errObj)
+        If Not errObj.Message = "" Then
+            e.Record("Error") = errObj.Message
+            Exit Sub
+        End If
 
         errObj = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim objReimbursement As New eTimeTrackLiteLibrary.Data.Master.Reimbursement
@@ -183,6 +187,16 @@ Partial Public Class PayRoll_Reimbrusment
         Dim errobj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim Reimbursementid As Integer
         Reimbursementid = CType(Hdn_ReimbursementId.Value, Integer)
+        Dim dvOwned As New System.Data.DataView
+        eTimeTrackLiteLibrary.Manage.ReimbursementManagement.GetReimbursementList(dvOwned, " ReimbursementId=" & Reimbursementid.ToString() & " ", CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, errobj)
+        If Not errobj.Message = "" Then
+            e.Record("Error") = errobj.Message
+            Exit Sub
+        End If
+        If dvOwned.Count = 0 Then
+            e.Record("Error") = "Reimbursement not found."
+            Exit Sub
+        End If
         eTimeTrackLiteLibrary.Manage.ReimbursementManagement.DeleteReimbursement(Reimbursementid, errobj)
         If Not errobj.Message = "" Then
             e.Record("Error") = errobj.Message

@@ -239,20 +239,23 @@ Public Class Reports_CustomOTReport
         Try
             NormalOTValue = CDbl(txt_NormalOTValue.Text)
         Catch exAll As Exception
-
+            DisplayMessageBox("Invalid Normal OT Value.")
+            Exit Sub
         End Try
         Try
             HolidayValue = CDbl(txt_HolidayOTValue.Text)
         Catch exAll As Exception
-
+            DisplayMessageBox("Invalid Holiday OT Value.")
+            Exit Sub
         End Try
         Try
             WEValue = CDbl(txt_WeeklyOffOTValue.Text)
         Catch exAll As Exception
-
+            DisplayMessageBox("Invalid Weekly Off OT Value.")
+            Exit Sub
         End Try
         ' The settings are saved before any date check, so they are stored even when the report is
-        ' then refused. A multiplier that fails to parse is stored as 1, not as the typed text.
+        ' then refused. A multiplier that fails to parse stops the request before anything is saved.
         eTimeTrackLiteLibrary.Manage.ReportManagement.UpdateCustomOTSettings(txt_WorkDurationCode.Text.Trim, txt_NormalOTCode.Text.Trim, txt_HolidayCode.Text.Trim, txt_WeeklyOffCode.Text.Trim, NormalOTValue, HolidayValue, WEValue, objError)
         Dim strFromDate As String = ""
         Dim strToDate As String = ""
@@ -460,7 +463,7 @@ Public Class Reports_CustomOTReport
         Dim HolidayValue As Double = 1
         Dim WEValue As Double = 1
         ' The multipliers are parsed again from the text boxes on every call. Text that CDbl
-        ' cannot read falls back to 1, the same fallback the click handler saves.
+        ' cannot read falls back to 1, though the click handler refuses such text before this runs.
         Try
             NormalOTValue = CDbl(txt_NormalOTValue.Text)
         Catch exAll As Exception

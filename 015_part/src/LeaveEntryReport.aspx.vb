@@ -964,7 +964,7 @@ Public Class Reports_LeaveEntryReport
 
         ' Deleting comes before recalculating; in the opposite order the new results would be
         ' removed.
-        CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), User).CompanyIdList, FilterExpression, FromDate, Todate, Me.objError)
+        CalculateAttendenceManagement.DeleteAttendanceLogByFilter(CType(Session("LoginUser"), User).CompanyIdList, FilterExpression, FromDate, Todate, objError)
         If objError.Message <> "" Then
             DisplayMessageBox(objError.Message)
             Exit Sub
@@ -1507,12 +1507,11 @@ Public Class Reports_LeaveEntryReport
 
         If objDataView.Count > 0 Then
             While Startdate <= Todate
-                ' Each day's window ends at 23:59:00, so a log stamped in the last minute of a day
-                ' lies outside it.
+                ' Each day's window runs up to, but not including, midnight of the next day.
                 Dim FromDateTemp = Startdate.ToString("dd-MMM-yyyy") & " 00:00:00"
-                Dim ToDateTemp = Startdate.ToString("dd-MMM-yyyy") & " 23:59:00"
+                Dim ToDateTemp = Startdate.AddDays(1).ToString("dd-MMM-yyyy") & " 00:00:00"
                 Dim objDatatable As DataTable = objDataView.ToTable
-                objDateWiseView = New DataView(objDatatable, "LogDate >= #" & FromDateTemp & "# and LogDate <= #" & ToDateTemp & "#", "", DataViewRowState.CurrentRows)
+                objDateWiseView = New DataView(objDatatable, "LogDate >= #" & FromDateTemp & "# and LogDate < #" & ToDateTemp & "#", "", DataViewRowState.CurrentRows)
                 If objDateWiseView.Count > 0 Then
                     objDateWiseView.Sort = "LogDate Asc"
                     For index As Integer = 0 To objDateWiseView.Count - 1
@@ -1555,9 +1554,9 @@ Public Class Reports_LeaveEntryReport
         If objDataView.Count > 0 Then
             While Startdate <= Todate
                 Dim FromDateTemp = Startdate.ToString("dd-MMM-yyyy") & " 00:00:00"
-                Dim ToDateTemp = Startdate.ToString("dd-MMM-yyyy") & " 23:59:00"
+                Dim ToDateTemp = Startdate.AddDays(1).ToString("dd-MMM-yyyy") & " 00:00:00"
                 Dim objDatatable As DataTable = objDataView.ToTable
-                objDateWiseView = New DataView(objDatatable, "LogDate >= #" & FromDateTemp & "# and LogDate <= #" & ToDateTemp & "#", "", DataViewRowState.CurrentRows)
+                objDateWiseView = New DataView(objDatatable, "LogDate >= #" & FromDateTemp & "# and LogDate < #" & ToDateTemp & "#", "", DataViewRowState.CurrentRows)
                 If objDateWiseView.Count > 0 Then
                     objDateWiseView.Sort = "LogDate Asc"
                     For index As Integer = 0 To objDateWiseView.Count - 1
@@ -1851,13 +1850,13 @@ Public Class Reports_LeaveEntryReport
                             Dim StartTime As Date = CDate(CDate(objDataView(index).Item("Logdate")).ToString("yyyy-MM-dd") & " " & objCanteenTimingView(Count).Item("BeginTime"))
                             Dim EndTime As Date = CDate(CDate(objDataView(index).Item("Logdate")).ToString("yyyy-MM-dd") & " " & objCanteenTimingView(Count).Item("EndTime"))
                             ' For a slot whose begin time is later than its end, such as 22:00 to
-                            ' 02:00, the window is rebuilt to run from 22:00 on the day before the
-                            ' punch to 02:00 on the punch day. StartTime's date always equals the
-                            ' punch date at this point, so the first branch is the one taken. A
-                            ' punch at 01:30 then falls inside the window.
+                            ' 02:00, a punch before the begin time gets a window from 22:00 on the
+                            ' day before the punch to 02:00 on the punch day, so a punch at 01:30
+                            ' falls inside it. A later punch keeps a window starting at 22:00 on
+                            ' the punch day.
                             If StartTime > EndTime Then
                                 EndTime = DateAdd(DateInterval.Day, 1, EndTime)
-                                If CDate(StartTime.ToString("yyyy-MM-dd")) >= CDate(objDataView(index).Item("Logdate")).Date Then
+                                If CDate(objDataView(index).Item("Logdate")) < StartTime Then
                                     StartTime = DateAdd(DateInterval.Day, -1, StartTime)
                                     EndTime = DateAdd(DateInterval.Day, -1, EndTime)
 

@@ -1,8 +1,8 @@
 Public Class ErrorMessage
     ''' <summary>
-    ''' Shared, so one value serves the whole application and every request overwrites it.
+    ''' Held per thread, so each request on its own thread keeps its own value.
     ''' </summary>
-    Private Shared mCustomError As String
+    <ThreadStatic()> Private Shared mCustomError As String
 
     Public Shared Property CustomError() As String
         Get

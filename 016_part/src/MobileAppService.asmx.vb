@@ -110,6 +110,7 @@ Public Class MobileAppService
             Using ms As New MemoryStream(bytes)
                 img = System.Drawing.Image.FromStream(ms)
             End Using
+            Dim imgDecoded As System.Drawing.Image = img
             Try
 
 
@@ -121,6 +122,8 @@ Public Class MobileAppService
             Catch ex As Exception
                 bytes = converted
             End Try
+            If img IsNot imgDecoded Then img.Dispose()
+            imgDecoded.Dispose()
         Catch exx As Exception
 
         End Try
@@ -197,7 +200,7 @@ Public Class MobileAppService
 
                     End If
                 Catch ex As Exception
-
+                    Return "Invalid Geofence Location."
                 End Try
 
                 objError = New ErrorObj
@@ -206,7 +209,7 @@ Public Class MobileAppService
                 Dim PunchDateTime As Date = Now
                 Try
                     MobileServiceManagement.GetMobileDeviceId(objDevice, objError)
-                    PunchDateTime = Now.AddMinutes(-330)
+                    PunchDateTime = DateTime.UtcNow
                     PunchDateTime = PunchDateTime.AddMinutes(objDevice.TimeZone)
 
                 Catch ex As Exception
@@ -237,6 +240,28 @@ Public Class MobileAppService
 
         Return "Success"
 
+    End Function
+
+    Private Function CanAccessEmployee(ByVal LoginName As String, ByVal TargetEmployeeId As String, ByVal AllowSelf As Boolean) As Boolean
+        Dim dsCaller As New DataSet
+        MobileServiceManagement.GetEmployeesDetailsByLoginName(LoginName, dsCaller, New ErrorObj)
+        If dsCaller.Tables.Count = 0 OrElse dsCaller.Tables(0).Rows.Count = 0 Then Return False
+        Dim TargetId As Integer = CInt(TargetEmployeeId)
+        Dim CallerId As String = dsCaller.Tables(0).Rows(0).Item("EmployeeId").ToString
+        If CallerId = TargetId.ToString Then Return AllowSelf
+        Dim objCaller As New Employee
+        objCaller.EmployeeId = CallerId
+        objCaller.CompanyId = dsCaller.Tables(0).Rows(0).Item("CompanyId").ToString
+        MobileServiceManagement.GetEmployeeDepartmentsList(objCaller, New ErrorObj)
+        If objCaller.EmployeeDepartmentList Is Nothing OrElse objCaller.EmployeeDepartmentList.Count = 0 Then Return False
+        Dim filterExp As String = " DepartmentId in("
+        For Each strID As Integer In objCaller.EmployeeDepartmentList
+            filterExp = filterExp & strID & ","
+        Next
+        filterExp = filterExp.Remove(filterExp.LastIndexOf(",")) & ") and EmployeeId=" & TargetId
+        Dim dvTarget As New DataView
+        MobileServiceManagement.GetEmployeeDetailsWithFilterExperession(dvTarget, objCaller.CompanyId, filterExp, New ErrorObj)
+        Return dvTarget IsNot Nothing AndAlso dvTarget.Count > 0
     End Function
 
     Sub GetParallelDatabaseExportDetails()
@@ -770,7 +795,7 @@ Public Class MobileAppService
 
             End Try
 
-            If EmpId <> "" Then
+            If EmpId <> "" AndAlso CanAccessEmployee(LoginName, EmployeeId, True) Then
 
                 objError = New ErrorObj
                 Dim varDatasetatt As New DataSet()
@@ -1210,6 +1235,10 @@ Public Class MobileAppService
 
                 objLeaveEntry.LastModifiedBy = objEmployee.EmployeeName
 
+                If Not CanAccessEmployee(LoginName, EmployeeId, True) Then
+                    Return "Fail"
+                End If
+
                 If objLeaveEntry.LeaveEntryId = 0 Then
 
 
@@ -1255,6 +1284,12 @@ Public Class MobileAppService
         Dim leaveid As Integer
         leaveid = LeaveEntryId
         leaveEntryIdList.Add(leaveid)
+
+        Dim dsLeave As New DataSet
+        MobileServiceManagement.GetLeaveEntries(LoginName, " LeaveEntryId=" & leaveid, dsLeave, New ErrorObj)
+        If dsLeave.Tables.Count = 0 OrElse dsLeave.Tables(0).Rows.Count = 0 OrElse Not CanAccessEmployee(LoginName, dsLeave.Tables(0).Rows(0).Item("EmployeeId").ToString, True) Then
+            Return "Fail"
+        End If
 
 
         MobileServiceManagement.DeleteLeaveEntryById(leaveEntryIdList, objError)
@@ -1312,6 +1347,10 @@ Public Class MobileAppService
                 objLeaveEntry.FromDate = CDate(dtFromDate)
                 objLeaveEntry.ToDate = CDate(dtToDate)
                 objLeaveEntry.Remarks = Remarks.Replace("'", "''")
+
+                If IsApproved AndAlso Not CanAccessEmployee(LoginName, EmployeeId, False) Then
+                    Return "Fail"
+                End If
 
                 If IsApproved Then
                     objLeaveEntry.IsApproved = -1
@@ -1811,6 +1850,12 @@ Public Class MobileAppService
         leaveid = ODEntryId
         leaveEntryIdList.Add(leaveid)
 
+        Dim dsOD As New DataSet
+        MobileServiceManagement.GetODEntries(LoginName, " SpecialEntryId=" & leaveid, dsOD, New ErrorObj)
+        If dsOD.Tables.Count = 0 OrElse dsOD.Tables(0).Rows.Count = 0 OrElse Not CanAccessEmployee(LoginName, dsOD.Tables(0).Rows(0).Item("EmployeeId").ToString, True) Then
+            Return "Fail"
+        End If
+
 
         MobileServiceManagement.DeleteODEntryById(leaveEntryIdList, objError)
 
@@ -1864,6 +1909,10 @@ Public Class MobileAppService
                 objSpecialLeaveEntry.FromDate = CDate(dtFromDate)
                 objSpecialLeaveEntry.ToDate = CDate(dtToDate)
                 objSpecialLeaveEntry.Remarks = Remarks.Replace("'", "''")
+
+                If IsApproved AndAlso Not CanAccessEmployee(LoginName, EmployeeId, False) Then
+                    Return "Fail"
+                End If
 
                 If IsApproved Then
                     objSpecialLeaveEntry.IsApproved = -1

@@ -1506,7 +1506,7 @@ Public Class WebAPIService
                 CommandIds = CommandIds + TempCommandId.ToString() + ","
             End If
             FirstCommandId = TempCommandId
-            If objError.Message <> "" Then
+            If objError.Message = "" Then
                 If MasterId = "1" Then
                     ' Add Command to Slaves Based on Master
                     Dim dvDevicelist As New DataView

@@ -69,6 +69,10 @@ Public Class WebService
         objDevice = New eTimeTrackLiteLibrary.Data.Master.Device
         objError = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
 
+        If UserLogin(UserName, Password) <> 1 Then
+            Return 3
+        End If
+
         eTimeTrackLiteLibrary.Manage.DeviceManagement.GetDeviceIdByName(DoorControllerName, DoorControllerDeviceId, objError)
 
         If objError.Message = "" Then
@@ -171,6 +175,9 @@ Public Class WebService
         Dim DateTime1 As String = Now.ToString("yyyy-MM-dd HH:mm:ss")
         Dim DeviceId As Integer = 0
         eTimeTrackLiteLibrary.Manage.DeviceManagement.GetDeviceIdByName(DeviceSName, DeviceId, obj)
+        If obj.Message <> "" Or DeviceId = 0 Then
+            Exit Sub
+        End If
         obj = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         eTimeTrackLiteLibrary.Manage.DeviceManagement.AddDeviceConnectivityStatus(DateTime1, DeviceId, DeviceStatus, "Downloader exe", obj)
     End Sub

@@ -61,6 +61,7 @@ Partial Class Manage_EmployeeLeaves
         Dim strFilter As String = GetFilterExpression()
         Manage.EmployeeManagement.GetEmployeeDetailsWithFilterExperession(dv, CType(Session("LoginEmployee"), Data.Master.Employee).CompanyId, True, strFilter, errObj, " asc")
         If errObj.Message <> "" Then
+            lbl_EmpName.Text = Server.HtmlEncode(errObj.Message)
         Else
             ' The grid's DataValueField and the filter both use "EmployeeId", so the column is
             ' renamed before binding.
@@ -74,13 +75,15 @@ Partial Class Manage_EmployeeLeaves
             ddl_EmployeeCode.DataValueField = "EmployeeCode"
             ddl_EmployeeCode.DataBind()
 
-            Dim employee As New Data.Master.Employee
             ' After DataBind the first employee is selected; an empty list leaves SelectedValue
-            ' empty and CInt throws.
-            employee.EmployeeId = CInt(ddlEmployee.SelectedValue.ToString())
-            Dim eobj As New Data.Common.ErrorObj
-            Manage.EmployeeManagement.GetEmployeeotherDetailsById(employee, eobj)
-            lbl_EmpName.Text = employee.EmployeeCode & ":" & CType(ddlEmployee.SelectedItem.Text.ToString(), String)
+            ' empty, so the lookup is skipped.
+            If ddlEmployee.Items.Count > 0 Then
+                Dim employee As New Data.Master.Employee
+                employee.EmployeeId = CInt(ddlEmployee.SelectedValue.ToString())
+                Dim eobj As New Data.Common.ErrorObj
+                Manage.EmployeeManagement.GetEmployeeotherDetailsById(employee, eobj)
+                lbl_EmpName.Text = employee.EmployeeCode & ":" & CType(ddlEmployee.SelectedItem.Text.ToString(), String)
+            End If
 
         End If
 
@@ -130,6 +133,10 @@ Partial Class Manage_EmployeeLeaves
 
     End Sub
     Private Sub PopulateDatagrid()
+
+        If ddlEmployee.Items.Count = 0 Then
+            Return
+        End If
 
         Dim employee As New Data.Master.Employee
         employee.EmployeeId = CInt(ddlEmployee.SelectedValue.ToString())
@@ -255,10 +262,12 @@ Partial Class Manage_EmployeeLeaves
 
             i = i + 1
         End While
-        ' eobj1 is passed to all three lookups. If it carries a message afterwards, the grid keeps
-        ' its previous rows.
+        ' eobj1 is passed to all three lookups. If it carries a message afterwards, the grid is
+        ' cleared and the message is shown.
         If eobj1.Message <> "" Then
-
+            lbl_EmpName.Text = lbl_EmpName.Text & " " & Server.HtmlEncode(eobj1.Message)
+            Dg_EmployeeLeaves.DataSource = LeaveTypedv.Table.Clone().DefaultView
+            Dg_EmployeeLeaves.DataBind()
         Else
 
             Dg_EmployeeLeaves.DataSource = LeaveTypedv

@@ -83,8 +83,9 @@ Partial Class EmployeesProfile
 
         Dim strWhereClause As String = GetFilterExpression()
         EmployeeManagement.GetEmployeeDetailsWithFilterExperession(dvEmployeeDetails, CStr(CType(Session("LoginEmployee"), Employee).CompanyId), True, strWhereClause, objError, " asc")
-        ' On a lookup error the grid is not rebound and no message is shown.
+        ' On a lookup error the grid is not rebound and the message is shown in an alert.
         If objError.Message <> "" Then
+            Page.ClientScript.RegisterStartupScript(Me.GetType(), "EmployeeDetailsError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(objError.Message) & "');", True)
             Exit Sub
         End If
         Dg_Employee.DataSource = dvEmployeeDetails

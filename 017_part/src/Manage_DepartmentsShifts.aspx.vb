@@ -103,6 +103,7 @@ Public Class Manage_DepartmentsShifts
         str = GetFilterExpression()
         CompanyDepartmentShiftManagement.GetDepartmentDetailsWithFilterExperession(dv, CType(Session("LoginEmployee"), Master.Employee).CompanyId, str, ErrorObj)
         If ErrorObj.Message <> "" Then
+            ClientScript.RegisterStartupScript(Me.GetType(), "LoadError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(ErrorObj.Message) & "');", True)
             Exit Sub
         End If
 

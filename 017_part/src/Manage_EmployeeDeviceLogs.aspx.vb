@@ -139,10 +139,14 @@ Public Class Manage_EmployeeDeviceLogs
         Dim objErrorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim objLogRecordsList As New DataView
         Dim FilterExpersion As String
+        If CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).EmployeeDepartmentList.Count = 0 Then
+            Exit Sub
+        End If
         FilterExpersion = GetFilterExpression()
         eTimeTrackLiteLibrary.Manage.ManualEntryManagement.GetESSEmployeeLogDetailsWithFilterExperession(objLogRecordsList, CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).CompanyId, FilterExpersion, objErrorObj, drp_SelectMonth.SelectedValue.ToString(), txt_Year.Text)
         If objErrorObj.Message <> "" Then
             'Error in retrieving the records.Please try again
+            ShowMessage("Error in retrieving the records. Please try again")
         Else
             objLogRecordsList.Table.Columns("ISAPPROVED").ColumnName = "IsApproved"
             objLogRecordsList.Table.Columns("DEVICEID").ColumnName = "DeviceId"
@@ -242,6 +246,10 @@ Public Class Manage_EmployeeDeviceLogs
         Dim ListOfIds As New ArrayList
         Dim ManualEntryId As Integer = CInt(hdn_EmployeeManualEntryId.Value)
         Dim strTableName As String = "DeviceLogs_" + drp_SelectMonth.SelectedValue.ToString() + "_" + txt_Year.Text
+        If CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).EmployeeDepartmentList.Count = 0 Then
+            e.Record("Error") = "Record not found."
+            Exit Sub
+        End If
         ListOfIds.Add(ManualEntryId)
         Dim objOwnLogs As New DataView
         eTimeTrackLiteLibrary.Manage.ManualEntryManagement.GetESSEmployeeLogDetailsWithFilterExperession(objOwnLogs, CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).CompanyId, GetFilterExpression() + " and DeviceLogId=" + CStr(ManualEntryId), objErrorObj, drp_SelectMonth.SelectedValue.ToString(), txt_Year.Text)

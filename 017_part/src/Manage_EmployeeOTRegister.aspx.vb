@@ -67,7 +67,11 @@ Partial Class Manage_EmployeeOTRegister
         For Each EmployeeId As Integer In DepartmentIdList
             FilterExpression += EmployeeId & ","
         Next
-        ' The last comma is the loop's trailing one, so the department list must not be empty.
+        ' With no departments, NULL stands in so the list matches nothing.
+        If DepartmentIdList.Count = 0 Then
+            FilterExpression += "NULL,"
+        End If
+        ' The last comma is the loop's trailing one.
         FilterExpression = FilterExpression.Remove(FilterExpression.LastIndexOf(",")) + ") and "
         If (Trim(txtCode.Text) <> "") Then
             ' Quotes are doubled so the value stays a single SQL string literal.
@@ -78,8 +82,8 @@ Partial Class Manage_EmployeeOTRegister
             FilterExpression += " Employees.EmployeeName Like '%" & txtName.Text.Replace("'", "''") & "%' and "
         End If
 
-        ' A value of 0 means no department filter.
-        If (drpDepartment.SelectedValue <> 0) Then
+        ' A value of 0, or none when the list is empty, means no department filter.
+        If (Val(drpDepartment.SelectedValue) <> 0) Then
             FilterExpression += " Departments.DepartmentId=" & drpDepartment.SelectedValue & " and "
         End If
 
@@ -296,13 +300,13 @@ Partial Class Manage_EmployeeOTRegister
         Dim EmployeeId As String
         ' The first grid cell must render the employee ID as text.
         EmployeeId = dg_AttendanceLogsForOT.Rows(e.RowIndex).Cells(0).Text
-        Dim fromDate As New DateTime(drpYear.SelectedValue, drpMonth.SelectedValue, 1, 0, 0, 0)
+        Dim fromDate As New DateTime(CInt(lblYear.Text), CInt(lblMonth.Text), 1, 0, 0, 0)
 
         fromDate = CDate(fromDate.ToString("yyyy-MM-01"))
 
         Dim toDate As DateTime = fromDate.AddMonths(1).AddDays(-1)
 
-        ' Runs once per day of the month chosen in the dropdowns. For example, a 30-day month
+        ' Runs once per day of the month last shown in the grid. For example, a 30-day month
         ' gives days 1 to 30.
         For i = 0 To toDate.Day - 1
             ' The date comes from the labels, which hold the month last shown in the grid.
@@ -344,6 +348,11 @@ Partial Class Manage_EmployeeOTRegister
                         objErr = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
                         ' LogId_ is new for each day, so each call updates exactly one log.
                         eTimeTrackLiteLibrary.Manage.AttendenceManagement.UpdateOverTime(LogId_, control.Text, nightduty, objErr)
+                        If objErr.Message <> "" Then
+                            ClientScript.RegisterStartupScript(Me.GetType(), "OTUpdateError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(objErr.Message) & "');", True)
+                            e.Cancel = True
+                            Exit Sub
+                        End If
 
                     End If
                 End If

@@ -42,6 +42,9 @@ Partial Class Manage_EmployeeOutDoorEntries
     
         Dim objErr As New Data.Common.ErrorObj()
         Dim dv As New DataView()
+        If CType(Session("LoginEmployee"), Data.Master.Employee).EmployeeDepartmentList.Count = 0 Then
+            Exit Sub
+        End If
         Dim filterexpression As String = GetFilterExpression()
         Manage.SpecialEntryManagement.GetSpecialEntryDetailsWithFilterExperession(dv, CType(Session("LoginEmployee"), Data.Master.Employee).CompanyId, True, filterexpression, objErr, " asc")
 
@@ -90,7 +93,13 @@ Partial Class Manage_EmployeeOutDoorEntries
         fromDate = drp_yyyyFromDate.Value & "-" & drp_mmFromDate.Value & "-" & drp_ddFromDate.Value
         TommDate = drp_yyyyToDate.Value & "-" & drp_mmToDate.Value & "-" & drp_ddToDate.Value
 
-        If Not (CommonFunctions.ValidateTime(fromDate)) Then
+        Dim ownEntries As New DataView()
+        If hdn_EmployeeId.Value <> "0" AndAlso CType(Session("LoginEmployee"), Data.Master.Employee).EmployeeDepartmentList.Count > 0 Then
+            Manage.SpecialEntryManagement.GetSpecialEntryDetailsWithFilterExperession(ownEntries, CType(Session("LoginEmployee"), Data.Master.Employee).CompanyId, True, GetFilterExpression() & " and SpecialEntryId=" & dtlEntry.SpecialEntryId & " and EmployeeId=" & CInt(hdn_EmployeeId.Value), objErr, " asc")
+        End If
+        If CType(Session("LoginEmployee"), Data.Master.Employee).EmployeeDepartmentList.Count = 0 OrElse (hdn_EmployeeId.Value <> "0" AndAlso ownEntries.Count = 0) Then
+            e.Record("Error") = "You are not authorised to modify this entry"
+        ElseIf Not (CommonFunctions.ValidateTime(fromDate)) Then
             e.Record("Error") = "Please enter valid From Date"
         ElseIf Not (CommonFunctions.ValidateTime(TommDate)) Then
             e.Record("Error") = "Please enter valid To Date"
@@ -238,7 +247,7 @@ Partial Class Manage_EmployeeOutDoorEntries
 
         Manage.SpecialEntryManagement.DeleteSpecialEntryById(templist, objErr)
         If objErr.Message <> "" Then
-
+            ShowMessage(objErr.Message)
         Else
 
         End If
@@ -331,12 +340,14 @@ Partial Class Manage_EmployeeOutDoorEntries
             End Try
             PopulateDatagrid()
             ShowMessage(AllSelectedIDsArrayList.Count & " " & "Employees Out Door Entry Status Updated Successfully")
+        Else
+            ShowMessage(objErr.Message)
         End If
         Wnd_UpdateWhcichEmpDetails.VisibleOnLoad = False
     End Sub
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim TestSctipt As String = "<script language=JavaScript> " & "alert('" & Msg & "'); </script>"
+        Dim TestSctipt As String = "<script language=JavaScript> " & "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Me.Page.RegisterStartupScript("regJSval", TestSctipt)
 
     End Sub

@@ -137,6 +137,14 @@ Public Class Manage_EmployeesShifts
         Dim intEmployeeShiftId As Integer
 
         intEmployeeShiftId = CType(hdn_EmployeeShiftId.Value, Integer)
+        Dim objDvOwnShift As New DataView
+        If CType(Session("LoginEmployee"), Employee).EmployeeDepartmentList.Count > 0 Then
+            EmployeeShiftManagement.GetEmployeeShiftDetailsWithFilterExperession(objDvOwnShift, CType(Session("LoginEmployee"), Employee).CompanyId, True, GetFilterExpression() & " and EmployeeShiftId=" & intEmployeeShiftId, objError, " ASC")
+        End If
+        If objError.Message <> "" OrElse objDvOwnShift.Count = 0 Then
+            e.Record("Error") = "You do not have permission to delete this record."
+            Exit Sub
+        End If
         IdArraylist.Add(intEmployeeShiftId)
 
         EmployeeShiftManagement.DeleteEmployeeShiftById(IdArraylist, objError)
@@ -158,6 +166,7 @@ Public Class Manage_EmployeesShifts
         EmployeeShiftManagement.GetEmployeeShiftDetailsWithFilterExperession(objDvEmployeeShift, CType(Session("LoginEmployee"), Employee).CompanyId, True, strExpression, objError, " ASC")
 
         If objError.Message <> "" Then
+            ShowError(objError.Message)
         Else
             Dg_EmployeeShifts.DataSource = objDvEmployeeShift
             Dg_EmployeeShifts.DataBind()
@@ -186,6 +195,10 @@ Public Class Manage_EmployeesShifts
         Return strExpression
     End Function
 
+    Private Sub ShowError(ByVal Message As String)
+        ClientScript.RegisterStartupScript(Me.GetType(), "LoadError", "alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Message) & "');", True)
+    End Sub
+
     Public Sub LoadFromAndToDate()
         CommonFunctions.LoadCalender(drp_FromDateYear, drp_FromDatemonth, drp_FromDateday)
         CommonFunctions.LoadCalender(drp_ToDateYear, drp_ToDatemonth, drp_ToDateday)
@@ -199,6 +212,7 @@ Public Class Manage_EmployeesShifts
         hdn_ShifttCalendar.Value = ""
         Dim objError As New ErrorObj
         ShiftManagement.GetShiftNamesListByShiftType("Shift", lstShift, objError)
+        If objError.Message <> "" Then ShowError(objError.Message)
         For Each record As RecordList In lstShift
 
             hdn_ShifttsIds.Value = hdn_ShifttsIds.Value & record.Id & ","
@@ -206,6 +220,7 @@ Public Class Manage_EmployeesShifts
         Next
 
         ShiftManagement.GetShiftNamesListByShiftType("ShiftCalendar", lstShiftCalendar, objError)
+        If objError.Message <> "" Then ShowError(objError.Message)
         For Each record As RecordList In lstShiftCalendar
 
             hdn_ShifttCalendarIds.Value = hdn_ShifttCalendarIds.Value & record.Id & ","

@@ -79,6 +79,7 @@ Partial Class MyEntries_ShiftCalendarShedular
         Dim strFilterExpression As String = GetFilterExpression()
         Manage.EmployeeManagement.GetEmployeeNamesListByFilterExpression(arrDirectReportingEmployeeList, strFilterExpression, objErr)
         If objErr.Message <> "" Then
+            lbl_Msg.Text = objErr.Message
         Else
             ' LoadShiftCalenderDetails converts SelectedValue with CInt, so it needs an employee
             ' in this list to be selected.
@@ -127,6 +128,9 @@ Partial Class MyEntries_ShiftCalendarShedular
         Dim i As Integer = 0
         Dim dvEmployeeLeaveEntry As New DataView
         plchld_shiftCalender.Controls.Clear()
+        If drp_Employees.SelectedValue = "" Then
+            Exit Sub
+        End If
         Dim strEmployeeId As Integer = CInt(drp_Employees.SelectedValue)
 
 
@@ -326,7 +330,7 @@ Partial Class MyEntries_ShiftCalendarShedular
 
             Dim dvcompanyShift As New DataView
             objError = New Data.Common.ErrorObj
-            Dim strFilterExpressionShiftemp As String = " DepartmentId=" & DirectCast(Session("LoginEmployee"), Data.Master.Employee).DepartmentId
+            Dim strFilterExpressionShiftemp As String = " DepartmentId=" & objEmployee.DepartmentId
             Dim strCompanyId As String = CStr(DirectCast(Session("LoginEmployee"), Data.Master.Employee).CompanyId)
             Manage.CompanyDepartmentShiftManagement.GetDepartmentDetailsWithFilterExperession(dvcompanyShift, strCompanyId, strFilterExpressionShiftemp, objError)
             Dim j2 As Integer = 0
@@ -348,18 +352,20 @@ Partial Class MyEntries_ShiftCalendarShedular
                             objError = New Data.Common.ErrorObj
                             Dim objShift1 As New Data.Master.Shift
                             objShift1.ShiftId = intShiftId
-                            Manage.ShiftManagement.GetShiftDetailsById(objShift1, objError)
-                            tc8.ToolTip = "            Begin Time:-" & objShift1.ShiftBeginTime & _
-                                            vbTab & "            End Time:-" & objShift1.ShiftEndTime & vbNewLine & _
-                                            "Break1 Begin Time:-" & objShift1.Break1BeginTime & _
-                                            vbTab & "Break1 End Time:-" & objShift1.Break1EndTime & vbNewLine & _
-                                            "Break2 Begin Time:-" & objShift1.Break2BeginTime & _
-                                            vbTab & "Break2 End Time:-" & objShift1.Break2EndTime
-                            tc8.Text = objShift1.ShiftShortName
-                            tc8.ID = objShift1.ShiftId & "_" & drp_Year.SelectedItem.Text & "-" & drp_Month.SelectedValue.ToString() & "-" & intCount
-                            If intShiftId = 1 Then ' Weekly Off
-                                Shif_Table1.BackColor = System.Drawing.ColorTranslator.FromHtml("#6699FF")
-                                tc8.ToolTip = "Weekly Off"
+                            If intShiftId <> 0 Then
+                                Manage.ShiftManagement.GetShiftDetailsById(objShift1, objError)
+                                tc8.ToolTip = "            Begin Time:-" & objShift1.ShiftBeginTime & _
+                                                vbTab & "            End Time:-" & objShift1.ShiftEndTime & vbNewLine & _
+                                                "Break1 Begin Time:-" & objShift1.Break1BeginTime & _
+                                                vbTab & "Break1 End Time:-" & objShift1.Break1EndTime & vbNewLine & _
+                                                "Break2 Begin Time:-" & objShift1.Break2BeginTime & _
+                                                vbTab & "Break2 End Time:-" & objShift1.Break2EndTime
+                                tc8.Text = objShift1.ShiftShortName
+                                tc8.ID = objShift1.ShiftId & "_" & drp_Year.SelectedItem.Text & "-" & drp_Month.SelectedValue.ToString() & "-" & intCount
+                                If intShiftId = 1 Then ' Weekly Off
+                                    Shif_Table1.BackColor = System.Drawing.ColorTranslator.FromHtml("#6699FF")
+                                    tc8.ToolTip = "Weekly Off"
+                                End If
                             End If
                         Else
                             tc8.Text = dvcompanyShift.Table.Rows(j2)("ShiftSName")

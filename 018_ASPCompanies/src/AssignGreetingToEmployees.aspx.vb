@@ -42,6 +42,7 @@ Partial Public Class Manage_AssignGreetingToEmployees
         eTimeTrackLiteLibrary.Manage.EmployeeManagement.GetEmployeeDetailsWithFilterExperession(dataview, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).AccessInvisible, " EmployeeId>0 ", ErrorObj, " asc")
         'Assign DataTable as DataSource.
         If ErrorObj.Message <> "" Then
+            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrorObj.Message))
         Else
             Dg_Employees.DataSource = dataview
             'Bind DataBind

@@ -100,7 +100,7 @@ Partial Class Manage_DeviceCommands
 
         Dim wherecon As String = ""
 
-        If drp_Devices.SelectedValue <> "" AndAlso CType(drp_Devices.SelectedValue, Double) = 0 Then
+        If drp_Devices.SelectedValue = "" OrElse CType(drp_Devices.SelectedValue, Double) = 0 Then
             wherecon = " DeviceId>0"
         Else
             wherecon = (" DeviceId=" & drp_Devices.SelectedValue)
@@ -112,6 +112,7 @@ Partial Class Manage_DeviceCommands
 
         'Assign DataTable as DataSource.
         If ErrorObj.Message <> "" Then
+            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrorObj.Message))
         Else
             Dg_DeviceCommands.DataSource = DataView
             'Bind DataBind
@@ -131,6 +132,7 @@ Partial Class Manage_DeviceCommands
         eTimeTrackLiteLibrary.Manage.DeviceManagement.GetDeviceNamesList(DeviceNamesList, ErrorObj)
 
         If ErrorObj.Message <> "" Then
+            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrorObj.Message))
         ElseIf (DeviceNamesList.Count > 0) Then
             Dim RecordList As New eTimeTrackLiteLibrary.Data.Common.RecordList
             RecordList.Id = 0
@@ -148,14 +150,22 @@ Partial Class Manage_DeviceCommands
         If Not Dg_DeviceCommands.SelectedRecords Is Nothing Then
             Dim commandId As Integer
             Dim record As Hashtable
+            Dim ErrMsg As String = ""
             For Each record In Dg_DeviceCommands.SelectedRecords
                 commandId = Convert.ToInt32(record("DeviceCommandId"))
                 Dim oError As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
                 eTimeTrackLiteLibrary.Manage.DeviceManagement.DeleteDeviceCommandById(commandId, oError)
+                If oError.Message <> "" Then
+                    ErrMsg = oError.Message
+                End If
             Next
             Dg_DeviceCommands.SelectedRecords.Clear()
             Dg_DeviceCommands.SelectedRecords = Nothing
-            ShowMessage("Device Command Deleted Successfully. ")
+            If ErrMsg <> "" Then
+                ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrMsg))
+            Else
+                ShowMessage("Device Command Deleted Successfully. ")
+            End If
             PopulateDatagrid()
         Else
             ShowMessage("No Commands Selected. ")

@@ -78,6 +78,9 @@ Partial Public Class Manage_AssignEmployeeShift
         hdn_ShifttCalendar.Value = ""
         ObjErr = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         ShiftManagement.GetShiftNamesListByShiftType(ShiftType, ArrList, ObjErr)
+        If ObjErr.Message <> "" Then
+            lbl_Message.Text = ObjErr.Message
+        End If
 
         drp_Shift.DataSource = ArrList
         drp_Shift.DataValueField = "Id"
@@ -90,6 +93,10 @@ Partial Public Class Manage_AssignEmployeeShift
 
         SyncLock Lock
             Dim MyEmpShift As New eTimeTrackLiteLibrary.Data.Master.EmployeeShift
+            If String.IsNullOrEmpty(drp_Shift.Value) Then
+                lbl_Message.Text = "Please select a shift"
+                Exit Sub
+            End If
             MyEmpShift.ShiftId = CInt(drp_Shift.Value)
             Dim ObjErr As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
             Dim strStartTime As String = ""

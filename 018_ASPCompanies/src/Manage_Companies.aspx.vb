@@ -96,6 +96,9 @@ Partial Public Class Manage_Companies
                 'Append New Company Id with Users's CompanyId List
                 DirectCast(Session("LoginUser"), Admin.User).CompanyIdList &= "," & CStr(company.CompanyId)
             End If
+        ElseIf Not IsAllowedCompany(company.CompanyId) Then
+
+            e.Record("Error") = "Cannot alter this company   "
             'cannot alter Default company
         ElseIf (company.CompanyId = 1 AndAlso (company.CompanySName.ToLower().Trim() <> "default" Or company.CompanyFName.ToLower().Trim() <> "default")) Then
 
@@ -120,7 +123,10 @@ Partial Public Class Manage_Companies
         Dim companyId As Integer
         Dim errorObj As New Common.ErrorObj
         companyId = CInt(Hdn_CompanyId.Value)
-
+        If companyId = 1 Then
+            e.Record("Error") = "Cannot delete Default company   "
+            Exit Sub
+        End If
 
         eTimeTrackLiteLibrary.Manage.CompanyManagement.DeleteCompany(companyId, errorObj)
         If errorObj.Message <> "" Then
@@ -152,4 +158,12 @@ Partial Public Class Manage_Companies
     Public Sub RebindGrid(ByVal sender As Object, ByVal e As System.EventArgs)
         PopulateDatagrid()
     End Sub
+    Private Function IsAllowedCompany(ByVal companyId As Integer) As Boolean
+        Dim idList As String = DirectCast(Session("LoginUser"), Admin.User).CompanyIdList
+        If idList Is Nothing Then Return False
+        For Each id As String In idList.Split(","c)
+            If id.Trim() = CStr(companyId) Then Return True
+        Next
+        Return False
+    End Function
 End Class

@@ -369,18 +369,17 @@ Partial Public Class Manage_Employees
                 e.Record("Error") = objError.Message
             Else
                 ' A fresh ErrorObj keeps the roster step from seeing the save's result. The roster
-                ' step's own outcome is never read, so the audit entry and the message report the
-                ' save alone.
+                ' step's own outcome is read, so the audit entry and the message report it too.
                 objError = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
                 eTimeTrackLiteLibrary.Manage.ShiftRotationMasterManagement.AddEmployeeShiftFromRosters(objEmployee, objError)
 
                 AuditLogDetails.UserName = DirectCast(Session("LoginUser"), Data.Admin.User).Login
                 AuditLogDetails.OperationType = "Add Employee " + objEmployee.EmployeeCode
-                AuditLogDetails.Description = "Success."
+                AuditLogDetails.Description = If(objError.Message = "", "Success.", "Failure.")
                 GenerateAuditLog(AuditLogDetails)
                 eTimeTrackLiteLibrary.Manage.AuditLogManagement.AddAuditLogDetails(AuditLogDetails)
 
-                e.Record("Error") = "Employee Added Successfully."
+                e.Record("Error") = If(objError.Message = "", "Employee Added Successfully.", "Employee Added, but shifts from rosters were not assigned. " + objError.Message)
             End If
         Else
             Manage.EmployeeManagement.UpdateEmployeeById(objEmployee, objError)
@@ -401,10 +400,10 @@ Partial Public Class Manage_Employees
 
                 AuditLogDetails.UserName = DirectCast(Session("LoginUser"), Data.Admin.User).Login
                 AuditLogDetails.OperationType = "Update Employee " + objEmployee.EmployeeCode
-                AuditLogDetails.Description = "Success."
+                AuditLogDetails.Description = If(objError.Message = "", "Success.", "Failure.")
                 GenerateAuditLog(AuditLogDetails)
                 eTimeTrackLiteLibrary.Manage.AuditLogManagement.AddAuditLogDetails(AuditLogDetails)
-                e.Record("Error") = "Employee Updated Successfully."
+                e.Record("Error") = If(objError.Message = "", "Employee Updated Successfully.", "Employee Updated, but shifts from rosters were not assigned. " + objError.Message)
             End If
         End If
 

@@ -96,7 +96,7 @@ Partial Public Class Manage_Employees
                                 End If
                             Next
                         Catch ex As Exception
-
+                            Throw
                         End Try
 
                         'Execute Add User Face Command
@@ -128,7 +128,7 @@ Partial Public Class Manage_Employees
                                 End If
                             Next
                         Catch ex As Exception
-
+                            Throw
                         End Try
                     End If
                 Next

@@ -62,7 +62,7 @@ Partial Public Class Manage_Employees
 
 
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim strScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim strScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", strScript)
     End Sub
 
@@ -72,15 +72,19 @@ Partial Public Class Manage_Employees
         ListEmployeeId = New ArrayList
         Dim EmployeeId As Integer
         Dim UserLogin As String
+        Dim strDeleteErrors As String = ""
         If (Not (Dg_Employee.SelectedRecords Is Nothing)) Then
             For Each HashList As Hashtable In Dg_Employee.SelectedRecords
                 objErrorObj = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
                 EmployeeId = CInt(HashList.Item("EmployeeId"))
                 UserLogin = (CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)).Login
                 Manage.EmployeeManagement.DeleteEmployeeById(EmployeeId, UserLogin, objErrorObj)
+                If objErrorObj.Message <> "" Then
+                    strDeleteErrors &= objErrorObj.Message & " "
+                End If
             Next
-            If objErrorObj.Message <> "" Then
-                ShowMessage(objErrorObj.Message)
+            If strDeleteErrors <> "" Then
+                ShowMessage(strDeleteErrors)
             Else
                 PopulateDatagrid()
                 Me.ShowMessage(Dg_Employee.SelectedRecords.Count.ToString() & " Employees Deleted Successfully")

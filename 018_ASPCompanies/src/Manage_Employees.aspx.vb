@@ -22,11 +22,6 @@ Partial Public Class Manage_Employees
     End Property
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' A post that carries a value in hidSourceID ends the load here, before the session checks
-        ' and before any list or grid binding.
-        If Request.Form(Me.hidSourceID.UniqueID) <> "" Then
-            Return
-        End If
         ' Every page except Default needs a referrer. A request with none leaves the name empty
         ' and is sent to logout.
         If Not Request.FilePath.Contains("Default") Then
@@ -47,6 +42,12 @@ Partial Public Class Manage_Employees
             ' Changing the parent window's location makes the login page replace the whole
             ' enclosing page rather than load inside this frame.
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
+            Return
+        End If
+        ' A post that carries a value in hidSourceID ends the load here, after the session and
+        ' permission checks and before any list or grid binding.
+        If Request.Form(Me.hidSourceID.UniqueID) <> "" Then
+            CheckPermission()
             Return
         End If
 
@@ -77,17 +78,17 @@ Partial Public Class Manage_Employees
             LoadTeam()
             ' The filter lists are bound above, so these query values can select an existing item.
             ' The grid below then shows the filtered rows on first load.
-            If Not Request.QueryString("Company") Is Nothing Then
+            If Not Request.QueryString("Company") Is Nothing AndAlso Not drp_FilterCompany.Items.FindByValue(Request.QueryString("Company")) Is Nothing Then
                 drp_FilterCompany.SelectedValue = Request.QueryString("Company")
             End If
-            If Not Request.QueryString("Designation") Is Nothing Then
+            If Not Request.QueryString("Designation") Is Nothing AndAlso Not drp_FilterDesignation.Items.FindByValue(Request.QueryString("Designation")) Is Nothing Then
                 drp_FilterDesignation.SelectedValue = Request.QueryString("Designation")
             End If
-            If Not Request.QueryString("Status") Is Nothing Then
+            If Not Request.QueryString("Status") Is Nothing AndAlso Not drp_FilterStatus.Items.FindByValue(Request.QueryString("Status")) Is Nothing Then
                 drp_FilterStatus.SelectedValue = Request.QueryString("Status")
             End If
 
-            If Not Request.QueryString("Type") Is Nothing Then
+            If Not Request.QueryString("Type") Is Nothing AndAlso Not drp_FilterEmployementType.Items.FindByValue(Request.QueryString("Type")) Is Nothing Then
                 drp_FilterEmployementType.SelectedValue = Request.QueryString("Type")
             End If
 
@@ -135,12 +136,12 @@ Partial Public Class Manage_Employees
         where = " EmployeeId>0 "
         ' The value 0 comes from the "All" entry that LoadCompany adds, and means no company
         ' filter. The value must be numeric for CDbl.
-        If CDbl(drp_FilterCompany.SelectedValue) <> 0 Then
+        If drp_FilterCompany.SelectedValue <> "" AndAlso CDbl(drp_FilterCompany.SelectedValue) <> 0 Then
             where += " and CompanyId=" & drp_FilterCompany.SelectedValue & " "
         End If
         ' These filters are skipped when the selected item's text is "All". Quotes in a value are
         ' doubled before it goes into the quoted condition.
-        If drp_FilterDesignation.SelectedItem.Text <> "All" Then
+        If Not drp_FilterDesignation.SelectedItem Is Nothing AndAlso drp_FilterDesignation.SelectedItem.Text <> "All" Then
             where += " and Designation='" & drp_FilterDesignation.SelectedValue.Replace("'", "''") & "' "
         End If
         If drp_FilterEmployementType.SelectedItem.Text <> "All" Then

@@ -720,7 +720,7 @@ Public Class Manage_UploadUsersToDevice
         SlaveCount = 0
         For Each DeviceSerialNumber As String In Request.QueryString("SerialNumber").Split(",")
             If DeviceSerialNumber <> "" Then
-                objDeviceCommand.Title = objDeviceCommand.Title() & " " & UserPin
+                objDeviceCommand.Title = "Add User " & UserPin
                 objDeviceCommand.DeviceCommand = CommonFunctions.Base64Encode(UserPin) & ";"
                 objDeviceCommand.DeviceCommand &= CommonFunctions.Base64Encode(UserName) & ";"
                 objDeviceCommand.DeviceCommand &= card_int & ";"
@@ -816,7 +816,7 @@ Public Class Manage_UploadUsersToDevice
                             Response.Write(strValues & "0")
                         End If
                     Else
-                        Response.Write(strValues + Convert.ToString(row(i)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace("\n", "").Replace("\r", "").Replace(Chr(13), " ").Replace(Chr(10), " "))
+                        Response.Write(strValues + Convert.ToString(row(i)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace(Chr(13), " ").Replace(Chr(10), " "))
                     End If
 
                     strValues = vbTab

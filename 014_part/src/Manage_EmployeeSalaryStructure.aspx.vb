@@ -29,8 +29,8 @@ Partial Class Manage_EmployeeSalaryStructure
         End If
         LoadEarningType()
         LoadDeductionType()
+        CheckPermission()
         If Not IsPostBack Then
-            CheckPermission()
             LoadEffectiveDate()
             loadDefaults()
             If Request.QueryString("Action") = "EmployeePayDetails" Then
@@ -71,6 +71,10 @@ Partial Class Manage_EmployeeSalaryStructure
 
         LErr = New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         eTimeTrackLiteLibrary.Manage.PayrollFormulaManagement.GetPayrollFormulaList(LFormulaView, LErr)
+        If Not LErr.Message = "" Then
+            ShowMessage(LErr.Message)
+            Exit Sub
+        End If
         For LCount = 0 To LFormulaView.Count - 1
             If Trim(LFormulaView(LCount).Item("FormulaName")) = "HRA" Then
                 hdn_HRA.Value = LFormulaView(LCount).Item("FormulaValue")
@@ -439,6 +443,7 @@ Partial Class Manage_EmployeeSalaryStructure
         If Not lErr.Message = "" Then
             ShowMessage(lErr.Message)
         Else
+            Hdn_EarningType.Value = ""
             For Each Item As String In currTypeList
                 Hdn_EarningType.Value = Hdn_EarningType.Value + Item + ":" + Item + ";"
             Next
@@ -453,6 +458,7 @@ Partial Class Manage_EmployeeSalaryStructure
         If Not lErr.Message = "" Then
             ShowMessage(lErr.Message)
         Else
+            Hdn_DeductionType.Value = ""
             For Each Item As String In currTypeList
                 Hdn_DeductionType.Value = Hdn_DeductionType.Value + Item + ":" + Item + ";"
             Next

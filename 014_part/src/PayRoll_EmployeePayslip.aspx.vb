@@ -28,8 +28,8 @@ Partial Public Class PayRoll_EmployeePayslip
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
+            CheckPermission()
             If Not IsPostBack Then
-                CheckPermission()
                 LoadLocation()
                 LoadMonth()
                 LoadYear()
@@ -226,6 +226,9 @@ Partial Public Class PayRoll_EmployeePayslip
                     Dim PayslipDeductable As New DataView
                     Manage.PayslipManagement.GetPaySlipDeductableListByPaySlipId(PayslipDeductable, Payslipid, ObjErr)
                     Manage.PayslipManagement.GetPaySlipEarningListByPaySlipId(PayslipEarning, Payslipid, ObjErr)
+                    If ObjErr.Message <> "" Then
+                        ShowMessage(ObjErr.Message)
+                    End If
                     Dim EarningIndex As Integer = 0
                     While PayslipEarning.Count > EarningIndex
                         ObjDataView(index)("TotalEarning") = CDbl(ObjDataView(index)("TotalEarning")) + CDbl(PayslipEarning(EarningIndex)("Amount"))
@@ -292,7 +295,11 @@ Partial Public Class PayRoll_EmployeePayslip
                 ObjAddPaySlip.AbsentDays = 0.0
                 ObjAddPaySlip.LOPPerDay = 0
             End If
-            getAttendancedata(EmployeeId, Absentdays, OTDuration, LWOPDays)
+            getAttendancedata(EmployeeId, Absentdays, OTDuration, LWOPDays, ObjErr)
+            If ObjErr.Message <> "" Then
+                ShowMessage(ObjErr.Message)
+                Exit Sub
+            End If
             If SalaryStructureTempDataView.Count > 0 Then
                 Dim totalpaiddays As Double = Absentdays + LWOPDays
                 If totalpaiddays > 0 Then
@@ -344,8 +351,13 @@ Partial Public Class PayRoll_EmployeePayslip
                         ObjEarningdetail.Remarks = SalaryStructureEarning(EarningIndex)("Remarks")
                         ObjEarningdetail.EarningType = SalaryStructureEarning(EarningIndex)("EarningType")
 
-                        Manage.PayslipManagement.AddPaySlipEarning(ObjEarningdetail, ObjErr)
-                        ObjDataView(RowIndex)("TotalEarning") = CDbl(ObjDataView(RowIndex)("TotalEarning")) + CDbl(SalaryStructureEarning(EarningIndex)("Amount"))
+                        Dim LineErr As New Data.Common.ErrorObj
+                        Manage.PayslipManagement.AddPaySlipEarning(ObjEarningdetail, LineErr)
+                        If LineErr.Message <> "" Then
+                            ShowMessage(LineErr.Message)
+                        Else
+                            ObjDataView(RowIndex)("TotalEarning") = CDbl(ObjDataView(RowIndex)("TotalEarning")) + CDbl(SalaryStructureEarning(EarningIndex)("Amount"))
+                        End If
                         EarningIndex = EarningIndex + 1
                     End While
                     Dim DeductionIndex As Integer = 0
@@ -356,8 +368,13 @@ Partial Public Class PayRoll_EmployeePayslip
                         ObjDeductabledetail.Remarks = SalaryStructureDeductable(DeductionIndex)("Remarks")
                         ObjDeductabledetail.DeductionType = SalaryStructureDeductable(DeductionIndex)("DeductionType")
 
-                        Manage.PayslipManagement.AddPaySlipDeductable(ObjDeductabledetail, ObjErr)
-                        ObjDataView(RowIndex)("TotalDeduction") = CDbl(ObjDataView(RowIndex)("TotalDeduction")) + CDbl(SalaryStructureDeductable(DeductionIndex)("Amount"))
+                        Dim LineErr As New Data.Common.ErrorObj
+                        Manage.PayslipManagement.AddPaySlipDeductable(ObjDeductabledetail, LineErr)
+                        If LineErr.Message <> "" Then
+                            ShowMessage(LineErr.Message)
+                        Else
+                            ObjDataView(RowIndex)("TotalDeduction") = CDbl(ObjDataView(RowIndex)("TotalDeduction")) + CDbl(SalaryStructureDeductable(DeductionIndex)("Amount"))
+                        End If
                         DeductionIndex = DeductionIndex + 1
                     End While
                     Dim LoanDataView As New DataView
@@ -373,8 +390,13 @@ Partial Public Class PayRoll_EmployeePayslip
                             ObjDeductabledetail.DeductionType = LoanDataView(LoanIndex)("LoanType")
                             Dim IsAutoDeduct As Boolean = LoanDataView(LoanIndex)("IsAutoDeduct")
                             If IsAutoDeduct = True Then
-                                Manage.PayslipManagement.AddPaySlipDeductable(ObjDeductabledetail, ObjErr)
-                                ObjDataView(RowIndex)("TotalDeduction") = CDbl(ObjDataView(RowIndex)("TotalDeduction")) + CDbl(LoanDataView(LoanIndex)("TotalAmount"))
+                                Dim LineErr As New Data.Common.ErrorObj
+                                Manage.PayslipManagement.AddPaySlipDeductable(ObjDeductabledetail, LineErr)
+                                If LineErr.Message <> "" Then
+                                    ShowMessage(LineErr.Message)
+                                Else
+                                    ObjDataView(RowIndex)("TotalDeduction") = CDbl(ObjDataView(RowIndex)("TotalDeduction")) + CDbl(LoanDataView(LoanIndex)("TotalAmount"))
+                                End If
                             End If
                             LoanIndex = LoanIndex + 1
                         End While
@@ -393,8 +415,13 @@ Partial Public Class PayRoll_EmployeePayslip
                                 ObjEarningdetail.Amount = ReimberserDataView(ReimbersmentIndex)("ReimbursementAmount")
                                 ObjEarningdetail.Remarks = ReimberserDataView(ReimbersmentIndex)("Remarks")
                                 ObjEarningdetail.EarningType = ReimberserDataView(ReimbersmentIndex)("ReimbursementReason")
-                                Manage.PayslipManagement.AddPaySlipEarning(ObjEarningdetail, ObjErr)
-                                ObjDataView(RowIndex)("TotalEarning") = CDbl(ObjDataView(RowIndex)("TotalEarning")) + CDbl(ReimberserDataView(ReimbersmentIndex)("ReimbursementAmount"))
+                                Dim LineErr As New Data.Common.ErrorObj
+                                Manage.PayslipManagement.AddPaySlipEarning(ObjEarningdetail, LineErr)
+                                If LineErr.Message <> "" Then
+                                    ShowMessage(LineErr.Message)
+                                Else
+                                    ObjDataView(RowIndex)("TotalEarning") = CDbl(ObjDataView(RowIndex)("TotalEarning")) + CDbl(ReimberserDataView(ReimbersmentIndex)("ReimbursementAmount"))
+                                End If
                             End If
                             ReimbersmentIndex = ReimbersmentIndex + 1
                         End While
@@ -417,9 +444,8 @@ Partial Public Class PayRoll_EmployeePayslip
         End If
     End Sub
 
-    Private Sub getAttendancedata(ByVal EmployeeId As Integer, ByRef Absentdays As Double, ByRef OTDuration As Integer, ByRef LWoPDays As Double)
+    Private Sub getAttendancedata(ByVal EmployeeId As Integer, ByRef Absentdays As Double, ByRef OTDuration As Integer, ByRef LWoPDays As Double, ByRef objerr As Data.Common.ErrorObj)
         Dim index As Integer = 0
-        Dim objerr As New Data.Common.ErrorObj
         Absentdays = 0
         OTDuration = 0
         LWoPDays = 0
@@ -515,12 +541,19 @@ Partial Public Class PayRoll_EmployeePayslip
                 Dim Isfreez As String = selectedpayslip("IsFreezed")
                 If Isfreez = "False" Then
                     Manage.PayslipManagement.DeletePayslip(payslipid, ObjErr)
+                    If ObjErr.Message <> "" Then
+                        Exit While
+                    End If
                     CreatePayslipRecord(ObjDataView, Employeeid, Rowindex)
                 End If
                 Rowindex = Rowindex + 1
             End While
             PopulateDataGrid()
-            ShowMessage("Payslip Recalculated Successfully.")
+            If ObjErr.Message <> "" Then
+                ShowMessage(ObjErr.Message)
+            Else
+                ShowMessage("Payslip Recalculated Successfully.")
+            End If
         End If
     End Sub
 
@@ -571,6 +604,9 @@ Partial Public Class PayRoll_EmployeePayslip
             Next
         End If
         Manage.PayslipManagement.UpdatePayslipStatus(Status, IDs, ObjErr)
+        If ObjErr.Message <> "" Then
+            ShowMessage(ObjErr.Message)
+        End If
     End Sub
 
     Protected Sub dg_EmployeePayslip_RowDataBound(ByVal sender As Object, ByVal e As Obout.Grid.GridRowEventArgs) Handles dg_EmployeePayslip.RowDataBound

@@ -161,6 +161,10 @@ Partial Public Class PayRoll_Reimbrusment
         objReimbursement.ReimbursementId = CInt(Hdn_ReimbursementId.Value)
 
         If objReimbursement.ReimbursementId <> 0 Then
+            If Not ReimbursementBelongsToUser(objReimbursement.ReimbursementId) Then
+                e.Record("Error") = "Reimbursement not found."
+                Exit Sub
+            End If
             eTimeTrackLiteLibrary.Manage.ReimbursementManagement.UpdateReimbursement(objReimbursement, errObj)
             If errObj.Message = "" Then
                 e.Record("Error") = "Reimbursement Updated Successfully."
@@ -187,13 +191,7 @@ Partial Public Class PayRoll_Reimbrusment
         Dim errobj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         Dim Reimbursementid As Integer
         Reimbursementid = CType(Hdn_ReimbursementId.Value, Integer)
-        Dim dvOwned As New System.Data.DataView
-        eTimeTrackLiteLibrary.Manage.ReimbursementManagement.GetReimbursementList(dvOwned, " ReimbursementId=" & Reimbursementid.ToString() & " ", CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, errobj)
-        If Not errobj.Message = "" Then
-            e.Record("Error") = errobj.Message
-            Exit Sub
-        End If
-        If dvOwned.Count = 0 Then
+        If Not ReimbursementBelongsToUser(Reimbursementid) Then
             e.Record("Error") = "Reimbursement not found."
             Exit Sub
         End If
@@ -204,6 +202,13 @@ Partial Public Class PayRoll_Reimbrusment
             e.Record("Error") = "Reimbursement Deleted Successfully. "
         End If
     End Sub
+
+    Private Function ReimbursementBelongsToUser(ByVal Reimbursementid As Integer) As Boolean
+        Dim errobj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
+        Dim dvOwned As New System.Data.DataView
+        eTimeTrackLiteLibrary.Manage.ReimbursementManagement.GetReimbursementList(dvOwned, " ReimbursementId=" & Reimbursementid.ToString() & " ", CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, errobj)
+        Return errobj.Message = "" AndAlso dvOwned.Count > 0
+    End Function
 
 #End Region
 

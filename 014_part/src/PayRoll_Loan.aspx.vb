@@ -25,8 +25,8 @@ Partial Class PayRoll_Loan
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
+            CheckPermission()
             If IsPostBack = False Then
-                CheckPermission()
                 LoadValueInDropDownForDate()
                 LoadEmployeeCode()
                 LoadLoanType()
@@ -237,6 +237,10 @@ Partial Class PayRoll_Loan
         RepaymentDate = drp_BeginYear.SelectedValue + "-" + drp_BeginMonth.SelectedValue + "-01"
         If Not eTimeTrackLiteLibrary.Utilities.CommonFunctions.ValidateTime(RepaymentDate) Then
             lbl_RepaymentError.Text = "'Please enter valid Loan Begin Date'"
+            Exit Sub
+        End If
+        If Not LoanBelongsToUser(CInt(Hdn_LoanId.Value)) Then
+            lbl_RepaymentError.Text = "Loan not found."
             Exit Sub
         End If
         ToRepaymentDate = drp_EndYear.SelectedValue + "-" + drp_EndMonth.SelectedValue + "-01"

@@ -34,10 +34,10 @@ Partial Public Class PayRoll_PayRollFormulaSettings
             ' is expected to run inside a frame.
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
-            ' The permission check and the load from storage run only on the first request.
+            ' The load from storage runs only on the first request.
             ' Postbacks keep the control values from view state.
+            CheckPermission()
             If (IsPostBack = False) Then
-                CheckPermission()
                 GetFormulasValues()
             End If
         End If

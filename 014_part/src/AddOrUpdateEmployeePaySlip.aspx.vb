@@ -38,8 +38,8 @@ Partial Public Class PayRoll_AddOrUpdateEmployeePaySlip
             Exit Sub
         End If
 
+        CheckPermission()
         If Not IsPostBack Then
-            CheckPermission()
             lbl_EmployeeCode.Text = System.Web.HttpUtility.HtmlEncode(Request.QueryString("EmployeeCode")) & ":" & System.Web.HttpUtility.HtmlEncode(Request.QueryString("EmployeeName"))
             Call LoadOtHours()
             Call LoadEffectiveDate()

@@ -41,9 +41,9 @@ Partial Class Manage_EmployeePayDetails
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
 
+            CheckPermission()
             If Not IsPostBack Then
                 loadBankName()
-                CheckPermission()
                 lbl_EmployeeName.Text = System.Web.HttpUtility.HtmlEncode(Request.QueryString("EmployeeName") & ":" & Request.QueryString("EmployeeCode"))
                 LoadDetails()
                 PopulateDatagrid()

@@ -274,6 +274,19 @@ Public Class PayrollSalaryStructureTests
         Assert.Contains(strType & ":" & strType & ";", OpenStructure(intId).InputValue("Hdn_DeductionType"))
     End Sub
 
+    ''' <summary>A postback offers each type given before once.</summary>
+    <Fact>
+    Public Sub StructureForm_AfterAPostback_OffersEachTypeOnce()
+        Dim intId As Integer = AddStructure(New Date(2024, 4, 1), 26000)
+        Dim strType As String = UniqueName("Canteen")
+        SalaryStructureManagement.AddSalaryDeductable(New DeductableDetails With {.SalaryStructureId = intId, .DeductionType = strType, .Amount = 300}, New ErrorObj)
+        Dim objClient As SiteClient = OpenStructure(intId)
+
+        objClient.PostBack("", "btn_Update", "Update")
+
+        Assert.Equal(1, Regex.Matches(objClient.InputValue("Hdn_DeductionType"), Regex.Escape(strType & ":")).Count)
+    End Sub
+
     <Fact>
     Public Sub EditDeduction_SavesTheFormOverIt()
         Dim intId As Integer = AddStructure(New Date(2024, 4, 1), 26000)

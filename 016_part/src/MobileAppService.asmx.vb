@@ -1807,6 +1807,9 @@ Public Class MobileAppService
                 objSpecialLeaveEntry.EmployeeList = leaveEmployeeList
                 objSpecialLeaveEntry.LastModifiedBy = objEmployee.EmployeeName
                 objSpecialLeaveEntry.ApprovedBy = ""
+                If Not CanAccessEmployee(LoginName, EmployeeId, True) Then
+                    Return "Fail"
+                End If
                 If objSpecialLeaveEntry.SpecialEntryId = 0 Then
                     MobileServiceManagement.AddODEntry(objSpecialLeaveEntry, objError)
 

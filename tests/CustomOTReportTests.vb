@@ -10,14 +10,19 @@ Imports eTimeTrackLiteLibrary.Manage
 Public Class CustomOTReportTests
 
     <Fact>
-    Public Sub Generate_SavesTheMultipliersAndCodes_AnUnreadableMultiplierAsOne()
+    Public Sub Generate_SavesTheMultipliersAndCodes_ButRefusesAnUnreadableMultiplier()
         Dim objClient As SiteClient = OpenReport()
+        Dim strCode As String = UniqueName("WD")
+        Dim arrFields As String() = {"txt_NormalOTValue", "1.5", "txt_HolidayOTValue", "2", "txt_WeeklyOffOTValue", "many", "txt_WorkDurationCode", strCode, "txt_NormalOTCode", "NOT", "txt_HolidayCode", "HOT", "txt_WeeklyOffCode", "WOT"}
 
-        objClient.PostBack("", Fields(#3/4/2024#, #3/4/2024#, UniqueName("nobody"), "txt_NormalOTValue", "1.5", "txt_HolidayOTValue", "2", "txt_WeeklyOffOTValue", "many",
-            "txt_WorkDurationCode", "WD", "txt_NormalOTCode", "NOT", "txt_HolidayCode", "HOT", "txt_WeeklyOffCode", "WOT"))
+        objClient.PostBack("", Fields(#3/4/2024#, #3/4/2024#, UniqueName("nobody"), arrFields))
+        Assert.Equal("Error:Invalid Weekly Off OT Value.", objClient.Text("lblStatus"))
+        Assert.NotEqual(strCode, OpenReport().InputValue("txt_WorkDurationCode"))
 
+        arrFields(5) = "3"
+        objClient.PostBack("", Fields(#3/4/2024#, #3/4/2024#, UniqueName("nobody"), arrFields))
         objClient = OpenReport()
-        Assert.Equal({"1.5", "2", "1", "WD", "NOT", "HOT", "WOT"}, {"txt_NormalOTValue", "txt_HolidayOTValue", "txt_WeeklyOffOTValue", "txt_WorkDurationCode", "txt_NormalOTCode", "txt_HolidayCode", "txt_WeeklyOffCode"}.Select(Function(strField) objClient.InputValue(strField)).ToArray())
+        Assert.Equal({"1.5", "2", "3", strCode, "NOT", "HOT", "WOT"}, {"txt_NormalOTValue", "txt_HolidayOTValue", "txt_WeeklyOffOTValue", "txt_WorkDurationCode", "txt_NormalOTCode", "txt_HolidayCode", "txt_WeeklyOffCode"}.Select(Function(strField) objClient.InputValue(strField)).ToArray())
     End Sub
 
     <Fact>

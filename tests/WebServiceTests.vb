@@ -54,13 +54,15 @@ Public Class WebServiceTests
         Assert.Equal("1", UserLogin(MakeUser(True, 83), "pass"))
     End Sub
 
+    ''' <summary>The device of the name for a user who may download; 3 for an unknown name or a wrong password.</summary>
     <Fact>
     Public Sub GetDoorControllerDetails_GivesTheDeviceOfTheName_Or3()
-        Dim objResponse As XElement = CallService("WebService", "GetDoorControllerDetails", "DoorControllerName", TestDevice().DeviceSName)
+        Dim objResponse As XElement = CallService("WebService", "GetDoorControllerDetails", "UserName", "admin", "Password", "admin", "DoorControllerName", TestDevice().DeviceSName)
         Assert.Equal("1", Answer(objResponse, "GetDoorControllerDetailsResult"))
         Assert.Equal(TestDevice().DeviceId.ToString(), Answer(objResponse, "DeviceNo"))
 
-        Assert.Equal("3", Answer(CallService("WebService", "GetDoorControllerDetails", "DoorControllerName", UniqueName("none")), "GetDoorControllerDetailsResult"))
+        Assert.Equal("3", Answer(CallService("WebService", "GetDoorControllerDetails", "UserName", "admin", "Password", "admin", "DoorControllerName", UniqueName("none")), "GetDoorControllerDetailsResult"))
+        Assert.Equal("3", Answer(CallService("WebService", "GetDoorControllerDetails", "UserName", "admin", "Password", "wrong", "DoorControllerName", TestDevice().DeviceSName), "GetDoorControllerDetailsResult"))
     End Sub
 
     Private Shared Function AppendLog(ByVal strLogin As String, ByVal strCode As String, ByVal dtWhen As Date, ByVal strDeviceName As String) As XElement
@@ -100,7 +102,7 @@ Public Class WebServiceTests
         Assert.Equal("1", Answer(AppendLog("admin", strCode, dtWhen, TestDevice().DeviceSName), "AppenedLogsResult"))
     End Sub
 
-    ''' <summary>The downloader reports a device offline; the status is kept with the device, its time and the downloader as source.</summary>
+    ''' <summary>The downloader reports a device offline; the status is kept with the device, its time and the downloader as source, but not for an unknown device.</summary>
     <Fact>
     Public Sub AddDeviceConnectivityStatus_KeepsTheStatusOfTheDevice()
         Dim dtBefore As Date = Now.AddSeconds(-1)
@@ -112,6 +114,11 @@ Public Class WebServiceTests
         Assert.Equal("Offline", dvStatus(0)("DeviceStatus"))
         Assert.Equal("Downloader exe", dvStatus(0)("Source"))
         Assert.InRange(CDate(dvStatus(0)("StatusDateTime")), dtBefore, Now)
+
+        Dim strStatus As String = UniqueName("Status")
+        CallService("WebService", "AddDeviceConnectivityStatus", "DeviceSName", UniqueName("none"), "DeviceStatus", strStatus)
+        DeviceManagement.GetDeviceConnectivityLogStatusWithFilterExpression(dvStatus, "DeviceStatus='" & strStatus & "'", objError)
+        Assert.Equal(0, dvStatus.Count)
     End Sub
 
     ''' <summary>The connectivity log comes back as a table of the rows the caller's filter selects.</summary>

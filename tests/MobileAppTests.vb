@@ -117,6 +117,22 @@ Public Class MobileAppTests
         Assert.Equal("Log entry already exists.", strAnswer)
     End Sub
 
+    ''' <summary>The device named Mobile gives the phones' time zone in minutes from UTC (here the server's own); the punch is stamped in it.</summary>
+    <Fact>
+    Public Sub Punch_IsStampedInTheMobileDevicesTimeZone()
+        Dim objEmployee As Employee = MakeMobileEmployee(0)
+        Dim objDevice As New Device With {.DeviceSName = "Mobile", .DeviceFName = UniqueName("Mobile "), .SerialNumber = UniqueName("SN"), .TimeZone = CInt(TimeZoneInfo.Local.GetUtcOffset(Now).TotalMinutes).ToString("+0;-0")}
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDevice(objDevice.DeviceId, objDevice, objError)
+        Try
+            Dim dtBefore As Date = Now.AddSeconds(-1)
+            Assert.Equal("Success", Punch(objEmployee.LoginName, "12.9726", "77.5946"))
+            Assert.InRange(LatestPunches(objEmployee).Single(), dtBefore, Now)
+        Finally
+            DeviceManagement.DeleteDeviceById(objDevice.DeviceId, objError)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Punch_OfAnUnknownLogin_IsRefused()
         Assert.Equal("Logged in employee not exists in DB.", Punch(UniqueName("nobody"), "12.9726", "77.5946"))

@@ -12,7 +12,7 @@ Public Class LeaveEntryReportTests
     ''' The canteen (its device is the one the tests share, as the trial allows five): the short name
     ''' of the item its session 12:00 to 14:00 serves.
     ''' </summary>
-    Private Shared ReadOnly objCanteenItem As New Lazy(Of String)(AddressOf MakeCanteen)
+    Private Shared ReadOnly objCanteenItem As New Lazy(Of String)(Function() MakeCanteen("12:00", "14:00"))
 
     <Fact>
     Public Sub LeaveEntryReport_ListsEachDayOfTheLeavesOfTheApproval()
@@ -108,6 +108,19 @@ Public Class LeaveEntryReportTests
         Assert.Contains("<h3>Canteen Daily Report</h3>", objClient.Html)
     End Sub
 
+    ''' <summary>A session past midnight (22:00 to 02:00) serves a meal punched late in the evening.</summary>
+    <Fact>
+    Public Sub DailyCanteenReport_GivesALateEveningMealTheSessionPastMidnight()
+        Dim strItem As String = MakeCanteen("22:00", "02:00")
+        Dim strCode As String = MakeEmployee(UniqueName("cn"), "pass").DeviceCode
+        Punch(strCode, #3/6/2024 11:00:00 PM#, RootPagesDevice().DeviceId)
+        Dim objClient As SiteClient = OpenReport(15)
+
+        objClient.PostBack("", Fields(#3/6/2024#, #3/6/2024#, strCode))
+
+        Assert.Equal(strItem, ReportRows(objClient.Html, "AttendanceDetails_CanteenRecords")(0)("ItemName"))
+    End Sub
+
     <Fact>
     Public Sub DailySummaryCanteenReport_ShowsTheSameMealsInTheSummary()
         Dim strItem As String = objCanteenItem.Value
@@ -148,15 +161,19 @@ Public Class LeaveEntryReportTests
         Dim objEmployee As Employee = MakeEmployee(UniqueName("gps"), "pass")
         Dim blnStored As Boolean
         Dim objError As New ErrorObj
-        MobileServiceManagement.AddDeviceLogsForWebMonthwise(0, "Mobile", objEmployee.DeviceCode, #3/4/2024 9:30:00 AM#, "in", "", "12.9716", "77.5946", Nothing, "MG Road", blnStored, objError, objEmployee.EmployeeCode, objEmployee.EmployeeId, True)
+        For Each dtPunch As Date In {#3/4/2024 9:30:00 AM#, #3/4/2024 11:59:30 PM#}
+            MobileServiceManagement.AddDeviceLogsForWebMonthwise(0, "Mobile", objEmployee.DeviceCode, dtPunch, "in", "", "12.9716", "77.5946", Nothing, "MG Road", blnStored, objError, objEmployee.EmployeeCode, objEmployee.EmployeeId, True)
+        Next
         Assert.Equal("", objError.Message)
         Punch(objEmployee.DeviceCode, #3/4/2024 6:00:00 PM#)
         Dim objClient As SiteClient = OpenReport(19)
 
         objClient.PostBack("", Fields(#3/4/2024#, #3/4/2024#, objEmployee.EmployeeCode))
 
-        Dim drRow As Dictionary(Of String, String) = ReportRows(objClient.Html, "AttendanceDetails_AttendanceLog").Single()
-        Assert.Equal({"04-Mar-2024 09:30:00 AM", "MG Road", "12.9716", "77.5946"}, {drRow("InTime"), drRow("Location"), drRow("Present"), drRow("Absent")})
+        Dim arrRows As List(Of Dictionary(Of String, String)) = ReportRows(objClient.Html, "AttendanceDetails_AttendanceLog")
+        ' A punch in the day's last minute is the day's too.
+        Assert.Equal({"04-Mar-2024 09:30:00 AM", "04-Mar-2024 11:59:30 PM"}, arrRows.Select(Function(r) r("InTime")).ToArray())
+        Assert.Equal({"MG Road", "12.9716", "77.5946"}, {arrRows(0)("Location"), arrRows(0)("Present"), arrRows(0)("Absent")})
     End Sub
 
     <Fact>
@@ -204,11 +221,11 @@ Public Class LeaveEntryReportTests
         Return drRow(drRow.First(Function(kv) kv.Key.EndsWith("d1") AndAlso kv.Value = strWorkCodeName).Key.Replace("d1", "d2"))
     End Function
 
-    Private Shared Function MakeCanteen() As String
+    Private Shared Function MakeCanteen(ByVal strBeginTime As String, ByVal strEndTime As String) As String
         Dim objError As New ErrorObj
         Dim objItem As New CanteenItem With {.CanteenItemName = "Lunch", .CanteenItemSName = UniqueName("Lunch"), .CanteenItemCode = UniqueName("L"), .EmployeeContribution = "20", .EmployerContribution = "30"}
         CanteenItemManagement.AddCanteenItem(objItem, objError)
-        Dim objTiming As New CanteenTiming With {.CanteenTimingName = "Lunch time", .CanteenTimingCode = objItem.CanteenItemSName, .BeginTime = "12:00", .EndTime = "14:00", .DefaultItem = objItem.CanteenItemId}
+        Dim objTiming As New CanteenTiming With {.CanteenTimingName = "Lunch time", .CanteenTimingCode = objItem.CanteenItemSName, .BeginTime = strBeginTime, .EndTime = strEndTime, .DefaultItem = objItem.CanteenItemId}
         CanteenTimingManagement.AddCanteenTiming(objTiming, objError)
         Assert.Equal("", objError.Message)
         Return objItem.CanteenItemSName

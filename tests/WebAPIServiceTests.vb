@@ -180,6 +180,21 @@ Public Class WebAPIServiceTests
         Assert.StartsWith("C:UniqueId:DATA USER PIN=" & strUnknown & vbTab & "Name=" & strUnknown & vbTab, arrCommands(3))
     End Sub
 
+    ''' <summary>A master face device (MUAI) passes the user on to its slaves.</summary>
+    <Fact>
+    Public Sub AddMultipleEmployees_ToAMasterFaceDevice_QueuesTheUserOnItsSlavesToo()
+        Dim objMaster As New Device With {.DeviceSName = UniqueName("Face"), .DeviceFName = UniqueName("Face "), .SerialNumber = UniqueName("SN"), .FaceDeviceType = "MUAI"}
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDevice(objMaster.DeviceId, objMaster, objError)
+        DeviceManagement.AddSlaveDevices(TestDevice().DeviceId.ToString(), objMaster.DeviceId.ToString(), objError)
+        Try
+            Dim objResponse As XElement = CallApi("AddMultipleEmployees", "EmployeesDataInJsonFormat", "[{""EmployeeCode"":""" & UniqueName("api") & """}]", "SerialNumber", objMaster.SerialNumber)
+            Assert.Equal(2, Queued(Answer(objResponse, "CommandIds")).Count)
+        Finally
+            DeviceManagement.DeleteMasterDevice(objMaster.DeviceId.ToString(), objError)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub DeleteMultipleEmployees_QueuesADeleteForEachCode()
         Dim objResponse As XElement = CallApi("DeleteMultipleEmployees", "EmployeesDataInJsonFormat", "[{""EmployeeCode"":""51""},{""EmployeeCode"":"" 52 ""}]", "SerialNumber", TestDevice().SerialNumber)

@@ -322,6 +322,14 @@ Public Class Manage_EmployeeDeviceLogs
         Else
             DepartmentHeadId = CInt(hdn_EmployeeId.Value)
             objManualEntry.EmployeeId = DepartmentHeadId
+            Dim objOwnLogs As New DataView
+            If CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).EmployeeDepartmentList.Count > 0 Then
+                eTimeTrackLiteLibrary.Manage.ManualEntryManagement.GetESSEmployeeLogDetailsWithFilterExperession(objOwnLogs, CType(Session.Item("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).CompanyId, GetFilterExpression() + " and DeviceLogId=" + CStr(objManualEntry.ManualEntryId) + " and EmployeeId=" + CStr(DepartmentHeadId), objErrorObj, drp_SelectMonth.SelectedValue.ToString(), txt_Year.Text)
+            End If
+            If objOwnLogs.Count = 0 OrElse objOwnLogs(0)("TableName").ToString() <> hdn_LogTableName.Value Then
+                e.Record("Error") = "Invalid Entry."
+                Exit Sub
+            End If
         End If
 
         objManualEntry.EntryTableName = hdn_LogTableName.Value

@@ -110,6 +110,10 @@ Partial Class LeaveRecords
         For Each ldate_row As Integer In lal
             lstrFilterExpression += ldate_row & ","
         Next
+        ' With no departments, NULL stands in so the list matches nothing.
+        If lal.Count = 0 Then
+            lstrFilterExpression += "NULL,"
+        End If
 
         lstrFilterExpression = lstrFilterExpression.Remove(lstrFilterExpression.LastIndexOf(",")) + ") and "
         lstrFilterExpression += " EmployeeId<>" & CType(Session("LoginEmployee"), Employee).EmployeeId & " and "
@@ -214,6 +218,12 @@ Partial Class LeaveRecords
 
         lint_EmployeeId = CType(hdn_EmployeeId.Value, Integer)
         lobj_LeaveEntry.EmployeeId = lint_EmployeeId
+        Dim ldv_OwnEntries As New DataView
+        Manage.LeaveEntryManagement.GetLeaveEntryDetailsWithFilterExperession(ldv_OwnEntries, CType(Session("LoginEmployee"), Employee).CompanyId, True, GetFilterExpression() & " and LeaveEntryId=" & lobj_LeaveEntry.LeaveEntryId & " and EmployeeId=" & lint_EmployeeId, lobj_Error, " asc")
+        If (lobj_Error.Message <> "" OrElse ldv_OwnEntries.Count = 0) Then
+            e.Record("Error") = "Leave Entry Not Found. "
+            Exit Sub
+        End If
         lobj_LeaveEntry.LastModifiedBy = CType(Session("LoginEmployee"), Employee).EmployeeName
         Dim lstr_LeaveApplied As String = lobj_LeaveEntry.LeaveStatus.ToString()
         Dim lobj_AuditLog As New AuditLogs

@@ -103,8 +103,11 @@ Partial Class MyEntries_ShiftCalendarShedular
         For Each intDepartmentId In arrDepartmentList
             strfilter = strfilter & intDepartmentId & ","
         Next
-        ' Cuts the trailing comma of the department list. The logged-in employee needs at least
-        ' one department: with none there is no comma, LastIndexOf returns -1 and Remove throws.
+        ' With no departments, NULL stands in so the list matches nothing.
+        If arrDepartmentList.Count = 0 Then
+            strfilter = strfilter & "NULL,"
+        End If
+        ' Cuts the trailing comma of the department list.
         strfilter = strfilter.Remove(strfilter.LastIndexOf(",")) & ") and "
 
         ' Leaves the logged-in employee out of their own list.

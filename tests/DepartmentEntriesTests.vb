@@ -436,6 +436,23 @@ Public Class DepartmentEntriesTests
         Assert.Contains("Employee Messages", objClient.Html)
     End Sub
 
+    ''' <summary>
+    ''' A head whose departments hold no one else, and one who heads none (an old mail's link), get
+    ''' the department pages with nothing listed.
+    ''' </summary>
+    <Fact>
+    Public Sub DepartmentPages_OpenWithNoOneToList()
+        Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
+        Dim objLoneHead As New Team With {.Head = MakeStaff(MakeCompany(), intDepartmentId, intDepartmentId)}
+        For Each strPage As String In {"EmployeeLeaves.aspx", "ShiftCalendarShedular.aspx"}
+            Assert.Contains("__VIEWSTATE", OpenPage(objLoneHead, strPage).Html)
+        Next
+        Dim objNonHead As New Team With {.Head = MakeStaff(objLoneHead.Head.CompanyId, intDepartmentId)}
+        For Each strPage As String In {"LeaveRecords.aspx", "PunchRecords.aspx", "OutDoorEntries.aspx", "EmployeeOTRegister.aspx", "ShiftCalendarShedular.aspx"}
+            Assert.Contains("__VIEWSTATE", OpenPage(objNonHead, strPage).Html)
+        Next
+    End Sub
+
 #End Region
 
 #Region "Helpers"

@@ -379,6 +379,23 @@ Public Class DepartmentEntriesTests
         Assert.Equal({"S" & intShiftId, "S" & intNightId, "S" & intShiftId}, {DayCell(objClient, 4), DayCell(objClient, 5), DayCell(objClient, 6)})
     End Sub
 
+    ''' <summary>A day no employee shift covers takes the shift of the employee's department, not the head's.</summary>
+    <Fact>
+    Public Sub ShiftCalendar_FillsADayFromTheEmployeesDepartmentShift()
+        Dim intCompanyId As Integer = MakeCompany()
+        Dim intOwnId As Integer = MakeDepartment(UniqueName("D"))
+        Dim intOtherId As Integer = MakeDepartment(UniqueName("D"))
+        Dim objTeam As New Team With {.Head = MakeStaff(intCompanyId, intOwnId, intOwnId, intOtherId), .Staff = MakeStaff(intCompanyId, intOtherId)}
+        Dim intShiftId As Integer = MakeShift()
+        Dim objError As New ErrorObj
+        CompanyDepartmentShiftManagement.AddCompanyDepartmentShift(New CompanyDepartmentShift With {.CompanyId = intCompanyId, .DepartmentId = intOtherId, .ShiftType = "Shift", .ShiftId = intShiftId, .FromDate = New Date(Today.Year, 3, 1), .ToDate = New Date(Today.Year, 3, 31)}, objError)
+        Assert.Equal("", objError.Message)
+        Dim objClient As SiteClient = OpenPage(objTeam, "ShiftCalendarShedular.aspx")
+
+        objClient.PostBack("", "drp_Employees", objTeam.Staff.EmployeeId.ToString(), "drp_Month", "3", "drp_Year", Today.Year.ToString(), "btn_OK", "OK")
+        Assert.Equal("S" & intShiftId, DayCell(objClient, 5))
+    End Sub
+
 #End Region
 
 #Region "OT register"

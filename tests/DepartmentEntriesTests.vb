@@ -422,6 +422,21 @@ Public Class DepartmentEntriesTests
         Assert.Equal("45", OTRows(objClient).Single()(2 + dtDay.Day))
     End Sub
 
+    ''' <summary>The month list changed while a row is edited: the update saves the days of the month the grid shows.</summary>
+    <Fact>
+    Public Sub EmployeeOTRegister_UpdatesTheMonthShown_ThoughTheMonthListChanged()
+        Dim objTeam As Team = MakeTeam()
+        Dim intLogId As Integer = MakeAttendanceLog(objTeam.Staff.EmployeeId, #2025-01-31#, "09:00", "19:00")
+        Dim objClient As SiteClient = OpenPage(objTeam, "EmployeeOTRegister.aspx")
+        objClient.PostBack("", "drpMonth", "01", "drpYear", "2025", "btnGo", "Go")
+        objClient.PostBack("dg_AttendanceLogsForOT", "__EVENTARGUMENT", "Edit$0")
+
+        Dim strTextBox As String = Regex.Match(objClient.Html, "name=""([^""]*txt_31)""").Groups(1).Value
+        Dim strUpdate As String = Regex.Match(objClient.Html, "__doPostBack\(&#39;(dg_AttendanceLogsForOT\$ctl02\$\w+)&#39;,&#39;&#39;\)").Groups(1).Value
+        objClient.PostBack(strUpdate, strTextBox, "45", "drpMonth", "02")
+        Assert.Equal("45", Entry("AttendanceLogs", "AttendanceLogId", intLogId)("OverTime").ToString())
+    End Sub
+
 #End Region
 
 #Region "Rules and pages without server jobs"

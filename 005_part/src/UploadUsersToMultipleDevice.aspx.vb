@@ -800,7 +800,7 @@ Partial Class Manage_UploadUsersToMultipleDevice
                         End If
                     Else
                         'add data 
-                        Response.Write(str + Convert.ToString(dr(k)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace("\n", "").Replace("\r", "").Replace(vbCr, " ").Replace(vbLf, " "))
+                        Response.Write(str + Convert.ToString(dr(k)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " "))
                     End If
                     str = vbTab
                 Next

@@ -284,7 +284,7 @@ Partial Public Class Manage_DeviceList
                         End If
                     Else
                         ' Line breaks are replaced so each record stays on one tab-separated line.
-                        Response.Write(sep + Convert.ToString(dr(i)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace("\n", "").Replace("\r", "").Replace(vbCr, " ").Replace(vbLf, " "))
+                        Response.Write(sep + Convert.ToString(dr(i)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " "))
                     End If
                     sep = vbTab
                 Next

@@ -329,7 +329,7 @@ Partial Class Manage_AttendenceLog
                     Else
                         ' Line breaks inside a value become spaces so each record stays on one
                         ' line.
-                        Response.Write(sb & Convert.ToString(row(j)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace("\n", "").Replace("\r", "").Replace(Chr(13), " ").Replace(Chr(10), " "))
+                        Response.Write(sb & Convert.ToString(row(j)).TrimEnd("\\").Replace(vbCr, " ").Replace(vbCrLf, " ").Replace(Chr(13), " ").Replace(Chr(10), " "))
                     End If
                     sb = vbTab
                 Next

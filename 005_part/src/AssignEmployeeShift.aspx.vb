@@ -95,6 +95,10 @@ Partial Class Manage_AssignEmployeeShift
     Protected Sub btn_AssignShift_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_AssignShift.Click
         SyncLock Lock 'Needed to avoid double entry when user clicks on the button multiple times
             Dim EmployeeShift As New Data.Master.EmployeeShift
+            If drp_Shift.Value = "" Then
+                lbl_Message.Text = "Please select a shift"
+                Exit Sub
+            End If
             EmployeeShift.ShiftId = drp_Shift.Value
             Dim objErr As New Data.Common.ErrorObj
             Dim strFromDate As String = ""

@@ -561,13 +561,13 @@ Public Partial Class Manage_EmployeeEditMenu
 
                 objAuditLog.UserName = CType(Session("LoginUser"), Admin.User).Login
                 objAuditLog.OperationType = "Add Employee " & objEmployeeSave.EmployeeCode
-                objAuditLog.Description = "Success."
+                objAuditLog.Description = If(objErrorObj.Message = "", "Success.", "Failure.")
 
                 GenerateAuditLog(objAuditLog)
                 Manage.AuditLogManagement.AddAuditLogDetails(objAuditLog)
 
                 Lbl_InvalidError.ForeColor = Color.Blue
-                Lbl_InvalidError.Text = "Employee Added Successfully."
+                Lbl_InvalidError.Text = If(objErrorObj.Message = "", "Employee Added Successfully.", "Employee Added, but shifts from rosters were not assigned. " & objErrorObj.Message)
             End If
         Else
             Manage.EmployeeManagement.UpdateEmployeeById(objEmployeeSave, objErrorObj)
@@ -590,13 +590,13 @@ Public Partial Class Manage_EmployeeEditMenu
 
                 objAuditLog.UserName = CType(Session("LoginUser"), Admin.User).Login
                 objAuditLog.OperationType = "Update Employee " & objEmployeeSave.EmployeeCode
-                objAuditLog.Description = "Success."
+                objAuditLog.Description = If(objErrorObj.Message = "", "Success.", "Failure.")
 
                 GenerateAuditLog(objAuditLog)
                 Manage.AuditLogManagement.AddAuditLogDetails(objAuditLog)
 
                 Lbl_InvalidError.ForeColor = Color.Blue
-                Lbl_InvalidError.Text = "Employee Updated Successfully."
+                Lbl_InvalidError.Text = If(objErrorObj.Message = "", "Employee Updated Successfully.", "Employee Updated, but shifts from rosters were not assigned. " & objErrorObj.Message)
             End If
         End If
     End Sub

@@ -73,6 +73,17 @@ Public Class CompaniesTests
     End Sub
 
     <Fact>
+    Public Sub TheDefaultCompany_IsNotDeleted()
+        Dim objClient As SiteClient = OpenPage()
+        Dim intRow As Integer = GridRows(objClient).FindIndex(Function(arrCells) arrCells(0) = "Default")
+
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Delete:" & intRow, "Hdn_CompanyId", "1")
+
+        Assert.Equal("Cannot delete Default company   ", GridMessage(objClient))
+        Assert.NotNull(GridRow(objClient, "Default"))
+    End Sub
+
+    <Fact>
     Public Sub Page_NeedsViewCompanies_AndDeleteLinksNeedDeleteCompanies()
         MakeCompany(UniqueName("Perm"), True)
         Dim objClient As SiteClient = UserMain()

@@ -73,6 +73,21 @@ Public Class UploadUsersToDeviceTests
         DeleteQueuedCommands(strPin)
     End Sub
 
+    <Fact>
+    Public Sub Upload_ToTwoFaceDevices_TitlesEachCommandWithThePinOnce()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("mai"), "pass")
+        Dim arrSerials As String() = {UniqueName("SN"), UniqueName("SN")}
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get("/Manage/UploadUsersToDevice.aspx?DeviceId=0,0,&SerialNumber=" & String.Join(",", arrSerials) & ",&DeviceName=A,B,&DeviceFaceType=MUAI,MUAI,&MasterId=0,0,")
+
+        objClient.PostBack("", "Dg_Employees$sel", RowIndex(objClient, objEmployee.DeviceCode).ToString(), "btn_Upload", "Upload")
+
+        For Each strSerial As String In arrSerials
+            Assert.StartsWith("Add User " & objEmployee.DeviceCode & ": ", QueuedCommands(strSerial).Single())
+        Next
+    End Sub
+
 #Region "Helpers"
 
     ''' <summary>The page as the device list opens it for the chosen devices (comma lists, each entry followed by a comma).</summary>

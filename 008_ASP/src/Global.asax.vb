@@ -2370,8 +2370,8 @@ Public Class global_asax
 
     ''' <summary>
     ''' A request validation failure sends the browser back to the same URL with "?app_error=Error"
-    ''' added. Any other error only has its stack trace stored in the shared
-    ''' Global.ErrorMessage.CustomError, replacing the previous one, and then goes on to ASP.NET's
+    ''' added. Any other error only has its stack trace stored in the per-thread
+    ''' Global.ErrorMessage.CustomError, replacing that thread's previous one, and then goes on to ASP.NET's
     ''' normal error handling.
     ''' </summary>
     Protected Sub Application_Error(ByVal sender As Object, ByVal e As EventArgs)

@@ -624,30 +624,27 @@ Partial Class Reports_ContinuousAbnormality
         ' One connection is shared by all employee calculations.
         Conn = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.OpenCalculateEmployeeAttendanceConnection()
 
-        Try
-            While (i < EmployeeList.Count)
-                Dim ErrorMsg As String = ""
+        While (i < EmployeeList.Count)
+            Dim ErrorMsg As String = ""
 
 
 
-                If ReportName = "Random Check Report" Then
-                    ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, True, True)
-                Else
-                    If (chk_RecalculateAttendance.Checked = True) Then
-                        ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, chk_RecalculateAttendance.Checked, False)
-                    End If
+            If ReportName = "Random Check Report" Then
+                ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, True, True)
+            Else
+                If (chk_RecalculateAttendance.Checked = True) Then
+                    ErrorMsg = eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeList(i)), FromDate, Todate, ObjTargetDataset, FilterExpression, Conn, chk_RecalculateAttendance.Checked, False)
                 End If
-                ' An employee that fails is reported, and the remaining employees are still
-                ' recalculated.
-                If (ErrorMsg <> "") Then
-                    DisplayMessageBox("Error: " + ErrorMsg)
-                End If
+            End If
+            ' An employee that fails is reported, and the remaining employees are still
+            ' recalculated.
+            If (ErrorMsg <> "") Then
+                DisplayMessageBox("Error: " + ErrorMsg)
+            End If
 
-                i += 1
-            End While
-        Finally
-            eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(Conn)
-        End Try
+            i += 1
+        End While
+        eTimeTrackLiteLibrary.Manage.CalculateAttendenceManagement.CloseCalculateEmployeeAttendanceConnection(Conn)
 
         EmployeeList.Clear()
         EmployeeList = Nothing

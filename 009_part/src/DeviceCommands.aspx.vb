@@ -121,7 +121,7 @@ Partial Class Manage_DeviceCommands
         GetDeviceCommands(DK_DataView, WhereClause, DK_ObjErr)
 
         If Not DK_ObjErr.Message = "" Then
-            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(DK_ObjErr.Message))
+            ShowMessage(DK_ObjErr.Message)
         Else
             Me.Dg_DeviceCommands.DataSource = DK_DataView
             Me.Dg_DeviceCommands.DataBind()
@@ -179,7 +179,7 @@ Partial Class Manage_DeviceCommands
             If DeleteErrMsg = "" Then
                 ShowMessage("Device Command Deleted Successfully. ")
             Else
-                ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(DeleteErrMsg))
+                ShowMessage(DeleteErrMsg)
             End If
             PopulateDatagrid()
         Else
@@ -190,7 +190,7 @@ Partial Class Manage_DeviceCommands
 
     End Sub
     Public Sub ShowMessage(ByVal Msg As String)
-        Dim JSalert = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim JSalert = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Me.Page.RegisterStartupScript("regJSval", JSalert)
 
     End Sub

@@ -42,7 +42,7 @@ Partial Public Class Manage_AssignGreetingToEmployees
         eTimeTrackLiteLibrary.Manage.EmployeeManagement.GetEmployeeDetailsWithFilterExperession(dataview, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, DirectCast(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).AccessInvisible, " EmployeeId>0 ", ErrorObj, " asc")
         'Assign DataTable as DataSource.
         If ErrorObj.Message <> "" Then
-            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrorObj.Message))
+            ShowMessage(ErrorObj.Message)
         Else
             Dg_Employees.DataSource = dataview
             'Bind DataBind
@@ -101,7 +101,7 @@ Partial Public Class Manage_AssignGreetingToEmployees
 
     'Display Message to User.
     Sub ShowMessage(ByVal Msg As String)
-        Dim JavaScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim JavaScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", JavaScript)
     End Sub
 

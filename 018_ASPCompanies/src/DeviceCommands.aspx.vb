@@ -112,7 +112,7 @@ Partial Class Manage_DeviceCommands
 
         'Assign DataTable as DataSource.
         If ErrorObj.Message <> "" Then
-            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrorObj.Message))
+            ShowMessage(ErrorObj.Message)
         Else
             Dg_DeviceCommands.DataSource = DataView
             'Bind DataBind
@@ -132,7 +132,7 @@ Partial Class Manage_DeviceCommands
         eTimeTrackLiteLibrary.Manage.DeviceManagement.GetDeviceNamesList(DeviceNamesList, ErrorObj)
 
         If ErrorObj.Message <> "" Then
-            ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrorObj.Message))
+            ShowMessage(ErrorObj.Message)
         ElseIf (DeviceNamesList.Count > 0) Then
             Dim RecordList As New eTimeTrackLiteLibrary.Data.Common.RecordList
             RecordList.Id = 0
@@ -162,7 +162,7 @@ Partial Class Manage_DeviceCommands
             Dg_DeviceCommands.SelectedRecords.Clear()
             Dg_DeviceCommands.SelectedRecords = Nothing
             If ErrMsg <> "" Then
-                ShowMessage(System.Web.HttpUtility.JavaScriptStringEncode(ErrMsg))
+                ShowMessage(ErrMsg)
             Else
                 ShowMessage("Device Command Deleted Successfully. ")
             End If
@@ -174,7 +174,7 @@ Partial Class Manage_DeviceCommands
 
     'Display Message to User.
     Sub ShowMessage(ByVal Msg As String)
-        Dim JavaScript As String = "<script language=JavaScript> alert('" & Msg & "'); </script>"
+        Dim JavaScript As String = "<script language=JavaScript> alert('" & System.Web.HttpUtility.JavaScriptStringEncode(Msg) & "'); </script>"
         Page.RegisterStartupScript("regJSval", JavaScript)
     End Sub
 

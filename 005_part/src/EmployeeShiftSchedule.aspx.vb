@@ -287,7 +287,7 @@ Public Class Manage_EmployeeShiftSchedule
 
         DepartmentManagement.GetDepartmentNamesList(allDepartments, objError)
         Dim empty As New Common.RecordList
-        empty.Id = CInt("0")
+        empty.Id = 0
         empty.Name = "All"
         allDepartments.Insert(0, empty)
         If objError.Message <> "" Then

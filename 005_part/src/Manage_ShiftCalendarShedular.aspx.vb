@@ -37,7 +37,7 @@ Partial Class Manage_ShiftCalendarShedular
             If Not Page.IsPostBack Then
                 LoadValueInDropDown()
                 LoadShift()
-                lbl_shiftCalendarName.Text = Server.HtmlEncode(CType(Request.QueryString("EmployeeName"), String))
+                lbl_shiftCalendarName.Text = Server.HtmlEncode(Request.QueryString("EmployeeName"))
                 LoadEmployeeSchedular()
             End If
         End If

@@ -137,7 +137,6 @@ Partial Class Manage_BlockUnBlockUsersFromDevice
             While (I < Dg_Employees.SelectedRecords.Count)
 
                 Dim hstbl As Hashtable = CType(Dg_Employees.SelectedRecords(I), Hashtable)
-                'issue 32465
                 Dim UserPin As String = ""
                 Dim EmpName As String = ""
                 Dim EmpCode As String = ""

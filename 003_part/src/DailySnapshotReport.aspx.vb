@@ -747,7 +747,7 @@ Partial Class Reports_DailySnapshotReport
 
                 inout = "in"
                 Dim Temp As String = "in"
-                Dim Trector1 As String = ""
+                Dim punchDirection As String = ""
                 Dim comparingCount As Integer = 1
 
                 If part.Length > 1 Then
@@ -785,7 +785,7 @@ Partial Class Reports_DailySnapshotReport
                         End If
                         '' handle incomplete punchrecords
                         If part(Count).Split(":")(2).Split("(")(0) = "" Then
-                            Trector1 = inout
+                            punchDirection = inout
                             If inout = "in" Then
                                 inout = "out"
                             Else
@@ -793,8 +793,8 @@ Partial Class Reports_DailySnapshotReport
                             End If
 
                         Else
-                            Trector1 = part(Count).Split(":")(2).Split("(")(0)
-                            inout = Trector1
+                            punchDirection = part(Count).Split(":")(2).Split("(")(0)
+                            inout = punchDirection
                         End If
 
                         '' handle In In or Out Out PunchRecord
@@ -802,10 +802,10 @@ Partial Class Reports_DailySnapshotReport
                         ' Odd Log slots hold In times and even slots hold Out times. A punch whose
                         ' direction does not match the next slot goes one slot further, leaving a
                         ' gap. For example, two "in" punches fill Log1 and Log3.
-                        If Trector1 = "in" And comparingCount Mod 2 = 1 Then
+                        If punchDirection = "in" And comparingCount Mod 2 = 1 Then
                             AttendanceLogRow("Log" & comparingCount) = t.ToString("HH:mm")
                             comparingCount += 1
-                        ElseIf Trector1 = "out" And comparingCount Mod 2 = 0 Then
+                        ElseIf punchDirection = "out" And comparingCount Mod 2 = 0 Then
                             AttendanceLogRow("Log" & comparingCount) = t.ToString("HH:mm")
                             comparingCount += 1
                         Else

@@ -141,8 +141,8 @@ Partial Public Class _Default
 
         Dim AuthToken As String = Guid.NewGuid().ToString()
         Session("AuthToken") = AuthToken
-        Dim gmailCookie As New HttpCookie("AuthToken", AuthToken)
-        Response.Cookies.Add(gmailCookie)
+        Dim AuthTokenCookie As New HttpCookie("AuthToken", AuthToken)
+        Response.Cookies.Add(AuthTokenCookie)
 
 
         'Audit Log

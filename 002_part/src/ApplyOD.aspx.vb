@@ -51,12 +51,12 @@ Partial Public Class ApplyOD
     End If
   End Sub
   Private Sub LoadDepartmentHeads()
-    Dim Commessage As String
+    Dim FilterExpression As String
     Dim ObjEmployee As Employee
     Dim errObj As ErrorObj = New ErrorObj()
     Dim RecordList As ArrayList = New ArrayList()
-    Commessage = " CompanyId=" & CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).CompanyId & " and DepartmentId=" & CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).DepartmentId
-    EmployeeManagement.GetDepartmentHeadListByDepartmentId(RecordList, Commessage, errObj)
+    FilterExpression = " CompanyId=" & CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).CompanyId & " and DepartmentId=" & CType(Session("LoginEmployee"), eTimeTrackLiteLibrary.Data.Master.Employee).DepartmentId
+    EmployeeManagement.GetDepartmentHeadListByDepartmentId(RecordList, FilterExpression, errObj)
     If errObj.Message <> "" Then
       Lbl_InvalidError.Text = errObj.Message
       Exit Sub

@@ -182,7 +182,6 @@ Namespace Manage
 
         #Region " Logs "
 
-        ''' <summary>Writes the punches of a transaction payload into the monthly log tables; blnIsDirty tells whether any was written.</summary>
         ''' <summary>
         ''' The punches of an attendance upload (ATTLOG lines "PIN, time, status, verify mode, work
         ''' code", tab separated). The device's direction ("in"/"out") holds for all its punches;

@@ -602,7 +602,7 @@ Namespace Manage
                 ' A month without punches has no table; the empty template then gives the columns.
                 Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
                 Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
-                Dim strSql As String = "SELECT dl.*, '" & "DeviceLogs_" & intMonth & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, d.SerialNumber, Employees.EmployeeName, Employees.EmployeeCode" &
+                Dim strSql As String = "SELECT dl.*, 'DeviceLogs_" & intMonth & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, d.SerialNumber, Employees.EmployeeName, Employees.EmployeeCode" &
                     " FROM " & strTable & " dl INNER JOIN Devices d ON d.DeviceId=dl.DeviceId LEFT JOIN Employees ON Employees.EmployeeCodeInDevice=dl.UserId AND Employees.RecordStatus=1" &
                     " WHERE (" & DatabaseConnection.ToSqlCondition(strFilterExpression) & ")"
                 If CInt(strDeviceId) <> 0 Then

@@ -187,7 +187,7 @@ Namespace Manage
                 Dim arrTables As List(Of String) = DeviceManagement.DeviceLogTables(dtMonth, dtMonth)
                 Dim strTable As String = If(arrTables.Count = 0, "DeviceLogs", arrTables(0))
                 Dim strSql As String = "SELECT * FROM (SELECT dl.DeviceLogId, dl.DeviceId, dl.UserId, dl.LogDate, dl.Direction, dl.WorkCode, dl.IsApproved, dl.FileName, dl.Latitude, dl.Longitude, dl.C2 AS ApprovedBy, dl.C3 AS Remarks, dl.DownloadDate AS CreatedDate," &
-                    " '" & "DeviceLogs_" & dtMonth.Month & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId" &
+                    " 'DeviceLogs_" & dtMonth.Month & "_" & dtMonth.Year & "' AS TableName, d.DeviceFName, d.DeviceSName, e.EmployeeId, e.EmployeeCode, e.EmployeeName, e.EmployeeCodeInDevice, e.CompanyId, e.DepartmentId" &
                     " FROM " & strTable & " dl INNER JOIN Employees e ON e.EmployeeCodeInDevice=dl.UserId AND e.RecordStatus=1 LEFT JOIN Devices d ON d.DeviceId=dl.DeviceId WHERE e.CompanyId=@CompanyId) AS DeviceLogs"
                 If strFilterExpression.Trim() <> "" Then
                     strSql &= " WHERE " & DatabaseConnection.ToSqlCondition(strFilterExpression)

@@ -542,7 +542,7 @@ INSERT INTO Permissions (PermissionId, PermissionName) VALUES
   (99, 'DeleteGeofences'),
   (100, 'ImportEmployeeBioPhotos');
 
--- Manage_WorkCode (005): list, add, edit and delete work codes. A work code is the code a device
+-- A work code is the code a device
 -- sends with a punch (DeviceLogs.WorkCode, 0..254), with the name the reports show for it.
 CREATE TABLE WorkCodes (
   WorkCode VARCHAR(20) NOT NULL PRIMARY KEY,
@@ -550,7 +550,7 @@ CREATE TABLE WorkCodes (
   Description VARCHAR(255) NOT NULL DEFAULT ''
 );
 
--- Parts 010 and 011: an employee's documents (Aadhaar and identity card images), the photo the
+-- An employee's documents (Aadhaar and identity card images), the photo the
 -- devices show (bio photo) and the registration details.
 ALTER TABLE Employees
   ADD COLUMN EmployeeAadhaarPhoto LONGBLOB NULL,
@@ -903,7 +903,7 @@ INSERT INTO VerificationModes (VerifyMode, VerifyModeName) VALUES
   (20, 'Face and Finger and Password'), (25, 'Palm'), (26, 'Palm and Card'), (27, 'Palm and Face'),
   (28, 'Palm and Finger'), (29, 'Palm and Finger and Face'), (200, 'Other');
 
--- Payroll (014): each employee's salary structures (the monthly amounts from an effective date,
+-- Payroll: each employee's salary structures (the monthly amounts from an effective date,
 -- with their extra earning and deduction lines), the payroll formulas (HRA, DA, PF... as
 -- expressions of B, H, D and C), the employee's pay and bank details, the monthly payslips (copied
 -- from the structure, the attendance, the loan repayments and the reimbursements, with their own
@@ -1196,7 +1196,7 @@ CREATE TABLE ParallelAttLogExportDetails (
   ReservedField3Value VARCHAR(255) NOT NULL DEFAULT ''
 );
 
--- Manage_Employees (018): the shift groups an employee may be given.
+-- The shift groups an employee may be given.
 CREATE TABLE ShiftGroups (
   ShiftGroupId INT AUTO_INCREMENT PRIMARY KEY,
   ShiftGroupFName VARCHAR(100) NOT NULL DEFAULT '',
@@ -1211,14 +1211,14 @@ ALTER TABLE LogRecordsFormatSettings ADD COLUMN UploadlogToTxtFile SMALLINT NOT 
 -- When a leave entry was last changed (the leave entries' lists show it).
 ALTER TABLE LeaveEntries ADD COLUMN LastModifiedDate DATETIME NULL;
 
--- Manage_ShiftGroups (009): the shifts each shift group allows.
+-- The shifts each shift group allows.
 CREATE TABLE ShiftGroupShifts (
   ShiftGroupId INT NOT NULL,
   ShiftId INT NOT NULL,
   PRIMARY KEY (ShiftGroupId, ShiftId)
 );
 
--- Manage_DeviceGreetings (009): a message a device shows from StartTime ("yyyy-MM-dd HH:mm") for
+-- Device greetings: a message a device shows from StartTime ("yyyy-MM-dd HH:mm") for
 -- ValidMinutes; GreetingType "Public" (to all) or "Personal" (to the employees it is assigned to).
 CREATE TABLE DeviceGreetings (
   DeviceGreetingId INT AUTO_INCREMENT PRIMARY KEY,

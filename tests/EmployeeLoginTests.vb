@@ -91,7 +91,7 @@ Public Class EmployeeLoginTests
         ' A right login gives the sign-in token; without it the attendance page signs the browser out.
         Dim objClient As SiteClient = OpenEmployeeLogin()
         EmployeeSignIn(objClient, objEmployee.LoginName, "gat-pass")
-        Assert.EndsWith("/Manage/EmployeeAttendanceLogs.aspx", objClient.Url.AbsolutePath)
+        Assert.EndsWith(AttendancePage, objClient.Url.AbsolutePath)
         objClient.Get("/LogOut.aspx")
         objClient.Get(AttendancePage)
         Assert.EndsWith("/LogOut.aspx", objClient.Url.AbsolutePath)

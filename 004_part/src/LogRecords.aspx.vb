@@ -1039,13 +1039,13 @@ Public Class Reports_LogRecords
                     Dim DeviceCount As Integer = 0
                     For Each li As ListItem In Lst_FilterDevice.Items
                         If li.Selected = True Then
-                            SelectedDevice = CStr(SelectedDevice + li.Value + ",")
+                            SelectedDevice = SelectedDevice + li.Value + ","
                         End If
                     Next
 
                     If SelectedDevice <> "" Then
-                        SelectedDevice = CStr(SelectedDevice.Substring(0, SelectedDevice.Length - 1))
-                        FilterExpression = CStr(FilterExpression + " DeviceId In(" & SelectedDevice & ") and ")
+                        SelectedDevice = SelectedDevice.Substring(0, SelectedDevice.Length - 1)
+                        FilterExpression = FilterExpression + " DeviceId In(" & SelectedDevice & ") and "
                     Else
                         DisplayMessageBox("Please select Atleast One Device.")
                         Exit Sub
@@ -1074,13 +1074,13 @@ Public Class Reports_LogRecords
                     Dim DeviceCount As Integer = 0
                     For Each li As ListItem In Lst_FilterDevice.Items
 
-                        SelectedDevice = CStr(SelectedDevice + li.Value + ",")
+                        SelectedDevice = SelectedDevice + li.Value + ","
 
                     Next
 
                     If SelectedDevice <> "" Then
-                        SelectedDevice = CStr(SelectedDevice.Substring(0, SelectedDevice.Length - 1))
-                        FilterExpression = CStr(FilterExpression + " DeviceId In(" & SelectedDevice & ") and ")
+                        SelectedDevice = SelectedDevice.Substring(0, SelectedDevice.Length - 1)
+                        FilterExpression = FilterExpression + " DeviceId In(" & SelectedDevice & ") and "
                     Else
                         DisplayMessageBox("Please select Atleast One Device.")
                         Exit Sub
@@ -1125,39 +1125,39 @@ Public Class Reports_LogRecords
                 If txt_EmployeeCode.Text <> "" Then
                     ' Single quotes are doubled so input containing a quote stays inside the
                     ' literal.
-                    FilterExpression = CStr(FilterExpression + " EmployeeCode='" & txt_EmployeeCode.Text.Replace("'", "''") & "' and ")
+                    FilterExpression = FilterExpression + " EmployeeCode='" & txt_EmployeeCode.Text.Replace("'", "''") & "' and "
                 End If
                 If txt_EmployeeName.Text <> "" Then
-                    FilterExpression = CStr(FilterExpression + " EmployeeName='" & txt_EmployeeName.Text.Replace("'", "''") & "' and ")
+                    FilterExpression = FilterExpression + " EmployeeName='" & txt_EmployeeName.Text.Replace("'", "''") & "' and "
                 End If
             Else
                 If txt_EmployeeCode.Text <> "" Then
                     ' Without Exact, the text may match anywhere in the value.
-                    FilterExpression = CStr(FilterExpression + " EmployeeCode Like '%" & txt_EmployeeCode.Text.Replace("'", "''") & "%' and ")
+                    FilterExpression = FilterExpression + " EmployeeCode Like '%" & txt_EmployeeCode.Text.Replace("'", "''") & "%' and "
                 End If
                 If txt_EmployeeName.Text <> "" Then
-                    FilterExpression = CStr(FilterExpression + " EmployeeName Like '%" & txt_EmployeeName.Text.Replace("'", "''") & "%' and ")
+                    FilterExpression = FilterExpression + " EmployeeName Like '%" & txt_EmployeeName.Text.Replace("'", "''") & "%' and "
                 End If
             End If
 
             ' If no designations were loaded, the dropdown has no "All" item and SelectedValue is
             ' "", so a clause with an empty pattern is added.
             If (drp_EmployeeDesignation.SelectedValue <> "All") Then
-                FilterExpression = CStr(FilterExpression + " Designation Like '%" & drp_EmployeeDesignation.Text.Replace("'", "''") & "%' and ")
+                FilterExpression = FilterExpression + " Designation Like '%" & drp_EmployeeDesignation.Text.Replace("'", "''") & "%' and "
             End If
 
             If (drp_EmployeeLocation.SelectedValue <> "All") Then
-                FilterExpression = CStr(FilterExpression + " Location Like '%" & drp_EmployeeLocation.Text.Replace("'", "''") & "%' and ")
+                FilterExpression = FilterExpression + " Location Like '%" & drp_EmployeeLocation.Text.Replace("'", "''") & "%' and "
             End If
 
             If (drp_EmployeeType.SelectedValue <> "All") Then
-                FilterExpression = CStr(FilterExpression + " EmployementType Like '%" & drp_EmployeeType.Text.Replace("'", "''") & "%' and ")
+                FilterExpression = FilterExpression + " EmployementType Like '%" & drp_EmployeeType.Text.Replace("'", "''") & "%' and "
             End If
 
             ' "0" is the Id of the "All" entry added in LoadCategory. Parsing to Integer lets only
             ' a number into the filter.
             If (drp_EmployeeCategory.SelectedValue <> "0") Then
-                FilterExpression = CStr(FilterExpression + " CategoryId=" & Integer.Parse(drp_EmployeeCategory.SelectedValue, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and ")
+                FilterExpression = FilterExpression + " CategoryId=" & Integer.Parse(drp_EmployeeCategory.SelectedValue, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture) & " and "
             End If
         End If
 
@@ -1166,7 +1166,7 @@ Public Class Reports_LogRecords
                 Dim SelectedDepartment As String = ""
                 For Each li As ListItem In Lst_FilterDepartment.Items
                     If li.Selected = True Then
-                        SelectedDepartment = CStr(SelectedDepartment + li.Value + ",")
+                        SelectedDepartment = SelectedDepartment + li.Value + ","
                     End If
                 Next
 
@@ -1174,8 +1174,8 @@ Public Class Reports_LogRecords
                 ' of selection.
                 If rdo_SelectAllDepartment.Checked = False Then
                     If SelectedDepartment <> "" Then
-                        SelectedDepartment = CStr(SelectedDepartment.Substring(0, SelectedDepartment.Length - 1))
-                        FilterExpression = CStr(FilterExpression + " DepartmentId In(" & SelectedDepartment & ") and ")
+                        SelectedDepartment = SelectedDepartment.Substring(0, SelectedDepartment.Length - 1)
+                        FilterExpression = FilterExpression + " DepartmentId In(" & SelectedDepartment & ") and "
                     Else
                         DisplayMessageBox("Please select Atleast One Department.")
                         Return False
@@ -1191,14 +1191,14 @@ Public Class Reports_LogRecords
                 Dim CompanyCount As Integer = 0
                 For Each li As ListItem In Lst_FilterCompany.Items
                     If li.Selected = True Then
-                        SelectedCompany = CStr(SelectedCompany + li.Value + ",")
+                        SelectedCompany = SelectedCompany + li.Value + ","
                     End If
                 Next
                 ' With select-all, no clause is added, so every company in the list is included.
                 If rdo_SelectAllCompany.Checked = False Then
                     If SelectedCompany <> "" Then
-                        SelectedCompany = CStr(SelectedCompany.Substring(0, SelectedCompany.Length - 1))
-                        FilterExpression = CStr(FilterExpression + " CompanyId In(" & SelectedCompany & ") and ")
+                        SelectedCompany = SelectedCompany.Substring(0, SelectedCompany.Length - 1)
+                        FilterExpression = FilterExpression + " CompanyId In(" & SelectedCompany & ") and "
                     Else
                         DisplayMessageBox("Please select Atleast One Company.")
                         Return False
@@ -1211,7 +1211,7 @@ Public Class Reports_LogRecords
         End If
 
 
-        FilterExpression = CStr(FilterExpression + " EmployeeId>0")
+        FilterExpression = FilterExpression + " EmployeeId>0"
 
         Return True
     End Function

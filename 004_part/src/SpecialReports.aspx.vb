@@ -458,8 +458,8 @@ Partial Class Reports_SpecialReports
 
         If dvEmployeeLogs.Count <= 0 Then
         Else
-            While CDate(tempfromdate) <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
-                dtFilteredTable = New DataView(dvEmployeeLogs.ToTable, "AttendanceDate=#" & CDate(tempfromdate).ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
+            While tempfromdate <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
+                dtFilteredTable = New DataView(dvEmployeeLogs.ToTable, "AttendanceDate=#" & tempfromdate.ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
                 If dtFilteredTable.Count <= 0 Then
                 Else
                     rptdt = TargetDataset.Tables("LogRecords").NewRow()
@@ -692,14 +692,14 @@ Partial Class Reports_SpecialReports
         If dvAttendanceLogDetails.Count > 0 Then
 
 
-            While CDate(tempdate) <= ToDate
+            While tempdate <= ToDate
                 TotalEmp = 0
                 Try
                     Dim dv1 As DataView
                     ' Total is the number of employees in this company and designation whose DOR
                     ' is on or after the day. For example, 10 in the group with 2 DOR dates before
                     ' the day gives 8.
-                    dv1 = New DataView(dtEmployeesList, "CompanyId= " & CompanyId & " and Designation='" & DesignationName.Replace("'", "''") & "' and DOR >= #" & CDate(tempdate).ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
+                    dv1 = New DataView(dtEmployeesList, "CompanyId= " & CompanyId & " and Designation='" & DesignationName.Replace("'", "''") & "' and DOR >= #" & tempdate.ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
                     TotalEmp = dv1.Count
 
                 Catch ex As Exception
@@ -712,13 +712,13 @@ Partial Class Reports_SpecialReports
                 ' Present counts attendance rows for the day that are present with no absence,
                 ' leave, holiday or weekly off. A row is written for every day of the range, with
                 ' 0 when nobody qualifies.
-                dvPresentdaysUnderDesignation = New DataView(dvAttendanceLogDetails.ToTable, "Present>0 and Absent=0 and LeaveDuration=0 and Holiday=0 and WeeklyOff=0 and AttendanceDate=#" & CDate(tempdate).ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
+                dvPresentdaysUnderDesignation = New DataView(dvAttendanceLogDetails.ToTable, "Present>0 and Absent=0 and LeaveDuration=0 and Holiday=0 and WeeklyOff=0 and AttendanceDate=#" & tempdate.ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
 
                 rptdate("Designation") = dvAttendanceLogDetails(0)("Designation")
                 rptdate("Company") = dvAttendanceLogDetails(0)("CompanySName")
                 rptdate("Present") = CStr(dvPresentdaysUnderDesignation.Count)
                 rptdate("Total") = CStr(TotalEmp)
-                rptdate("AttendanceDate") = CDate(tempdate).ToString("dd-MMM-yyyy")
+                rptdate("AttendanceDate") = tempdate.ToString("dd-MMM-yyyy")
 
                 dsTarget.Tables("AttendanceLog").Rows.Add(rptdate)
                 dvPresentdaysUnderDesignation.Dispose()
@@ -815,8 +815,8 @@ Partial Class Reports_SpecialReports
 
         If dvEmployeeLogs.Count <= 0 Then
         Else
-            While CDate(tempfromdate) <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
-                dtFilteredTable = New DataView(dvEmployeeLogs.ToTable, "AttendanceDate=#" & CDate(tempfromdate).ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
+            While tempfromdate <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
+                dtFilteredTable = New DataView(dvEmployeeLogs.ToTable, "AttendanceDate=#" & tempfromdate.ToString("yyyy-MM-dd") & "#", "", DataViewRowState.CurrentRows)
                 If dtFilteredTable.Count <= 0 Then
                 Else
                     rptdt = TargetDataset.Tables("AttendanceLog").NewRow()
@@ -1014,10 +1014,10 @@ Partial Class Reports_SpecialReports
             TargetDataset.Tables.Add("LogRecords")
         End If
         dvEmployeeLogs = New DataView(SourceDataset.Tables(0), "EmployeeId=" & ObjEmployee.EmployeeId, "", DataViewRowState.CurrentRows)
-        Dim tempfromdate As Date = CDate(CDate(Fromdate).ToString("yyyy-MM-dd"))
+        Dim tempfromdate As Date = CDate(Fromdate.ToString("yyyy-MM-dd"))
         ' Unlike the other per-day builders, this adds a row for every day of the range, even one
         ' without punches.
-        While CDate(tempfromdate) <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
+        While tempfromdate <= CDate(ToDate.ToString("yyyy-MM-dd"))
             Dim dtFilteredTable As DataTable
 
             dtFilteredTable = dvEmployeeLogs.ToTable
@@ -1347,7 +1347,7 @@ Partial Class Reports_SpecialReports
 
             rptdt("Company") = objemployee.CompanySName
             ' The day of this row goes into column "31d6" as yyyy-MM-dd text.
-            rptdt("31d6") = CDate(tempfromdate).ToString("yyyy-MM-dd")
+            rptdt("31d6") = tempfromdate.ToString("yyyy-MM-dd")
             While (Not objWorkCodeListView.Count = jj)
                 Dim objdataview As DataView
                 Dim wrk As String
@@ -1361,7 +1361,7 @@ Partial Class Reports_SpecialReports
                 ' Counts log rows, so every punch with the code on that day adds one. For example,
                 ' three punches with the same code give 3. A row is added even when every count is
                 ' 0.
-                objdataview = New DataView(ObjSourceDataset.Tables(0), "EmployeeId=" & objemployee.EmployeeId & " and WorkCode='" & wrkcode & "' and LogDate>=#" & CDate(tempfromdate).ToString("yyyy-MM-dd 00:00:00") & "# and LogDate<=#" & CDate(tempfromdate).ToString("yyyy-MM-dd 23:59:59") & "#", "", DataViewRowState.CurrentRows)
+                objdataview = New DataView(ObjSourceDataset.Tables(0), "EmployeeId=" & objemployee.EmployeeId & " and WorkCode='" & wrkcode & "' and LogDate>=#" & tempfromdate.ToString("yyyy-MM-dd 00:00:00") & "# and LogDate<=#" & tempfromdate.ToString("yyyy-MM-dd 23:59:59") & "#", "", DataViewRowState.CurrentRows)
 
                 If objdataview.Count > 0 Then
 
@@ -1408,7 +1408,7 @@ Partial Class Reports_SpecialReports
             wrk = objWorkCodeListView(jj)("WorKCodeName")
             wrkcode = objWorkCodeListView(jj)("WorKCode")
             rptdt(jj + 1 & "d1") = wrk
-            objdataview = New DataView(ObjSourceDataset.Tables(0), "EmployeeId=" & objemployee.EmployeeId & " and WorkCode='" & wrkcode & "' and LogDate>=#" & CDate(Fromdate).ToString("yyyy-MM-dd 00:00:00") & "# and LogDate<=#" & CDate(ToDate).ToString("yyyy-MM-dd 23:59:59") & "#", "", DataViewRowState.CurrentRows)
+            objdataview = New DataView(ObjSourceDataset.Tables(0), "EmployeeId=" & objemployee.EmployeeId & " and WorkCode='" & wrkcode & "' and LogDate>=#" & Fromdate.ToString("yyyy-MM-dd 00:00:00") & "# and LogDate<=#" & ToDate.ToString("yyyy-MM-dd 23:59:59") & "#", "", DataViewRowState.CurrentRows)
 
             If objdataview.Count > 0 Then
 
@@ -1621,7 +1621,7 @@ Partial Class Reports_SpecialReports
                 If dvEmployeeLogs1.Count <= 0 Then
                 Else
                     Dim tempfromdate As Date = CDate(Fromdate.ToString("yyyy-MM-dd"))
-                    While CDate(tempfromdate) <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
+                    While tempfromdate <= CDate(ToDate.ToString("yyyy-MM-dd"))
                         Dim dtFilteredTable As DataTable
                         dtFilteredTable = dvEmployeeLogs1.ToTable
                         Dim dvFilteredTable As DataView = New DataView(dtFilteredTable, "logDate >=#" & tempfromdate.ToString("yyyy-MM-dd") & " 00:00:00# and logDate <= #" & tempfromdate.ToString("yyyy-MM-dd") & " 23:59:59#", "logDate asc", DataViewRowState.CurrentRows)
@@ -1641,7 +1641,7 @@ Partial Class Reports_SpecialReports
                                     rptdt("WorkCodeName") = dvFilteredTable(i)("WorkCodeName")
                                     rptdt("FirstPunch") = CDate(dvFilteredTable(i)("LogDate")).ToString("dd-MMM-yyyy HH:mm:ss")
                                     rptdt("Date") = tempfromdate.ToString("dd-MMM-yyyy")
-                                    rptdt("CompanyLogo") = CType(ObjEmployee, eTimeTrackLiteLibrary.Data.Master.Employee).CompanyLogo
+                                    rptdt("CompanyLogo") = ObjEmployee.CompanyLogo
                                 Else
                                     rptdt("LastPunch") = CDate(dvFilteredTable(i)("LogDate")).ToString("dd-MMM-yyyy HH:mm:ss")
                                     ' FirstPunch and LastPunch are read back from their text, so
@@ -1694,9 +1694,9 @@ Partial Class Reports_SpecialReports
                     rptdt("Company") = dvEmployeeLogs1(0)("CompanySName")
                     rptdt("WorkCode") = dvEmployeeLogs1(0)("WorkCode")
                     rptdt("WorkCodeName") = dvEmployeeLogs1(0)("WorkCodeName")
-                    rptdt("CompanyLogo") = CType(ObjEmployee, eTimeTrackLiteLibrary.Data.Master.Employee).CompanyLogo
+                    rptdt("CompanyLogo") = ObjEmployee.CompanyLogo
                     Dim Duration As Integer = 0
-                    While CDate(tempfromdate) <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
+                    While tempfromdate <= CDate(ToDate.ToString("yyyy-MM-dd"))
                         Dim dtFilteredTable As DataTable
                         dtFilteredTable = dvEmployeeLogs1.ToTable
                         Dim dvFilteredTable As DataView
@@ -2114,10 +2114,10 @@ Partial Class Reports_SpecialReports
             End Try
 
 
-            While CDate(tempfromdate) <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
+            While tempfromdate <= CDate(CDate(ToDate).ToString("yyyy-MM-dd"))
                 ' Only days on which the employee has an attendance row with Present greater than
                 ' zero produce a report row.
-                Dim dvEmployeeLogs1 As New DataView(dvEmployeeLogs.ToTable, "AttendanceDate=#" & CDate(tempfromdate).ToString("yyyy-MM-dd") & "# and Present >0 ", "", DataViewRowState.CurrentRows)
+                Dim dvEmployeeLogs1 As New DataView(dvEmployeeLogs.ToTable, "AttendanceDate=#" & tempfromdate.ToString("yyyy-MM-dd") & "# and Present >0 ", "", DataViewRowState.CurrentRows)
                 Dim dvLogs As New DataView
                 If IsLogReadingAvailable Then
                     dvLogs = New DataView(dsDeviceLogs.Tables(0), "LogDate>=#" & tempfromdate.ToString("yyyy-MM-dd 00:00:00") & "# and LogDate<=#" & tempfromdate.ToString("yyyy-MM-dd 23:59:59") & "#", "LogDate Asc", DataViewRowState.CurrentRows)

@@ -302,7 +302,7 @@ Partial Class Reports_MonthlyAttendanceReport
             If dblPresent > 0 Then
                 ' The average is (worked + OT) minutes per present day. For example, 9900 / 20 =
                 ' 495 minutes. Present can be fractional, so 19.5 days is a valid divisor.
-                totalPresent = CType(totalTotalWorkingDuration / dblPresent, Double)
+                totalPresent = totalTotalWorkingDuration / dblPresent
                 avgWorkingHour = objDateFormat.ConvertMinuteToProperFormat(totalPresent)
             Else
                 avgWorkingHour = "00:00"

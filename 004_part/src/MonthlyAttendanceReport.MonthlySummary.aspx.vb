@@ -390,7 +390,7 @@ Partial Public Class Reports_MonthlyAttendanceReport
                 ' field.
                 drDateRow(CStr(ctr + 1)) = CType(dt.Day, String) & " " & GetDayOfTheWeek(dt.DayOfWeek)
                 If ReportType = "Monthly First In Report" Then
-                    drDateRow(CStr(ctr + 1)) = CType(dt.ToString("yyyy-MM-dd"), String)
+                    drDateRow(CStr(ctr + 1)) = dt.ToString("yyyy-MM-dd")
                 End If
                 drDateRow.AcceptChanges()
 
@@ -398,7 +398,7 @@ Partial Public Class Reports_MonthlyAttendanceReport
                 drDateRow = dsTarget.Tables("Dates").NewRow
                 drDateRow(CStr(ctr + 1)) = CType(dt.Day, String) & " " & GetDayOfTheWeek(dt.DayOfWeek)
                 If ReportType = "Monthly First In Report" Then
-                    drDateRow(CStr(ctr + 1)) = CType(dt.ToString("yyyy-MM-dd"), String)
+                    drDateRow(CStr(ctr + 1)) = dt.ToString("yyyy-MM-dd")
                 End If
                 dsTarget.Tables("Dates").Rows.Add(drDateRow)
             End If

@@ -338,7 +338,7 @@ Partial Class Reports_SummaryReport
 
         rowEmployeeAttendance("LeaveTaken") = LeaveTaken
         rowEmployeeAttendance("PresentDays") = PresentDays
-        rowEmployeeAttendance("TotalWeekendHours") = dateFormatter.ConvertMinuteToProperFormat(CInt(TotalDuration))
+        rowEmployeeAttendance("TotalWeekendHours") = dateFormatter.ConvertMinuteToProperFormat(TotalDuration)
         rowEmployeeAttendance("DaysOnWhichWeekEndWorked") = DaysOnWhichWeekEndWorked
 
         ' An employee with no matching day in the range gets no row at all, not an empty one.

@@ -198,7 +198,7 @@ Partial Class Reports_SummaryReport
 
 
             Dim CalculateEmployeeAttendanceError As String = ""
-            CalculateEmployeeAttendanceError = CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeIdObjList(i)), CDate(FromDate), CDate(Todate), TblCalculateAttendance, FilterExpression, Connection, chk_RecalculateAttendance.Checked, False)
+            CalculateEmployeeAttendanceError = CalculateAttendenceManagement.CalculateEmployeeAttendance(CInt(EmployeeIdObjList(i)), FromDate, Todate, TblCalculateAttendance, FilterExpression, Connection, chk_RecalculateAttendance.Checked, False)
             If CalculateEmployeeAttendanceError <> "" Then
                 DisplayMessageBox(CalculateEmployeeAttendanceError)
             End If
@@ -299,7 +299,7 @@ Partial Class Reports_SummaryReport
     Private Sub CalculateYearlySummary(ByVal objEmployee As eTimeTrackLiteLibrary.Data.Master.Employee, ByVal Fromdate As DateTime, ByVal ToDate As DateTime, ByVal dsSource As DataSet, ByRef dsTarget As DataSet)
         Dim dataview As DataView
         Dim DrNewRow As DataRow
-        Dim currentmonthdate As DateTime = CDate(Fromdate)
+        Dim currentmonthdate As DateTime = Fromdate
         dataview = New DataView(dsSource.Tables(0), " EmployeeId=" & objEmployee.EmployeeId, "", DataViewRowState.CurrentRows)
         While currentmonthdate < ToDate
             DrNewRow = dsTarget.Tables("EmployeeAttendance").NewRow

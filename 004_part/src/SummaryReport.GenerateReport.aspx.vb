@@ -182,7 +182,7 @@ Partial Class Reports_SummaryReport
                     While Count < objEmployeeList.Count
                         ' Each call adds one employee's rows to the shared objAttendanceDetails,
                         ' so the order follows the employee list.
-                        Me.CalculateYearlySummary(objEmployeeList(CInt(Count)), CDate(FromDate), CDate(ToDate), ObjSourceDataset, objAttendanceDetails)
+                        Me.CalculateYearlySummary(objEmployeeList(Count), CDate(FromDate), CDate(ToDate), ObjSourceDataset, objAttendanceDetails)
                         Count = Count + 1
                     End While
                     getAttendanceDates(CDate(FromDate), CDate(ToDate), objAttendanceDetails)
@@ -290,7 +290,7 @@ Partial Class Reports_SummaryReport
 
         While CountEmployee < objEmployeeList.Count
             ' Each call adds one employee's leave rows to the LeaveSummary table.
-            CalculateLeaveSummary(objEmployeeList(CInt(CountEmployee)), dv, ObjSourceDataset, objAttendanceDetails, FromDate, ToDate)
+            CalculateLeaveSummary(objEmployeeList(CountEmployee), dv, ObjSourceDataset, objAttendanceDetails, FromDate, ToDate)
             CountEmployee = CountEmployee + 1
         End While
         GetReportDetails(objAttendanceDetails, FromDate, ToDate, ReportName)

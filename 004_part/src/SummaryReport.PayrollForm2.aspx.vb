@@ -31,7 +31,7 @@ Partial Public Class Reports_SummaryReport
             Dim PaySlipRecordId As Integer = CInt(EmpListView.Item(0).Item("PaySlipRecordId"))
             ' Loss-of-pay days are absent days plus leave-without-pay days, for example 2 + 1.5 =
             ' 3.5.
-            days = CDbl(CDbl(EmpListView.Item(0).Item("Absentdays")) + CDbl(EmpListView.Item(0).Item("LWOPDays")))
+            days = CDbl(EmpListView.Item(0).Item("Absentdays")) + CDbl(EmpListView.Item(0).Item("LWOPDays"))
             Dim objPaySlipEarningListView As New DataView
             Dim objPaySlipDeductableListView As New DataView
             Manage.PayslipManagement.GetPaySlipDeductableListByPaySlipId(objPaySlipDeductableListView, PaySlipRecordId, ErrorObj)

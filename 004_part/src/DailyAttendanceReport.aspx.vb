@@ -899,14 +899,14 @@ Partial Class Reports_DailyAttendanceReport
                 Dim ShiftBeginTime As DateTime = CDate(Now.ToString("yyyy-MM-dd") & " " & AttendanceDr("ShiftBeginTime"))
                 Dim ShiftEndTime As DateTime = CDate(Now.ToString("yyyy-MM-dd") & " " & AttendanceDr("ShiftEndTime"))
                 If ShiftBeginTime > ShiftEndTime Then
-                    ShiftEndTime = DateAdd(DateInterval.Day, 1, CDate(ShiftEndTime))
+                    ShiftEndTime = DateAdd(DateInterval.Day, 1, ShiftEndTime)
                 End If
                 ' IsShortWorkedReport is set only when "Short Worked" is chosen in the status
                 ' filter, which runs before this method. The row is kept only when the shift
                 ' length minus both breaks exceeds Duration. A 09:00 to 18:00 shift with breaks of
                 ' 30 and 30 expects 480, so a Duration of 450 is kept.
                 If IsShortWorkedReport = True Then
-                    Dim WorkedHours As Integer = CInt(Math.Abs(DateDiff(DateInterval.Minute, CDate(ShiftBeginTime), CDate(ShiftEndTime))) - CInt(SourcedataRows(0).Item("Break1Duration")) - CInt(SourcedataRows(0).Item("Break2Duration")))
+                    Dim WorkedHours As Integer = CInt(Math.Abs(DateDiff(DateInterval.Minute, ShiftBeginTime, ShiftEndTime)) - CInt(SourcedataRows(0).Item("Break1Duration")) - CInt(SourcedataRows(0).Item("Break2Duration")))
                     If WorkedHours > CInt(SourcedataRows(0).Item("Duration")) Then
                         TargetDataset.Tables("AttendanceLog").Rows.Add(AttendanceDr)
                     End If

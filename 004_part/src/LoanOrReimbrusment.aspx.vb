@@ -1112,9 +1112,9 @@ Partial Class Reports_LoanOrReimbrusment
                 objpayslip.TotalOT = CType(view2.Item(i)("TotalOT"), Double)
                 objpayslip.TotalLOP = CType(view2.Item(i)("TotalLOP"), Double)
                 objpayslip.LOPDays = TotalLOPDays
-                objpayslip.TotalDeductions = Math.Round(CType(TotalactualDeductables, Double), 2)
-                objpayslip.TotalEarnings = Math.Round(CType(Totalactualearnings, Double), 2)
-                objpayslip.NetSalary = Math.Round(CType(netsalary, Double), 2)
+                objpayslip.TotalDeductions = Math.Round(TotalactualDeductables, 2)
+                objpayslip.TotalEarnings = Math.Round(Totalactualearnings, 2)
+                objpayslip.NetSalary = Math.Round(netsalary, 2)
                 objpayslip.NetsalaryinWords = netsalaryinWords
 
                 ' Earnings and deductions are laid side by side, so row k holds the k-th earning
@@ -1229,12 +1229,12 @@ Partial Class Reports_LoanOrReimbrusment
         ObjPayslipRow("ESICNumber") = CType(objEmployeePayDetails.ESICNumber, String)
         ObjPayslipRow("PFNumber") = CType(objEmployeePayDetails.PFNumber, String)
         ObjPayslipRow("PANNumber") = CType(objEmployeePayDetails.PANCardNumber, String)
-        ObjPayslipRow("EarningType") = (CType(EarningType, String))
-        ObjPayslipRow("EarningAmount") = (CType(EarningAmount, String))
-        ObjPayslipRow("IsEarningTaxable") = (CType(IsEarningTaxable, String))
-        ObjPayslipRow("DeductionType") = (CType(DeductionType, String))
-        ObjPayslipRow("DeductionAmount") = (CType(DeductionAmount, String))
-        ObjPayslipRow("IsDeductionTaxable") = (CType(IsDeductionTaxable, String))
+        ObjPayslipRow("EarningType") = EarningType
+        ObjPayslipRow("EarningAmount") = EarningAmount
+        ObjPayslipRow("IsEarningTaxable") = IsEarningTaxable
+        ObjPayslipRow("DeductionType") = DeductionType
+        ObjPayslipRow("DeductionAmount") = DeductionAmount
+        ObjPayslipRow("IsDeductionTaxable") = IsDeductionTaxable
         ObjPayslipRow("NetSalaryInWords") = (CType(objPayslip.NetsalaryinWords, String))
         ObjPayslipRow("DaysWorked") = (CType(objPayslip.DaysWorked, String))
         ObjPayslipRow("Holidays") = (CType(objPayslip.Holiday, String))

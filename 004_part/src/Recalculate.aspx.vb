@@ -101,7 +101,7 @@ Partial Class Reports_Recalculate
         Dim ToDate As String
         Try
             ToDate = Drp_ToDateYYYY.SelectedItem.Value & "-" & Drp_ToDateMM.SelectedItem.Value & "-" & Drp_ToDateDD.SelectedItem.Value
-            Fromdate = CStr(DateAdd(DateInterval.Month, -1, CDate(Now.ToString("yyyy-MM-dd"))).ToString("yyyy-MM-dd"))
+            Fromdate = DateAdd(DateInterval.Month, -1, CDate(Now.ToString("yyyy-MM-dd"))).ToString("yyyy-MM-dd")
 
             Drp_FromDateMM.SelectedValue = CInt(CDate(Fromdate).ToString("MM"))
             Drp_FromDateDD.SelectedValue = CInt(CDate(Fromdate).ToString("dd"))

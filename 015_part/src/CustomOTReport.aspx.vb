@@ -563,7 +563,6 @@ Public Class Reports_CustomOTReport
         Dim cnt As Integer = 0
         Dim dsCalculateAttendance As DataSet = Nothing
         Dim error_obj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
-        'Ticket- 18808
         If chk_RecalculateAttendance.Checked Then
             ' The single caller runs this only when the checkbox is checked. Existing log rows for
             ' the filtered employees in the range are deleted before recalculation.

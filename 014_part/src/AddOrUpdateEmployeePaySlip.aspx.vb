@@ -292,7 +292,7 @@ Partial Public Class PayRoll_AddOrUpdateEmployeePaySlip
         Dim PaySlipId As Integer = CInt(Request.QueryString("PaySlipRecordId"))
         Dim objPaySlip As New Master.PaySlip
         Dim errorObj As New Common.ErrorObj
-        Dim Otyear As String
+        Dim OtHours As String
 
         objPaySlip.PaySlipRecordId = PaySlipId
 
@@ -318,13 +318,13 @@ Partial Public Class PayRoll_AddOrUpdateEmployeePaySlip
         txt_PT.Text = objPaySlip.PT
 
         If objPaySlip.OTHours = "0" Or objPaySlip.OTHours = "" Then
-            Otyear = "00:00"
+            OtHours = "00:00"
         Else
-            Otyear = objPaySlip.OTHours
+            OtHours = objPaySlip.OTHours
         End If
 
-        drp_Hour.SelectedValue = Format(CInt(Otyear.Split(":")(0)), "00")
-        drp_Minuts.SelectedValue = Otyear.Split(":")(1)
+        drp_Hour.SelectedValue = Format(CInt(OtHours.Split(":")(0)), "00")
+        drp_Minuts.SelectedValue = OtHours.Split(":")(1)
         txt_OTPerHour.Text = objPaySlip.OTPerHour
         txt_totalOT.Text = objPaySlip.TotalOT
         txt_AbsentDays.Text = objPaySlip.AbsentDays

@@ -344,11 +344,11 @@ Partial Class LeaveRecords
 
         Dim lobj_Error As New ErrorObj
         Dim lal_EmployeeLeaveEntry As New ArrayList
-        Dim lint_EmployeeAdvancePaymentId As Integer
-        lint_EmployeeAdvancePaymentId = CInt(hdn_EmployeeLeaveEntryId.Value)
-        lal_EmployeeLeaveEntry.Add(lint_EmployeeAdvancePaymentId)
+        Dim lint_EmployeeLeaveEntryId As Integer
+        lint_EmployeeLeaveEntryId = CInt(hdn_EmployeeLeaveEntryId.Value)
+        lal_EmployeeLeaveEntry.Add(lint_EmployeeLeaveEntryId)
         Dim ldv_OwnEntries As New DataView
-        Manage.LeaveEntryManagement.GetLeaveEntryDetailsWithFilterExperession(ldv_OwnEntries, CType(Session("LoginEmployee"), Employee).CompanyId, True, GetFilterExpression() & " and LeaveEntryId=" & lint_EmployeeAdvancePaymentId, lobj_Error, " asc")
+        Manage.LeaveEntryManagement.GetLeaveEntryDetailsWithFilterExperession(ldv_OwnEntries, CType(Session("LoginEmployee"), Employee).CompanyId, True, GetFilterExpression() & " and LeaveEntryId=" & lint_EmployeeLeaveEntryId, lobj_Error, " asc")
         If (lobj_Error.Message <> "") Then
             e.Record("Error") = lobj_Error.Message
             Exit Sub

@@ -353,7 +353,7 @@ Partial Class Manage_EmployeeOutDoorEntries
     End Sub
     Public Function GenerateTemplates(ByVal EmpName As String, ByVal ODStatus As String, ByVal DateApplied As String, ByVal FromDate As String, ByVal BeginTime As String, ByVal EndTime As String, ByVal ApprovalRemarks As String, ByVal ApprovedBy As String, ByVal ToDate As String) As String
         Dim sb As String = ""
-        Dim OlodStatus As String = IIf(ODStatus = "cancel", "Cancelled By", IIf(ODStatus = "Not Approved", "Not Approved By", "Approved by"))
+        Dim ApprovedByCaption As String = IIf(ODStatus = "cancel", "Cancelled By", IIf(ODStatus = "Not Approved", "Not Approved By", "Approved by"))
         If (ODStatus = "cancel") Then
             ApprovedBy = hdn_LoginEmpName.Value
         End If
@@ -383,7 +383,7 @@ Partial Class Manage_EmployeeOutDoorEntries
 
         sb = sb & "</tr>"
         sb = sb & "<tr>"
-        sb = sb & "<td style='font-family: Verdana;font-size: 11px;color: #000000;	height: 26px;'><b>" & OlodStatus & "</b></td>"
+        sb = sb & "<td style='font-family: Verdana;font-size: 11px;color: #000000;	height: 26px;'><b>" & ApprovedByCaption & "</b></td>"
         sb = sb & "<td style='font-family: Verdana;font-size: 11px;color: #000000;	height: 26px;'>" & ApprovedBy & "&nbsp;&nbsp;</td>"
 
         sb = sb & "</tr>"

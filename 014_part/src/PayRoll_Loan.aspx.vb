@@ -84,10 +84,10 @@ Partial Class PayRoll_Loan
     End Sub
     Sub LoadValueInDropDownForDate()
         Call eTimeTrackLiteLibrary.Utilities.CommonFunctions.LoadCalender(drp_DOLYear, drp_DOLmonth, drp_DOLday)
-        Dim drp_dayvariant As New DropDownList
-        Dim drp_dayvariant1 As New DropDownList
-        Call eTimeTrackLiteLibrary.Utilities.CommonFunctions.LoadCalender(drp_BeginYear, drp_BeginMonth, drp_dayvariant)
-        Call eTimeTrackLiteLibrary.Utilities.CommonFunctions.LoadCalender(drp_EndYear, drp_EndMonth, drp_dayvariant1)
+        Dim drp_BeginDay As New DropDownList
+        Dim drp_EndDay As New DropDownList
+        Call eTimeTrackLiteLibrary.Utilities.CommonFunctions.LoadCalender(drp_BeginYear, drp_BeginMonth, drp_BeginDay)
+        Call eTimeTrackLiteLibrary.Utilities.CommonFunctions.LoadCalender(drp_EndYear, drp_EndMonth, drp_EndDay)
     End Sub
     ' ''Grid Row
 

@@ -74,7 +74,7 @@ Public Class Manage_UpdateEmployeeProfilePhoto
                     height = img.Height
                     width = img.Width
                 End Using
-                Dim kbSize = Math.Round(CDec(fileUploadImg.PostedFile.ContentLength) / CDec(1024), 2)
+                Dim kbSize = Math.Round(CDec(fileUploadImg.PostedFile.ContentLength) / 1024, 2)
                 If kbSize > 900 Then
                     lblError.Text = "File size must not exceed 1000 KB."
                     Return

@@ -403,7 +403,7 @@ Partial Public Class PayRoll_EmployeePayslip
                     End If
 
                     Dim ReimberserDataView As New DataView
-                    Dim ReimberserFiltertring As String = "EmployeeId=" & EmployeeId & " and ReimbursementDate>= #" & selectedmonthyear.ToString("yyyy-MM-dd") & "# and ReimbursementDate < #" & CDate(DateAdd(DateInterval.Month, 1, selectedmonthyear)).ToString("yyyy-MM-dd") & "#"
+                    Dim ReimberserFiltertring As String = "EmployeeId=" & EmployeeId & " and ReimbursementDate>= #" & selectedmonthyear.ToString("yyyy-MM-dd") & "# and ReimbursementDate < #" & DateAdd(DateInterval.Month, 1, selectedmonthyear).ToString("yyyy-MM-dd") & "#"
 
                     Manage.ReimbursementManagement.GetReimbursementList(ReimberserDataView, ReimberserFiltertring, CType(Session("LoginUser"), Data.Admin.User).CompanyIdList, ObjErr)
                     If ReimberserDataView.Count > 0 Then
@@ -450,7 +450,7 @@ Partial Public Class PayRoll_EmployeePayslip
         OTDuration = 0
         LWoPDays = 0
         Dim StartDate As Date = drp_Year.SelectedValue & " " & drp_Month.SelectedValue & " 1"
-        Dim Enddate As Date = DateAdd(DateInterval.Day, -1, CDate(DateAdd(DateInterval.Month, 1, StartDate)))
+        Dim Enddate As Date = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, StartDate))
         Dim AttendenceDataView As New DataView
         Dim filterexpression As String = ""
         filterexpression = "EmployeeId=" & EmployeeId

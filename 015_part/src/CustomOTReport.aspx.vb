@@ -905,20 +905,20 @@ Public Class Reports_CustomOTReport
     Public Function DatewiseFilterExpressionwithFromDateAndTodate(ByVal FilterExpression As String, ByVal FromDate As DateTime, ByVal ToDate As DateTime) As String
         ' The dates are compared as yyyy-MM-dd strings, which order like dates. The message does
         ' not stop the expression from being built.
-        If CDate(FromDate).ToString("yyyy-MM-dd") > CDate(ToDate).ToString("yyyy-MM-dd") Then
+        If FromDate.ToString("yyyy-MM-dd") > ToDate.ToString("yyyy-MM-dd") Then
             DisplayMessageBox("FromDate should Be less than ToDate")
         End If
 
         ' Matches records that start in the range, end in the range, or span it entirely, which
         ' together cover every overlap with the range.
-        FilterExpression = FilterExpression & " and ((FromDate >= #" & CDate(FromDate).ToString("yyyy-MM-dd") & "#" & " and "
-        FilterExpression = FilterExpression & " FromDate <= #" & CDate(ToDate).ToString("yyyy-MM-dd") & "#)" & " or "
+        FilterExpression = FilterExpression & " and ((FromDate >= #" & FromDate.ToString("yyyy-MM-dd") & "#" & " and "
+        FilterExpression = FilterExpression & " FromDate <= #" & ToDate.ToString("yyyy-MM-dd") & "#)" & " or "
 
-        FilterExpression = FilterExpression & " (ToDate >= #" & CDate(FromDate).ToString("yyyy-MM-dd") & "#" & " and "
-        FilterExpression = FilterExpression & " ToDate <= #" & CDate(ToDate).ToString("yyyy-MM-dd") & "#" & " ) or "
+        FilterExpression = FilterExpression & " (ToDate >= #" & FromDate.ToString("yyyy-MM-dd") & "#" & " and "
+        FilterExpression = FilterExpression & " ToDate <= #" & ToDate.ToString("yyyy-MM-dd") & "#" & " ) or "
 
-        FilterExpression = FilterExpression & " (FromDate <= #" & CDate(FromDate).ToString("yyyy-MM-dd") & "#" & " and "
-        FilterExpression = FilterExpression & " ToDate >= #" & CDate(ToDate).ToString("yyyy-MM-dd") & "#" & " ))"
+        FilterExpression = FilterExpression & " (FromDate <= #" & FromDate.ToString("yyyy-MM-dd") & "#" & " and "
+        FilterExpression = FilterExpression & " ToDate >= #" & ToDate.ToString("yyyy-MM-dd") & "#" & " ))"
         Return FilterExpression
     End Function
 

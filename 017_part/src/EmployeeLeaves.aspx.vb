@@ -82,7 +82,7 @@ Partial Class Manage_EmployeeLeaves
                 employee.EmployeeId = CInt(ddlEmployee.SelectedValue.ToString())
                 Dim eobj As New Data.Common.ErrorObj
                 Manage.EmployeeManagement.GetEmployeeotherDetailsById(employee, eobj)
-                lbl_EmpName.Text = employee.EmployeeCode & ":" & CType(ddlEmployee.SelectedItem.Text.ToString(), String)
+                lbl_EmpName.Text = employee.EmployeeCode & ":" & ddlEmployee.SelectedItem.Text
             End If
 
         End If
@@ -144,7 +144,7 @@ Partial Class Manage_EmployeeLeaves
         Manage.EmployeeManagement.GetEmployeeotherDetailsById(employee, eobj)
         Dim selectedEmployeeId As Integer = employee.EmployeeId
         Dim selectedEmployeeCode As String = employee.EmployeeCode
-        Dim selectedEmployeeName As String = CType(ddlEmployee.SelectedItem.Text.ToString(), String)
+        Dim selectedEmployeeName As String = ddlEmployee.SelectedItem.Text
         Dim selectedGender As String = employee.Gender
 
 

@@ -927,18 +927,18 @@ Public Class global_asax
                                     Dim dtmDevice As New DeviceLogs
                                     'DeviceId, SerialNumber, LogDateTime, Direction, VerifyCode, PunchDirectionId, WorkCode, DeviceEmpCode, EmployeeCode
                                     dtmDevice.DeviceId = DeviceId
-                                    dtmDevice.PunchDirectionId = CType(0, Integer)
-                                    dtmDevice.DeviceDirection = CType("in", String)
+                                    dtmDevice.PunchDirectionId = 0
+                                    dtmDevice.DeviceDirection = "in"
                                     ' Any direction containing "out", in any case, is an out punch
                                     ' with id 1; everything else is in, with id 0.
                                     If DeviceLogsList(dev_Lcnt).Direction.ToLower.Contains("out") Then
-                                        dtmDevice.DeviceDirection = CType("out", String)
-                                        dtmDevice.PunchDirectionId = CType(1, Integer)
+                                        dtmDevice.DeviceDirection = "out"
+                                        dtmDevice.PunchDirectionId = 1
                                     End If
 
                                     dtmDevice.DeviceEmpCode = Trim(DeviceLogsList(dev_Lcnt).UserCode.ToString)
                                     dtmDevice.LogDateInString = CType(DeviceLogsList(dev_Lcnt).PunchDate.ToString, DateTime).ToString("yyyy-MM-dd HH:mm:ss")
-                                    dtmDevice.WorkCode = CType("0", String)
+                                    dtmDevice.WorkCode = "0"
                                     dtmDevice.DownloadDate = Now.ToString("yyyy-MM-dd HH:mm")
                                     dtmDevice.VerifyMode = CType(verificationmode, Integer)
                                     ' A code missing from dictVerifyMode throws here. Only the
@@ -1044,9 +1044,9 @@ Public Class global_asax
                                 dtmDevice.EmployeeName = employeename
                                 rfid = DeviceUsersList(dev_Lcnt).CardNumber.ToString()
                                 vg = CStr(0)
-                                dtmDevice.DeviceExpiryRule = CType(0, Integer)
-                                dtmDevice.DeviceExpirySartDate = CType("2000-01-01", String)
-                                dtmDevice.DeviceExpiryEndDate = CType("2025-01-01", String)
+                                dtmDevice.DeviceExpiryRule = 0
+                                dtmDevice.DeviceExpirySartDate = "2000-01-01"
+                                dtmDevice.DeviceExpiryEndDate = "2025-01-01"
 
                                 ' The photo is kept encrypted in Templatesval.
                                 ' ExecuteDeviceCommands_AddUserToMAIDevice decrypts it again
@@ -1307,9 +1307,9 @@ Public Class global_asax
             ' With "inout", LogDirection picks the label: "0" gives the IN label and "1" the OUT
             ' label.
             If DeviceDirection = "inout" Then
-                If LogDirection = CType(0, Integer) Then
+                If LogDirection = 0 Then
                     LogFormat = LogFormat & DirectionINField & FieldSpearatorStr
-                ElseIf LogDirection = CType(1, Integer) Then
+                ElseIf LogDirection = 1 Then
                     LogFormat = LogFormat & DirectionOUTField & FieldSpearatorStr
                 End If
             ElseIf DeviceDirection = "altinout" Then
@@ -1624,9 +1624,9 @@ Public Class global_asax
                     ' These defaults apply when the line has no expiry fields. Expires,
                     ' StartDatetime and EndDatetime are read only from positions 9, 10 and 11; a
                     ' missing field keeps the defaults, and any rule other than 1 is stored as 0.
-                    dtmuser.DeviceExpiryRule = CType(0, Integer)
-                    dtmuser.DeviceExpirySartDate = CType("2000-01-01", String)
-                    dtmuser.DeviceExpiryEndDate = CType("2025-01-01", String)
+                    dtmuser.DeviceExpiryRule = 0
+                    dtmuser.DeviceExpirySartDate = "2000-01-01"
+                    dtmuser.DeviceExpiryEndDate = "2025-01-01"
                     Try
                         dtmuser.DeviceExpiryRule = CType(Trim(str(9).Replace("Expires=", "")), Integer)
                         If dtmuser.DeviceExpiryRule = 1 Then
@@ -2263,7 +2263,7 @@ Public Class global_asax
                     intSize = CType(strDevLines(2).Replace("size=", ""), Integer)
                     objDeviceLogs.DeviceEmpCode = strfilename_datetime_empcode(1).ToString.Replace(".jpg", "")
                     Dim dt As DateTime = DateTime.ParseExact(strfilename_datetime_empcode(0).ToString, "yyyyMMddHHmmss", System.Globalization.CultureInfo.InvariantCulture)
-                    objDeviceLogs.LogDateInString = CType(dt, DateTime).ToString("yyyy-MM-dd HH:mm:ss")
+                    objDeviceLogs.LogDateInString = dt.ToString("yyyy-MM-dd HH:mm:ss")
                     objDeviceLogs.FileName = strDevLines(0).Replace("PIN=", "")
                     Dim strFromBuffer As String = ""
                     ' The image is the last size bytes of the raw buffer, after the text header.
@@ -2285,7 +2285,7 @@ Public Class global_asax
                         objDeviceLogs.DeviceId = DeviceId
                         objDeviceLogs.DownloadDate = Now.ToString("yyyy-MM-dd HH:mm:ss")
                         Dim dt As DateTime = DateTime.ParseExact(strfilename_datetime_empcode(0).Replace(".jpg", "").ToString, "yyyyMMddHHmmss", System.Globalization.CultureInfo.InvariantCulture)
-                        objDeviceLogs.LogDateInString = CType(dt, DateTime).ToString("yyyy-MM-dd HH:mm:ss")
+                        objDeviceLogs.LogDateInString = dt.ToString("yyyy-MM-dd HH:mm:ss")
                         objDeviceLogs.FileName = strDevLines(0).Replace("PIN=", "")
                         Dim strFromBuffer As String = ""
                         Dim ndx_from As Integer = Buffer.Length - intSize
@@ -2692,7 +2692,7 @@ Public Class global_asax
                                             End If
 
 
-                                        ElseIf Not Trim(line) = "" AndAlso Not strArray(CType(0, Integer)) = "" Then
+                                        ElseIf Not Trim(line) = "" AndAlso Not strArray(0) = "" Then
 
                                             ' Reached only for a non-blank line whose first column
                                             ' is not empty. The AndAlso keeps a blank line from

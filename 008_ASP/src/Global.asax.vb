@@ -195,9 +195,9 @@ Public Class global_asax
 
                                 Catch ex As Exception
                                     If ParallelDBLogsDs.Tables(0).Rows(cnt).Item("Direction").ToString = "in" Then
-                                        dvdevices.PunchDirectionId = CType("0", Integer)
+                                        dvdevices.PunchDirectionId = 0
                                     Else
-                                        dvdevices.PunchDirectionId = CType("1", Integer)
+                                        dvdevices.PunchDirectionId = 1
                                     End If
 
                                 End Try
@@ -606,10 +606,10 @@ Public Class global_asax
                                                 ' "altinout", and CreateFormat then derives the
                                                 ' label from the employee's last recorded direction.
                                                 If Direction1 = "in" Then
-                                                    Direction1 = CType(0, String)
+                                                    Direction1 = "0"
                                                     DeviceDirection = "in"
                                                 ElseIf Direction1 = "out" Then
-                                                    Direction1 = CType(1, String)
+                                                    Direction1 = "1"
                                                     DeviceDirection = "out"
                                                 Else
                                                     DeviceDirection = "altinout"
@@ -916,13 +916,13 @@ Public Class global_asax
                                     ' MUAI verification codes 0, 1 and 2 are stored as 15, 18 and
                                     ' 4, and any other value also becomes 15. The comparison
                                     ' converts the text to a number, so non-numeric text throws.
-                                    verificationmode = CStr(15)
+                                    verificationmode = "15"
                                     If Trim(DeviceLogsList(dev_Lcnt).VerificationMode.ToString) = 0 Then
-                                        verificationmode = CStr(15)
+                                        verificationmode = "15"
                                     ElseIf Trim(DeviceLogsList(dev_Lcnt).VerificationMode.ToString) = 1 Then
-                                        verificationmode = CStr(18)
+                                        verificationmode = "18"
                                     ElseIf Trim(DeviceLogsList(dev_Lcnt).VerificationMode.ToString) = 2 Then
-                                        verificationmode = CStr(4)
+                                        verificationmode = "4"
                                     End If
                                     Dim dtmDevice As New DeviceLogs
                                     'DeviceId, SerialNumber, LogDateTime, Direction, VerifyCode, PunchDirectionId, WorkCode, DeviceEmpCode, EmployeeCode
@@ -1043,7 +1043,7 @@ Public Class global_asax
                                 dtmDevice.DeviceCode = devicecode
                                 dtmDevice.EmployeeName = employeename
                                 rfid = DeviceUsersList(dev_Lcnt).CardNumber.ToString()
-                                vg = CStr(0)
+                                vg = "0"
                                 dtmDevice.DeviceExpiryRule = 0
                                 dtmDevice.DeviceExpirySartDate = "2000-01-01"
                                 dtmDevice.DeviceExpiryEndDate = "2025-01-01"
@@ -1600,7 +1600,7 @@ Public Class global_asax
                     dtmuser.DeviceCode = Trim(dtmuser.DeviceCode.Replace(vbLf, ""))
                     dtmuser.EmployeeName = Trim(str(1).Replace("Name=", ""))
                     Card = ""
-                    grp = CType(0, String)
+                    grp = "0"
 
                     Dim intk As Integer
                     Try
@@ -1839,7 +1839,7 @@ Public Class global_asax
                     ' Photo templates always use index 121. The size is field 3, and an unreadable
                     ' size counts as 309520, so they always end as version "10". The content is
                     ' field 4.
-                    FingerIndex = CType(121, String)
+                    FingerIndex = "121"
                     Try
                         Size = CType(str(3).Replace("Size=", ""), Integer)
                     Catch ex As Exception

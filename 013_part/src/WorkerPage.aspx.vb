@@ -109,7 +109,7 @@ Partial Public Class WorkerPage
             dsDeviceDetails.Table.Columns("DEVICEID").ColumnName = "DeviceId"
             If (Err.Message = "") Then
                 Try
-                    grid_Devices.PageSize = CInt("50")
+                    grid_Devices.PageSize = 50
                 Catch ex As Exception
 
                 End Try

@@ -220,7 +220,7 @@ Public Class MobileAppService
                     fileName = System.DateTime.Now.ToString("yyyyMMddHHmmss") & "-" & EmployeeCodeDevice & ".jpg"
                 End If
 
-                MobileServiceManagement.AddDeviceLogsForWebMonthwise(CInt(CStr(objDevice.DeviceId)), "", EmployeeCodeDevice, PunchDateTime, Direction, fileName, Latitude, Longitude, bytes, LocationAddress, IsSuccess, objError, EmployeeCode, EmployeeId, flag)
+                MobileServiceManagement.AddDeviceLogsForWebMonthwise(objDevice.DeviceId, "", EmployeeCodeDevice, PunchDateTime, Direction, fileName, Latitude, Longitude, bytes, LocationAddress, IsSuccess, objError, EmployeeCode, EmployeeId, flag)
 
                 If Not IsSuccess Then
                     If (objError.Message.ToLower.Contains("primary key")) Then

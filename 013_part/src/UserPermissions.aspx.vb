@@ -7,11 +7,11 @@ Partial Public Class UserPermissions
 
     Protected Sub Page_PreLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.PreLoad
         If Not Request.FilePath.Contains("Default") Then
-            Dim SegmentCount As String = ""
+            Dim PreviousPageName As String = ""
             If Not Request.UrlReferrer Is Nothing Then
-                SegmentCount = Request.UrlReferrer.Segments(Request.UrlReferrer.Segments.Length - 1)
+                PreviousPageName = Request.UrlReferrer.Segments(Request.UrlReferrer.Segments.Length - 1)
             End If
-            If SegmentCount = "" Then
+            If PreviousPageName = "" Then
                 Response.Redirect("~/LogOut.aspx")
             End If
         End If

@@ -421,7 +421,7 @@ Public Class Workerpage
         If intMinutes > 0 Then
             Dim hours, minutes As Integer
             Dim str As String
-            Dim time_minutes As Integer = CInt(intMinutes)
+            Dim time_minutes As Integer = intMinutes
 
             hours = CInt(Math.Floor(time_minutes / 60))
             minutes = time_minutes Mod 60

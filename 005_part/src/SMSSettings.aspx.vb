@@ -340,9 +340,9 @@ Partial Class Manage_SMSSettings
             Me.drp_mmEndTime.SelectedValue = "00"
             Try
                 Dim mydate As DateTime = Now
-                drp_ddFromDate.Value = CType(mydate.Day, Integer)
-                drp_mmFromDate.Value = CType(mydate.Month, Integer)
-                drp_yyyyFromDate.Value = CType(mydate.Year, Integer)
+                drp_ddFromDate.Value = mydate.Day
+                drp_mmFromDate.Value = mydate.Month
+                drp_yyyyFromDate.Value = mydate.Year
             Catch ex As Exception
 
             End Try

@@ -166,7 +166,7 @@ Partial Class Manage_CanteenItems
         Dim ipAddress As String = eTimeTrackLiteLibrary.Utilities.CommonFunctions.GetIpAddress()
         objAuditLog.IPAddress = ipAddress
         objAuditLog.LogDateTime = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
-        objAuditLog.URLDetail = CType(Request.Url.AbsoluteUri, String).ToString
+        objAuditLog.URLDetail = Request.Url.AbsoluteUri.ToString
     End Sub
 
 

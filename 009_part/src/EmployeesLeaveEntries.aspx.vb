@@ -195,7 +195,7 @@ Partial Public Class Manage_EmployeesLeaveEntries
             objLeaveEntry.LeaveStatus = "QuarterDay"
             objLeaveEntry.ToDate = drp_FromDateYear.Value & "-" & drp_FromDatemonth.Value & "-" & drp_FromDateday.Value
         End If
-        objLeaveEntry.EmployeeId = CType(hdn_EmployeeId.Value, String)
+        objLeaveEntry.EmployeeId = hdn_EmployeeId.Value
         objLeaveEntry.LastModifiedBy = (CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User)).Login
 
         eTimeTrackLiteLibrary.Manage.LeaveEntryManagement.UpdateLeaveEntryById(objLeaveEntry, objError)

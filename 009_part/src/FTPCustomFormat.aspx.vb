@@ -909,9 +909,9 @@ Partial Class Manage_FTPCustomFormat
                 Dim hostname As String
                 Dim password As String
                 Dim username As String
-                hostname = CType(txt_HostName.Text, String)
-                username = CType(txt_UserName.Text, String)
-                password = CType(txt_Password.Text, String)
+                hostname = txt_HostName.Text
+                username = txt_UserName.Text
+                password = txt_Password.Text
                 ftpClient.Credentials = New NetworkCredential(username, password)
 
 
@@ -928,7 +928,7 @@ Partial Class Manage_FTPCustomFormat
                 End If
                 Dim newFileName As String
                 Dim newFilePath As String
-                Dim ftpDirectory As String = CType(txt_Directory.Text, String)
+                Dim ftpDirectory As String = txt_Directory.Text
                 newFilePath = readerFileInfo.Name
 
                 newFileName = "ftp://" + hostname + "/" & ftpDirectory & "/" & newFilePath

@@ -539,7 +539,7 @@ Public Class Manage_EmployeeDeviceLogs
             End If
         End If
         Dim objEmployee1 As New eTimeTrackLiteLibrary.Data.Master.Employee
-        objEmployee1.EmployeeId = CInt(EmployeeId)
+        objEmployee1.EmployeeId = EmployeeId
         Dim objErrorObj1 As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         eTimeTrackLiteLibrary.Manage.EmployeeManagement.GetEmployeeotherDetailsById(objEmployee1, objErrorObj1)
         Dim MailSub As String = "Your Manual Log request has been " + ManualEntryAppNoACApp
@@ -565,7 +565,7 @@ Public Class Manage_EmployeeDeviceLogs
             End If
         End If
         Dim objEmployee1 As New eTimeTrackLiteLibrary.Data.Master.Employee
-        objEmployee1.EmployeeId = CInt(EmployeeId)
+        objEmployee1.EmployeeId = EmployeeId
         Dim objErrorObj1 As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
         eTimeTrackLiteLibrary.Manage.EmployeeManagement.GetEmployeeotherDetailsById(objEmployee1, objErrorObj1)
         Dim MailSub As String = "Your Manual Log request has been " + ManualEntryAppNoACApp

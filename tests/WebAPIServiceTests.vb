@@ -225,7 +225,7 @@ Public Class WebAPIServiceTests
 
     ''' <summary>An employee code the database has not had (numeric, as the master settings ask by default).</summary>
     Private Shared Function NumericCode() As String
-        Return CStr(CLng(Now.Ticks Mod 100000000000L) + New Random().Next(1000))
+        Return CStr(Now.Ticks Mod 100000000000L + New Random().Next(1000))
     End Function
 
     Private Shared Function EmployeeJson(ByVal strCode As String, ByVal strCompany As String, ByVal strDepartment As String) As String

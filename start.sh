@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Starts the program: builds if needed, starts MariaDB (the first start creates the database and
-# applies the schema), writes the sites' Settings.txt for it, then fastcgi-mono-server4 with the
-# applications / (web/) and /ESS (ess/) behind nginx on 127.0.0.1:$PORT.
+# applies the schema), writes the sites' Settings.txt and SiteURL.config, then fastcgi-mono-server4
+# with the applications / (web/) and /ESS (ess/) behind nginx on 127.0.0.1:$PORT.
 #   ./start.sh          start everything (in the background) and wait until the sites answer
 #   ./start.sh stop     stop what a start of the same settings started
 # Settings come from the environment: PORT (8080), DBPORT (3306), FCGIPORT (9000),
@@ -72,6 +72,10 @@ UserName=$DBUSER
 Password=$DBPASS
 DBTypeCode=
 EOF
+done
+# The address the mailed links name (web.config's SiteURL).
+for site in "$WEB" "$ESS"; do
+  echo "<appSettings><add key=\"SiteURL\" value=\"http://127.0.0.1:$PORT\" /></appSettings>" >"$site/SiteURL.config"
 done
 
 # The two applications, behind nginx. Mono's OleDbConnection (the Excel imports' OLE DB) throws

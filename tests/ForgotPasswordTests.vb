@@ -38,6 +38,21 @@ Public Class ForgotPasswordTests
     End Sub
 
     <Fact>
+    Public Sub Send_LinksToTheSiteAddress_NotToTheHostTheRequestNamed()
+        Dim objUser As User = MakeUser()
+        Using objSmtp As Listener = Listener.Smtp()
+            SetMailServer(objSmtp.Port)
+            Dim strOtherHost As String = SiteClient.BaseUrl.Replace("127.0.0.1", "localhost")
+            Dim objClient As New SiteClient
+            objClient.Get(strOtherHost & "/Default.aspx")
+            objClient.Get(strOtherHost & "/ForgotPassword.aspx")
+
+            objClient.PostBack("", "txt_EmailId", objUser.C1Email, "btnSave", "Send")
+            Assert.Contains(SiteClient.BaseUrl & "/ResetPassword.aspx?UserId=", objSmtp.WaitFor().Single())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Send_WithoutAnAddress_OrWithOneNoUserHas_OrNoMailServer_SaysSo()
         Dim objUser As User = MakeUser()
         Dim objClient As SiteClient = OpenForgotPassword()

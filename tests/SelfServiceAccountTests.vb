@@ -126,6 +126,21 @@ Public Class SelfServiceAccountTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ForgotPassword_LinksToTheSiteAddress_NotToTheHostTheRequestNamed()
+        Using objSmtp As Listener = Listener.Smtp()
+            SendMailTo(objSmtp)
+            Dim objEmployee As Employee = MakeStaff(0, 0)
+            Dim strOtherHost As String = SiteClient.BaseUrl.Replace("127.0.0.1", "localhost")
+            Dim objClient As New SiteClient
+            objClient.Get(strOtherHost & "/ESS/Default.aspx")
+            objClient.Get(strOtherHost & "/ESS/ForgotPassword.aspx")
+
+            objClient.PostBack("", "txt_EmailId", objEmployee.Email, "btnSave", "Send")
+            Assert.StartsWith(SiteClient.BaseUrl & "/ESS/ResetPassword.aspx?", ResetLink(objSmtp.WaitFor().Single()))
+        End Using
+    End Sub
+
 #End Region
 
 #Region "Rules"

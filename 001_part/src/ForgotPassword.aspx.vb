@@ -51,7 +51,7 @@ Partial Public Class Admin_ForgotPassword
                         Exit Sub
                     End If
 
-                    Dim CurrentPageURL As String = Request.Url.AbsoluteUri.ToString()
+                    Dim CurrentPageURL As String = System.Configuration.ConfigurationManager.AppSettings("SiteURL") & Request.Url.AbsolutePath
                     CurrentPageURL = CurrentPageURL.Substring(0, CurrentPageURL.LastIndexOf("/")).Trim()
 
                     Dim Subject As String = "(eTimeTrackLite) Forgot Password"

@@ -30,7 +30,7 @@ Partial Public Class Admin_ForgotPassword
                     End If
                     Dim mailbody As String
                     Dim subject As String
-                    Dim curUrl As String = HttpContext.Current.Request.Url.AbsoluteUri.ToString()
+                    Dim curUrl As String = System.Configuration.ConfigurationManager.AppSettings("SiteURL") & HttpContext.Current.Request.Url.AbsolutePath
                     curUrl = curUrl.Substring(0, curUrl.LastIndexOf("/")).Trim()
 
                     subject = "(eTimeTrackLite) Forgot Password"

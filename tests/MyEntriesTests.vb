@@ -51,7 +51,8 @@ Public Class MyEntriesTests
             Assert.Equal("Fever", drEntry("Remarks"))
             Dim strMail As String = objSmtp.WaitFor().Single()
             Assert.StartsWith("To: " & objHead.Email & vbLf & "Subject: LT" & intLeaveTypeId & " Leave Applied By Employee '" & objEmployee.EmployeeCode & ":" & objEmployee.EmployeeName & "' from 05-03-", strMail)
-            Assert.Contains("/ESS/Default.aspx?Page=DepartmentEntries/LeaveRecords.aspx&LoginName=" & objHead.LoginName & "&LoginPassword=" & objHead.LoginPassword, strMail)
+            Assert.Contains(SiteClient.BaseUrl & "/ESS/Default.aspx?Page=DepartmentEntries/LeaveRecords.aspx", strMail)
+            Assert.DoesNotContain(objHead.LoginPassword, strMail)
         End Using
     End Sub
 
@@ -72,7 +73,8 @@ Public Class MyEntriesTests
             Assert.Equal("Manual Entry Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
             Dim strMail As String = objSmtp.WaitFor().Single()
             Assert.StartsWith("To: " & objHead.Email & vbLf & "Subject: Manual Entry Applied By Employee '" & objEmployee.EmployeeCode & ":" & objEmployee.EmployeeName & "' for 04-Feb-2025", strMail)
-            Assert.Contains("/ESS/Default.aspx?Page=DepartmentEntries/OutDoorEntries.aspx&LoginName=" & objHead.LoginName, strMail)
+            Assert.Contains(SiteClient.BaseUrl & "/ESS/Default.aspx?Page=DepartmentEntries/OutDoorEntries.aspx", strMail)
+            Assert.DoesNotContain(objHead.LoginPassword, strMail)
         End Using
 
         objClient.Get("/ESS/MyEntries/EmployeePunchRecords.aspx")
@@ -112,7 +114,15 @@ Public Class MyEntriesTests
             Assert.Equal("OD Request Submitted Successfully.", objClient.Text("Lbl_InvalidError"))
             Dim strMail As String = objSmtp.WaitFor().Single()
             Assert.StartsWith("To: " & objHead.Email & vbLf & "Subject: OD Applied By Employee '" & objEmployee.EmployeeCode & ":" & objEmployee.EmployeeName & "' from 10-Apr-2025 To 11-Apr-2025", strMail)
-            Assert.Contains("/ESS/Default.aspx?Page=DepartmentEntries/OutDoorEntries.aspx&LoginName=" & objHead.LoginName, strMail)
+            Assert.Contains(SiteClient.BaseUrl & "/ESS/Default.aspx?Page=DepartmentEntries/OutDoorEntries.aspx", strMail)
+            Assert.DoesNotContain(objHead.LoginPassword, strMail)
+
+            ' The head signs in through the mailed link and lands on the page it names.
+            Dim objHeadClient As New SiteClient
+            objHeadClient.Get(Regex.Match(strMail, "http://\S*/ESS/Default\.aspx\?Page=[^<\s]*").Value)
+            objHeadClient.PostBack("", "Txt_UserLogin", objHead.LoginName, "Txt_Password", "pass", "Btn_Ok", "Sign In")
+            Assert.EndsWith("/ESS/Main.aspx", objHeadClient.Url.AbsolutePath)
+            Assert.Contains("window.parent.splMain.loadPage('RightContent', 'DepartmentEntries/OutDoorEntries.aspx' );", objHeadClient.Html)
         End Using
         Dim drEntry As DataRow = DatabaseConnection.GetDataTable("SELECT * FROM SpecialEntries WHERE EmployeeId=@Id", "@Id", objEmployee.EmployeeId).Rows.Cast(Of DataRow).Single()
         Assert.Equal({"10:00", "13:30", "210", "0", "OD"}, {drEntry("BeginTime"), drEntry("EndTime"), drEntry("Duration"), drEntry("IsApproved"), drEntry("SpecialType")}.Select(Function(o) o.ToString()).ToArray())

@@ -340,7 +340,6 @@ Partial Public Class ApplyLeave
                     EmployeeManagement.GetEmployeeotherDetailsById(objEmployee, objError)
                     If objError.Message = "" And objEmployee.Email <> "" Then
 
-                        etimeTracklitelink = etimeTracklitelink + "&LoginName=" + objEmployee.LoginName + "&LoginPassword=" + objEmployee.LoginPassword
                         sendResult = MailManagement.Sendmail(objEmployee.Email, Subject, etimeTracklitelink, True, False)
                         If sendResult <> "" Then Returnstr = sendResult
                     End If

@@ -116,7 +116,7 @@ Partial Class MyEntries_ApplyManualEntry
                     emp.EmployeeId = CType(objItem.Value, Integer)
                     Manage.EmployeeManagement.GetEmployeeotherDetailsById(emp, errobj)
                     If errobj.Message = "" And emp.Email <> "" Then
-                        mailTo += querystring & "&LoginName=" & emp.LoginName & "&LoginPassword=" & emp.LoginPassword & ""
+                        mailTo += querystring
                         Dim sendResult As String = Manage.MailManagement.Sendmail(emp.Email, subject, mailTo, True, False)
                         If sendResult <> "" Then
                             Message = sendResult

@@ -163,7 +163,6 @@ Partial Public Class ApplyOD
           Objtmp.EmployeeId = li.Value
           EmployeeManagement.GetEmployeeotherDetailsById(Objtmp, errObj)
           If errObj.Message = "" And Objtmp.Email <> "" Then
-            MailBody = MailBody & "&LoginName=" & Objtmp.LoginName & "&LoginPassword=" & Objtmp.LoginPassword
             sendResult = MailManagement.Sendmail(Objtmp.Email, SubjectMessage, MailBody, True, False)
             If sendResult <> "" Then mailReceiver = sendResult
           End If

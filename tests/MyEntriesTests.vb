@@ -106,7 +106,12 @@ Public Class MyEntriesTests
             Dim intDepartmentId As Integer = MakeDepartment(UniqueName("D"))
             Dim objHead As Employee = MakeStaff(0, intDepartmentId, intDepartmentId)
             objEmployee = MakeStaff(0, intDepartmentId)
-            Dim objClient As SiteClient = OpenPage(objEmployee, "MyEntries/ApplyOD.aspx")
+            ' The employee reaches the site by another name: the link names the site's address.
+            Dim strOtherHost As String = SiteClient.BaseUrl.Replace("127.0.0.1", "localhost")
+            Dim objClient As New SiteClient
+            objClient.Get(strOtherHost & "/ESS/Default.aspx")
+            objClient.PostBack("", "Txt_UserLogin", objEmployee.LoginName, "Txt_Password", "pass", "Btn_Ok", "Sign In")
+            objClient.Get(strOtherHost & "/ESS/MyEntries/ApplyOD.aspx")
 
             PostDates(objClient, "drp_ddFromDate", "10", "drp_mmFromDate", "04", "drp_yyyyFromDate", "2025", "drp_ddToDate", "11", "drp_mmToDate", "04", "drp_yyyyToDate", "2025",
                 "drp_HHBeginTime", "10", "drp_mmBeginTime", "00", "drp_HHEndTime", "13", "drp_mmEndTime", "30", "hdn_Duration", "210", "txt_Remarks", "Client visit", "btn_Save", "Apply")

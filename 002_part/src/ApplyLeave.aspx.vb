@@ -333,7 +333,7 @@ Partial Public Class ApplyLeave
                     etimeTracklitelink = ""
                     etimeTracklitelink = strMailBody
 
-                    etimeTracklitelink = etimeTracklitelink + New Uri(Request.Url, ResolveUrl("~/Default.aspx")).AbsoluteUri + "?Page=DepartmentEntries/LeaveRecords.aspx"
+                    etimeTracklitelink = etimeTracklitelink + System.Configuration.ConfigurationManager.AppSettings("SiteURL") + ResolveUrl("~/Default.aspx") + "?Page=DepartmentEntries/LeaveRecords.aspx"
                     objEmployee = New Employee()
                     objError = New ErrorObj()
                     objEmployee.EmployeeId = liDepartment.Value

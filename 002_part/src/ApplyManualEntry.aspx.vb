@@ -109,7 +109,7 @@ Partial Class MyEntries_ApplyManualEntry
                 If objItem.Selected Then
                     mailTo = ""
                     mailTo = mailBody
-                    querystring = New Uri(Request.Url, ResolveUrl("~/Default.aspx")).AbsoluteUri
+                    querystring = System.Configuration.ConfigurationManager.AppSettings("SiteURL") & ResolveUrl("~/Default.aspx")
                     querystring &= "?Page=DepartmentEntries/OutDoorEntries.aspx"
                     emp = New Data.Master.Employee()
                     errobj = New Data.Common.ErrorObj()

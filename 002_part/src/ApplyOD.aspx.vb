@@ -156,7 +156,7 @@ Partial Public Class ApplyOD
         If li.Selected Then
           MailBody = ""
           MailBody = MailContent
-          tmp = New Uri(Request.Url, ResolveUrl("~/Default.aspx")).AbsoluteUri
+          tmp = System.Configuration.ConfigurationManager.AppSettings("SiteURL") & ResolveUrl("~/Default.aspx")
           MailBody = MailBody & tmp & "?Page=DepartmentEntries/OutDoorEntries.aspx"
           Objtmp = New Employee()
           Dim errObj As ErrorObj = New ErrorObj()

@@ -3,9 +3,10 @@ Imports System.Net.Sockets
 
 ''' <summary>
 ''' The database settings (006): DatabaseSettings.aspx in Main's menu, and Admin/DBSettings.aspx, the
-''' setup page that opens without a sign-in. Both show, test and save the SQL Server settings (here
-''' the MariaDB that stands in for it) and the Oracle ones. A test that saves puts the site's settings
-''' file back as it found it, so the tests after it reach the database.
+''' setup page, which opens without a sign-in while the site's settings reach no database. Both show,
+''' test and save the SQL Server settings (here the MariaDB that stands in for it) and the Oracle ones.
+''' A test that saves puts the site's settings file back as it found it, so the tests after it reach
+''' the database.
 ''' </summary>
 Public Class DatabaseSettingsTests
 
@@ -23,8 +24,10 @@ Public Class DatabaseSettingsTests
         Return objClient
     End Function
 
+    ''' <summary>The setup page, opened from Main's menu (Database Setup).</summary>
     Private Shared Function OpenSetup() As SiteClient
         Dim objClient As New SiteClient
+        AdminMain(objClient)
         objClient.Get("/Admin/DBSettings.aspx")
         Return objClient
     End Function
@@ -136,10 +139,17 @@ Public Class DatabaseSettingsTests
 #Region "Admin/DBSettings"
 
     <Fact>
-    Public Sub Setup_ShowsTheSettingsWithoutASignIn()
+    Public Sub Setup_ShowsTheSettings()
         Dim objClient As SiteClient = OpenSetup()
         Assert.Equal(Setting("Server"), objClient.InputValue("Txt_DatabaseServer"))
         Assert.Equal(Setting("Database"), objClient.InputValue("Txt_DatabaseName"))
+    End Sub
+
+    <Fact>
+    Public Sub Setup_WithoutASignIn_WhileTheSiteReachesItsDatabase_SendsToTheSignIn()
+        Dim objClient As New SiteClient
+        objClient.Get("/Admin/DBSettings.aspx")
+        Assert.Equal("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>", objClient.Html)
     End Sub
 
     <Fact>
@@ -151,8 +161,10 @@ Public Class DatabaseSettingsTests
     <Fact>
     Public Sub Setup_SavesTheSqlServerSettings_SoTheSiteReachesItsDatabaseAgain()
         Saving(Sub()
+                   ' No one can sign in now, so the page opens without a sign-in.
                    BreakSettings()
-                   Dim objClient As SiteClient = OpenSetup()
+                   Dim objClient As New SiteClient
+                   objClient.Get("/Admin/DBSettings.aspx")
                    Assert.Null(objClient.InputValue("Txt_DatabaseServer"))
                    objClient.PostBack("drp_OracleDatabaseType", "drp_OracleDatabaseType", "MS SQL Server")
                    Assert.Equal("Database Updated Successfully", PostSql(objClient, "Btn_Save"))

@@ -44,6 +44,14 @@ Public Class Admin_DBSettings
     Protected WithEvents form1 As System.Web.UI.HtmlControls.HtmlForm
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Without a sign-in the page opens only while the stored settings reach no database (a first
+        ' run, or a connection to set back), when no one can sign in; otherwise it asks for the
+        ' signed-in session that DatabaseSettings asks for.
+        If SettingsReachDatabase() AndAlso (Session("AuthToken") Is Nothing OrElse Request.Cookies("AuthToken") Is Nothing OrElse Not Session("AuthToken").ToString().Equals(Request.Cookies("AuthToken").Value) OrElse Session("LoginUser") Is Nothing) Then
+            Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
+            Response.End()
+            Exit Sub
+        End If
         ' Filling the controls only on the first request keeps the user's edits on postbacks;
         ' otherwise the stored settings would overwrite them before the click handlers read them.
         If Not IsPostBack Then
@@ -145,6 +153,16 @@ Public Class Admin_DBSettings
             Drp_AuthenticationType_Changed()
         End If
     End Sub
+
+    ''' <summary>True when the stored settings are SQL Server ones that open a connection.</summary>
+    Private Function SettingsReachDatabase() As Boolean
+        Dim SqlDB As Boolean
+        Dim ProviderName As String = "", DatabaseName As String = "", Password As String = "", DatabaseServer As String = ""
+        Dim Authentication As String = "", PortNumber As String = "", ServiceName As String = "", OracleUser As String = ""
+        Dim err As New ErrorObj
+        SettingsManagement.GetDBSettings(ProviderName, DatabaseServer, DatabaseName, Authentication, SqlDB, OracleUser, Password, PortNumber, ServiceName, err)
+        Return err.Message = "" AndAlso ProviderName = "MS SQL Server" AndAlso DatabaseConnection.TestSqlDB(ProviderName, DatabaseServer, DatabaseName, Authentication, OracleUser, Password) = ""
+    End Function
 
     Sub LoadAuthenticationDetail()
         ' The upper bound is 1, so the array holds two entries.

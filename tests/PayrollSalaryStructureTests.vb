@@ -2,9 +2,11 @@ Imports System.Data
 Imports System.Net
 Imports System.Text
 Imports System.Text.RegularExpressions
+Imports eTimeTrackLiteLibrary.Data.Admin
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
+Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>
 ''' The salary structures (014): the list of all of them with its CSV export, import and file format
@@ -310,6 +312,42 @@ Public Class PayrollSalaryStructureTests
 
         Assert.Equal("Deduction Deleted Successfully.", GridMessage(objClient).Trim())
         Assert.Null(RowWith(objClient, "Canteen"))
+    End Sub
+
+    ''' <summary>The form deletes only the lines of its own structure.</summary>
+    <Fact>
+    Public Sub DeleteEarning_OfAnotherStructure_IsRefused()
+        Dim intId As Integer = AddStructure(New Date(2024, 4, 1), 26000)
+        Dim intOtherId As Integer = AddStructure(New Date(2024, 5, 1), 26000)
+        Dim strOtherType As String = UniqueName("Bonus")
+        SalaryStructureManagement.AddSalaryEarning(New EarningDetails With {.SalaryStructureId = intId, .EarningType = "Bonus", .Amount = 1500}, New ErrorObj)
+        SalaryStructureManagement.AddSalaryEarning(New EarningDetails With {.SalaryStructureId = intOtherId, .EarningType = strOtherType, .Amount = 900}, New ErrorObj)
+        Dim strOtherLineId As String = LineId(OpenStructure(intOtherId), strOtherType)
+        Dim objClient As SiteClient = OpenStructure(intId)
+
+        objClient.PostBack("Dg_Earnings", "Hdn_TypeName", "Earning", "Hdn_TypeId", strOtherLineId, "__EVENTARGUMENT", "Delete:0")
+
+        Assert.Equal("Earning not found.", GridMessage(objClient).Trim())
+        Assert.NotNull(RowWith(OpenStructure(intOtherId), strOtherType))
+    End Sub
+
+    ''' <summary>A user of one company is refused the form of a structure of another company's employee.</summary>
+    <Fact>
+    Public Sub StructureForm_OfAnotherCompanysEmployee_IsRefused()
+        Dim intId As Integer = AddStructure(New Date(2024, 4, 1), 26000)
+        Dim objUser As New User With {.Login = UniqueName("payroll"), .Password = EncryptPassword.getEncryptedPassword("payroll-pass")}
+        objUser.PermissionList.Add(87)
+        objUser.CompanyList.Add(New Random().Next(100000, 900000))
+        Dim objError As New ErrorObj
+        UserManagement.AddUser(objUser, objError)
+        Assert.Equal("", objError.Message)
+        Dim objClient As New SiteClient
+        AdminLogin(objClient, objUser.Login, "payroll-pass")
+        objClient.PostBack("", "btn_EvalutionOk", "OK")
+
+        objClient.Get("/Manage/EmployeeSalaryStructure.aspx?EmployeeId=" & objEmployee.Value.EmployeeId & "&SalaryStructureId=" & intId)
+
+        Assert.EndsWith("/UserPermissions.aspx", objClient.Url.AbsolutePath)
     End Sub
 
 #End Region

@@ -30,6 +30,9 @@ Partial Class Manage_EmployeeSalaryStructure
         LoadEarningType()
         LoadDeductionType()
         CheckPermission()
+        If Not Request.QueryString("SalaryStructureId") = 0 AndAlso Not SalaryStructureBelongsToUser(CInt(Request.QueryString("SalaryStructureId"))) Then
+            Response.Redirect("~/UserPermissions.aspx")
+        End If
         If Not IsPostBack Then
             LoadEffectiveDate()
             loadDefaults()
@@ -62,6 +65,13 @@ Partial Class Manage_EmployeeSalaryStructure
             Response.Redirect("~/UserPermissions.aspx")
         End If
     End Sub
+
+    Private Function SalaryStructureBelongsToUser(ByVal SalaryStructureId As Integer) As Boolean
+        Dim LErr As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
+        Dim dvOwnSalaryStructure As New DataView
+        eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.GetSalaryStructureListwithFilterExpression(dvOwnSalaryStructure, " EmployeeId>0 AND SalaryStructureId=" & SalaryStructureId.ToString, CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList, LErr)
+        Return LErr.Message = "" AndAlso dvOwnSalaryStructure.Count > 0
+    End Function
 #End Region
 #Region "loadDefaults"
     Private Sub loadDefaults()
@@ -334,6 +344,11 @@ Partial Class Manage_EmployeeSalaryStructure
             End If
         ElseIf Not LEventTypeId = 0 And LEventType = "Earning" Then
             LEarnings.SalaryStructureEarningId = CInt(LEventTypeId)
+            If Not LineBelongsToStructure(LEventType, LEarnings.SalaryStructureEarningId) Then
+                e.Record.Item("Error") = "Earning not found."
+                e.Record.Item("Status") = "F"
+                Exit Sub
+            End If
             eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.UpdateSalaryEarnings(LEarnings, LErr)
             If Not LErr.Message = "" Then
                 e.Record.Item("Error") = LErr.Message
@@ -355,6 +370,11 @@ Partial Class Manage_EmployeeSalaryStructure
             End If
         ElseIf Not LEventTypeId = 0 And LEventType = "Deduction" Then
             LDeductable.SalaryStructureDeductionId = CInt(LEventTypeId)
+            If Not LineBelongsToStructure(LEventType, LDeductable.SalaryStructureDeductionId) Then
+                e.Record.Item("Error") = "Deduction not found."
+                e.Record.Item("Status") = "F"
+                Exit Sub
+            End If
             eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.UpdateSalaryDeductable(LDeductable, LErr)
             If Not LErr.Message = "" Then
                 e.Record.Item("Error") = LErr.Message
@@ -372,6 +392,10 @@ Partial Class Manage_EmployeeSalaryStructure
     Public Sub DeleteEarningRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
         Dim LTypeId As Integer = CInt(Hdn_TypeId.Value)
         Dim LErr As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
+        If Not LineBelongsToStructure("Earning", LTypeId) Then
+            e.Record.Item("Error") = "Earning not found."
+            Exit Sub
+        End If
         eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.DeleteSalaryEarning(LTypeId, LErr)
         If Not LErr.Message = "" Then
             e.Record.Item("Error") = LErr.Message
@@ -382,6 +406,10 @@ Partial Class Manage_EmployeeSalaryStructure
     Public Sub DeleteDeductionRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
         Dim LTypeId As Integer = CInt(Hdn_TypeId.Value)
         Dim LErr As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
+        If Not LineBelongsToStructure("Deduction", LTypeId) Then
+            e.Record.Item("Error") = "Deduction not found."
+            Exit Sub
+        End If
         eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.DeleteSalaryDeductable(LTypeId, LErr)
         If Not LErr.Message = "" Then
             e.Record.Item("Error") = LErr.Message
@@ -389,6 +417,28 @@ Partial Class Manage_EmployeeSalaryStructure
         End If
         e.Record.Item("Error") = "Deduction Deleted Successfully. "
     End Sub
+
+    ''' <summary>True when the earning or deduction line is one of the form's structure.</summary>
+    Private Function LineBelongsToStructure(ByVal LTypeName As String, ByVal LTypeId As Integer) As Boolean
+        Dim dvLines As New DataView
+        Dim lErr As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
+        Dim LSalaryStructureId As Integer
+        If Request.QueryString("SalaryStructureId") = "0" Then
+            LSalaryStructureId = Me.ViewState("SalaryStructureId")
+        Else
+            LSalaryStructureId = CInt(Request.QueryString("SalaryStructureId"))
+        End If
+        If LTypeName = "Earning" Then
+            eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.GetSalaryEarningListBySalaryStructureId(dvLines, LSalaryStructureId, lErr)
+        Else
+            eTimeTrackLiteLibrary.Manage.SalaryStructureManagement.GetSalaryDeductableListBySalaryStructureId(dvLines, LSalaryStructureId, lErr)
+        End If
+        If Not lErr.Message = "" Then
+            Return False
+        End If
+        dvLines.RowFilter = "SalaryStructure" & LTypeName & "Id=" & LTypeId
+        Return dvLines.Count > 0
+    End Function
 #End Region
     Private Sub PopulateDeductableDatagrid()
 

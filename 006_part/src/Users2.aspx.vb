@@ -452,7 +452,8 @@ Partial Class Admin_Users2
             End If
         Next
         currUser.Login = Trim(txt_Login.Text.Replace("'", ""))
-        currUser.Password = Hdn_LoginPassword.Value
+        ' No hash is read back from the form; an update without a new password keeps the stored one.
+        currUser.Password = ""
         If Not Trim(txt_Password.Text) = "" Then
             currUser.Password = EncryptPassword.getEncryptedPassword(Trim(txt_Password.Text))
         End If

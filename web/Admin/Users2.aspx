@@ -116,7 +116,7 @@
             }
             // The form edits the row's user (Hdn_UserId its id): its login, role, e-mail, flags and companies
             // from the row; the permissions ticked anew replace the user's, and its stored password
-            // (Hdn_LoginPassword) stays unless a new one is typed.
+            // stays unless a new one is typed.
             function EditUser(row) {
                 var user = document.getElementById('user_' + row);
                 NewUser();

@@ -29,6 +29,7 @@ Public Class CanteenSettingsTests
         SaveItem(objClient, "0", strName, "Cof", "72", "", "")
         Assert.Equal("Canteen Item Added Successfully. ", GridMessage(objClient))
         Assert.Equal({strName, "Cof", "72", "0", "0"}, Cells(RowWith(objClient, strName)).Take(5))
+        Assert.Equal("Success.", LastAudit("Add Canteen Item " & strName))
     End Sub
 
     <Fact>
@@ -40,6 +41,7 @@ Public Class CanteenSettingsTests
         Assert.Equal("Canteen Item Updated Successfully. ", GridMessage(objClient))
         Assert.Null(RowWith(objClient, objItem.CanteenItemName))
         Assert.Equal({strName, "Mlk", "73", "1", "3"}, Cells(RowWith(objClient, strName)).Take(5))
+        Assert.Equal("Success.", LastAudit("Update Canteen Item " & strName))
     End Sub
 
     <Fact>
@@ -50,6 +52,7 @@ Public Class CanteenSettingsTests
         objClient.PostBack("Dg_CanteenItems", "__EVENTARGUMENT", "Delete:" & strRow, "Hdn_CanteenItemId", DataOf(objClient, "item_" & strRow, "id"), "Hdn_CanteenItemName", objItem.CanteenItemName)
         Assert.Equal("Canteen Item Deleted Successfully. ", GridMessage(objClient))
         Assert.Null(RowWith(objClient, objItem.CanteenItemName))
+        Assert.Equal("Success.", LastAudit("Delete Canteen Item " & objItem.CanteenItemName))
     End Sub
 
 #End Region
@@ -100,6 +103,10 @@ Public Class CanteenSettingsTests
 #End Region
 
 #Region "Helpers"
+
+    Private Function LastAudit(ByVal strOperation As String) As String
+        Return Convert.ToString(eTimeTrackLiteLibrary.DatabaseConnection.ExecuteScalar("SELECT Description FROM AdminAuditLogs WHERE OperationType=@Op ORDER BY AuditLogId DESC LIMIT 1", "@Op", strOperation))
+    End Function
 
     Private Function MakeItem() As CanteenItem
         Dim objItem As New CanteenItem With {.CanteenItemName = UniqueName("Tea"), .CanteenItemSName = "Tea", .CanteenItemCode = "71", .EmployeeContribution = "2.5", .EmployerContribution = "7.5"}

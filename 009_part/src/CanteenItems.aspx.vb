@@ -91,6 +91,7 @@ Partial Class Manage_CanteenItems
                 e.Record("Error") = ("Canteen Item Updated Successfully. ")
             End If
         End If
+        eTimeTrackLiteLibrary.Manage.AuditLogManagement.AddAuditLogDetails(objAuditLog)
 
 
     End Sub
@@ -119,6 +120,8 @@ Partial Class Manage_CanteenItems
             objAuditLog.Description = ("Success.")
             e.Record("Error") = ("Canteen Item Deleted Successfully. ")
         End If
+        GenerateAuditLog(objAuditLog)
+        eTimeTrackLiteLibrary.Manage.AuditLogManagement.AddAuditLogDetails(objAuditLog)
 
     End Sub
 
@@ -156,7 +159,7 @@ Partial Class Manage_CanteenItems
     End Sub
 
     ''' <summary>
-    ''' This Function is called by Add/Update event of gris. 
+    ''' This Function is called by Add/Update/Delete event of gris. 
     ''' It is used to generate a Audit Entry
     ''' </summary>
     ''' <param name="objAuditLog">the Object of class Audit Log that is passed 

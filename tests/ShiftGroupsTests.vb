@@ -76,6 +76,26 @@ Public Class ShiftGroupsTests
         Assert.EndsWith(PagePath, objClient.Url.AbsolutePath)
     End Sub
 
+    ''' <summary>With ViewShifts alone, Save of a new or edited group and Delete change nothing.</summary>
+    <Fact>
+    Public Sub SaveNeedsAddOrEditShifts_AndDeleteNeedsDeleteShifts()
+        Dim objGroup As ShiftGroup = MakeGroup()
+        Dim objClient As SiteClient = UserMain(24)
+        objClient.Get(PagePath)
+        objClient.PostBack(Command(objClient, "lnkAdd"))
+        Dim strName As String = UniqueName("Added")
+        Save(objClient, strName, "", "")
+        Assert.Contains("alert('You do not have permission to add shift groups. ')", objClient.Html)
+        objClient.PostBack(Command(objClient, "lnkEdit"), "Dg_ShiftGroup$sel", RowIndex(objClient, objGroup.ShiftGroupFName))
+        Save(objClient, strName, "", "")
+        Assert.Contains("alert('You do not have permission to edit shift groups. ')", objClient.Html)
+        objClient.PostBack(Command(objClient, "lnkDelete"), "Dg_ShiftGroup$sel", RowIndex(objClient, objGroup.ShiftGroupFName))
+        Assert.Contains("alert('You do not have permission to delete shift groups. ')", objClient.Html)
+        objClient.Get(PagePath)
+        Assert.Null(RowWith(objClient, strName))
+        Assert.Equal({objGroup.ShiftGroupFName, "SG", "GS"}, Cells(RowWith(objClient, objGroup.ShiftGroupFName)).Take(3))
+    End Sub
+
 #End Region
 
 #Region "Helpers"

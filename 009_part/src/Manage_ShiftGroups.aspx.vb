@@ -21,11 +21,11 @@ Partial Class Manage_ShiftGroups
         If Session("LoginUser") Is Nothing Then
             Response.Write("<script type='text/javascript'>window.parent.location.href='../Default.aspx'</script>")
         Else
+            CheckPermission()
             If Me.Page.IsPostBack = False Then
                 wnd_ShiftGroupDeatils.Visible = False
 
                 wnd_ShiftGroupDeatils.Visible = False
-                CheckPermission()
                 PopulateDatagrid()
             End If
             LoadShiftList()
@@ -120,6 +120,10 @@ Partial Class Manage_ShiftGroups
     End Sub
 
     Protected Sub lnkDelete_Click(ByVal sender As Object, ByVal e As EventArgs)
+        If CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).PermissionNameList.Contains("DeleteShifts") = False Then
+            ShowMessage("You do not have permission to delete shift groups. ")
+            Exit Sub
+        End If
         If Me.Dg_ShiftGroup.SelectedRecords IsNot Nothing Then
             Dim ShiftGroupId As Integer
             Dim oErrorObj As New eTimeTrackLiteLibrary.Data.Common.ErrorObj
@@ -151,6 +155,13 @@ Partial Class Manage_ShiftGroups
         oShiftGrroup.ShiftGroupFName = Trim(txt_ShiftGroupName.Text)
         oShiftGrroup.ShiftGroupSName = txt_Shortname.Text
         oShiftGrroup.ShiftGroupId = CInt(Hdn_ShiftGroupId.Value)
+        If oShiftGrroup.ShiftGroupId = 0 AndAlso CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).PermissionNameList.Contains("AddShifts") = False Then
+            ShowMessage("You do not have permission to add shift groups. ")
+            Exit Sub
+        ElseIf oShiftGrroup.ShiftGroupId <> 0 AndAlso CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).PermissionNameList.Contains("EditShifts") = False Then
+            ShowMessage("You do not have permission to edit shift groups. ")
+            Exit Sub
+        End If
 
         strSCGVal = Hdn_ExportValueName.Value.Split(",")
         strSCGID = Hdn_ExportName.Value.Split(",")

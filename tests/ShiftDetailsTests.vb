@@ -85,6 +85,22 @@ Public Class ShiftDetailsTests
         Assert.Contains(">Delete</a>", RowWith(objClient, objShift.ShiftFullName))
     End Sub
 
+    ''' <summary>With ViewShifts alone, the flyout's Save of a new or edited shift changes nothing.</summary>
+    <Fact>
+    Public Sub AddNeedsAddShifts_AndEditNeedsEditShifts()
+        Dim objShift As Shift = MakeShift()
+        Dim objClient As SiteClient = UserMain(24)
+        objClient.Get(PagePath)
+        Dim strName As String = UniqueName("Evening")
+        Save(objClient, "0", strName)
+        Assert.Equal("You do not have permission to add shifts. ", GridMessage(objClient))
+        Save(objClient, objShift.ShiftId.ToString(), strName)
+        Assert.Equal("You do not have permission to edit shifts. ", GridMessage(objClient))
+        objClient.Get(PagePath)
+        Assert.Null(RowWith(objClient, strName))
+        Assert.NotNull(RowWith(objClient, objShift.ShiftFullName))
+    End Sub
+
 #End Region
 
 #Region "Helpers"

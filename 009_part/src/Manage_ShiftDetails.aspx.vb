@@ -89,6 +89,13 @@ Partial Public Class Manage_ShiftDetails
         Dim objErr As New Data.Common.ErrorObj
         Dim objShift As New Data.Master.Shift
         objShift.ShiftId = Hdn_ShiftId.Value
+        If objShift.ShiftId = 0 AndAlso Not CType(Session("LoginUser"), Data.Admin.User).PermissionNameList.Contains("AddShifts") Then
+            e.Record("Error") = "You do not have permission to add shifts. "
+            Exit Sub
+        ElseIf objShift.ShiftId <> 0 AndAlso Not CType(Session("LoginUser"), Data.Admin.User).PermissionNameList.Contains("EditShifts") Then
+            e.Record("Error") = "You do not have permission to edit shifts. "
+            Exit Sub
+        End If
         objShift.ShiftFullName = Trim(txt_ShiftFullName.Text)
         objShift.ShiftShortName = Trim(txt_ShiftShortName.Text)
         objShift.ShiftBeginTime = msktxt_HHBeginTime.SelectedValue & ":" & msktxt_mmBeginTime.SelectedValue

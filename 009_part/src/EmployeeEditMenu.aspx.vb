@@ -338,13 +338,13 @@ Public Partial Class Manage_EmployeeEditMenu
             Dim selectedValue As OboutInc.Combobox.[Option] = drp_Designation.Options.FindByText(objEmployee.Designation.Replace("""", ""))
             If selectedValue IsNot Nothing Then
                 drp_Designation.Text = selectedValue.Text
-                drp_Designation.SelectedIndex = selectedValue.GetHashCode
+                drp_Designation.SelectedIndex = drp_Designation.Options.IndexOf(selectedValue)
             End If
 
             Dim selectedEmploymentValue As OboutInc.Combobox.[Option] = drp_EmploymentType.Options.FindByText(objEmployee.EmployementType.Replace("""", ""))
             If selectedEmploymentValue IsNot Nothing Then
                 drp_EmploymentType.Text = selectedEmploymentValue.Text
-                drp_EmploymentType.SelectedIndex = selectedEmploymentValue.GetHashCode
+                drp_EmploymentType.SelectedIndex = drp_EmploymentType.Options.IndexOf(selectedEmploymentValue)
             End If
 
 
@@ -354,14 +354,14 @@ Public Partial Class Manage_EmployeeEditMenu
             If selectedLocationValue IsNot Nothing Then
                 drp_Location.Text = selectedLocationValue.Text
 
-                drp_Location.SelectedIndex = selectedLocationValue.GetHashCode
+                drp_Location.SelectedIndex = drp_Location.Options.IndexOf(selectedLocationValue)
 
             End If
 
             selectedGradeValue = drp_Grade.Options.FindByText(objEmployee.Grade.Replace("""", ""))
             If selectedGradeValue IsNot Nothing Then
                 drp_Grade.Text = selectedGradeValue.Text
-                drp_Grade.SelectedIndex = selectedGradeValue.GetHashCode
+                drp_Grade.SelectedIndex = drp_Grade.Options.IndexOf(selectedGradeValue)
 
             End If
 
@@ -369,7 +369,7 @@ Public Partial Class Manage_EmployeeEditMenu
             Dim selectedTeamValue As OboutInc.Combobox.[Option] = drp_Team.Options.FindByText(objEmployee.Team.Replace("""", ""))
             If selectedTeamValue IsNot Nothing Then
                 drp_Team.Text = selectedTeamValue.Text
-                drp_Team.SelectedIndex = selectedTeamValue.GetHashCode
+                drp_Team.SelectedIndex = drp_Team.Options.IndexOf(selectedTeamValue)
             End If
 
 

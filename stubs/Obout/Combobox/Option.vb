@@ -1,6 +1,5 @@
 ' Stand-in for the obout combobox option (OboutInc.Combobox.Option): one option of a Combobox (see
-' Combobox.vb), with its Text and Value (the Text when no Value is set). GetHashCode gives the
-' option's position in its Combobox, which pages hand to SelectedIndex.
+' Combobox.vb), with its Text and Value (the Text when no Value is set).
 
 Namespace OboutInc.Combobox
 
@@ -9,7 +8,6 @@ Namespace OboutInc.Combobox
 
         Private sText As String = ""
         Private sValue As String
-        Friend Owner As OptionCollection
 
 #Region "Properties"
 
@@ -35,13 +33,6 @@ Namespace OboutInc.Combobox
         End Property
 
 #End Region
-
-        Public Overrides Function GetHashCode() As Integer
-            If Owner Is Nothing Then
-                Return MyBase.GetHashCode()
-            End If
-            Return Owner.IndexOf(Me)
-        End Function
 
     End Class
 

@@ -18,11 +18,6 @@ Namespace OboutInc.Combobox
             Return Nothing
         End Function
 
-        Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As [Option])
-            MyBase.InsertItem(index, item)
-            item.Owner = Me
-        End Sub
-
     End Class
 
 End Namespace

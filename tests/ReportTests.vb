@@ -1,7 +1,9 @@
 Imports System.Text.RegularExpressions
+Imports eTimeTrackLiteLibrary.Data.Admin
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
+Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>
 ''' The Log Records report (004 Reports/LogRecords.aspx): the punches a device recorded, chosen in
@@ -173,6 +175,37 @@ Public Class ReportTests
         Assert.Equal({TestDevice().DeviceFName, "22-Feb-2024", "2"}, {drRow("DeviceName"), drRow("LogDate"), drRow("Log1")})
     End Sub
 
+    ''' <summary>
+    ''' A user given only the Default company sees only its employees' punches, with the company
+    ''' filter off or with all of its companies chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub Generate_ForAUserOfSomeCompanies_ListsOnlyTheirPunches()
+        Dim strOwn As String = UniqueName("lr")
+        Dim strOther As String = UniqueName("lr")
+        MakePunchingEmployee(strOwn, 1)
+        MakePunchingEmployee(strOther, MakeCompany())
+        Punch(strOwn, #2/23/2024 9:00:00 AM#, "in")
+        Punch(strOther, #2/23/2024 9:05:00 AM#, "in")
+        Dim objUser As New User With {.Login = UniqueName("clerk"), .Password = EncryptPassword.getEncryptedPassword("clerk-pass")}
+        objUser.PermissionList.Add(82)
+        objUser.CompanyList.Add(1)
+        Dim objError As New ErrorObj
+        UserManagement.AddUser(objUser, objError)
+        Assert.Equal("", objError.Message)
+        Dim objClient As New SiteClient
+        AdminLogin(objClient, objUser.Login, "clerk-pass")
+        objClient.PostBack("", "btn_EvalutionOk", "OK")
+        objClient.Get("/Reports/LogRecords.aspx")
+
+        objClient.PostBack("", DateFields(#2/23/2024#, #2/23/2024#, "btn_GenerateReport", "Generate Report"))
+        Assert.Equal({1, 0}, {PunchRows(objClient.Html, strOwn).Count, PunchRows(objClient.Html, strOther).Count})
+
+        objClient.PostBack("", DateFields(#2/23/2024#, #2/23/2024#, "btn_GenerateReport", "Generate Report", "chk_FilterCompany", "on", "Company", "rdo_SelectAllCompany"))
+        Assert.Equal("", objClient.Text("lblStatus"))
+        Assert.Equal({1, 0}, {PunchRows(objClient.Html, strOwn).Count, PunchRows(objClient.Html, strOther).Count})
+    End Sub
+
     <Fact>
     Public Sub Open_WithoutTheReportPermission_ShowsThePermissionNotice()
         Dim objClient As SiteClient = UserMain(69)
@@ -183,10 +216,10 @@ Public Class ReportTests
 
 #Region "Helpers"
 
-    ''' <summary>An employee whose code in the devices is his employee code.</summary>
-    Private Shared Sub MakePunchingEmployee(ByVal strCode As String)
+    ''' <summary>An employee whose code in the devices is his employee code, of the company given (none by default).</summary>
+    Private Shared Sub MakePunchingEmployee(ByVal strCode As String, Optional ByVal intCompanyId As Integer = 0)
         Dim objError As New ErrorObj
-        EmployeeManagement.AddEmployee(New Employee With {.EmployeeName = "Employee " & strCode, .EmployeeCode = strCode, .DeviceCode = strCode, .Status = "Working"}, objError)
+        EmployeeManagement.AddEmployee(New Employee With {.EmployeeName = "Employee " & strCode, .EmployeeCode = strCode, .DeviceCode = strCode, .Status = "Working", .CompanyId = intCompanyId}, objError)
         Assert.Equal("", objError.Message)
     End Sub
 

@@ -1194,7 +1194,8 @@ Public Class Reports_LogRecords
                         SelectedCompany = SelectedCompany + li.Value + ","
                     End If
                 Next
-                ' With select-all, no clause is added, so every company in the list is included.
+                ' With select-all, every company in the list is included: the companies the
+                ' logged-in user may access.
                 If rdo_SelectAllCompany.Checked = False Then
                     If SelectedCompany <> "" Then
                         SelectedCompany = SelectedCompany.Substring(0, SelectedCompany.Length - 1)
@@ -1203,11 +1204,17 @@ Public Class Reports_LogRecords
                         DisplayMessageBox("Please select Atleast One Company.")
                         Return False
                     End If
+                Else
+                    FilterExpression = FilterExpression + " CompanyId In(" & CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList & ") and "
                 End If
             Else
                 DisplayMessageBox("Please select Atleast One Company.")
                 Return False
             End If
+        Else
+            ' Without a company filter the logs are still limited to the companies the
+            ' logged-in user may access.
+            FilterExpression = FilterExpression + " CompanyId In(" & CType(Session("LoginUser"), eTimeTrackLiteLibrary.Data.Admin.User).CompanyIdList & ") and "
         End If
 
 

@@ -96,6 +96,23 @@ Public Class ReportExportTests
         Assert.Equal({strCode & ",I,0540,0900,R2,", strCode & ",O,1080,1800,R2,"}, File.ReadAllLines(Path.Combine(strFolder, "20220908.txt")).Where(Function(strLine) strLine.Contains(strCode)).ToArray())
     End Sub
 
+    ''' <summary>The TAB separator puts a tab character between the fields.</summary>
+    <Fact>
+    Public Sub ThirdPartyPayroll_Export_WithTheTabSeparator_SeparatesTheFieldsByTabs()
+        Dim objEmployee As Employee = MakeEmployee(UniqueName("tp"), "pass")
+        MakeAttendanceLog(objEmployee.EmployeeId, #9/9/2022#, "09:00", "18:00")
+        Dim strFolder As String = NewFolder()
+        Dim objClient As SiteClient = OpenPage("/Reports/ExportThirdPartyPayroll.aspx")
+
+        objClient.PostBack("", Range(#9/9/2022#, #9/9/2022#, "txtPath", strFolder, "drp_FileFormat", "yyyyMMdd", "drp_LogDateFormat", "HHmm", "drp_Separator", "TAB", "txt_InSymbol", "I", "txt_OutSymbol", "O",
+            "txt_ReservedField1", "R1", "txt_ReservedField2", "R2", "txt_DigitsInEmpCode", "6",
+            "Hdn_ExportValueName", "EmployeeCode,Direction,LogDate,", "Hdn_ExportName", "Employee Code,Direction,Time,", "btn_Export", "Export"))
+
+        Assert.Contains("alert('Attendance Logs exported successfully.')", objClient.Html)
+        Dim strCode As String = objEmployee.EmployeeCode
+        Assert.Equal({strCode & vbTab & "I" & vbTab & "0900" & vbTab, strCode & vbTab & "O" & vbTab & "1800" & vbTab}, File.ReadAllLines(Path.Combine(strFolder, "20220909.txt")).Where(Function(strLine) strLine.Contains(strCode)).ToArray())
+    End Sub
+
     ''' <summary>The digits in the employee code are required and numeric.</summary>
     <Fact>
     Public Sub ThirdPartyPayroll_Export_ChecksItsFields()

@@ -123,7 +123,7 @@ Partial Class Reports_ExportThirdPartyPayroll
         If drp_Separator.Text = "Space" Then
             Separator = " "
         ElseIf drp_Separator.Text = "TAB" Then
-            Separator = "   "
+            Separator = vbTab
         ElseIf drp_Separator.Text = "Comma" Then
             Separator = ","
         ElseIf drp_Separator.Text = "Semicolon" Then

@@ -164,8 +164,7 @@ Public Class PayrollReportTests
     ''' <summary>
     ''' The menu's Loan Report (Id 14) has no branch of its own in the generate button's dispatch, so it
     ''' falls to the employee details report, whose report details take the period's dates, which only
-    ''' the other reports set: the conversion of the unset date fails. The Reimbursement Report's Id is
-    ''' 14 too, so its title is never set.
+    ''' the other reports set: the conversion of the unset date fails.
     ''' </summary>
     <Fact>
     Public Sub LoanReport_FallsToTheEmployeeDetailsReport_WhichHasNoDates()
@@ -176,6 +175,19 @@ Public Class PayrollReportTests
 
         Assert.Contains("InvalidCastException", objClient.Html)
         Assert.Contains("GetReportDetails", objClient.Html)
+    End Sub
+
+    ''' <summary>
+    ''' The Reimbursement Report has an Id (19) of its own, apart from the Loan Report's 14, and opens
+    ''' with the month's fields.
+    ''' </summary>
+    <Fact>
+    Public Sub ReimbursementReport_OpensUnderItsOwnTitle()
+        Dim objClient As SiteClient = OpenReport("/Reports/SummaryReport.aspx?Id=19")
+
+        Assert.Contains("Reimbursement Report", objClient.Html)
+        Assert.Contains("drp_SelectMonth", objClient.Html)
+        Assert.DoesNotContain("drp_YearlyFromYear", objClient.Html)
     End Sub
 
     ''' <summary>

@@ -166,7 +166,7 @@ Partial Class Reports_SummaryReport
                     tr_EmployeeDetails.Visible = False
                     tr_Yearly.Visible = False
                     chk_RecalculateAttendance.Visible = False
-                ElseIf Id = "14" Then
+                ElseIf Id = "19" Then
                     ReportProtoType.Title = "Reimbursement Report"
                     tr_MusterRoll.Visible = True
                     tr_EmployeeDetails.Visible = False

@@ -141,6 +141,30 @@ Public Class ShiftRosterTests
         Assert.EndsWith(PagePath, objClient.Url.AbsolutePath)
     End Sub
 
+    ''' <summary>With ViewShifts alone the grid's Delete, a new roster's Save and an edited one's Save change nothing.</summary>
+    <Fact>
+    Public Sub DeleteAndSave_NeedTheDeleteAddAndEditShiftsPermissions()
+        Dim strName As String = UniqueName("Kept ")
+        Dim objAdmin As SiteClient = OpenPage()
+        objAdmin.PostBack(LinkTarget(objAdmin, "lnk_Add", 0))
+        Save(objAdmin, strName, #2024-05-01#, #2024-05-02#, "Rbtn_Weekly")
+        Dim intId As Integer = RosterId(strName)
+        Dim objClient As SiteClient = UserMain(24)
+        objClient.Get(PagePath)
+
+        objClient.PostBack(Grid, "__EVENTARGUMENT", "Delete:" & RowIndex(objClient, strName), "Hdn_ShiftRotationMasterId", intId.ToString())
+        Assert.Equal("You do not have permission to delete shift rosters. ", GridMessage(objClient.Html))
+        Assert.NotNull(Row(objClient, strName))
+
+        objClient.PostBack(LinkTarget(objClient, "lnk_Add", 0))
+        Save(objClient, strName & " new", #2024-05-01#, #2024-05-02#, "Rbtn_Weekly")
+        Assert.Equal("You do not have permission to add shift rosters.", objClient.Text("Lbl_InvalidError"))
+        Save(objClient, strName & " edited", #2024-05-01#, #2024-05-02#, "Rbtn_Weekly", "Hdn_ShiftRotationMasterId", intId.ToString())
+        Assert.Equal("You do not have permission to edit shift rosters.", objClient.Text("Lbl_InvalidError"))
+        Assert.Equal(strName, DatabaseConnection.ExecuteScalar("SELECT ShiftRotationMasterName FROM ShiftRotationMasters WHERE ShiftRotationMasterId=@Id", "@Id", intId).ToString())
+        Assert.Equal(0L, CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM ShiftRotationMasters WHERE ShiftRotationMasterName=@Name", "@Name", strName & " new")))
+    End Sub
+
 #End Region
 
 #Region "Helpers"

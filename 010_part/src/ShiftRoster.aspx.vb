@@ -62,6 +62,10 @@ Partial Public Class Admin_ShiftRoster
     Public Sub DeleteRecord(ByVal sender As Object, ByVal e As Obout.Grid.GridRecordEventArgs)
         ''delete record
         Dim ErrObj As New Common.ErrorObj
+        If Not CType(Session("LoginUser"), Data.Admin.User).PermissionNameList.Contains("DeleteShifts") Then
+            e.Record("Error") = "You do not have permission to delete shift rosters. "
+            Exit Sub
+        End If
         Dim ShiftRotationId As Integer = Hdn_ShiftRotationMasterId.Value
         Manage.ShiftRotationMasterManagement.DeleteShiftRotation(ShiftRotationId, ErrObj)
         If ErrObj.Message <> "" Then
@@ -239,6 +243,13 @@ Partial Public Class Admin_ShiftRoster
             processMonthlyShiftRoster(objShiftRotationMaster)
         End If
         objShiftRotationMaster.ShiftRotationMasterId = Hdn_ShiftRotationMasterId.Value
+        If objShiftRotationMaster.ShiftRotationMasterId = 0 AndAlso Not CType(Session("LoginUser"), Data.Admin.User).PermissionNameList.Contains("AddShifts") Then
+            Lbl_InvalidError.Text = "You do not have permission to add shift rosters."
+            Exit Sub
+        ElseIf objShiftRotationMaster.ShiftRotationMasterId <> 0 AndAlso Not CType(Session("LoginUser"), Data.Admin.User).PermissionNameList.Contains("EditShifts") Then
+            Lbl_InvalidError.Text = "You do not have permission to edit shift rosters."
+            Exit Sub
+        End If
 
         If objShiftRotationMaster.ShiftRotationMasterId = 0 Then
             Manage.ShiftRotationMasterManagement.AddShiftRotation(objShiftRotationMaster, ErrObj)

@@ -96,6 +96,26 @@ Public Class DeviceLogPagesTests
         Assert.Equal(arrTimes.Skip(10).Take(10).Select(Function(d) d.ToString("yyyy-MM-dd HH:mm:ss")), LogTimes(objOther))
     End Sub
 
+    ''' <summary>With one device chosen, the pager counts that device's punches only.</summary>
+    <Fact>
+    Public Sub DeviceLogs_OfOneDevice_HaveThePagesOfItsPunches()
+        Dim dtMonth As Date = #2009-08-01#
+        For nDay As Integer = 0 To 22
+            Reading(UniqueName("pd"), dtMonth.AddDays(nDay).AddHours(8), 36, True)
+        Next
+        Dim objError As New ErrorObj
+        DeviceManagement.AddDeviceLogs(New DeviceLogs With {.DeviceId = TestDevice().DeviceId, .DeviceEmpCode = UniqueName("pd"), .LogDate = dtMonth.AddHours(9), .DeviceDirection = "in", .WorkCode = "0"}, objError)
+        Assert.Equal("", objError.Message)
+        Dim objClient As New SiteClient
+        AdminMain(objClient)
+        objClient.Get("/Manage/DeviceLogList1.aspx")
+
+        objClient.PostBack("", "drp_Devices", TestDevice().DeviceId.ToString(), "ddlMonth", "8", "txtYear", "2009", "ddlPageSize", "10", "btnGo", "Go")
+
+        Assert.Equal({dtMonth.AddHours(9).ToString("yyyy-MM-dd HH:mm:ss")}, LogTimes(objClient))
+        Assert.Equal({"First", "Prev", "1", "Next", "Last"}, Regex.Matches(objClient.Html, "<a[^>]*lnkPage[^>]*>([^<]*)</a>").Cast(Of Match)().Select(Function(m) m.Groups(1).Value))
+    End Sub
+
 #End Region
 
 #Region "Helpers"

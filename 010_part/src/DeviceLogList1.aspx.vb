@@ -149,7 +149,7 @@ Partial Class Manage_DeviceLogList1
 
     Private Function PopulatePager(ByVal intPageIndex As Integer) As Integer
         Dim sb As String = String.Empty
-        Dim noOfRecords As Int64 = DeviceManagement.GetDevicesCount(ddlMonth.SelectedValue.ToString, txtYear.Text)
+        Dim noOfRecords As Int64 = DeviceManagement.GetDevicesCount(ddlMonth.SelectedValue.ToString, txtYear.Text, drp_Devices.SelectedValue.ToString)
         intTotalRecords = noOfRecords
         Dim d As Double = CType(decimal.Divide(noOfRecords, decimal.Parse(strPageSize)), Double)
         Dim noOfPages As Integer = CInt(Math.Ceiling(d))

@@ -671,11 +671,16 @@ Namespace Manage
             End Try
         End Sub
 
-        ''' <summary>The punches of the month (in its table).</summary>
-        Public Shared Function GetDevicesCount(ByVal strMonth As String, ByVal strYear As String) As Long
+        ''' <summary>The punches of the month (in its table), of the device strDeviceId names (all when "" or "0").</summary>
+        Public Shared Function GetDevicesCount(ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String) As Long
             Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
             Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
-            Return If(arrTables.Count = 0, 0, CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0))))
+            If arrTables.Count = 0 Then
+                Return 0
+            ElseIf strDeviceId <> "" AndAlso strDeviceId <> "0" Then
+                Return CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0) & " WHERE DeviceId=@DeviceId", "@DeviceId", CInt(strDeviceId)))
+            End If
+            Return CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0)))
         End Function
 
         Public Shared Sub GetDeviceLogListForESS(ByRef dsDeviceLogs As DataSet, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj)

@@ -344,6 +344,23 @@ Public Class DepartmentEntriesTests
         Assert.Empty(GridRows(objClient))
     End Sub
 
+    ''' <summary>Save with the id of a shift of another department's employee changes nothing.</summary>
+    <Fact>
+    Public Sub EmployeesShifts_UpdateOfAnotherDepartmentsShift_IsRefused()
+        Dim objTeam As Team = MakeTeam()
+        Dim objOther As Team = MakeTeam()
+        Dim intEmployeeShiftId As Integer = AssignShift(objOther.Staff.EmployeeId, 1, #2025-06-01#, #2025-06-30#)
+        Dim objClient As SiteClient = OpenPage(objTeam, "EmployeesShifts.aspx")
+
+        objClient.PostBack("Dg_EmployeeShifts", "__EVENTARGUMENT", "Insert", "hdn_EmployeeShiftId", intEmployeeShiftId.ToString(), "hdn_EmployeeId", objOther.Staff.EmployeeId.ToString(),
+            "Dg_EmployeeShifts$ShiftType", "Shift", "Dg_EmployeeShifts$ShiftId", "2",
+            "drp_FromDateday", "02", "drp_FromDatemonth", "06", "drp_FromDateYear", "2025", "drp_ToDateday", "20", "drp_ToDatemonth", "06", "drp_ToDateYear", "2025")
+
+        Assert.Equal("You do not have permission to update this record.", GridMessage(objClient))
+        Dim drShift As DataRow = Entry("EmployeeShifts", "EmployeeShiftId", intEmployeeShiftId)
+        Assert.Equal({"1", "2025-06-01", "2025-06-30"}, {drShift("ShiftId").ToString(), CDate(drShift("FromDate")).ToString("yyyy-MM-dd"), CDate(drShift("ToDate")).ToString("yyyy-MM-dd")})
+    End Sub
+
     ''' <summary>The page opens while there is no shift calendar (a fresh install has none).</summary>
     <Fact>
     Public Sub AssignEmployeeShift_ListsTheSubordinates_AndGivesTheSelectedOnesAShift()

@@ -97,6 +97,14 @@ Public Class Manage_EmployeesShifts
         Dim strToDate As String
 
         objManagementSystem.EmployeeShiftId = hdn_EmployeeShiftId.Value
+        Dim objDvOwnShift As New DataView
+        If CType(Session("LoginEmployee"), Employee).EmployeeDepartmentList.Count > 0 Then
+            EmployeeShiftManagement.GetEmployeeShiftDetailsWithFilterExperession(objDvOwnShift, CType(Session("LoginEmployee"), Employee).CompanyId, True, GetFilterExpression() & " and EmployeeShiftId=" & objManagementSystem.EmployeeShiftId, objError, " ASC")
+        End If
+        If objError.Message <> "" OrElse objDvOwnShift.Count = 0 Then
+            e.Record("Error") = "You do not have permission to update this record."
+            Exit Sub
+        End If
 
         strFromDate = drp_FromDateYear.Value & "-" & drp_FromDatemonth.Value & "-" & drp_FromDateday.Value
         If CommonFunctions.ValidateTime(strFromDate) = False Then

@@ -2,11 +2,9 @@ Imports System.Data
 Imports System.Net
 Imports System.Text
 Imports System.Text.RegularExpressions
-Imports eTimeTrackLiteLibrary.Data.Admin
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
-Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>
 ''' The salary structures (014): the list of all of them with its CSV export, import and file format
@@ -335,15 +333,7 @@ Public Class PayrollSalaryStructureTests
     <Fact>
     Public Sub StructureForm_OfAnotherCompanysEmployee_IsRefused()
         Dim intId As Integer = AddStructure(New Date(2024, 4, 1), 26000)
-        Dim objUser As New User With {.Login = UniqueName("payroll"), .Password = EncryptPassword.getEncryptedPassword("payroll-pass")}
-        objUser.PermissionList.Add(87)
-        objUser.CompanyList.Add(New Random().Next(100000, 900000))
-        Dim objError As New ErrorObj
-        UserManagement.AddUser(objUser, objError)
-        Assert.Equal("", objError.Message)
-        Dim objClient As New SiteClient
-        AdminLogin(objClient, objUser.Login, "payroll-pass")
-        objClient.PostBack("", "btn_EvalutionOk", "OK")
+        Dim objClient As SiteClient = CompanyUserMain(New Random().Next(100000, 900000), 87)
 
         objClient.Get("/Manage/EmployeeSalaryStructure.aspx?EmployeeId=" & objEmployee.Value.EmployeeId & "&SalaryStructureId=" & intId)
 

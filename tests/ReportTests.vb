@@ -1,9 +1,7 @@
 Imports System.Text.RegularExpressions
-Imports eTimeTrackLiteLibrary.Data.Admin
 Imports eTimeTrackLiteLibrary.Data.Common
 Imports eTimeTrackLiteLibrary.Data.Master
 Imports eTimeTrackLiteLibrary.Manage
-Imports eTimeTrackLiteLibrary.Utilities
 
 ''' <summary>
 ''' The Log Records report (004 Reports/LogRecords.aspx): the punches a device recorded, chosen in
@@ -187,15 +185,7 @@ Public Class ReportTests
         MakePunchingEmployee(strOther, MakeCompany())
         Punch(strOwn, #2/23/2024 9:00:00 AM#, "in")
         Punch(strOther, #2/23/2024 9:05:00 AM#, "in")
-        Dim objUser As New User With {.Login = UniqueName("clerk"), .Password = EncryptPassword.getEncryptedPassword("clerk-pass")}
-        objUser.PermissionList.Add(82)
-        objUser.CompanyList.Add(1)
-        Dim objError As New ErrorObj
-        UserManagement.AddUser(objUser, objError)
-        Assert.Equal("", objError.Message)
-        Dim objClient As New SiteClient
-        AdminLogin(objClient, objUser.Login, "clerk-pass")
-        objClient.PostBack("", "btn_EvalutionOk", "OK")
+        Dim objClient As SiteClient = CompanyUserMain(1, 82)
         objClient.Get("/Reports/LogRecords.aspx")
 
         objClient.PostBack("", DateFields(#2/23/2024#, #2/23/2024#, "btn_GenerateReport", "Generate Report"))

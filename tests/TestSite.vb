@@ -48,8 +48,20 @@ Public Module TestSite
     ''' made through the library, signed in and in Main.
     ''' </summary>
     Public Function UserMain(ByVal ParamArray arrPermissionIds As Integer()) As SiteClient
+        Return SignedInUser(New User With {.AccessInvisible = True}, arrPermissionIds)
+    End Function
+
+    ''' <summary>A user (not an administrator) of one company, with only these permissions, signed in and in Main.</summary>
+    Public Function CompanyUserMain(ByVal intCompanyId As Integer, ByVal ParamArray arrPermissionIds As Integer()) As SiteClient
+        Dim objUser As New User
+        objUser.CompanyList.Add(intCompanyId)
+        Return SignedInUser(objUser, arrPermissionIds)
+    End Function
+
+    Private Function SignedInUser(ByVal objUser As User, ByVal arrPermissionIds As Integer()) As SiteClient
         Dim strLogin As String = UniqueName("clerk")
-        Dim objUser As New User With {.Login = strLogin, .Password = EncryptPassword.getEncryptedPassword("clerk-pass"), .AccessInvisible = True}
+        objUser.Login = strLogin
+        objUser.Password = EncryptPassword.getEncryptedPassword("clerk-pass")
         objUser.PermissionList.AddRange(arrPermissionIds)
         Dim objError As New ErrorObj
         UserManagement.AddUser(objUser, objError)

@@ -76,6 +76,7 @@ Public Class CanteenSettingsTests
         SaveTiming(objClient, "0", strName, "Lun", "12", "30", "14", "00", objItem.CanteenItemId)
         Assert.Equal("Canteen Timing Added Successfully. ", GridMessage(objClient))
         Assert.Equal({strName, "Lun", "12:30", "14:00", objItem.CanteenItemName}, Cells(RowWith(objClient, strName)).Take(5))
+        Assert.Equal("Success.", LastAudit("Add Canteen Timing " & strName))
     End Sub
 
     <Fact>
@@ -88,6 +89,7 @@ Public Class CanteenSettingsTests
         Assert.Equal("Canteen Timing Updated Successfully. ", GridMessage(objClient))
         Assert.Null(RowWith(objClient, objTiming.CanteenTimingName))
         Assert.Equal({strName, "Din", "19:05", "21:15", objItem.CanteenItemName}, Cells(RowWith(objClient, strName)).Take(5))
+        Assert.Equal("Success.", LastAudit("Update Canteen Timing " & strName))
     End Sub
 
     <Fact>
@@ -98,6 +100,7 @@ Public Class CanteenSettingsTests
         objClient.PostBack("Dg_CanteenTimings", "__EVENTARGUMENT", "Delete:" & strRow, "Hdn_CanteenTimingId", DataOf(objClient, "timing_" & strRow, "id"), "Hdn_CanteenTimingName", objTiming.CanteenTimingName)
         Assert.Equal("Canteen Timing Deleted Successfully. ", GridMessage(objClient))
         Assert.Null(RowWith(objClient, objTiming.CanteenTimingName))
+        Assert.Equal("Success.", LastAudit("Delete Canteen Timing " & objTiming.CanteenTimingName))
     End Sub
 
 #End Region

@@ -120,6 +120,7 @@ Partial Class Manage_CanteenTimings
                 e.Record("Error") = "Canteen Timing Updated Successfully. "
             End If
         End If
+        eTimeTrackLiteLibrary.Manage.AuditLogManagement.AddAuditLogDetails(objAuditLogs)
 
     End Sub
 
@@ -145,6 +146,8 @@ Partial Class Manage_CanteenTimings
             objAuditLogs.Description = "Success."
             e.Record("Error") = "Canteen Timing Deleted Successfully. "
         End If
+        GenerateAuditLog(objAuditLogs)
+        eTimeTrackLiteLibrary.Manage.AuditLogManagement.AddAuditLogDetails(objAuditLogs)
     End Sub
 
     'Desc: Bind the datagrid, including its table definition

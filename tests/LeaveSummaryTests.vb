@@ -66,7 +66,7 @@ Public Class LeaveSummaryTests
         Assert.Equal({"10", "2.5"}, objTypes.Value.Select(Function(objType) Cell(objClient, objAllowed, objType)).ToArray())
     End Sub
 
-    ''' <summary>The export writes the grid's headings (the employee id's column left out), then its cells a column after another.</summary>
+    ''' <summary>The export writes the grid's headings (the employee id's column left out), then a line a grid row with its cells under their headings.</summary>
     <Fact>
     Public Sub Export_WritesTheSummaryOfTheYearAsCsv()
         Dim objEmployee As Employee = MakeEmployee(UniqueName("lv"), "pass")
@@ -79,10 +79,8 @@ Public Class LeaveSummaryTests
         Dim arrLines As String() = objClient.Html.Split({vbCrLf}, StringSplitOptions.None)
         Dim arrHeadings As String() = arrLines(0).Split(","c)
         Assert.Equal({"Employee Code", "Employee Name", "Department"}, arrHeadings.Take(3).ToArray())
-        Dim intRows As Integer = (arrLines.Length - 2) \ arrHeadings.Length
-        Dim intRow As Integer = Array.IndexOf(arrLines, objEmployee.EmployeeCode) - 1
-        Dim intColumn As Integer = Array.IndexOf(arrHeadings, objTypes.Value(1).LeaveTypeSName)
-        Assert.Equal("0.5", arrLines(1 + intColumn * intRows + intRow))
+        Dim arrCells As String() = arrLines.Single(Function(strLine) strLine.StartsWith(objEmployee.EmployeeCode & ",")).Split(","c)
+        Assert.Equal("0.5", arrCells(Array.IndexOf(arrHeadings, objTypes.Value(1).LeaveTypeSName)))
     End Sub
 
 #End Region

@@ -285,16 +285,15 @@ Public Class Manage_EmployeesLeaveSummary
         Next
         ' Cutting at the last comma drops the trailing separator, so "A,B," becomes "A,B".
         sw = sw.Remove(sw.LastIndexOf(",")) & vbCrLf
-        For i = 1 To Dg_LeaveSummary.Columns.Count - 1
-            j = 0
-            If Not Dg_LeaveSummary.Rows Is Nothing Then
-                Do While j < Dg_LeaveSummary.Rows.Count
+        If Not Dg_LeaveSummary.Rows Is Nothing Then
+            Do While j < Dg_LeaveSummary.Rows.Count
+                For i = 1 To Dg_LeaveSummary.Columns.Count - 1
                     sw = sw & CType(Dg_LeaveSummary.Rows(j), System.Web.UI.WebControls.TableRow).Cells(i).Text & sTemp
-                    sw = sw.Remove(sw.LastIndexOf(",")) & vbCrLf
-                    j = j + 1
-                Loop
-            End If
-        Next
+                Next
+                sw = sw.Remove(sw.LastIndexOf(",")) & vbCrLf
+                j = j + 1
+            Loop
+        End If
         Dim ReportName As String = "LeaveSummary_" + drp_year.SelectedValue.ToString + ".csv"
         Response.AddHeader("Content-Disposition", "attachment; filename=" & ReportName)
         ' The file is comma-separated text, but it is sent with a spreadsheet content type so it

@@ -84,6 +84,20 @@ Public Class PayrollLoanTests
         Assert.Equal({"4", "8000"}, RowCells(LoanRow(objClient, strEmployee)).Skip(7).Take(2).ToArray())
     End Sub
 
+    ''' <summary>A total that the months don't divide evenly: the three repayments add up to it, so nothing is left.</summary>
+    <Fact>
+    Public Sub AutoRepayment_OfATotalTheMonthsDoNotDivide_AddsUpToTheTotal()
+        Dim strEmployee As String = EmployeeOption(MakePayrollEmployee())
+        Dim objClient As New SiteClient
+        OpenLoans(objClient)
+        SaveLoan(objClient, strEmployee, "Vehicle", "2024-03-05", "1000", "0", "1000")
+
+        AddAutoRepayment(objClient, LoanIdOf(LoanRow(objClient, strEmployee)), Today.AddMonths(-3), Today.AddMonths(-1), "1000")
+
+        objClient.Get("/PayRoll/Loan.aspx")
+        Assert.Equal({"3", "0"}, RowCells(LoanRow(objClient, strEmployee)).Skip(7).Take(2).ToArray())
+    End Sub
+
 #End Region
 
 #Region "Repayments"

@@ -258,7 +258,7 @@ Partial Class PayRoll_Loan
             lbl_RepaymentError.Text = "'Loan End Date must not be before Loan Begin Date'"
             Exit Sub
         End If
-        Dim repaymentamount As Integer = CInt(txt_TotalRepaymentAmount.Text) / repaymentdatediff
+        Dim repaymentamount As Double = CDbl(txt_TotalRepaymentAmount.Text) / repaymentdatediff
         Dim objloanrepayment As New eTimeTrackLiteLibrary.Data.Master.LoanRepayment
         objloanrepayment.TotalAmount = repaymentamount
         objloanrepayment.IsAutoDeduct = True

@@ -40,6 +40,26 @@ Public Class UploadPhotoToAndroidDeviceTests
         End Try
     End Sub
 
+    ''' <summary>A camera's 4 MB photo is more than the database takes in one query: its error shows, not the success.</summary>
+    <Fact>
+    Public Sub Upload_OfAPhotoTheDatabaseRefuses_ShowsItsErrorAndNotTheSuccess()
+        Dim strName As String = UniqueName("big")
+        Dim strFolder As String = Path.Combine(Path.GetTempPath(), UniqueName("photos"))
+        Directory.CreateDirectory(strFolder)
+        Try
+            File.WriteAllBytes(Path.Combine(strFolder, strName & ".jpg"), New Byte(3999999) {})
+
+            Dim objClient As New SiteClient
+            AdminMain(objClient)
+            objClient.Get("/UploadPhotoToAndroidDevice.aspx")
+            objClient.PostBack("", "txt_Path", strFolder, "txt_DeviceId", RootPagesDevice().DeviceId.ToString(), "btn_Upload", "Upload")
+            Assert.Contains("max_allowed_packet", objClient.Text("lbl_Error"))
+            Assert.Equal(0, CInt(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM EmployeesBio b INNER JOIN Employees e ON e.EmployeeId=b.EmployeeId WHERE e.EmployeeCodeInDevice=@Code", "@Code", strName)))
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Upload_FromAFolderThatIsNotThere_ShowsTheError()
         Dim objClient As New SiteClient

@@ -100,9 +100,17 @@ Partial Public Class UploadPhotoToAndroidDevice
 
 
                     ServiceManagement.getEmployeeIdbyDeviceCodeForWeb("", objEmployeeUpdated.DeviceCode, 1, EmployeeId, objError, DeviceLogId, System.Web.HttpContext.Current.Request.Url.ToString, txt_DeviceId.Text, 0, "", 0)
+                    If objError.Message <> "" Then
+                        lbl_Error.Text = objError.Message
+                        Exit Sub
+                    End If
 
                     objError = New ErrorObj()
                     ServiceManagement.InsertToDeviceUsers("", txt_DeviceId.Text, EmployeeId, biotype, objError, System.Web.HttpContext.Current.Request.Url.ToString)
+                    If objError.Message <> "" Then
+                        lbl_Error.Text = objError.Message
+                        Exit Sub
+                    End If
 
 
                     Dim VoiceTemplate As String = ""
@@ -110,6 +118,10 @@ Partial Public Class UploadPhotoToAndroidDevice
                     BiodataIndex = ""
                     objError = New ErrorObj()
                     ServiceManagement.SaveEmployeeBioForWeb("", EmployeeId, objEmployeeUpdated.EmployeeName, voiceName, voiceDataFromDevice, biotype, dtEmployeeFpInfoUpdated, BiodataTemplateForIndex, Version, objError, Application("GlobalPageRequestURL").ToString(), vwEmployeeFPInfoUpdated, objEmployeeUpdated.DeviceCode, objEmployeeUpdated.DeviceExpiryRule.ToString, objEmployeeUpdated.DeviceExpirySartDate, objEmployeeUpdated.DeviceExpiryEndDate, -1)
+                    If objError.Message <> "" Then
+                        lbl_Error.Text = objError.Message
+                        Exit Sub
+                    End If
 
 
                     Dim ImageArraylist As New List(Of eTimeTrackLiteLibrary.Data.Master.BioDataBioTemplate)()
@@ -143,6 +155,10 @@ Partial Public Class UploadPhotoToAndroidDevice
 
                     Dim release2 As String = ""
                     ServiceManagement.SaveEmployeeAndroidFace("", EmployeeId, ImageArraylist, objError, System.Web.HttpContext.Current.Request.Url.ToString(), vwEmployeeFPInfoUpdated, objEmployeeUpdated.DeviceCode)
+                    If objError.Message <> "" Then
+                        lbl_Error.Text = objError.Message
+                        Exit Sub
+                    End If
 
 
                     id = id + 1

@@ -174,6 +174,18 @@ Public Class DatabaseSettingsTests
     End Sub
 
     <Fact>
+    Public Sub Setup_WithNothingStored_OpensTheOracleDialog_WhoseSwitchShowsTheSqlServerType()
+        Saving(Sub()
+                   File.WriteAllText(SettingsFile, "")
+                   Dim objClient As New SiteClient
+                   objClient.Get("/Admin/DBSettings.aspx")
+                   Assert.NotNull(objClient.InputValue("txt_OracleDatabaseServer"))
+                   objClient.PostBack("drp_OracleDatabaseType", "drp_OracleDatabaseType", "MS SQL Server")
+                   Assert.Equal("MS SQL Server", objClient.FormFields()("Drp_SqlDatabaseType"))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Setup_TestsTheOracleConnection()
         Dim objClient As SiteClient = OpenSetup()
         objClient.PostBack("Drp_SqlDatabaseType", "Drp_SqlDatabaseType", "Oracle")

@@ -137,7 +137,7 @@ Public Class Admin_DBSettings
             Me.txt_OraclePassword.Text = Password
             Me.txt_PortNumber.Text = PortNumber
             Me.txt_ServiceName.Text = ServiceName
-        Else
+        ElseIf ProviderName = "MS SQL Server" Then
             Me.Drp_SqlDatabaseType.SelectedItem.Value = ProviderName
             Me.Lbl_Error.Visible = False
             Me.Lbl_Error.Text = ""

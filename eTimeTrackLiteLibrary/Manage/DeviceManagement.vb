@@ -675,12 +675,7 @@ Namespace Manage
         Public Shared Function GetDevicesCount(ByVal strMonth As String, ByVal strYear As String, ByVal strDeviceId As String) As Long
             Dim dtMonth As New Date(CInt(strYear), CInt(strMonth), 1)
             Dim arrTables As List(Of String) = DeviceLogTables(dtMonth, dtMonth)
-            If arrTables.Count = 0 Then
-                Return 0
-            ElseIf strDeviceId <> "" AndAlso strDeviceId <> "0" Then
-                Return CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0) & " WHERE DeviceId=@DeviceId", "@DeviceId", CInt(strDeviceId)))
-            End If
-            Return CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0)))
+            Return If(arrTables.Count = 0, 0, CLng(DatabaseConnection.ExecuteScalar("SELECT COUNT(*) FROM " & arrTables(0) & " WHERE @DeviceId=0 OR DeviceId=@DeviceId", "@DeviceId", CInt(Val(strDeviceId)))))
         End Function
 
         Public Shared Sub GetDeviceLogListForESS(ByRef dsDeviceLogs As DataSet, ByVal strEmployeeCodeInDevice As String, ByRef objError As ErrorObj)
